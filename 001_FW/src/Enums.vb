@@ -1,0 +1,2 @@
+#Region "Global Enums"
+#End Region
