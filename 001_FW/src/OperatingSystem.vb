@@ -354,7 +354,7 @@ Public NotInheritable Class OperatingSystem
     ''' <summary>
     ''' Represents the name of this OS.
     ''' </summary>
-    <EditorBrowsable(ComponentModel.EditorBrowsableState.Advanced)>
+    <EditorBrowsable(System.ComponentModel.EditorBrowsableState.Advanced)>
     <System.Xml.Serialization.XmlType("VellaZa.Framework.OperatingSystem.ProductName")>
     Public Enum ProductName
         ''' <summary>

@@ -1,8 +1,6 @@
-Imports FS = FileSieve
-Imports FW = FileSieve.Framework
-Imports FileSieve.Framework.ExtensionMethods
+Imports FW.ExtensionMethods
 
-<FW.AppFramework.Plugins.PluginAttribute(FW.AppFramework.Plugins.PluginType.Standard, FW.AppFramework.Plugins.PluginEditor.Custom, "4160F489-ADD0-464D-8224-371D4D9891C3", "Casing", "1.7.0.0", "Modify the casing of paths, files, and extensions.", "", "General", GetType(Settings), "Alex Author", "https://docs.example/", True, True, False)>
+<FW.AppFramework.Plugins.PluginAttribute(FW.AppFramework.Plugins.PluginType.Standard, FW.AppFramework.Plugins.PluginEditor.CustomEditor, "4160F489-ADD0-464D-8224-371D4D9891C3", "Casing", "1.7.0.0", "Modify the casing of paths, files, and extensions.", "", "General", GetType(Settings), "Alex Author", "https://docs.example/", True, True, False)>
 Public Class Plugin
 
     Implements FS.Plugins.Interfaces.IPlugin
@@ -24,7 +22,7 @@ Public Class Plugin
                                                                                  .Documentation = "https://docs.example/documentation/modifier/casing",
                                                                                  .Logo16 = My.Resources.text_normal}
     Friend Property _capabilities As New FS.Plugins.Capabilities
-    Public Property _settings As Settings
+    Public Property _settings As New Settings
     Friend Property _settingsEditor As Forms.Editors.SettingsEditor
 
 #End Region
@@ -212,7 +210,7 @@ Public Class Plugin
         Dim replacementBreakdown = replacements.Split(New Char() {"|"c}, StringSplitOptions.RemoveEmptyEntries)
 
         For Each replacement In replacementBreakdown
-            result = result.Replace(result, {replacement.ToLower, replacement})
+            result = System.Text.RegularExpressions.Regex.Replace(result, System.Text.RegularExpressions.Regex.Escape(replacement), replacement.ToLower.Replace("$", "$$"), System.Text.RegularExpressions.RegexOptions.IgnoreCase)
         Next
 
         Return result
@@ -228,7 +226,7 @@ Public Class Plugin
         Dim replacementBreakdown = replacements.Split(New Char() {"|"c}, StringSplitOptions.RemoveEmptyEntries)
 
         For Each replacement In replacementBreakdown
-            result = result.Replace(result, {replacement.ToUpper, replacement})
+            result = System.Text.RegularExpressions.Regex.Replace(result, System.Text.RegularExpressions.Regex.Escape(replacement), replacement.ToUpper.Replace("$", "$$"), System.Text.RegularExpressions.RegexOptions.IgnoreCase)
         Next
 
         Return result
@@ -240,7 +238,7 @@ Public Class Plugin
         ' Do nothing
     End Sub
     Private Function Perform(Optional data As Object = Nothing) As FW.AppFramework.Plugins.PerformResult Implements FS.Plugins.Interfaces.IPlugin.Perform
-        Return FW.AppFramework.Plugins.PerformResult.None
+        Return FW.AppFramework.Plugins.PerformResult.Unimplemented
     End Function
     Public Sub ShuttingDown(sender As Object, e As EventArgs) Implements FS.Plugins.Interfaces.IPlugin.ShuttingDown
         ' Do nothing

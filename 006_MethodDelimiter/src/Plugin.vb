@@ -1,15 +1,13 @@
 Imports System.ComponentModel
 Imports System.Text.RegularExpressions
 Imports System.Windows.Forms
-Imports FileSieve.Plugins
-Imports VellaZa.Framework.ExtensionMethods
-Imports FS = FileSieve
-Imports FW = VellaZa.Framework
-Imports FSPI = FileSieve.Plugins.Interfaces
+Imports FS.Plugins
+Imports FW.ExtensionMethods
+Imports FSPI = FS.Plugins.Interfaces
 
-<FW.AppFramework.Plugins.PluginAttribute(FW.AppFramework.Plugins.PluginType.Action, FW.AppFramework.Plugins.PluginEditor.Tree,
+<FW.AppFramework.Plugins.PluginAttribute(FW.AppFramework.Plugins.PluginType.Standard, FW.AppFramework.Plugins.PluginEditor.CustomEditor,
  "FC484AA6-F258-44D0-85E9-F58999325E34", "Delimiter", "1.1.0.0",
- Summary:="Sort items into directories based on a delimiter.", Group:="General", SettingsType:=GetType(Settings), Author:="Alex Morgan", Website:="http://sorter.example/")>
+ "Sort items into directories based on a delimiter.", "", "General", GetType(Settings), "Alex Morgan", "http://sorter.example/")>
 <Xml.Serialization.XmlType("Method.Delimiter.Plugin")>
 Public Class Plugin
 	Implements FSPI.IPlugin
@@ -17,7 +15,7 @@ Public Class Plugin
 	Friend Property Host As FW.AppFramework.Plugins.PluginHost
 	Friend Property Profile As Profile
 
-	Friend Property _information As New Information("Delimiter", New Version(1, 1, 0, 0), "FC484AA6-F258-44D0-85E9-F58999325E34", PluginType.Action, "General", "Alex Morgan") With {
+	Friend Property _information As New Information("Delimiter", New Version(1, 1, 0, 0), "FC484AA6-F258-44D0-85E9-F58999325E34", PluginType.Method, "General", "Alex Morgan") With {
 		.Summary = "Sort items into directories based on a delimiter.",
 		.Author = "Alex Morgan",
 		.AuthorEmail = "plugin-author@mail.example",
@@ -26,7 +24,7 @@ Public Class Plugin
 		.Logo16 = My.Resources.navigate_end_faded_arrow
 	}
 	Friend Property _capabilities As New Capabilities
-	Friend Property _settings As Settings
+	Friend Property _settings As New Settings
 	Friend Property _settingsEditor As Forms.Editors.SettingsEditor
 
 	<Browsable(False)>
@@ -66,6 +64,7 @@ Public Class Plugin
 
 	Public Function Initialize(app As FW.AppFramework.App, host As FW.AppFramework.Plugins.PluginHost, container As FW.AppFramework.Plugins.Plugin, Optional settings As Object = Nothing, Optional data As Object = Nothing) As FW.AppFramework.Plugins.PluginInitializationResult Implements FW.AppFramework.Plugins.IPlugin.Initialize
 		Me.Host = host
+		_App = app
 		' Information, Validate, Starting and Process all read members of _settings, so a
 		' Settings object must be passed here.
 		_settings = settings
@@ -163,7 +162,7 @@ Public Class Plugin
 	End Sub
 
 	Private Function Perform(Optional data As Object = Nothing) As FW.AppFramework.Plugins.PerformResult Implements FW.AppFramework.Plugins.IPlugin.Perform
-		Return FW.AppFramework.Plugins.PerformResult.Undefined
+		Return FW.AppFramework.Plugins.PerformResult.Unimplemented
 	End Function
 
 	Public Sub ShuttingDown(sender As Object, e As EventArgs) Implements FSPI.IPlugin.ShuttingDown

@@ -1,9 +1,7 @@
 Imports System.ComponentModel
 Imports System.Globalization
 Imports System.Text.RegularExpressions
-Imports VellaZa.Framework.ExtensionMethods
-Imports FS = FileSieve
-Imports FW = VellaZa.Framework
+Imports FW.ExtensionMethods
 
 <Xml.Serialization.XmlType("Method.Delimiter.Settings")>
 Public Class Settings

@@ -7,7 +7,7 @@ Imports FW.ExtensionMethods.ArrayExtensions
 ''' <summary>
 ''' Encapsulates the plugin and its functionality.
 ''' </summary>
-<XmlType("FS.Plugins.Method.BatchedAtoZ.Plugin"), FW.AppFramework.Plugins.PluginAttribute(FW.AppFramework.Plugins.PluginType.Method, FW.AppFramework.Plugins.PluginEditor.File_System, "B3F1680C-0614-46FA-ADD1-A543CED06E3F", "Batched A-Z", "1.3.0.0",
+<XmlType("FS.Plugins.Method.BatchedAtoZ.Plugin"), FW.AppFramework.Plugins.PluginAttribute(FW.AppFramework.Plugins.PluginType.Standard, FW.AppFramework.Plugins.PluginEditor.CustomEditor, "B3F1680C-0614-46FA-ADD1-A543CED06E3F", "Batched A-Z", "1.3.0.0",
 "Sort items into directories based on the first character and the file quantity.", "", "General", GetType(Settings), "Jane Roe", "http://sorter.example/", True, True, False)>
 Public Class Plugin
   Implements FS.Plugins.Interfaces.IPlugin
@@ -30,7 +30,7 @@ Public Class Plugin
        .Author = "Jane Roe", .AuthorEmail = "jane.roe@mail.example", .Website = "https://author.example/", .Documentation = "http://sorter.example/documentation/method/batched-az",
        .Logo16 = My.Resources.BatchedAtoZ_16
     }
-    _capabilities = New FS.Plugins.Capabilities(True, FS.Plugins.ProcessingModes.CombineWithSourcePath, FS.Plugins.Profile.CopyModes.Append Or FS.Plugins.Profile.CopyModes.Auto_Rename Or FS.Plugins.Profile.CopyModes.Clobber Or FS.Plugins.Profile.CopyModes.Merge_Folder_Structure Or FS.Plugins.Profile.CopyModes.New_Folder_Structure)
+    _capabilities = New FS.Plugins.Capabilities(True, FS.Plugins.ProcessingModes.Stream, FS.Plugins.Profile.CopyModes.All)
   End Sub
 
   ''' <summary>Provides access to the parent App instance the plugin is running under.</summary>
@@ -59,7 +59,7 @@ Public Class Plugin
     End Get
   End Property
 
-  Friend WithEvents _settings As Settings
+  Friend WithEvents _settings As New Settings
   <XmlElement(ElementName:="Settings")>
   Public ReadOnly Property Settings As Object Implements FS.Plugins.Interfaces.IPlugin.Settings
     Get
@@ -81,7 +81,7 @@ Public Class Plugin
                              Optional settings As Object = Nothing, Optional data As Object = Nothing) As FW.AppFramework.Plugins.PluginInitializationResult Implements FS.Plugins.Interfaces.IPlugin.Initialize
     ' The settings must be a Settings instance or Nothing, because CType throws for any other
     ' type. Everything else reads _settings, so this must run before Validate or Starting.
-    Me.Host = host : _settings = CType(settings, Settings) : Return FW.AppFramework.Plugins.PluginInitializationResult.Ready
+    Me.Host = host : _settings = CType(settings, Settings) : Return FW.AppFramework.Plugins.PluginInitializationResult.OK
   End Function
 
 
@@ -253,15 +253,15 @@ Public Class Plugin
 
   End Sub
 
-  Public Sub Dispose() Implements System.IDisposable.Dispose
+  Public Sub Dispose() Implements FS.Plugins.Interfaces.IPlugin.Dispose
 
   End Sub
 
   Private Function IPlugin_Perform(Optional data As Object = Nothing) As FW.AppFramework.Plugins.PerformResult Implements FW.AppFramework.Plugins.IPlugin.Perform
-    Return Nothing
+    Return FW.AppFramework.Plugins.PerformResult.Unimplemented
   End Function
 
-  Public Sub ShuttingDown(sender As Object, e As EventArgs)
+  Public Sub ShuttingDown(sender As Object, e As EventArgs) Implements FW.AppFramework.Plugins.IPlugin.ShuttingDown
 
   End Sub
 

@@ -27,7 +27,7 @@ Public Class Settings
 
 
   <Category("Behavior"), Description(""), Browsable(True)>
-  Public Property Mappings As List(Of MappedItem)
+  Public Property Mappings As New List(Of MappedItem)
   <EditorBrowsable(EditorBrowsableState.Advanced), Browsable(False)>
   Public Function ShouldSerializeMappings() As Boolean
     Return (_Mappings IsNot Nothing AndAlso _Mappings.Count > 0)

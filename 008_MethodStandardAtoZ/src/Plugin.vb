@@ -4,7 +4,7 @@ Imports FW.ExtensionMethods
 Imports FS.Plugins
 Imports FS.Plugins.Interfaces
 
-<AppFramework.Plugins.PluginAttribute(AppFramework.Plugins.PluginType.Method, AppFramework.Plugins.PluginEditor.BuiltIn, "D5B618B1-62B4-4E0E-A56B-0257A37CD132", "Standard A-Z", "1.8.0.0",
+<AppFramework.Plugins.PluginAttribute(AppFramework.Plugins.PluginType.Standard, AppFramework.Plugins.PluginEditor.CustomEditor, "D5B618B1-62B4-4E0E-A56B-0257A37CD132", "Standard A-Z", "1.8.0.0",
     "Sort items into directories based on the first character of their name.", "", "General", GetType(Settings), "Jordan Ellis", "https://sorter.example/", True, True, False)>
 Public Class Plugin
     Implements IPlugin
@@ -24,7 +24,7 @@ Public Class Plugin
 
     Friend Property _capabilities As Capabilities = New Capabilities()
 
-    Friend Property _settings As Settings
+    Friend Property _settings As New Settings
 
     Friend Property _settingsEditor As Forms.Editors.SettingsEditor
 
@@ -98,7 +98,7 @@ Public Class Plugin
         Me.Host = host
         ' A settings object of another type makes CType throw InvalidCastException.
         _settings = CType(settings, Settings)
-        Return AppFramework.Plugins.PluginInitializationResult.Successful
+        Return AppFramework.Plugins.PluginInitializationResult.OK
     End Function
 
     ''' <summary>
@@ -107,19 +107,19 @@ Public Class Plugin
     ''' </summary>
     Public Function Validate(profile As Profile) As ValidateResult Implements IPlugin.Validate
         If _settings.CustomLowercase AndAlso (_settings.CustomLowercaseName.IsEmpty(True)) Then
-            Return New ValidateResult(ValidateResult.ValidateStatuses.MajorIssueWillWorkButNotWell, "Lowercase is enabled but its directory name is empty.")
+            Return New ValidateResult(ValidateResult.ValidateStatuses.Warning, "Lowercase is enabled but its directory name is empty.")
         ElseIf _settings.CustomNumber AndAlso (_settings.CustomNumberName.IsEmpty(True)) Then
-            Return New ValidateResult(ValidateResult.ValidateStatuses.MajorIssueWillWorkButNotWell, "Number is enabled but its directory name is empty.")
+            Return New ValidateResult(ValidateResult.ValidateStatuses.Warning, "Number is enabled but its directory name is empty.")
         ElseIf _settings.CustomPunctuation AndAlso (_settings.CustomPunctuationName.IsEmpty(True)) Then
-            Return New ValidateResult(ValidateResult.ValidateStatuses.MajorIssueWillWorkButNotWell, "Punctuation is enabled but its directory name is empty.")
+            Return New ValidateResult(ValidateResult.ValidateStatuses.Warning, "Punctuation is enabled but its directory name is empty.")
         ElseIf _settings.CustomSeparator AndAlso (_settings.CustomSeparatorName.IsEmpty(True)) Then
-            Return New ValidateResult(ValidateResult.ValidateStatuses.MajorIssueWillWorkButNotWell, "Separator is enabled but its directory name is empty.")
+            Return New ValidateResult(ValidateResult.ValidateStatuses.Warning, "Separator is enabled but its directory name is empty.")
         ElseIf _settings.CustomSymbol AndAlso (_settings.CustomSymbolName.IsEmpty(True)) Then
-            Return New ValidateResult(ValidateResult.ValidateStatuses.MajorIssueWillWorkButNotWell, "Symbol is enabled but its directory name is empty.")
+            Return New ValidateResult(ValidateResult.ValidateStatuses.Warning, "Symbol is enabled but its directory name is empty.")
         ElseIf _settings.CustomUppercase AndAlso (_settings.CustomUppercaseName.IsEmpty(True)) Then
-            Return New ValidateResult(ValidateResult.ValidateStatuses.MajorIssueWillWorkButNotWell, "Uppercase is enabled but its directory name is empty.")
+            Return New ValidateResult(ValidateResult.ValidateStatuses.Warning, "Uppercase is enabled but its directory name is empty.")
         ElseIf _settings.CustomWhitespace AndAlso (_settings.CustomWhitespaceName.IsEmpty(True)) Then
-            Return New ValidateResult(ValidateResult.ValidateStatuses.MajorIssueWillWorkButNotWell, "Whitespace is enabled but its directory name is empty.")
+            Return New ValidateResult(ValidateResult.ValidateStatuses.Warning, "Whitespace is enabled but its directory name is empty.")
         End If
         Return ValidateResult.OK
     End Function
@@ -209,10 +209,10 @@ Public Class Plugin
     End Sub
 
     Private Function Perform(Optional data As Object = Nothing) As AppFramework.Plugins.PerformResult Implements AppFramework.Plugins.IPlugin.Perform
-        Return CType(-1, AppFramework.Plugins.PerformResult)
+        Return AppFramework.Plugins.PerformResult.Unimplemented
     End Function
 
-    Public Sub ShuttingDown(sender As Object, e As EventArgs)
+    Public Sub ShuttingDown(sender As Object, e As EventArgs) Implements AppFramework.Plugins.IPlugin.ShuttingDown
     End Sub
 
 #End Region

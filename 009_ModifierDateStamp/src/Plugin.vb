@@ -1,6 +1,6 @@
 <FW.AppFramework.Plugins.PluginAttribute(
     FW.AppFramework.Plugins.PluginType.Standard,
-    FW.AppFramework.Plugins.PluginEditor.Custom,
+    FW.AppFramework.Plugins.PluginEditor.CustomEditor,
     "C9F095C5-D391-428B-9C85-779ABC5D04ED",
     "DateStamp",
     "1.3.0.0",
@@ -41,11 +41,11 @@ Public Class Plugin
 
     Friend Property _capabilities As New FS.Plugins.Capabilities(
         False,
-        FS.Plugins.ProcessingModes.OneToOne,
+        FS.Plugins.ProcessingModes.Stream,
         FS.Plugins.Profile.CopyModes.All
     )
 
-    Public Property _settings As Settings
+    Public Property _settings As New Settings
     Friend Property _settingsEditor As Forms.Editors.SettingsEditor
 
     Public ReadOnly Property Information As FS.Plugins.Information Implements FS.Plugins.Interfaces.IPlugin.Information
@@ -123,7 +123,7 @@ Public Class Plugin
         ' read it.
         _settings = settings
 
-        Return FW.AppFramework.Plugins.PluginInitializationResult.Success
+        Return FW.AppFramework.Plugins.PluginInitializationResult.OK
     End Function
 
     Public Function Validate(profile As FS.Plugins.Profile) As FS.Plugins.ValidateResult Implements FS.Plugins.Interfaces.IPlugin.Validate
@@ -171,9 +171,9 @@ Public Class Plugin
     End Sub
 
     Private Function Perform(Optional data As Object = Nothing) As FW.AppFramework.Plugins.PerformResult Implements FW.AppFramework.Plugins.IPlugin.Perform
-        Return FW.AppFramework.Plugins.PerformResult.Success
+        Return FW.AppFramework.Plugins.PerformResult.OK
     End Function
 
-    Public Sub ShuttingDown(sender As Object, e As EventArgs)
+    Public Sub ShuttingDown(sender As Object, e As EventArgs) Implements FW.AppFramework.Plugins.IPlugin.ShuttingDown
     End Sub
 End Class

@@ -1,17 +1,17 @@
 Imports Method.Extension.Forms.Editors
 Imports FS.Plugins.Forms.Editors
 
-Imports VellaZa.Suite.Core
-Imports VellaZa.Suite.Core.ExtensionMethodsStringEmpty
-Imports VellaZa.Suite.Core.ExtensionMethods
-Imports VellaZa.Suite.Core.AppFramework
-Imports VellaZa.Suite.Core.AppFramework.Plugins
+Imports FW
+Imports FW.ExtensionMethods.StringExtensions
+Imports FW.ExtensionMethods
+Imports FW.AppFramework
+Imports FW.AppFramework.Plugins
 
 ''' <summary>
 ''' The id and version repeat those passed to the Information constructor in New; change both
 ''' together.
 ''' </summary>
-<PluginAttribute(PluginTypes.Method, PluginEditors.ComboBox, "EF551689-5EBA-4D2F-8C7E-9D4968BD4DDC", "Extension", "1.2.0.0", "Sort items into directories based on their file extension.", "", "General", GetType(Method.Extension.Settings), "Alex Morgan", "http://www.vendor.example/", True, True, False)>
+<PluginAttribute(PluginType.Standard, PluginEditor.CustomEditor, "EF551689-5EBA-4D2F-8C7E-9D4968BD4DDC", "Extension", "1.2.0.0", "Sort items into directories based on their file extension.", "", "General", GetType(Method.Extension.Settings), "Alex Morgan", "http://www.vendor.example/", True, True, False)>
 Public Class Plugin
     Implements FS.Plugins.Interfaces.IPlugin
 
@@ -22,7 +22,7 @@ Public Class Plugin
 
     Friend Property _information As FS.Plugins.Information
     Friend Property _capabilities As FS.Plugins.Capabilities
-    Friend Property _settings As Settings
+    Friend Property _settings As New Settings
     Friend Property _settingsEditor As Forms.Editors.SettingsEditor
 
     Public Sub New()
@@ -55,7 +55,7 @@ Public Class Plugin
             If nameExtentions.IsEmpty Then
                 nameExtentions = "Extension: - no options set -"
             Else
-                nameExtentions = String.Format("Extension: {0}", nameExtentions.TrimEnd(", "))
+                nameExtentions = String.Format("Extension: {0}", nameExtentions.TrimEnd(","c, " "c))
             End If
 
             _information.NameExtended = nameExtentions
@@ -87,28 +87,34 @@ Public Class Plugin
         End Get
     End Property
 
-    Public Function Initialize(app As App, host As PluginHost, container As VellaZa.Suite.Core.AppFramework.Plugins.Plugin, Optional settings As Object = Nothing, Optional data As Object = Nothing) As PluginInitializationResults Implements VellaZa.Suite.Core.AppFramework.Plugins.IPlugin.Initialize
+    Public Function Initialize(app As App, host As PluginHost, container As FW.AppFramework.Plugins.Plugin, Optional settings As Object = Nothing, Optional data As Object = Nothing) As PluginInitializationResult Implements FW.AppFramework.Plugins.IPlugin.Initialize
         Me.Host = host
 
         ' The host passes settings as Object and it is converted to Settings here; Information,
         ' Validate and Process all read it without a null check.
         _settings = settings
 
-        Return PluginInitializationResults.Success
+        Return PluginInitializationResult.OK
     End Function
 
     Public Function Validate(profile As FS.Plugins.Profile) As FS.Plugins.ValidateResult Implements FS.Plugins.Interfaces.IPlugin.Validate
         ' Extensionless items need a destination unless they are ignored; an empty catch-all with
         ' ignoring off is reported as an error.
         If _settings.IgnoreExtensionlessItems = False AndAlso _settings.CatchAllDirectory.IsEmpty Then
-            Return New FS.Plugins.ValidateResult(FS.Plugins.ValidateResult.ValidateStatuses.ErrorDescription, "Ignore Extensionless Items isn't enabled and the Catch-All directory is empty.")
+            Return New FS.Plugins.ValidateResult(FS.Plugins.ValidateResult.ValidateStatuses.Error, "Ignore Extensionless Items isn't enabled and the Catch-All directory is empty.")
         End If
 
-        Return New FS.Plugins.ValidateResult(FS.Plugins.ValidateResult.ValidateStatuses.Success)
+        Return New FS.Plugins.ValidateResult(FS.Plugins.ValidateResult.ValidateStatuses.OK)
     End Function
 
     Public Sub Starting(profile As FS.Plugins.Profile) Implements FS.Plugins.Interfaces.IPlugin.Starting
         Me.Profile = profile
+    End Sub
+
+    Public Sub Finishing(profile As FS.Plugins.Profile) Implements FS.Plugins.Interfaces.IPlugin.Finishing
+    End Sub
+
+    Public Sub Finished(profile As FS.Plugins.Profile) Implements FS.Plugins.Interfaces.IPlugin.Finished
     End Sub
 
     Public Sub Process(sourceItem As FS.Plugins.SourceItem, item As FS.Plugins.Item) Implements FS.Plugins.Interfaces.IPlugin.Process
@@ -141,10 +147,10 @@ Public Class Plugin
     Public Sub Dispose() Implements FS.Plugins.Interfaces.IPlugin.Dispose
     End Sub
 
-    Private Function Perform(Optional data As Object = Nothing) As PerformResults Implements VellaZa.Suite.Core.AppFramework.Plugins.IPlugin.Perform
-        Return -1
+    Private Function Perform(Optional data As Object = Nothing) As PerformResult Implements FW.AppFramework.Plugins.IPlugin.Perform
+        Return PerformResult.Unimplemented
     End Function
 
-    Sub ShuttingDown(sender As Object, e As EventArgs) Implements VellaZa.Suite.Core.AppFramework.Plugins.IPlugin.ShuttingDown
+    Sub ShuttingDown(sender As Object, e As EventArgs) Implements FW.AppFramework.Plugins.IPlugin.ShuttingDown
     End Sub
 End Class

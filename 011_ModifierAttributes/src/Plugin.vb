@@ -11,7 +11,7 @@ Imports System.IO
 ''' <summary>
 ''' The plug-in's identity and version here must agree with the values passed to Information below.
 ''' </summary>
-<PluginAttribute(FW.AppFramework.Plugins.PluginType.Modifier, PluginEditor.Custom, "3AED15B0-8B9F-40C3-9739-5F9A8A9D3C63", "Attributes", "1.8.0.0", "Modify the file-system attributes of files.", "", "Metadata", GetType(Settings), "Jane Doe", "https://product.example/", True, True, False)>
+<PluginAttribute(FW.AppFramework.Plugins.PluginType.Standard, PluginEditor.CustomEditor, "3AED15B0-8B9F-40C3-9739-5F9A8A9D3C63", "Attributes", "1.8.0.0", "Modify the file-system attributes of files.", "", "Metadata", GetType(Settings), "Jane Doe", "https://product.example/", True, True, False)>
 Public Class Plugin
  Implements FS.Plugins.Interfaces.IPlugin
 
@@ -36,7 +36,7 @@ Public Class Plugin
    .Logo16 = My.Resources.Resources.text_list_bullets
   }
  Friend Property _capabilities As New Capabilities
- Public Property _settings As Settings
+ Public Property _settings As New Settings
  Friend Property _settingsEditor As SettingsEditor
 
 #End Region
@@ -48,7 +48,7 @@ Public Class Plugin
   ' The settings argument must be a Settings instance. A different type makes DirectCast throw.
   ' Nothing leaves _settings empty, and Information, Validate and Process all dereference it.
   _settings = DirectCast(settings, Settings)
-  Return FW.AppFramework.Plugins.PluginInitializationResult.Success
+  Return FW.AppFramework.Plugins.PluginInitializationResult.OK
  End Function
 
 #End Region
@@ -204,7 +204,7 @@ Public Class Plugin
 #Region "Interface : Framework.AppFramework.Plugins.IPlugin"
 
  Private Function Perform(Optional data As Object = Nothing) As FW.AppFramework.Plugins.PerformResult Implements FW.AppFramework.Plugins.IPlugin.Perform
-  Return FW.AppFramework.Plugins.PerformResult.Undefined
+  Return FW.AppFramework.Plugins.PerformResult.Unimplemented
  End Function
 
 #End Region

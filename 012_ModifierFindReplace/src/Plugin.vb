@@ -1,18 +1,16 @@
-Imports FS = FileSieve
-Imports FW = VellaZa.Framework
-Imports VellaZa.Framework.AppFramework.Plugins
-Imports VellaZa.Framework.ExtensionMethods
+Imports FW.AppFramework.Plugins
+Imports FW.ExtensionMethods
 Imports System.IO
 Imports Modifier.FindReplace.Types
-Imports FileSieve.Plugins.Utility.RegEx
-Imports FileSieve.Plugins.Utility.Formatter
+Imports FS.Plugins.Utility.RegEx
+Imports FS.Plugins.Utility.Formatter
 
 ''' <summary>
 ''' The id and version here repeat those in the Information object built in New; both copies hold
 ''' the same values.
 ''' </summary>
-<PluginAttribute(PluginType.Modifier,
-        PluginEditor.SettingsEditor,
+<PluginAttribute(PluginType.Standard,
+        PluginEditor.CustomEditor,
         "8A92AF3B-59BF-4215-8BF1-60FA5F562D6F",
         "Find Replace",
         "1.9.0.0",
@@ -50,7 +48,7 @@ Public Class Plugin
         _information = New FS.Plugins.Information(
             name:="Find Replace",
             version:=New Version(1, 9, 0, 0),
-            id:="8A92AF3B-59BF-4215-8BF1-60FA5F562D6F",
+            guid:="8A92AF3B-59BF-4215-8BF1-60FA5F562D6F",
             type:=FS.Plugins.PluginType.Modifier,
             category:="General",
             author:="Sam Porter") With {
@@ -96,7 +94,7 @@ Public Class Plugin
 
 #Region " Initialization "
 
-    Public Property _settings As Settings
+    Public Property _settings As New Settings
     Friend Property _settingsEditor As Forms.Editors.SettingsEditor
 
     Public ReadOnly Property Settings As Object Implements FS.Plugins.Interfaces.IPlugin.Settings
@@ -120,7 +118,7 @@ Public Class Plugin
         ' A non-Settings object throws InvalidCastException here. Nothing is accepted, but
         ' Validate, Starting and Process read _settings without a check.
         _settings = DirectCast(settings, Settings)
-        Return PluginInitializationResult.Successful
+        Return PluginInitializationResult.OK
     End Function
 
 #End Region
@@ -138,14 +136,14 @@ Public Class Plugin
             Dim entry = _settings.FindReplaceEntries(i)
             If Not entry.IsEnabled Then Continue For
             If entry.Find.IsEmpty(True) Then
-                Return New FS.Plugins.ValidateResult(FS.Plugins.ValidateResult.ValidateStatuses.ConfigurationRequired,
+                Return New FS.Plugins.ValidateResult(FS.Plugins.ValidateResult.ValidateStatuses.Failed,
                         message:=$"There's an entry with a blank Find value.")
             End If
 
             ' The pattern is tried against TestData with the entry's own options, so options that
             ' make the pattern invalid are caught too.
             If Not FS.Plugins.Utility.RegEx.Validate(entry.Find, entry.FindRegExOptions, _settings.TestData).IsValid Then
-                Return New FS.Plugins.ValidateResult(FS.Plugins.ValidateResult.ValidateStatuses.ConfigurationRequired,
+                Return New FS.Plugins.ValidateResult(FS.Plugins.ValidateResult.ValidateStatuses.Failed,
                         message:="The Find regular expression is not valid.")
             End If
 
@@ -161,7 +159,7 @@ Public Class Plugin
 
         ' Disabled entries are compiled as well. No list view items are built, because this runs
         ' outside the editor.
-        For Each findReplace In _settings.FindReplaceEntries
+        For Each findReplace As Types.FindReplace In _settings.FindReplaceEntries
             findReplace.Initialize(True, False)
         Next
 
@@ -173,10 +171,7 @@ Public Class Plugin
         ' initialized them.
         Dim path = ProcessRegEx(_settings, item.NewFile.Path, item.NewFile.FileName)
 
-        ' ProcessRegEx returns the inputs unchanged when no rule applies. So IsProcessed is true
-        ' whenever either name is non-empty, not only when a replacement happened.
-        item.IsProcessed = path.Item1.IsNotEmpty() OrElse path.Item2.IsNotEmpty
-
+        ' Only items the Method processed are changed; IsProcessed is left as the Method set it.
         If item.IsProcessed Then
             ' An empty result never overwrites. A rule that replaces a whole file name with ""
             ' leaves the original name in place.
@@ -199,16 +194,15 @@ Public Class Plugin
     End Sub
 
     ''' <summary>
-    ''' Rules run in list order, and each one rewrites the output of the previous one. The match
-    ''' test, however, always uses the original input. Example: rules "a"→"b" then "b"→"c" on
-    ''' "a.txt" give "b.txt", because "b" does not occur in the original "a.txt".
+    ''' Rules run in list order, and each one tests and rewrites the output of the previous one.
+    ''' Example: rules "a"→"b" then "b"→"c" on "a.txt" give "c.txt".
     ''' </summary>
     Friend Shared Function ProcessRegEx(settings As Settings, path As String, fileName As String) As (path As String, fileName As String)
 
         Dim newPath = path
         Dim newFileName = fileName
 
-        For Each findReplace In settings.FindReplaceEntries
+        For Each findReplace As Types.FindReplace In settings.FindReplaceEntries
 
             If Not findReplace.IsEnabled OrElse findReplace.HasError Then Continue For
             If findReplace.FindRegEx Is Nothing Then Continue For
@@ -216,7 +210,7 @@ Public Class Plugin
             Select Case findReplace.Field
 
                 Case Types.FindReplace.Fields.Path
-                    If Not findReplace.FindRegEx.Match(path).Success Then
+                    If Not findReplace.FindRegEx.Match(newPath).Success Then
                         Continue For
                     End If
 
@@ -224,7 +218,7 @@ Public Class Plugin
                     newPath = findReplace.FindRegEx.Replace(newPath, findReplace.Replace)
 
                 Case Types.FindReplace.Fields.FileName
-                    If Not findReplace.FindRegEx.Match(fileName).Success Then
+                    If Not findReplace.FindRegEx.Match(newFileName).Success Then
                         Continue For
                     End If
 
@@ -242,16 +236,16 @@ Public Class Plugin
 
 #Region " Disposal "
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Public Sub Dispose() Implements IPlugin.Dispose
         ' Nothing to do.
     End Sub
 
     Private Function IPlugin_Perform(Optional data As Object = Nothing) As PerformResult Implements IPlugin.Perform
-        Return PerformResult.None
+        Return PerformResult.Unimplemented
 
     End Function
 
-    Public Sub ShuttingDown(sender As Object, e As EventArgs)
+    Public Sub ShuttingDown(sender As Object, e As EventArgs) Implements IPlugin.ShuttingDown
 
     End Sub
 

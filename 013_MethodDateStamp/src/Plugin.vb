@@ -1,14 +1,12 @@
-Imports FS = FileSieve4.Plugins
-Imports FW = VellaZa.Framework
-Imports VellaZa.Framework.ExtensionMethods
+Imports FW.ExtensionMethods
 
 ''' <summary>
 ''' The GUID, name, version, summary and category repeat those given in the constructor, and
 ''' both places must stay identical.
 ''' </summary>
 <FW.AppFramework.Plugins.PluginAttribute(
-FW.AppFramework.Plugins.PluginType.Item,
-FW.AppFramework.Plugins.PluginEditor.DynamicEditor,
+FW.AppFramework.Plugins.PluginType.Standard,
+FW.AppFramework.Plugins.PluginEditor.CustomEditor,
 "69CD7CFE-BD62-4FD9-A905-3934AB0BD01F",
 "DateStamp",
 "1.9.0.0",
@@ -41,7 +39,7 @@ Public Class Plugin
 	Friend Property _information As FS.Plugins.Information
 	Friend Property _capabilities As FS.Plugins.Capabilities
 
-	Public Property _settings As Settings
+	Public Property _settings As New Settings
 
 	Friend Property _settingsEditor As Forms.Editors.SettingsEditor
 
@@ -52,7 +50,7 @@ Public Class Plugin
 "DateStamp",
 New Version(1, 9, 0, 0),
 "69CD7CFE-BD62-4FD9-A905-3934AB0BD01F",
-FS.Plugins.PluginType.Item,
+FS.Plugins.PluginType.Method,
 "Metadata",
 "Sample Author"
 ) With {
@@ -113,18 +111,18 @@ FS.Plugins.PluginType.Item,
 	Public Function Validate(profile As FS.Plugins.Profile) As FS.Plugins.ValidateResult Implements FS.Plugins.Interfaces.IPlugin.Validate
 		Select Case Me._settings.Mode
 			Case DateStamp.Settings.Modes.CreateFoldersBasedOnNameMask
-				If Me._settings.NameMask_NameMask.IsEmpty(True) Then Return New FS.Plugins.ValidateResult(FS.Plugins.ValidateResult.ValidateStatuses.ErrorDontRun, "Mode is set to Name Mask but the Name Mask is empty.")
+				If Me._settings.NameMask_NameMask.IsEmpty(True) Then Return New FS.Plugins.ValidateResult(FS.Plugins.ValidateResult.ValidateStatuses.Error, "Mode is set to Name Mask but the Name Mask is empty.")
 			Case DateStamp.Settings.Modes.FilesNewerThanTargetDate
 				' Nothing for a Date compares as Date.MinValue, which an unset target keeps
 				' because it has no initializer.
-				If Me._settings.Newer_DateTarget = Nothing Then Return New FS.Plugins.ValidateResult(FS.Plugins.ValidateResult.ValidateStatuses.ErrorDontRun, "Invalid date set for Newer Target Date.")
-				If Me._settings.Newer_Folder.IsEmpty(True) Then Return New FS.Plugins.ValidateResult(FS.Plugins.ValidateResult.ValidateStatuses.ErrorDontRun, "Folder name is empty.")
+				If Me._settings.Newer_DateTarget = Nothing Then Return New FS.Plugins.ValidateResult(FS.Plugins.ValidateResult.ValidateStatuses.Error, "Invalid date set for Newer Target Date.")
+				If Me._settings.Newer_Folder.IsEmpty(True) Then Return New FS.Plugins.ValidateResult(FS.Plugins.ValidateResult.ValidateStatuses.Error, "Folder name is empty.")
 			Case DateStamp.Settings.Modes.FilesOlderThanTargetDate
-				If Me._settings.Older_DateTarget = Nothing Then Return New FS.Plugins.ValidateResult(FS.Plugins.ValidateResult.ValidateStatuses.ErrorDontRun, "Invalid date set for Older Target Date.")
-				If Me._settings.Older_Folder.IsEmpty(True) Then Return New FS.Plugins.ValidateResult(FS.Plugins.ValidateResult.ValidateStatuses.ErrorDontRun, "Folder name is empty.")
+				If Me._settings.Older_DateTarget = Nothing Then Return New FS.Plugins.ValidateResult(FS.Plugins.ValidateResult.ValidateStatuses.Error, "Invalid date set for Older Target Date.")
+				If Me._settings.Older_Folder.IsEmpty(True) Then Return New FS.Plugins.ValidateResult(FS.Plugins.ValidateResult.ValidateStatuses.Error, "Folder name is empty.")
 			Case Else
 				' Reached only for a Mode outside the enum, such as an out-of-range number.
-				Return New FS.Plugins.ValidateResult(FS.Plugins.ValidateResult.ValidateStatuses.Critical, String.Format("Unknown Mode: {0}", Me._settings.Mode))
+				Return New FS.Plugins.ValidateResult(FS.Plugins.ValidateResult.ValidateStatuses.Error, String.Format("Unknown Mode: {0}", Me._settings.Mode))
 		End Select
 		Return FS.Plugins.ValidateResult.OK
 	End Function
@@ -148,7 +146,9 @@ FS.Plugins.PluginType.Item,
 				' target, and the item would otherwise be skipped instead of going to the
 				' catch-all folder.
 				If xItemDate.Year = 1 Then
+					If Me._settings.IgnoreProblemItems Then Exit Sub
 					item.NewFile.Path = Me._settings.CatchAllDirectory
+					item.IsProcessed = True
 					Exit Sub
 				End If
 				' Inclusive, so an item stamped exactly at the target counts as newer.
@@ -166,7 +166,9 @@ FS.Plugins.PluginType.Item,
 					' MinValue is always <= the target, so undated items always reach this
 					' branch and go to the catch-all folder rather than the Older folder.
 					If xItemDate.Year = 1 Then
+						If Me._settings.IgnoreProblemItems Then Exit Sub
 						item.NewFile.Path = Me._settings.CatchAllDirectory
+						item.IsProcessed = True
 						Exit Sub
 					End If
 					item.NewFile.Path = Me._settings.Older_Folder
@@ -191,7 +193,7 @@ FS.Plugins.PluginType.Item,
 
 	Private Function Perform(Optional data As Object = Nothing) As FW.AppFramework.Plugins.PerformResult Implements FW.AppFramework.Plugins.IPlugin.Perform
 		' Do nothing at this time.
-		Return FW.AppFramework.Plugins.PerformResult.Unknown
+		Return FW.AppFramework.Plugins.PerformResult.Unimplemented
 	End Function
 
 	Public Sub ShuttingDown(sender As Object, e As EventArgs) Implements FW.AppFramework.Plugins.IPlugin.ShuttingDown
@@ -219,7 +221,7 @@ FS.Plugins.PluginType.Item,
 	Friend Shared Function InjectCodes(item As FS.Plugins.Item, format As String, settings As DateStamp.Settings) As String
 		Dim xResult As String = format
 		' An empty format string gives the general form, so month 3 renders as "3", while "00"
-		' gives "03". Only month and day are padded; year and day-of-year never are.
+		' gives "03". Only month, day and the time parts are padded; year and day-of-year never are.
 		Dim xLeadingZerosString As String = If(settings.NameMask_UseLeadingZeroes, "00", "")
 		' A group is skipped when the mask holds none of its tokens, since each Replace would
 		' find nothing anyway. Short tokens such as %CREATED_MONTH% are not substrings of
@@ -235,6 +237,9 @@ FS.Plugins.PluginType.Item,
 			xResult = xResult.Replace("%CREATED_DAY%", item.OldFile.CreationTime.Day.ToString(xLeadingZerosString))
 			xResult = xResult.Replace("%CREATED_DAY_NAME%", item.OldFile.CreationTime.DayOfWeek.ToString)
 			xResult = xResult.Replace("%CREATED_DAY_NUM%", item.OldFile.CreationTime.DayOfYear.ToString)
+			xResult = xResult.Replace("%CREATED_HOUR%", item.OldFile.CreationTime.Hour.ToString(xLeadingZerosString))
+			xResult = xResult.Replace("%CREATED_MINUTE%", item.OldFile.CreationTime.Minute.ToString(xLeadingZerosString))
+			xResult = xResult.Replace("%CREATED_SECOND%", item.OldFile.CreationTime.Second.ToString(xLeadingZerosString))
 		End If
 		If format.Contains("%WRITTEN_") Then
 			xResult = xResult.Replace("%WRITTEN_YEAR%", item.OldFile.LastWriteTime.Year.ToString)
@@ -244,6 +249,9 @@ FS.Plugins.PluginType.Item,
 			xResult = xResult.Replace("%WRITTEN_DAY%", item.OldFile.LastWriteTime.Day.ToString(xLeadingZerosString))
 			xResult = xResult.Replace("%WRITTEN_DAY_NAME%", item.OldFile.LastWriteTime.DayOfWeek.ToString)
 			xResult = xResult.Replace("%WRITTEN_DAY_NUM%", item.OldFile.LastWriteTime.DayOfYear.ToString)
+			xResult = xResult.Replace("%WRITTEN_HOUR%", item.OldFile.LastWriteTime.Hour.ToString(xLeadingZerosString))
+			xResult = xResult.Replace("%WRITTEN_MINUTE%", item.OldFile.LastWriteTime.Minute.ToString(xLeadingZerosString))
+			xResult = xResult.Replace("%WRITTEN_SECOND%", item.OldFile.LastWriteTime.Second.ToString(xLeadingZerosString))
 		End If
 		If format.Contains("%ACCESSED_") Then
 			xResult = xResult.Replace("%ACCESSED_YEAR%", item.OldFile.LastAccessTime.Year.ToString)
@@ -253,6 +261,9 @@ FS.Plugins.PluginType.Item,
 			xResult = xResult.Replace("%ACCESSED_DAY%", item.OldFile.LastAccessTime.Day.ToString(xLeadingZerosString))
 			xResult = xResult.Replace("%ACCESSED_DAY_NAME%", item.OldFile.LastAccessTime.DayOfWeek.ToString)
 			xResult = xResult.Replace("%ACCESSED_DAY_NUM%", item.OldFile.LastAccessTime.DayOfYear.ToString)
+			xResult = xResult.Replace("%ACCESSED_HOUR%", item.OldFile.LastAccessTime.Hour.ToString(xLeadingZerosString))
+			xResult = xResult.Replace("%ACCESSED_MINUTE%", item.OldFile.LastAccessTime.Minute.ToString(xLeadingZerosString))
+			xResult = xResult.Replace("%ACCESSED_SECOND%", item.OldFile.LastAccessTime.Second.ToString(xLeadingZerosString))
 		End If
 		Return xResult
 	End Function

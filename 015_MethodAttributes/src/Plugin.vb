@@ -7,7 +7,7 @@ Imports System.IO
 Imports System.Text
 Imports System.Windows.Forms
 
-<PluginAttribute(FW.AppFramework.Plugins.PluginType.Method, PluginEditor.FileSieve, "24401B0B-7EB1-4A26-A2FF-FC2190F84828", "Attributes", "1.8.0.0", _
+<PluginAttribute(FW.AppFramework.Plugins.PluginType.Standard, PluginEditor.CustomEditor, "24401B0B-7EB1-4A26-A2FF-FC2190F84828", "Attributes", "1.8.0.0", _
         "Sort files into directories based on their file attributes.", _
         "Sort files into directories based on their file attributes.||" & _
         "Directories will be created named after the (filesystem-level) attributes of each file. For example, if a file has the Archive and ReadOnly " & _
@@ -96,7 +96,7 @@ Public Class Plugin : Implements Interfaces.IPlugin
         End Get
     End Property
 
-    Public Property _settings As Settings
+    Public Property _settings As New Settings
 
     Public ReadOnly Property Settings As Object Implements Interfaces.IPlugin.Settings
         Get
@@ -122,7 +122,7 @@ Public Class Plugin : Implements Interfaces.IPlugin
     Public Function Initialize(app As App, host As PluginHost, container As FW.AppFramework.Plugins.Plugin, Optional settings As Object = Nothing, Optional data As Object = Nothing) As PluginInitializationResult Implements Interfaces.IPlugin.Initialize
         Plugin.Host = host
         _settings = CType(settings, Settings)
-        Return PluginInitializationResult.Success
+        Return PluginInitializationResult.OK
     End Function
 
     ''' <summary>
@@ -289,10 +289,10 @@ Public Class Plugin : Implements Interfaces.IPlugin
 #Region "Unset"
 
     Private Function Perform(Optional data As Object = Nothing) As PerformResult Implements IPlugin.Perform
-        Return -1
+        Return PerformResult.Unimplemented
     End Function
 
-    Public Sub ShuttingDown(sender As Object, e As EventArgs)
+    Public Sub ShuttingDown(sender As Object, e As EventArgs) Implements IPlugin.ShuttingDown
     End Sub
 
 #End Region

@@ -8,7 +8,7 @@ Imports FW
 ''' The settings type named here is the one Initialize casts the host's settings object to, and the
 ''' identifier and version must match those in _information below.
 ''' </summary>
-<FW.AppFramework.Plugins.PluginAttribute(FW.AppFramework.Plugins.PluginType.Method, FW.AppFramework.Plugins.PluginEditor.VellaZa, "1D4ED31E-B5D5-4B9B-8EE7-F9FDF3A9AD6C", "Parent Rename", "1.2.0.0", "Rename an item to the name of its containing folder.", "Rename an item to the name of its containing folder, or relocate the item to another location using various aspects of the containing folder's name or properties.", "General", GetType(Method.ParentRename.Settings), "Jane Doe", "http://product.example/", True, True, False)>
+<FW.AppFramework.Plugins.PluginAttribute(FW.AppFramework.Plugins.PluginType.Standard, FW.AppFramework.Plugins.PluginEditor.CustomEditor, "1D4ED31E-B5D5-4B9B-8EE7-F9FDF3A9AD6C", "Parent Rename", "1.2.0.0", "Rename an item to the name of its containing folder.", "Rename an item to the name of its containing folder, or relocate the item to another location using various aspects of the containing folder's name or properties.", "General", GetType(Method.ParentRename.Settings), "Jane Doe", "http://product.example/", True, True, False)>
 Public Class Plugin : Implements FS.Plugins.Interfaces.IPlugin, FW.AppFramework.Plugins.IPlugin
 
     ' The host from which this plugin was instantiated.
@@ -53,7 +53,7 @@ Public Class Plugin : Implements FS.Plugins.Interfaces.IPlugin, FW.AppFramework.
         End Get
     End Property
 
-    Public Property _settings As Method.ParentRename.Settings
+    Public Property _settings As New Method.ParentRename.Settings
     ReadOnly Property Settings() As Object Implements FS.Plugins.Interfaces.IPlugin.Settings
         Get
             Return _settings
@@ -75,7 +75,7 @@ Public Class Plugin : Implements FS.Plugins.Interfaces.IPlugin, FW.AppFramework.
         ' The host must pass a Settings instance, because the members below read _settings without
         ' checking for Nothing.
         _settings = CType(settings, Method.ParentRename.Settings)
-        Return FW.AppFramework.Plugins.PluginInitializationResult.Complete
+        Return FW.AppFramework.Plugins.PluginInitializationResult.OK
     End Function
 
     ' Called by the host when a profile containing this plugin is saved.
@@ -150,7 +150,7 @@ Public Class Plugin : Implements FS.Plugins.Interfaces.IPlugin, FW.AppFramework.
             ' String.Replace is case-sensitive whatever Option Compare says, so placeholders must
             ' be written in upper case exactly as shown.
             path = path.Replace("%PARENT_NAME%", item.OldFile.PathName.GetLastPath)
-            path = path.Replace("%PARENT_DRIVE%", item.OldFile.Drive.Left(0))
+            path = path.Replace("%PARENT_DRIVE%", item.OldFile.Drive.Left(1))
         End If
 
         ' Check if file information has been requested.
@@ -172,8 +172,8 @@ Public Class Plugin : Implements FS.Plugins.Interfaces.IPlugin, FW.AppFramework.
             ' unprocessed.
             If _settings.LimitToOneFilePerDirectory Then processedPaths.Add(item.OldFile.Path)
             ' A mask with no folder part, such as the default, gives an empty Path here.
-            item.NewFile.Path = IO.Path.GetDirectoryName(path)
-            item.NewFile.FileName = IO.Path.GetFileName(path)
+            item.NewFile.Path = System.IO.Path.GetDirectoryName(path)
+            item.NewFile.FileName = System.IO.Path.GetFileName(path)
             item.IsProcessed = True
         End If
     End Sub
@@ -192,7 +192,7 @@ Public Class Plugin : Implements FS.Plugins.Interfaces.IPlugin, FW.AppFramework.
 
     ' Allows the plugin to take direct action.
     Private Function Perform(Optional data As Object = Nothing) As FW.AppFramework.Plugins.PerformResult Implements FW.AppFramework.Plugins.IPlugin.Perform
-        Return -1
+        Return FW.AppFramework.Plugins.PerformResult.Unimplemented
     End Function
 
     ' Shuts down the plugin safely.

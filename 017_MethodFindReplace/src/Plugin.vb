@@ -13,8 +13,8 @@ Imports FS.Plugins
 ''' A plugin.
 ''' </summary>
 <FW.AppFramework.Plugins.PluginAttribute(
-    FW.AppFramework.Plugins.PluginType.Methods,
-    FW.AppFramework.Plugins.PluginEditor.Yes,
+    FW.AppFramework.Plugins.PluginType.Standard,
+    FW.AppFramework.Plugins.PluginEditor.CustomEditor,
     "8ACA928B-1445-43F1-874A-E9B6754647B2",
     "Find Replace",
     "1.9.0.0",
@@ -46,7 +46,7 @@ Public Class Plugin
 
     Friend Property _information As FS.Plugins.Information
     Friend Property _capabilities As FS.Plugins.Capabilities
-    Public Property _settings As Settings
+    Public Property _settings As New Settings
     Friend Property _settingsEditor As SettingsEditor
 
 #End Region
@@ -54,7 +54,7 @@ Public Class Plugin
 #Region "Constructor"
 
     Public Sub New()
-        _information = New FS.Plugins.Information("Find Replace", New Version(1, 9, 0, 0), "8ACA928B-1445-43F1-874A-E9B6754647B2", FS.Plugins.PluginType.Methods, "General", "Alex Sample") With {
+        _information = New FS.Plugins.Information("Find Replace", New Version(1, 9, 0, 0), "8ACA928B-1445-43F1-874A-E9B6754647B2", FS.Plugins.PluginType.Method, "General", "Alex Sample") With {
             .Summary = "Find and replace components of a file's path and filename.",
             .AuthorEmail = "author@maker.example",
             .Website = "https://maker.example/",
@@ -121,20 +121,20 @@ Public Class Plugin
                 ' Any "|" in the template triggers this check, not only a numbered
                 ' placeholder.
                 If item.FileFindText.IsEmpty(True) AndAlso item.FileReplaceText.Contains(GROUP_IDENTIFIER) Then
-                    Return New ValidateResult(ValidateResult.ValidateStatuses.Invalid, "There's a Find Replace entry that has a blank Find value but the File Replace value is using a capture value from it.")
+                    Return New ValidateResult(ValidateResult.ValidateStatuses.Failed, "There's a Find Replace entry that has a blank Find value but the File Replace value is using a capture value from it.")
                 End If
                 If item.FileFindText.IsEmpty(True) AndAlso item.PathReplaceText.Contains(GROUP_IDENTIFIER) Then
-                    Return New ValidateResult(ValidateResult.ValidateStatuses.Invalid, "There's a Find Replace entry that has a blank Find value but the Path Replace value is using a capture value from it.")
+                    Return New ValidateResult(ValidateResult.ValidateStatuses.Failed, "There's a Find Replace entry that has a blank Find value but the Path Replace value is using a capture value from it.")
                 End If
                 ' This message covers only a rule with no placeholder, because the two checks
                 ' above return first.
                 If item.FileFindText.IsEmpty(True) AndAlso item.PathReplaceText.IsEmpty(True) AndAlso item.FileReplaceText.IsEmpty(True) Then
-                    Return New ValidateResult(ValidateResult.ValidateStatuses.Invalid, "There's a Find Replace entry that has blank Find and Replace values.")
+                    Return New ValidateResult(ValidateResult.ValidateStatuses.Failed, "There's a Find Replace entry that has blank Find and Replace values.")
                 End If
                 ' The pattern is compiled and tried against the user's test text with the
                 ' rule's own options.
                 If FS.Plugins.Utility.RegEx.Validate(item.FileFindText, item.FindRegExOptions, _settings.TestData).IsValid = False Then
-                    Return New ValidateResult(ValidateResult.ValidateStatuses.Invalid, "The Find regular expression is not valid.")
+                    Return New ValidateResult(ValidateResult.ValidateStatuses.Failed, "The Find regular expression is not valid.")
                 End If
             End If
         Next
@@ -185,7 +185,7 @@ Public Class Plugin
     End Sub
 
     Private Function Perform(Optional data As Object = Nothing) As PerformResult Implements FW.AppFramework.Plugins.IPlugin.Perform
-        Return PerformResult.NotSupported
+        Return PerformResult.Unimplemented
     End Function
 
     Public Sub ShuttingDown(sender As Object, e As EventArgs) Implements FS.Plugins.Interfaces.IPlugin.ShuttingDown

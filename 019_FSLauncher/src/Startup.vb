@@ -22,7 +22,7 @@ Public Class Startup
 	'- Main.
 	<STAThread>
 	Public Shared Sub Main(ByVal args As String())
-		Startup._App = New App("FileSieve4", "GARVIRIO_FILESIEVE4LAUNCHER", args, Nothing, Nothing, Startup.AppExpiryDate, Nothing, Nothing)
+		Startup._App = New App("FileSieve", "GARVIRIO_FILESIEVE4LAUNCHER", args, Nothing, Nothing, Startup.AppExpiryDate, Nothing, Nothing)
 		' Return before settings, locations or any form are created.
 		If Startup.App.State.ShouldExit = True Then
 			Exit Sub

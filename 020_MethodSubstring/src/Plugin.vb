@@ -1,14 +1,11 @@
-Imports FS = FileSieve
-Imports FW = VellaZa.FW
-
-<FW.AppFramework.Plugins.PluginAttribute(FW.AppFramework.Plugins.PluginType.Processing, FW.AppFramework.Plugins.PluginEditor.SettingsEditor, "A51283EE-B94C-4EB3-B297-0B2D9E404E15", "Substring", "1.5.0.0", "Sort items into directories based on a portion of their filename.", "", "General", GetType(Settings), "Example Author", "https://product.example/", True, True, False)>
+<FW.AppFramework.Plugins.PluginAttribute(FW.AppFramework.Plugins.PluginType.Standard, FW.AppFramework.Plugins.PluginEditor.CustomEditor, "A51283EE-B94C-4EB3-B297-0B2D9E404E15", "Substring", "1.5.0.0", "Sort items into directories based on a portion of their filename.", "", "General", GetType(Settings), "Example Author", "https://product.example/", True, True, False)>
 Public Class Plugin
 	Implements FS.Plugins.Interfaces.IPlugin
 
-	Friend Property Host As FW.AppFramework.Plugins.PluginHost Implements FS.Plugins.Interfaces.IPlugin.Host
+	Friend Property Host As FW.AppFramework.Plugins.PluginHost
 	Friend Property Profile As FS.Plugins.Profile
 
-	Friend Property _information As New FS.Plugins.Information("Substring", New Version(1, 5, 0, 0), "A51283EE-B94C-4EB3-B297-0B2D9E404E15", FS.Plugins.PluginType.Processing, "General", "Example Author") With {
+	Friend Property _information As New FS.Plugins.Information("Substring", New Version(1, 5, 0, 0), "A51283EE-B94C-4EB3-B297-0B2D9E404E15", FS.Plugins.PluginType.Method, "General", "Example Author") With {
 		.Summary = "Sort items into directories based on a portion of their filename.",
 		.Author = "Example Author",
 		.AuthorEmail = "author@mail.example",
@@ -17,7 +14,7 @@ Public Class Plugin
 		.Logo16 = My.Resources.font16
 }
 	Friend Property _capabilities As New FS.Plugins.Capabilities
-	Friend Property _settings As Settings
+	Friend Property _settings As New Settings
 	Friend Property _settingsEditor As Method.Substring.Forms.Editors.SettingsEditor
 
 	Public ReadOnly Property Information As FS.Plugins.Information Implements FS.Plugins.Interfaces.IPlugin.Information
@@ -56,7 +53,7 @@ Public Class Plugin
 		' Information, Validate and Process use _settings without a check, so the host must pass a
 		' Settings instance here.
 		_settings = CType(settings, Settings)
-		Return FW.AppFramework.Plugins.PluginInitializationResult.Succeeded
+		Return FW.AppFramework.Plugins.PluginInitializationResult.OK
 	End Function
 
 	Public Function Validate(profile As FS.Plugins.Profile) As FS.Plugins.ValidateResult Implements FS.Plugins.Interfaces.IPlugin.Validate
@@ -80,8 +77,10 @@ Public Class Plugin
 	End Sub
 
 	Public Sub Process(sourceItem As FS.Plugins.SourceItem, item As FS.Plugins.Item) Implements FS.Plugins.Interfaces.IPlugin.Process
-		' Under the Null fallback ProcessSubstring returns Nothing, and that becomes the path.
-		item.NewFile.Path = ProcessSubstring(item.NewFile.FileName, _settings)
+		' Under the Null fallback ProcessSubstring returns Nothing, and the item is left unprocessed.
+		Dim newPath As String = ProcessSubstring(item.NewFile.FileName, _settings)
+		If newPath Is Nothing Then Return
+		item.NewFile.Path = newPath
 		item.IsProcessed = True
 	End Sub
 
@@ -161,11 +160,11 @@ Public Class Plugin
 	End Sub
 
 	Private Function Perform(Optional data As Object = Nothing) As FW.AppFramework.Plugins.PerformResult Implements FW.AppFramework.Plugins.IPlugin.Perform
-		Return CType(-1, FW.AppFramework.Plugins.PerformResult)
+		Return FW.AppFramework.Plugins.PerformResult.Unimplemented
 	End Function
 
 
-	Public Sub ShuttingDown(sender As Object, e As EventArgs)
+	Public Sub ShuttingDown(sender As Object, e As EventArgs) Implements FW.AppFramework.Plugins.IPlugin.ShuttingDown
 
 	End Sub
 

@@ -1,6 +1,6 @@
 Imports System.ComponentModel
-Imports FS.FW.ExtensionMethods
-Imports FS.FW.AppFramework.Plugins
+Imports FW.ExtensionMethods
+Imports FW.AppFramework.Plugins
 Imports System.Xml.Serialization
 
 <XmlType("FS.Plugins.Container")> _

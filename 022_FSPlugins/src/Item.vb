@@ -185,7 +185,7 @@ Public Class Item
 				_path = value
 				' Leading separators are removed because Path.Combine drops the destination when
 				' the second part is rooted: Combine("D:\Out", "\a") gives "\a".
-				_path = _path.TrimStart(New String() {"\", "/"})
+				_path = _path.TrimStart(New Char() {"\"c, "/"c})
 				' Each Replace is a single pass, so a run of three separators only shrinks to two.
 				_path = _path.Replace("\\", "\")
 				_path = _path.Replace("//", "/")

@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 Imports System.Windows.Forms
-Imports FS.FW.ExtensionMethods
+Imports FW.ExtensionMethods
 Imports Newtonsoft.Json
 Imports System.Xml.Serialization
 Imports System.Drawing

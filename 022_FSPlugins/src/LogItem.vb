@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 Imports System.Xml.Serialization
-Imports FS.FW.ExtensionMethods
+Imports FW.ExtensionMethods
 
 <XmlType("FS.Plugins.LogItem")> _
 Public Class LogItem

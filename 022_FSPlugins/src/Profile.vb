@@ -1105,6 +1105,10 @@ Public Class Profile
 
         None = 0
         ShowInWindowsExplorer = 1
+        ''' <summary>
+        ''' The launcher's name for ShowInWindowsExplorer: the profiles listed in the Explorer menu.
+        ''' </summary>
+        InDocumentsList = ShowInWindowsExplorer
 
     End Enum
 

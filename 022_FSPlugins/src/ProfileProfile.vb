@@ -513,6 +513,8 @@ Public Class RegexPattern
 		Allow
 		''' <summary> The pattern is used to ignore a string that would otherwise be included based on the include patterns. </summary>
 		Ignore
+		''' <summary> Not a pattern's type: asks for the patterns of every type (SourceItem.GetPatternsAsString). </summary>
+		All
 	End Enum
 	''' <summary> The status of a pattern. </summary>
 	<System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Advanced)>

@@ -314,7 +314,7 @@ Public Class SourceItem
     End Function
 
     ''' <summary>
-    ''' Only enabled patterns of the given type are included, each followed by ", ". Pattern
+    ''' Only enabled patterns of the given type (All: of every type) are included, each followed by ", ". Pattern
     ''' text is not escaped, so a pattern that itself contains ", " cannot be told apart from
     ''' two patterns.
     ''' </summary>
@@ -326,7 +326,7 @@ Public Class SourceItem
         Dim rp As RegexPattern
         For i As Integer = 0 To Me.RegexPatterns.Count - 1
             rp = Me.RegexPatterns(i)
-            If rp.IsEnabled AndAlso rp.PatternType = type Then
+            If rp.IsEnabled AndAlso (type = RegexPattern.RegexPatternTypes.All OrElse rp.PatternType = type) Then
                 sb.Append(rp.Pattern)
                 sb.Append(", ")
             End If

@@ -108,15 +108,7 @@ Public Class Database
     End Sub
 
 
-    ''' <summary>
-    ''' Shared by every call. Create clears it before each run, so a hash counts as a duplicate
-    ''' only within the database being built.
-    ''' </summary>
-    Private Shared Dim addedHashes As New Dictionary(Of String, Object)
-
     Public Shared Function Create(fileName As String, settings As Checksum.Settings) As Task(Of (Success As Boolean, ItemCount As Long))
-        ' Clearing happens on the calling thread, before the background work starts.
-        addedHashes.Clear()
         Return Task.Run(Function() doCreate(fileName, settings))
     End Function
 
@@ -132,11 +124,14 @@ Public Class Database
         End Try
 
         Dim rootPath As String = settings.CreateDatabaseSourceFolder
+        ' A hash counts as a duplicate only within the database being built.
+        Dim addedHashes As New Dictionary(Of String, Object)
 
         'Create new empty database
         Dim db As New Database("Unnamed") With {
             .IncludeAttributes = settings.CreateDatabaseIncludeAttributes,
-            .IncludeTimeStamps = settings.CreateDatabaseIncludeTimeStamps}
+            .IncludeTimeStamps = settings.CreateDatabaseIncludeTimeStamps,
+            .HashType = settings.CreateDatabaseHashType}
 
         For i As Integer = 0 To fi.Items.Count - 1
 
@@ -167,8 +162,7 @@ Public Class Database
                 dbi.FileLastAccessTime = f.LastAccessTime
             End If
 
-            ' The new database never sets HashType, so it keeps its default of Sha1 and only
-            ' that branch runs.
+            ' The hash type chosen in the editor (CreateDatabaseHashType) is the database's.
             Select Case db.HashType
                 Case HashAlgorithm.Md5 : hash = Hashing.MD5Hash(f.PathAndFilename)
                 Case HashAlgorithm.Crc32 : hash = Hashing.Crc32.ComputeFileHash(f.PathAndFilename, Nothing)

@@ -35,10 +35,10 @@ Friend Class ExifImage
         ' Entries are split on ';' and empty entries are dropped, so "jpg;;jpeg;" yields two
         ' entries. They are compared with a lowercased extension without its dot, so they only
         ' match when stored that way.
-        JpegExtensions.AddRange(settings.LimitExifFormatsJpeg.Split(";", StringSplitOptions.RemoveEmptyEntries))
+        JpegExtensions.AddRange(settings.LimitExifFormatsJpeg.Split({";"c}, StringSplitOptions.RemoveEmptyEntries))
 
         HeicExtensions.Clear()
-        HeicExtensions.AddRange(settings.LimitExifFormatsHeic.Split(";", StringSplitOptions.RemoveEmptyEntries))
+        HeicExtensions.AddRange(settings.LimitExifFormatsHeic.Split({";"c}, StringSplitOptions.RemoveEmptyEntries))
 
         ' Union of both lists; an extension present in both settings appears twice.
         LimitedToExtensions.Clear()

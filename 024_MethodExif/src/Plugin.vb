@@ -1,7 +1,7 @@
 Imports FS.Plugins.Interfaces
 Imports FS.Plugins
 
-<FW.AppFramework.Plugins.PluginAttribute(FW.AppFramework.Plugins.PluginType.Method, FW.AppFramework.Plugins.PluginEditor.Dynamic, "2BE54CBA-F41C-429F-AD20-62870ED77AE2", "EXIF", "1.10.0.0",
+<FW.AppFramework.Plugins.PluginAttribute(FW.AppFramework.Plugins.PluginType.Standard, FW.AppFramework.Plugins.PluginEditor.CustomEditor, "2BE54CBA-F41C-429F-AD20-62870ED77AE2", "EXIF", "1.10.0.0",
                                 "Sort files into folders based on their EXIF tag data.", "", "Metadata", GetType(Method.Exif.Settings), "Sam Rivers", "https://plugins.example/", True, True, False)>
 Public Class Plugin
     Implements IPlugin
@@ -14,7 +14,7 @@ Public Class Plugin
 
     Friend Property _information As Information
     Friend Property _capabilities As Capabilities
-    Public Property _settings As Settings
+    Public Property _settings As New Settings
     Friend Property _settingsEditor As Forms.Editors.SettingsEditor
 
 
@@ -28,7 +28,7 @@ Public Class Plugin
 
         ' Only a new path is produced and the file name is left alone, which matches Process
         ' setting NewFile.Path alone.
-        _capabilities = New Capabilities(True, ProcessingModes.GetNewPath, Profile.CopyModes.All)
+        _capabilities = New Capabilities(True, ProcessingModes.Stream, Profile.CopyModes.All)
 
     End Sub
 
@@ -81,10 +81,10 @@ Public Class Plugin
 
         Catch ex As Exception
             Host.App.Message(String.Format("There was an error initialising the Method.EXIF plugin. It is likely that the required .dll files are missing; please re-install FileSieve so they can be reinstated.{0}{1}  Error: {2}", vbCrLf, vbCrLf, ex.Message), "Method.EXIF.CreateExifMappings()", MessageBoxButtons.OK, MessageBoxIcon.Error, "\t\", "|")
-            Return FW.AppFramework.Plugins.PluginInitializationResult.Failed
+            Return FW.AppFramework.Plugins.PluginInitializationResult.[Error]
         End Try
 
-        Return FW.AppFramework.Plugins.PluginInitializationResult.Succeeded
+        Return FW.AppFramework.Plugins.PluginInitializationResult.OK
 
     End Function
 
@@ -149,7 +149,7 @@ Public Class Plugin
 
     Private Function Perform(Optional data As Object = Nothing) As FW.AppFramework.Plugins.PerformResult Implements FW.AppFramework.Plugins.IPlugin.Perform
 
-        Return Nothing
+        Return FW.AppFramework.Plugins.PerformResult.Unimplemented
 
     End Function
 

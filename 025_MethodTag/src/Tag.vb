@@ -1,9 +1,7 @@
 Option Compare Text
 
-Imports VellaZa.Framework
-Imports VellaZa.Framework.ExtensionMethods
-Imports FW = VellaZa.Framework
-Imports FS = FileSieve.Plugins.Plugins
+Imports FW
+Imports FW.ExtensionMethods
 
 Imports System
 Imports System.ComponentModel
@@ -169,19 +167,20 @@ Friend Class Tag
 #Region "Private Methods"
 
     ''' <summary>
-    ''' This reads the shared Plugin.Profile, which Starting assigns. GetValue must therefore
-    ''' only run after Starting.
+    ''' This reads the shared Plugin.Profile, which Starting assigns. Outside a run (the tag
+    ''' viewer) the default substitutions are used.
     ''' </summary>
     Private Shared Function RemoveInvalidChars(value As String) As String
-        Return FS.Utility.String.RemoveInvalidOsCharacters(Plugin.Profile.InvalidPathFilenameSubstitutions, value, True)
+        If Plugin.Profile Is Nothing Then Return FS.Plugins.Utility.String.RemoveInvalidOsCharacters(value, True)
+        Return FS.Plugins.Utility.String.RemoveInvalidOsCharacters(Plugin.Profile.InvalidPathFilenameSubstitutions, value, True)
     End Function
 
 #End Region
 
 End Class
 
-<FW.AppFramework.Plugins.PluginAttribute(FW.AppFramework.Plugins.PluginType.Method,
-                                         FW.AppFramework.Plugins.PluginEditor.BuiltIn,
+<FW.AppFramework.Plugins.PluginAttribute(FW.AppFramework.Plugins.PluginType.Standard,
+                                         FW.AppFramework.Plugins.PluginEditor.CustomEditor,
                                          "58D56302-B657-49CC-90EC-00BC7CF50BD0",
                                          "Tag",
                                          "1.15.0.0",
@@ -192,7 +191,7 @@ End Class
                                          "Alex Morgan",
                                          "https://filesieve.example/",
                                          True, True, False)>
-Public Class Plugin : Implements FS.Interfaces.IPlugin
+Public Class Plugin : Implements FS.Plugins.Interfaces.IPlugin
 
 #Region "Shared Properties"
 
@@ -202,7 +201,7 @@ Public Class Plugin : Implements FS.Interfaces.IPlugin
     ''' </summary>
     Friend Shared Property Host As FW.AppFramework.Plugins.PluginHost
 
-    Friend Shared Property Profile As FS.Profile
+    Friend Shared Property Profile As FS.Plugins.Profile
 
 #End Region
 
@@ -210,10 +209,10 @@ Public Class Plugin : Implements FS.Interfaces.IPlugin
 
     Public Sub New()
 
-        Me._information = New FS.Information("Tag",
+        Me._information = New FS.Plugins.Information("Tag",
                                              New Version(1, 15, 0, 0),
                                              "58D56302-B657-49CC-90EC-00BC7CF50BD0",
-                                             FS.PluginType.Method,
+                                             FS.Plugins.PluginType.Method,
                                              "Metadata",
                                              "Alex Morgan") With {
             .Summary = "Sort files into folders based on their Tag data.",
@@ -223,7 +222,7 @@ Public Class Plugin : Implements FS.Interfaces.IPlugin
             .Logo16 = My.Resources.logo16
         }
 
-        Me._capabilities = New FS.Capabilities
+        Me._capabilities = New FS.Plugins.Capabilities
 
     End Sub
 
@@ -231,11 +230,11 @@ Public Class Plugin : Implements FS.Interfaces.IPlugin
 
 #Region "Private Properties"
 
-    Friend Property _information As FS.Information
+    Friend Property _information As FS.Plugins.Information
 
-    Friend Property _capabilities As FS.Capabilities
+    Friend Property _capabilities As FS.Plugins.Capabilities
 
-    Public Property _settings As Settings
+    Public Property _settings As New Settings
 
     Friend Property _settingsEditor As Forms.Editors.SettingsEditor
 
@@ -252,7 +251,7 @@ Public Class Plugin : Implements FS.Interfaces.IPlugin
 
 #Region "IPlugin Methods"
 
-    Public ReadOnly Property Information As FS.Information Implements FS.Interfaces.IPlugin.Information
+    Public ReadOnly Property Information As FS.Plugins.Information Implements FS.Plugins.Interfaces.IPlugin.Information
         Get
             ' _settings must already be assigned by Initialize before this getter runs.
             Me._information.NameExtended = $"Tag: {Me._settings.NameMask}"
@@ -260,19 +259,19 @@ Public Class Plugin : Implements FS.Interfaces.IPlugin
         End Get
     End Property
 
-    Public ReadOnly Property Capabilities As FS.Capabilities Implements FS.Interfaces.IPlugin.Capabilities
+    Public ReadOnly Property Capabilities As FS.Plugins.Capabilities Implements FS.Plugins.Interfaces.IPlugin.Capabilities
         Get
             Return Me._capabilities
         End Get
     End Property
 
-    Public ReadOnly Property Settings As Object Implements FS.Interfaces.IPlugin.Settings
+    Public ReadOnly Property Settings As Object Implements FS.Plugins.Interfaces.IPlugin.Settings
         Get
             Return Me._settings
         End Get
     End Property
 
-    Public ReadOnly Property SettingsEditor As FS.Forms.Editors.SettingsEditor Implements FS.Interfaces.IPlugin.SettingsEditor
+    Public ReadOnly Property SettingsEditor As FS.Plugins.Forms.Editors.SettingsEditor Implements FS.Plugins.Interfaces.IPlugin.SettingsEditor
         Get
             If Me._settingsEditor Is Nothing Then
                 Me._settingsEditor = New Forms.Editors.SettingsEditor(Me)
@@ -281,25 +280,25 @@ Public Class Plugin : Implements FS.Interfaces.IPlugin
         End Get
     End Property
 
-    Public Function Initialize(app As FW.AppFramework.App, host As FW.AppFramework.Plugins.PluginHost, container As FW.AppFramework.Plugins.Plugin, Optional settings As Object = Nothing, Optional data As Object = Nothing) As FW.AppFramework.Plugins.PluginInitializationResult Implements FS.Interfaces.IPlugin.Initialize
+    Public Function Initialize(app As FW.AppFramework.App, host As FW.AppFramework.Plugins.PluginHost, container As FW.AppFramework.Plugins.Plugin, Optional settings As Object = Nothing, Optional data As Object = Nothing) As FW.AppFramework.Plugins.PluginInitializationResult Implements FS.Plugins.Interfaces.IPlugin.Initialize
         Plugin.Host = host
         ' The settings must be a Settings instance, or DirectCast throws. Nothing leaves
         ' _settings unset for the later members that read it.
         Me._settings = DirectCast(settings, Settings)
-        Return FW.AppFramework.Plugins.PluginInitializationResult.Success
+        Return FW.AppFramework.Plugins.PluginInitializationResult.OK
     End Function
 
-    Public Function Validate(profile As FS.Profile) As FS.ValidateResult Implements FS.Interfaces.IPlugin.Validate
+    Public Function Validate(profile As FS.Plugins.Profile) As FS.Plugins.ValidateResult Implements FS.Plugins.Interfaces.IPlugin.Validate
 
         ' A blank mask is rejected before the run starts, because every item would otherwise
         ' produce an empty path.
-        If Me._settings.NameMask.IsEmpty(True) Then Return New FS.ValidateResult(FS.ValidateResult.ValidateStatuses.Error, "The Name Mask is empty.")
+        If Me._settings.NameMask.IsEmpty(True) Then Return New FS.Plugins.ValidateResult(FS.Plugins.ValidateResult.ValidateStatuses.Error, "The Name Mask is empty.")
 
-        Return FS.ValidateResult.OK
+        Return FS.Plugins.ValidateResult.OK
 
     End Function
 
-    Public Sub Starting(profile As FS.Profile) Implements FS.Interfaces.IPlugin.Starting
+    Public Sub Starting(profile As FS.Plugins.Profile) Implements FS.Plugins.Interfaces.IPlugin.Starting
 
         Plugin.Profile = profile
 
@@ -322,11 +321,14 @@ Public Class Plugin : Implements FS.Interfaces.IPlugin
                 Me.limitedToExtensions.Add($".{limitformat.ToLower}")
             Next
 
+        Else
+            ' With the limit off, every extension is processed.
+            Me.limitedToExtensions = Nothing
         End If
 
     End Sub
 
-    Public Sub Process(sourceItem As FS.SourceItem, item As FS.Item) Implements FS.Interfaces.IPlugin.Process
+    Public Sub Process(sourceItem As FS.Plugins.SourceItem, item As FS.Plugins.Item) Implements FS.Plugins.Interfaces.IPlugin.Process
 
         If Not Me.limitedToExtensions Is Nothing Then
 
@@ -365,27 +367,27 @@ Public Class Plugin : Implements FS.Interfaces.IPlugin
 
     End Sub
 
-    Public Sub Finishing(profile As FS.Profile) Implements FS.Interfaces.IPlugin.Finishing
+    Public Sub Finishing(profile As FS.Plugins.Profile) Implements FS.Plugins.Interfaces.IPlugin.Finishing
 
     End Sub
 
-    Public Sub Finished(profile As FS.Profile) Implements FS.Interfaces.IPlugin.Finished
+    Public Sub Finished(profile As FS.Plugins.Profile) Implements FS.Plugins.Interfaces.IPlugin.Finished
 
     End Sub
 
-    Public Sub Dispose() Implements FS.Interfaces.IPlugin.Dispose
+    Public Sub Dispose() Implements FS.Plugins.Interfaces.IPlugin.Dispose
 
     End Sub
 
     Private Function IVellaZaPlugin_Perform(Optional data As Object = Nothing) As FW.AppFramework.Plugins.PerformResult Implements FW.AppFramework.Plugins.IPlugin.Perform
-
+        Return FW.AppFramework.Plugins.PerformResult.Unimplemented
     End Function
 
 #End Region
 
 #Region "Event Implementations"
 
-    Public Sub ShuttingDown(sender As Object, e As EventArgs)
+    Public Sub ShuttingDown(sender As Object, e As EventArgs) Implements FW.AppFramework.Plugins.IPlugin.ShuttingDown
 
     End Sub
 

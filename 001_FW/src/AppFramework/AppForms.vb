@@ -18,11 +18,11 @@ Namespace AppFramework
 		<Runtime.Serialization.IgnoreDataMember>
 		Friend _parent As App
 		Private _registered As Dictionary(Of Form, RegisterFormOptions)
-		Private _Theming As Themes
+		Private _Theming As Theming.Themes
 		Public Sub New(app As App)
 			_parent = app
 			_registered = New Dictionary(Of Form, RegisterFormOptions)
-			_Theming = New Themes(_parent)
+			_Theming = New Theming.Themes(_parent)
 		End Sub
 
 		<Xml.Serialization.XmlIgnore>
@@ -48,11 +48,11 @@ Namespace AppFramework
 		<Xml.Serialization.XmlIgnore>
 		<Category("")>
 		<Description("")>
-		Public Property Theming As Themes
+		Public Property Theming As Theming.Themes
 			Get
 				Return _Theming
 			End Get
-			Set(value As Themes)
+			Set(value As Theming.Themes)
 				_Theming = value
 			End Set
 		End Property
@@ -200,10 +200,10 @@ Namespace AppFramework
 			End Using
 		End Sub
 
-		Public Function ShowLog(Optional parent As Form = Nothing) As Logging
+		Public Function ShowLog(Optional parent As Form = Nothing) As Forms.Logging
 			' A disposed log window cannot be shown again, so a new one replaces it.
 			If Me.Parent.LoggingForm Is Nothing OrElse Me.Parent.LoggingForm.IsDisposed Then
-				Me.Parent.LoggingForm = New Logging(Me.Parent)
+				Me.Parent.LoggingForm = New Forms.Logging(Me.Parent)
 				Me.Parent.LoggingForm.Show(parent)
 			Else
 				Me.Parent.LoggingForm.Visible = True

@@ -15,7 +15,7 @@ Namespace AppFramework
 	''' <summary>
 	'''   Represents the settings for custom ports to be used
 	''' </summary>
-	<EditorBrowsable(ComponentModel.EditorBrowsableState.Advanced)>
+	<EditorBrowsable(System.ComponentModel.EditorBrowsableState.Advanced)>
 	<Newtonsoft.Json.JsonObject(MemberSerialization:=MemberSerialization.OptIn)>
 	<Xml.Serialization.XmlType("VellaZa.AppFramework.Ports")>
 	Public NotInheritable Class Ports
@@ -68,10 +68,10 @@ Namespace AppFramework
 		''' <summary>
 		'''   Gets or sets the mode that the ports will be handled.
 		''' </summary>
-		<ComponentModel.Category("")>
-		<ComponentModel.DefaultValue(GetType(ModeFlag), "Disabled")>
-		<ComponentModel.Description("")>
-		<ComponentModel.Browsable(True)>
+		<System.ComponentModel.Category("")>
+		<System.ComponentModel.DefaultValue(GetType(ModeFlag), "Disabled")>
+		<System.ComponentModel.Description("")>
+		<System.ComponentModel.Browsable(True)>
 		Public Property Mode As ModeFlag = ModeFlag.Disabled
 
 #End Region
@@ -82,10 +82,10 @@ Namespace AppFramework
 		'''   Gets or sets the name of the port. (Only accessible when the  <see cref="Mode"></see>    is set to 'Private'
 		'''   )
 		''' </summary>
-		<ComponentModel.Category("")>
-		<ComponentModel.DefaultValue("")>
-		<ComponentModel.Description("")>
-		<ComponentModel.Browsable(True)>
+		<System.ComponentModel.Category("")>
+		<System.ComponentModel.DefaultValue("")>
+		<System.ComponentModel.Description("")>
+		<System.ComponentModel.Browsable(True)>
 		Public Property Name As String = ""
 
 #End Region
@@ -95,10 +95,10 @@ Namespace AppFramework
 		''' <summary>
 		'''   Gets whether the ports are currently receiving any incoming traffic.
 		''' </summary>
-		<ComponentModel.Category("")>
-		<ComponentModel.Description("")>
-		<ComponentModel.Browsable(True)>
-		<ComponentModel.DefaultValue(False)>
+		<System.ComponentModel.Category("")>
+		<System.ComponentModel.Description("")>
+		<System.ComponentModel.Browsable(True)>
+		<System.ComponentModel.DefaultValue(False)>
 		Public ReadOnly Property IsListening As Boolean
 
 #End Region
@@ -213,7 +213,7 @@ Namespace AppFramework
 		''' must use this class for the framing to match.
 		''' </summary>
 		<Serializable()>
-		<EditorBrowsable(ComponentModel.EditorBrowsableState.Advanced)>
+		<EditorBrowsable(System.ComponentModel.EditorBrowsableState.Advanced)>
 		<Xml.Serialization.XmlType("VellaZa.AppFramework.Ports.StreamString")>
 		Public Class StreamString
 
@@ -270,7 +270,7 @@ Namespace AppFramework
 		End Class
 
 		<Serializable()>
-		<EditorBrowsable(ComponentModel.EditorBrowsableState.Advanced)>
+		<EditorBrowsable(System.ComponentModel.EditorBrowsableState.Advanced)>
 		<Xml.Serialization.XmlType("VellaZa.AppFramework.Ports.ReceivedMessageEventArgs")>
 		Public Class ReceivedMessageEventArgs
 			Inherits EventArgs
@@ -284,7 +284,7 @@ Namespace AppFramework
 		End Class
 
 		<Serializable()>
-		<EditorBrowsable(ComponentModel.EditorBrowsableState.Advanced)>
+		<EditorBrowsable(System.ComponentModel.EditorBrowsableState.Advanced)>
 		<Xml.Serialization.XmlType("VellaZa.AppFramework.Ports.ModeFlag")>
 		Public Enum ModeFlag
 

@@ -1,9 +1,9 @@
 Imports FW.Win32.User32.UnsafeNativeMethods
-Imports FW.Forms.Common
+Imports General = FW.Forms.Common.General
 Imports FW.Forms.Common.General
 Imports System.Runtime.InteropServices
 Imports System.ComponentModel
-Imports FW.Interop
+Imports FW.Win32.Constants
 
 Namespace ExtensionMethods
 
@@ -386,7 +386,7 @@ Namespace ExtensionMethods
             If copyToClipboard Then
                 ' Clipboard errors are swallowed, so the image is still returned when copying
                 ' fails, for example on a thread that is not STA.
-                Try : Clipboard.SetImage(winImage)
+                Try : System.Windows.Forms.Clipboard.SetImage(winImage)
                 Catch ex As Exception : End Try
             End If
 
@@ -931,19 +931,19 @@ Namespace ExtensionMethods
 
                     ' The left edge is tested before the right, so a window within snapDistance of
                     ' both snaps left. The same holds for top over bottom.
-                    If Math.Abs(windowPos.x - workingArea.X) <= snapDistance Then
+                    If System.Math.Abs(windowPos.x - workingArea.X) <= snapDistance Then
                         windowPos.x = workingArea.X - offset + adjust
                         snapped = True
-                    ElseIf Math.Abs(windowPos.x + windowPos.cx - workingArea.Right) <= snapDistance Then
+                    ElseIf System.Math.Abs(windowPos.x + windowPos.cx - workingArea.Right) <= snapDistance Then
                         windowPos.x = workingArea.Right - windowPos.cx + offset - adjust
                         snapped = True
                     End If
 
-                    If Math.Abs(windowPos.y - workingArea.Y) <= snapDistance Then
+                    If System.Math.Abs(windowPos.y - workingArea.Y) <= snapDistance Then
                         ' The top edge takes no offset, unlike the other three edges.
                         windowPos.y = workingArea.Y
                         snapped = True
-                    ElseIf Math.Abs(windowPos.y + windowPos.cy - workingArea.Bottom) <= snapDistance Then
+                    ElseIf System.Math.Abs(windowPos.y + windowPos.cy - workingArea.Bottom) <= snapDistance Then
                         ' With offset 0, a Bottom of 1040 and a cy of 300 give y = 740.
                         windowPos.y = workingArea.Bottom - windowPos.cy + offset - adjust
                         snapped = True

@@ -15,7 +15,7 @@ Namespace ExtensionMethods
     ''' The XmlType string sets the XML type name used for serialization, separate from the
     ''' namespace. Changing it changes the serialized name.
     ''' </summary>
-    <EditorBrowsable(ComponentModel.EditorBrowsableState.Advanced)>
+    <EditorBrowsable(System.ComponentModel.EditorBrowsableState.Advanced)>
     <XmlType("VellaZa.Framework.ExtensionMethods.ImageExtensions")>
     Public Module ImageExtensions
 

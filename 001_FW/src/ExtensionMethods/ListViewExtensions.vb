@@ -6,7 +6,7 @@ Imports System.Runtime.CompilerServices
 
 Namespace ExtensionMethods
 
-    <EditorBrowsable(ComponentModel.EditorBrowsableState.Advanced)>
+    <EditorBrowsable(System.ComponentModel.EditorBrowsableState.Advanced)>
     <XmlType("VellaZa.Framework.ExtensionMethods.ListViewExtensions")>
     Public Module ListViewExtensions
 

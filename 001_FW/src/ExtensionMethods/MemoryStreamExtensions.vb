@@ -17,7 +17,7 @@ Namespace ExtensionMethods
         ''' <returns>A <see cref="String"/> value of the current <see cref="MemoryStream"/> encoded using ASCII.</returns>
         <DebuggerStepThrough()>
         <Runtime.CompilerServices.Extension()>
-        Public Function ReadToEnd(ByVal value As IO.MemoryStream) As String
+        Public Function ReadToEnd(ByVal value As System.IO.MemoryStream) As String
 
             If value Is Nothing Then Throw New ArgumentNullException(NameOf(value), String.Format("{0} cannot be null (Nothing in Visual Basic).", NameOf(value)))
 
@@ -30,10 +30,10 @@ Namespace ExtensionMethods
             Dim result(pos - 1) As Byte
 
             Try
-                value.Seek(offset:=0, loc:=IO.SeekOrigin.Begin)
+                value.Seek(offset:=0, loc:=System.IO.SeekOrigin.Begin)
                 value.Read(buffer:=result, offset:=0, count:=pos)
                 ' Position is restored so the caller can continue writing where it left off.
-                value.Seek(offset:=pos, loc:=IO.SeekOrigin.Begin)
+                value.Seek(offset:=pos, loc:=System.IO.SeekOrigin.Begin)
                 ' ASCII decodes any byte above 127 as "?".
                 Return ASCIIEncoding.ASCII.GetString(bytes:=result)
             Catch ex As Exception
@@ -51,7 +51,7 @@ Namespace ExtensionMethods
         ''' <returns>A <see cref="String"/> value of the current <see cref="MemoryStream"/> encoded using ASCII.</returns>
         <DebuggerStepThrough()>
         <Runtime.CompilerServices.Extension()>
-        Public Async Function ReadToEndAsync(ByVal value As IO.MemoryStream) As Threading.Tasks.Task(Of String)
+        Public Async Function ReadToEndAsync(ByVal value As System.IO.MemoryStream) As Threading.Tasks.Task(Of String)
             ' The read moves Position to 0 and back on a pool thread. The stream must not be used
             ' elsewhere until the task completes.
             Return Await Task.Run(Function() value.ReadToEnd()) _

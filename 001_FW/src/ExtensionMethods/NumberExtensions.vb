@@ -118,7 +118,7 @@ Public Module NumberExtensions
         ' With the default argument the exponent is rounded to the nearest whole number: 5 gives 4
         ' (log2 is 2.32) and 6 gives 8 (log2 is 2.58). A value of 0 gives 0, because Log(0) is
         ' negative infinity.
-        Return CInt(Math.Pow(2, Math.Round((Math.Log(value) / Math.Log(toThePowerOf)))))
+        Return CInt(System.Math.Pow(2, System.Math.Round((System.Math.Log(value) / System.Math.Log(toThePowerOf)))))
     End Function
 
     ''' <summary>
@@ -130,7 +130,7 @@ Public Module NumberExtensions
     <Extension()>
     Public Function GetNextPower(ByVal value As Integer, Optional ByVal toThePowerOf As Integer = 2) As Integer
         ' The exponent is rounded up, so 5 gives 8 and 9 gives 16.
-        Return CInt(Math.Pow(2, Math.Ceiling((Math.Log(value) / Math.Log(toThePowerOf)))))
+        Return CInt(System.Math.Pow(2, System.Math.Ceiling((System.Math.Log(value) / System.Math.Log(toThePowerOf)))))
     End Function
 
     ''' <summary>

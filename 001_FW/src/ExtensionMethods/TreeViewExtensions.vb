@@ -71,6 +71,47 @@ Namespace ExtensionMethods
 
         End Function
 
+        ''' <summary>
+        ''' Checks a node (or all nodes) and all its children.
+        ''' </summary>
+        ''' <param name="node">The node to start with.</param>
+        ''' <param name="checked">true to check the nodes; false to uncheck them.</param>
+        ''' <returns>The top-most node found whose Checked property was changed;
+        ''' null if only children were affected.</returns>
+        ''' <remarks>Children are always affected.</remarks>
+        ''' <exception cref="ArgumentNullException">
+        ''' The node parameter is null (Nothing in Visual Basic).</exception>
+        ''' <exception cref="InvalidOperationException">
+        ''' The node parameter does not belong to a TreeView.</exception>
+        <Runtime.CompilerServices.Extension()> _
+        Public Function CheckNodeAndChildren(ByVal node As TreeNode, ByVal [checked] As Boolean) As TreeNode
+            If node Is Nothing Then
+                Throw New ArgumentNullException("node", _
+                    "The node parameter cannot be null (Nothing in Visual Basic).")
+            ElseIf node.TreeView Is Nothing Then
+                Throw New InvalidOperationException( _
+                    "The node must be attached to a TreeView before it " + _
+                        "and its children can have their checked state changed.")
+            ElseIf Not node.TreeView.CheckBoxes Then
+                Throw New InvalidOperationException( _
+                  "The node's TreeView must have its CheckBoxes property set to True.")
+            End If
+
+            node.Checked = [checked]
+
+            ' Setting Checked does not cascade by itself, so each level is walked here. Recursion
+            ' depth equals tree depth.
+            For Each n As TreeNode In node.Nodes
+                n.Checked = [checked]
+                If n.Nodes.Count > 0 Then
+                    CheckNodeAndChildren(n, [checked])
+                End If
+            Next n
+
+            ' Always returns the node passed in.
+            Return node
+        End Function
+
     End Module
 
 End Namespace

@@ -2164,21 +2164,21 @@ Partial Public Class MetroForm
       ' in range wins. With the default distance of 10 and area.X = 0, pos.x = 7 becomes 0. A
       ' 400-wide window at x = 1515 on a work area ending at 1920 has its right edge at 1915 and
       ' becomes x = 1520.
-      If Math.Abs(pos.x - area.X) <= _DesktopSnapDistance Then
+      If System.Math.Abs(pos.x - area.X) <= _DesktopSnapDistance Then
         ' snap to left
         pos.x = area.X
         dirty = True
-      ElseIf Math.Abs((pos.x + pos.cx) - area.Right) <= _DesktopSnapDistance Then
+      ElseIf System.Math.Abs((pos.x + pos.cx) - area.Right) <= _DesktopSnapDistance Then
         ' snap to right
         pos.x = area.Right - pos.cx
         dirty = True
       End If
 
-      If Math.Abs(pos.y - area.Y) <= _DesktopSnapDistance Then
+      If System.Math.Abs(pos.y - area.Y) <= _DesktopSnapDistance Then
         ' snap to top
         pos.y = area.Y
         dirty = True
-      ElseIf Math.Abs((pos.y + pos.cy) - area.Bottom) <= _DesktopSnapDistance Then
+      ElseIf System.Math.Abs((pos.y + pos.cy) - area.Bottom) <= _DesktopSnapDistance Then
         ' snap to bottom
         pos.y = area.Bottom - pos.cy
         dirty = True

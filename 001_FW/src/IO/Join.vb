@@ -179,7 +179,7 @@ Namespace IO
               ' Copies full blocks, then the remainder: a 2,500,000 byte part goes as 1,048,576 +
               ' 1,048,576 + 402,848. The value never exceeds BUFFER_SIZE, so the Int32 conversions
               ' below cannot overflow.
-              ofsnext = Math.Min(blockSize, BytesToDo - bytesread)
+              ofsnext = System.Math.Min(blockSize, BytesToDo - bytesread)
               obr.Read(block, 0, Convert.ToInt32(ofsnext))
               obw.Write(block, 0, Convert.ToInt32(ofsnext))
               bytesread += ofsnext

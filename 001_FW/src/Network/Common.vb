@@ -389,7 +389,7 @@ Namespace Network
       ' A leading dot means the argument is a bare extension, so ".png" becomes "png". Otherwise
       ' only the last extension of a path counts, so "backup.tar.gz" gives ".gz". A bare "png"
       ' without the dot has no extension and falls to octet-stream.
-      Dim extension As String = If(fileName.StartsWith(".", StringComparison.OrdinalIgnoreCase), fileName.Substring(1), IO.Path.GetExtension(fileName))
+      Dim extension As String = If(fileName.StartsWith(".", StringComparison.OrdinalIgnoreCase), fileName.Substring(1), System.IO.Path.GetExtension(fileName))
 
 
       ' Path.GetExtension keeps the dot, so it is stripped here so both forms reach the Select as

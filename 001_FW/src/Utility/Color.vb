@@ -28,7 +28,7 @@ Namespace Utility
             ' Widening to Integer matters because Byte times Byte stays Byte in Visual Basic and
             ' overflows at 255 * 255. The result runs from 0 to 255. Pure red gives sqrt(255² *
             ' 0.299) ≈ 139.4, so black text; pure blue gives ≈ 86.1, so white.
-            Dim Lumination As Double = Math.Sqrt(CInt(source.R) * CInt(source.R) * 0.299 + CInt(source.G) * CInt(source.G) * 0.587 + CInt(source.B) * CInt(source.B) * 0.114)
+            Dim Lumination As Double = System.Math.Sqrt(CInt(source.R) * CInt(source.R) * 0.299 + CInt(source.G) * CInt(source.G) * 0.587 + CInt(source.B) * CInt(source.B) * 0.114)
 
             If Lumination > 130 Then
                 Return System.Drawing.Color.Black
@@ -47,9 +47,9 @@ Namespace Utility
             ' Alpha is kept. Every channel moves by the same amount and is clamped to 0..255, so
             ' (250, 100, 5) plus 10 gives (255, 110, 15) and minus 10 gives (240, 90, 0).
             Return System.Drawing.Color.FromArgb(color.A,
-                                  Math.Min(Math.Max(0, color.R + rgbAmount), 255),
-                                  Math.Min(Math.Max(0, color.G + rgbAmount), 255),
-                                  Math.Min(Math.Max(0, color.B + rgbAmount), 255))
+                                  System.Math.Min(System.Math.Max(0, color.R + rgbAmount), 255),
+                                  System.Math.Min(System.Math.Max(0, color.G + rgbAmount), 255),
+                                  System.Math.Min(System.Math.Max(0, color.B + rgbAmount), 255))
         End Function
     End Class
 

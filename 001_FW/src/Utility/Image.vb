@@ -71,7 +71,7 @@ Namespace Utility
         ''' firstColor. Padding extends the bitmap and stays firstColor. Integer halving means an
         ''' odd width such as 9 gives 4-pixel quarters and leaves the last column firstColor.
         ''' </summary>
-        Public Shared Function DrawGrid(paddingLeft As Integer, paddingTop As Integer, width As Integer, height As Integer, firstColor As Color, secondColor As Color) As Drawing.Image
+        Public Shared Function DrawGrid(paddingLeft As Integer, paddingTop As Integer, width As Integer, height As Integer, firstColor As Drawing.Color, secondColor As Drawing.Color) As Drawing.Image
             Dim bitmap As New Bitmap(width + paddingLeft, height + paddingTop, PixelFormat.Format32bppPArgb)
             Using g As Graphics = Graphics.FromImage(bitmap)
                 g.Clear(firstColor)
@@ -82,7 +82,7 @@ Namespace Utility
             End Using
             Return bitmap
         End Function
-        Public Shared Function CreateGrid(width As Integer, height As Integer, firstColor As Color, secondColor As Color) As Drawing.Image
+        Public Shared Function CreateGrid(width As Integer, height As Integer, firstColor As Drawing.Color, secondColor As Drawing.Color) As Drawing.Image
             Return DrawGrid(0, 0, width, height, firstColor, secondColor)
         End Function
 
@@ -164,7 +164,7 @@ Namespace Utility
             Return saveBitmap
         End Function
 
-        Public Shared Function GetTextAsImage(text As String, font As Font, foreColor As Color) As Bitmap
+        Public Shared Function GetTextAsImage(text As String, font As Font, foreColor As Drawing.Color) As Bitmap
 
             'find out the size of the string when it is drawn on the screen.  
             Dim stringSize = TextRenderer.MeasureText(text, font)
@@ -175,7 +175,7 @@ Namespace Utility
             Dim g = Graphics.FromImage(stringBitmap)
 
             'I use this to clear the graphic and make the background transparent
-            g.Clear(Color.Transparent)
+            g.Clear(Drawing.Color.Transparent)
 
             'this makes the text look better (anti aliased)
             g.TextRenderingHint = TextRenderingHint.AntiAliasGridFit
@@ -193,7 +193,7 @@ Namespace Utility
         ''' <param name="foreColor"></param>
         ''' <returns></returns>
         ''' <remarks></remarks>
-        Public Shared Function GetTextAsToolTipImage(text As String, font As Font, foreColor As Color, flags As TextFormatFlags) As Drawing.Image
+        Public Shared Function GetTextAsToolTipImage(text As String, font As Font, foreColor As Drawing.Color, flags As TextFormatFlags) As Drawing.Image
 
             Dim stringSize As Size
             Using tempBitmap As New Bitmap(24, 24, PixelFormat.Format24bppRgb)
@@ -218,7 +218,7 @@ Namespace Utility
                 toolTipGraphics.TextRenderingHint = TextRenderingHint.AntiAliasGridFit
 
                 'Draw Background
-                Using b As New LinearGradientBrush(New Rectangle(0, 0, toolTipBitmap.Width, toolTipBitmap.Height), Color.White, Color.Silver, 90)
+                Using b As New LinearGradientBrush(New Rectangle(0, 0, toolTipBitmap.Width, toolTipBitmap.Height), Drawing.Color.White, Drawing.Color.Silver, 90)
                     toolTipGraphics.FillRectangle(b, 0, 0, toolTipBitmap.Width, toolTipBitmap.Height)
                     ' One is taken off so that the 1-pixel border, which covers width + 1 pixels,
                     ' stays inside the bitmap.
@@ -278,7 +278,7 @@ Namespace Utility
                     node.DrawBackground(g, nodeSizeGrip)
 
                 Else
-                    ControlPaint.DrawSizeGrip(g, Color.Transparent, 0, 0, width, height)
+                    ControlPaint.DrawSizeGrip(g, Drawing.Color.Transparent, 0, 0, width, height)
                 End If
             End Using
 
@@ -449,9 +449,9 @@ Namespace Utility
                         ' width limits and gives 400x300.
                         If (maxw / maxh) > sourceratio Then
                             'bound by height (allow width to choose the ratio)
-                            newsize = New Size(CInt(Math.Ceiling(sourceratio * maxh)), CInt(Math.Ceiling(maxh)))
+                            newsize = New Size(CInt(System.Math.Ceiling(sourceratio * maxh)), CInt(System.Math.Ceiling(maxh)))
                         Else
-                            newsize = New Size(CInt(Math.Ceiling(maxw)), CInt(Math.Ceiling(maxw / sourceratio)))
+                            newsize = New Size(CInt(System.Math.Ceiling(maxw)), CInt(System.Math.Ceiling(maxw / sourceratio)))
                         End If
 
                         'protect against images smaller than maxwidth/maxheight
@@ -521,7 +521,7 @@ Namespace Utility
 
                     ' JPEG has no alpha channel, so the canvas starts white and transparent source
                     ' pixels end up white once drawn with SourceOver.
-                    g.Clear(Color.White)
+                    g.Clear(Drawing.Color.White)
 
                     Using ia As New ImageAttributes()
                         ' TileFlipXY makes bicubic sampling at the borders read mirrored edge
@@ -561,7 +561,7 @@ Namespace Utility
         ''' Returns the colour and a message. A Nothing message means success; on failure the
         ''' message is the reason and the colour is defaultColor, which is Color.Empty when omitted.
         ''' </summary>
-        Public Shared Function GetPixelColor(image As Drawing.Image, Optional defaultColor As Color = Nothing, Optional pixelPosition As PixelPosition = PixelPosition.OneOne) As (Color?, String)
+        Public Shared Function GetPixelColor(image As Drawing.Image, Optional defaultColor As Drawing.Color = Nothing, Optional pixelPosition As PixelPosition = PixelPosition.OneOne) As (Drawing.Color?, String)
             Dim pixelX As Integer, pixelY As Integer
 
             If image Is Nothing Then
@@ -659,7 +659,7 @@ Namespace Utility
             Return CInt(textSize.Height)
         End Function
 
-        Public Shared Function LoadImage(fileName As String, Optional width As Integer = 0, Optional height As Integer = 0, Optional backColor As Color = Nothing, Optional quality As QualityMode = QualityMode.Default) As Drawing.Image
+        Public Shared Function LoadImage(fileName As String, Optional width As Integer = 0, Optional height As Integer = 0, Optional backColor As Drawing.Color = Nothing, Optional quality As QualityMode = QualityMode.Default) As Drawing.Image
 
             If fileName Is Nothing OrElse fileName.Length = 0 Then
                 Return Nothing
@@ -693,7 +693,7 @@ Namespace Utility
 
                         ' An omitted backColor is Color.Empty, whose ToArgb is 0, the same as
                         ' transparent black; neither one clears the canvas.
-                        If backColor.ToArgb() <> Color.Empty.ToArgb() Then
+                        If backColor.ToArgb() <> Drawing.Color.Empty.ToArgb() Then
                             gfx.Clear(backColor)
                         End If
 
@@ -806,8 +806,8 @@ Namespace Utility
             Dim drawPath As New GraphicsPath()
             Dim drawPoint As New Point(0, 0)
             Dim tmpTextRenderingHint As TextRenderingHint = graphics.TextRenderingHint
-            Dim sb As New SolidBrush(Color.White)
-            Dim p As New Pen(Color.Black)
+            Dim sb As New SolidBrush(Drawing.Color.White)
+            Dim p As New Pen(Drawing.Color.Black)
             Dim selectionPosition As Integer = 0
             ' SingleBitPerPixel is set only for this loop; the caller's hint is restored after it.
             graphics.TextRenderingHint = TextRenderingHint.SingleBitPerPixel
@@ -857,7 +857,7 @@ Namespace Utility
         End Sub
 
 
-        Public Shared Sub DrawGelDrop(graphics As Graphics, bounds As RectangleF, colorIn As Color, shadow As Boolean)
+        Public Shared Sub DrawGelDrop(graphics As Graphics, bounds As RectangleF, colorIn As Drawing.Color, shadow As Boolean)
 
 
             ' One percent of the bounds in each direction; 200x100 bounds give factor (2, 1).
@@ -872,7 +872,7 @@ Namespace Utility
 
             Dim path As New GraphicsPath()
             Dim b2 As PathGradientBrush
-            Dim c As Color
+            Dim c As Drawing.Color
             Dim highlightBounds As RectangleF
             Dim b As LinearGradientBrush
             Dim b2b As Blend
@@ -888,7 +888,7 @@ Namespace Utility
                 bounds.Height -= 3 * factor.Height
                 path.AddEllipse(bounds)
 
-                shadowBrush = New SolidBrush(Color.FromArgb(64, Color.Black))
+                shadowBrush = New SolidBrush(Drawing.Color.FromArgb(64, Drawing.Color.Black))
                 graphics.FillPath(shadowBrush, path)
                 shadowBrush.Dispose()
             Else
@@ -932,7 +932,7 @@ Namespace Utility
         End Sub
 
 
-        Public Shared Sub DrawColorWheel(gfx As Graphics, x As Integer, y As Integer, width As Integer, height As Integer, Optional outlineColor As Color = Nothing)
+        Public Shared Sub DrawColorWheel(gfx As Graphics, x As Integer, y As Integer, width As Integer, height As Integer, Optional outlineColor As Drawing.Color = Nothing)
 
             Dim circleBounds As New Rectangle(x, y, width, height)
 
@@ -947,7 +947,7 @@ Namespace Utility
             Dim section_seg_width As Single = (path.PointCount - 1) / 6.0
 
             ' Build the surround color list.
-            Dim surround_colors As Color() = New Color(path.PointCount - 1) {}
+            Dim surround_colors As Drawing.Color() = New Drawing.Color(path.PointCount - 1) {}
             Dim index As Integer = 0
             ' The sections go red, magenta, blue, cyan, green, yellow and back to red. index is
             ' passed ByRef, so each call continues where the last one stopped.
@@ -967,7 +967,7 @@ Namespace Utility
             ' Make the path gradient brush.
             Using brush As New PathGradientBrush(path)
                 'Set the center color to white
-                brush.CenterColor = Color.White
+                brush.CenterColor = Drawing.Color.White
                 ' Set the color at each point from the surround_colors array.
                 brush.SurroundColors = surround_colors
                 gfx.FillPath(brush, path)
@@ -990,7 +990,7 @@ Namespace Utility
         ''' shared boundary colour appears on two neighbouring points. num_points is the section end
         ''' rounded with CInt minus the current index.
         ''' </summary>
-        Private Shared Sub InterpolateColors(surround_colors As Color(), ByRef index As Integer, stop_pt As Single, from_a As Integer, from_r As Integer, from_g As Integer, _
+        Private Shared Sub InterpolateColors(surround_colors As Drawing.Color(), ByRef index As Integer, stop_pt As Single, from_a As Integer, from_r As Integer, from_g As Integer, _
                                              from_b As Integer, to_a As Integer, to_r As Integer, to_g As Integer, to_b As Integer)
             ' See how many points there should be in this section.
             Dim num_points As Integer = CInt(stop_pt) - index
@@ -1014,7 +1014,7 @@ Namespace Utility
 
             For i As Integer = 0 To num_points - 1
 
-                surround_colors(index) = Color.FromArgb(CInt(a), CInt(r), CInt(g), CInt(b))
+                surround_colors(index) = Drawing.Color.FromArgb(CInt(a), CInt(r), CInt(g), CInt(b))
                 a += delta_a
 
                 r += delta_r
@@ -1033,14 +1033,14 @@ Namespace Utility
         ''' <param name="alpha">Alpha value where 0 is fully transparent and 255 is fully opaque.</param>
         ''' <returns></returns>
         ''' <remarks></remarks>
-        Public Shared Function ColourOverlay(image As Drawing.Image, overlayColour As Color, alpha As Integer) As Drawing.Image
+        Public Shared Function ColourOverlay(image As Drawing.Image, overlayColour As Drawing.Color, alpha As Integer) As Drawing.Image
             If image Is Nothing Then
                 Return Nothing
             End If
             Dim orig As New Bitmap(image.Width, image.Height)
             Dim g1 As Graphics = Graphics.FromImage(image)
             Dim g2 As Graphics = Graphics.FromImage(orig)
-            g2.[Clear](Color.FromArgb(alpha, overlayColour))
+            g2.[Clear](Drawing.Color.FromArgb(alpha, overlayColour))
             g1.DrawImage(orig, 0, 0)
             g1.Dispose()
             g2.Dispose()
@@ -1110,7 +1110,7 @@ Namespace Utility
             thumbGraphics.CompositingMode = CompositingMode.SourceOver
 
             If Not discardAlphaInformation Then
-                thumbGraphics.[Clear](Color.Transparent)
+                thumbGraphics.[Clear](Drawing.Color.Transparent)
             End If
 
             Using attributes As New ImageAttributes()
@@ -1235,7 +1235,7 @@ Namespace Utility
         ''' <param name="percent">To lighten anout. Range: 0-100</param>
         ''' <returns>A lightened color</returns>
         ''' <remarks></remarks>
-        Public Shared Function LightenColor(colorIn As Color, percent As Integer) As Color
+        Public Shared Function LightenColor(colorIn As Drawing.Color, percent As Integer) As Drawing.Color
 
             If percent < 0 OrElse percent > 100 Then
                 Throw New ArgumentOutOfRangeException("percent", String.Format("{0} range is 0 - 100", "percent"))
@@ -1247,7 +1247,7 @@ Namespace Utility
             Dim new_r = colorIn.R + CInt((255 - colorIn.R) / 100 * percent)
             Dim new_g = colorIn.G + CInt((255 - colorIn.G) / 100 * percent)
             Dim new_b = colorIn.B + CInt((255 - colorIn.B) / 100 * percent)
-            Return Color.FromArgb(i, new_r, new_g, new_b)
+            Return Drawing.Color.FromArgb(i, new_r, new_g, new_b)
 
         End Function
 
@@ -1258,7 +1258,7 @@ Namespace Utility
         ''' <param name="percent">To darken amount. Range: 0-100</param>
         ''' <returns>A darkened color</returns>
         ''' <remarks></remarks>
-        Public Shared Function DarkenColor(colorIn As Color, percent As Integer) As Color
+        Public Shared Function DarkenColor(colorIn As Drawing.Color, percent As Integer) As Drawing.Color
 
             If percent < 0 OrElse percent > 100 Then
                 Throw New ArgumentOutOfRangeException("percent", String.Format("{0} range is 0 - 100", "percent"))
@@ -1270,7 +1270,7 @@ Namespace Utility
             Dim new_r = colorIn.R - CInt(colorIn.R / 100 * percent)
             Dim new_g = colorIn.G - CInt(colorIn.G / 100 * percent)
             Dim new_b = colorIn.B - CInt(colorIn.B / 100 * percent)
-            Return Color.FromArgb(i, new_r, new_g, new_b)
+            Return Drawing.Color.FromArgb(i, new_r, new_g, new_b)
 
         End Function
 

@@ -92,7 +92,7 @@ Done:
             End Function
 
             <DllImport("gdi32.dll")> _
-           Public Shared Function ExtTextOut(ByVal hdc As IntPtr, ByVal x As Integer, ByVal y As Integer, ByVal fuOptions As ETOOptions, ByRef lprc As RECT, <MarshalAs(UnmanagedType.LPWStr)> ByVal lpString As String, ByVal cbCount As Integer, ByRef lpDx As Integer) As Boolean
+           Public Shared Function ExtTextOut(ByVal hdc As IntPtr, ByVal x As Integer, ByVal y As Integer, ByVal fuOptions As ETOConsts, ByRef lprc As RECT, <MarshalAs(UnmanagedType.LPWStr)> ByVal lpString As String, ByVal cbCount As Integer, ByRef lpDx As Integer) As Boolean
             End Function
 
             <DllImport("gdi32.dll")> _

@@ -49,8 +49,8 @@ Namespace Win32
 			''' These values go straight to MagSetWindowFilterList as dwFilterMode, so they must
 			''' keep the numbers 0 and 1.
 			''' </summary>
-			Exclude = 0
-			Include = 1
+			MW_FILTERMODE_EXCLUDE = 0
+			MW_FILTERMODE_INCLUDE = 1
 		End Enum
 
 		Public Shared Property IsInitialized() As Boolean

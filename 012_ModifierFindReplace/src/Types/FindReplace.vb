@@ -1,5 +1,4 @@
-Imports FW = VellaZa.Framework
-Imports VellaZa.Framework.ExtensionMethods
+Imports FW.ExtensionMethods
 Imports System.ComponentModel
 Imports System.Xml.Serialization
 Imports Newtonsoft.Json

@@ -341,7 +341,7 @@ Namespace Forms
             Me.lnkProfileSettings.Size = New System.Drawing.Size(89, 17)
             Me.lnkProfileSettings.TabIndex = 6
             Me.lnkProfileSettings.Text = "Profile Settings"
-            Me.lnkProfileSettings.ThemeColor = FW.Themes.AccentedColor.MetroAccent
+            Me.lnkProfileSettings.ThemeColor = FW.Themes.AccentedColor.Accent
             Me.ToolTipEx.SetToolTip(Me.lnkProfileSettings, "Modify any specific settings for the currently selected Profile.")
             '
             'labProperties_CopyMode
@@ -379,7 +379,7 @@ Namespace Forms
             Me.Controls.Add(Me.cmdSources_Remove)
             Me.Controls.Add(Me.cmdSources_Add)
             Me.Controls.Add(Me.cmdSources_Edit)
-            Me.FormStyle = FW.Forms.MetroForm.FormStyles.Small
+            Me.FormStyle = FW.Forms.MetroForm.FormStyles.Normal
             Me.MaximizeBox = False
             Me.MenuButton = True
             Me.MenuButtonContextMenuStrip = Me.ctxMenu

@@ -94,7 +94,7 @@ Partial Class Profile
         Me.ClientSize = New System.Drawing.Size(454, 192)
         Me.Controls.Add(Me.panelProperties)
         Me.Controls.Add(Me.graFooter)
-        Me.FormStyle = FW.Forms.MetroForm.FormStyles.StatusAreaHidden
+        Me.FormStyle = FW.Forms.MetroForm.FormStyles.Normal
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.MinimumSize = New System.Drawing.Size(225, 67)

@@ -53,7 +53,7 @@ Partial Class Settings
         Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 15.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(622, 393)
-        Me.FormStyle = FW.Forms.MetroForm.FormStyles.StatusAreaHidden
+        Me.FormStyle = FW.Forms.MetroForm.FormStyles.Normal
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.MinimumSize = New System.Drawing.Size(225, 67)

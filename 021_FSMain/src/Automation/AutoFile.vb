@@ -1,6 +1,6 @@
 Imports System.IO
 Imports FS.Plugins.Automation
-Imports FW.AppFramework
+Imports Logging = FW.AppFramework.Logging
 Imports FW.ExtensionMethods
 
 Namespace Automation
@@ -19,7 +19,7 @@ Namespace Automation
                 Handler.ExitCode = 99
 
                 Common.Messages.Demo_NoExternalAutomation()
-                Return AutomationResults.Abort
+                Return AutomationResults.HardFail
             End If
 
             AutoFileDepth += 1
@@ -28,12 +28,12 @@ Namespace Automation
             ' its file.
             If AutoFileDepth = 50 Then
                 App.Logging.Add($"AutoFile has hit the recursion limit of {AutoFileDepth}; aborting.", Logging.LogLevel.Normal, "Automation")
-                Return AutomationResults.Abort
+                Return AutomationResults.HardFail
             End If
 
             If Not value.ExistsOnDisk.Item1 Then
                 App.Logging.Add($"AutoFile file is missing: {value}", Logging.LogLevel.Error, "Automation")
-                Return AutomationResults.Failure
+                Return AutomationResults.SoftFail
             End If
 
             Dim lines As String()
@@ -49,19 +49,19 @@ Namespace Automation
                              $"The last AutoFile was {Path.GetFileName(value)}||" &
                              "FileSieve will now have to exit.", Nothing, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error, "\t\", "|")
 
-                Return AutomationResults.Abort
+                Return AutomationResults.HardFail
 
             Catch ex As Exception
 
                 App.Logging.Add($"AutoFile reading file ({Path.GetFileName(value)}) error: {ex.Message}", Logging.LogLevel.Error, "Automation")
-                Return AutomationResults.Failure
+                Return AutomationResults.SoftFail
 
             End Try
 
             ' An existing file with no lines counts as a failure.
             If lines.IsEmpty Then
                 App.Logging.Add($"AutoFile file ({Path.GetFileName(value)}) is empty.", Logging.LogLevel.Error, "Automation")
-                Return AutomationResults.Failure
+                Return AutomationResults.SoftFail
             Else
                 App.Logging.Add($"AutoFile {Path.GetFileName(value)} read; now processing.", Logging.LogLevel.Normal, "Automation")
             End If

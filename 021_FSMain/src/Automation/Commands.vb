@@ -7,7 +7,7 @@ Imports FS.Main.Core.Process
 Imports FS.Plugins
 Imports FS.Plugins.Automation
 Imports FS.Plugins.Common
-Imports FW.AppFramework
+Imports Logging = FW.AppFramework.Logging
 Imports FW.AppFramework.Plugins
 Imports FW.ExtensionMethods
 Imports FW.IO.File.Serializer
@@ -29,14 +29,14 @@ Namespace Automation
 
       If Not Features.MultipleProfiles Then
         App.Logging.Add("Multiple profiles are not supported in the Freeware Edition.", Logging.LogLevel.Error, "Automation")
-        ExitCode = 99
-        Return AutomationResults.CriticalError
+        Handler.ExitCode = 99
+        Return AutomationResults.HardFail
       End If
 
       If name.IsEmpty(True) Then
         App.Logging.Add("Profile name to be set is empty.", Logging.LogLevel.Error, "Automation")
-        ExitCode = 201
-        Return AutomationResults.CriticalError
+        Handler.ExitCode = 201
+        Return AutomationResults.HardFail
       End If
 
       ' The input is upper-cased before both lookups, so the name lookup and the GUID fallback
@@ -51,8 +51,8 @@ Namespace Automation
 
         If foundProfile Is Nothing Then
           App.Logging.Add("Profile not found by GUID, either.", Logging.LogLevel.Error, "Automation")
-          ExitCode = 203
-          Return AutomationResults.CriticalError
+          Handler.ExitCode = 203
+          Return AutomationResults.HardFail
         Else
           App.Logging.Add(String.Format("Active Profile found by GUID '{0}'.", foundProfile.Guid), Logging.LogLevel.Success, "Automation")
         End If
@@ -66,19 +66,19 @@ Namespace Automation
         App.Logging.Add(String.Format("Active Profile set to '{0}'.", name), Logging.LogLevel.Success, "Automation")
       Else
         App.Logging.Add(String.Format("Profile '{0}' was found but wasn't able to be set.", name), Logging.LogLevel.Error, "Automation")
-        ExitCode = 204
-        Return AutomationResults.CriticalError
+        Handler.ExitCode = 204
+        Return AutomationResults.HardFail
       End If
 
-      Return AutomationResults.Ok
+      Return AutomationResults.Success
     End Function
 
     Friend Shared Function SetCopyMode(mode As String) As AutomationResults
 
       If mode.IsEmpty(True) Then
         App.Logging.Add("No parameter specified for SetCopyMode.", Logging.LogLevel.Error, "Automation")
-        ExitCode = 301
-        Return AutomationResults.CriticalError
+        Handler.ExitCode = 301
+        Return AutomationResults.HardFail
       End If
 
       ' The Delete gate runs before the Select, so an edition without Delete mode returns exit
@@ -86,8 +86,8 @@ Namespace Automation
       If mode.ToUpper = "DELETE" Then
         If Not Features.DeleteCopyMode Then
           App.Logging.Add("The Delete Copy Mode is not supported in the Freeware Edition.", Logging.LogLevel.Error, "Automation")
-          ExitCode = 99
-          Return AutomationResults.CriticalError
+          Handler.ExitCode = 99
+          Return AutomationResults.HardFail
         End If
       End If
 
@@ -106,12 +106,12 @@ Namespace Automation
           End If
         Case Else
           App.Logging.Add(String.Format("Unknown copy mode specified: {0}", mode), Logging.LogLevel.Error, "Automation")
-          ExitCode = 309
-          Return AutomationResults.CriticalError
+          Handler.ExitCode = 309
+          Return AutomationResults.HardFail
       End Select
 
       App.Logging.Add(String.Format("Copy mode set to: {0}", mode.ToUpper), Logging.LogLevel.Success, "Automation")
-      Return AutomationResults.Ok
+      Return AutomationResults.Success
     End Function
 
     Friend Shared Function ClearSources() As AutomationResults
@@ -125,7 +125,7 @@ Namespace Automation
       Gui.UpdateSourceItemsAddHint()
       App.Logging.Add(String.Format("Cleared {0:N0} source(s).", count), Logging.LogLevel.Success, "Automation")
 
-      Return AutomationResults.Ok
+      Return AutomationResults.Success
     End Function
 
     Friend Shared Function SetSources(paths As String) As AutomationResults
@@ -135,14 +135,14 @@ Namespace Automation
 
       If sources.IsEmpty Then
         App.Logging.Add("No path specified for Source.", Logging.LogLevel.Warning, "Automation")
-        ExitCode = 701
-        Return AutomationResults.CriticalError
+        Handler.ExitCode = 701
+        Return AutomationResults.HardFail
       End If
 
       If Active Is Nothing Then
         App.Logging.Add("Couldn't add sources due to no Profile being active.", Logging.LogLevel.Warning, "Automation")
-        ExitCode = 702
-        Return AutomationResults.CriticalError
+        Handler.ExitCode = 702
+        Return AutomationResults.HardFail
       End If
 
       Dim addCount As Integer = 0
@@ -153,7 +153,7 @@ Namespace Automation
 
         ' A failed source does not stop the loop. ExitCode keeps the value from the last
         ' LoadSource that failed.
-        If LoadSource(source) = AutomationResults.Ok Then
+        If LoadSource(source) = AutomationResults.Success Then
           addCount += 1
         End If
       Next
@@ -161,29 +161,29 @@ Namespace Automation
       If addCount > 0 Then SetupSourceItemsGuiState()
 
       ' Succeeds if at least one source was added, even when others failed.
-      Return If(addCount > 0, AutomationResults.Ok, AutomationResults.NamedPluginNotFound)
+      Return If(addCount > 0, AutomationResults.Success, AutomationResults.SoftFail)
     End Function
 
     Friend Shared Function LoadSources(paths As String) As AutomationResults
 
       If Not Features.SourceItemsImportExporting Then
         App.Logging.Add("The LoadSource command is not supported in the Freeware Edition.", Logging.LogLevel.Error, "Automation")
-        ExitCode = 99
-        Return AutomationResults.CriticalError
+        Handler.ExitCode = 99
+        Return AutomationResults.HardFail
       End If
 
       Dim files As String() = paths.Split(CommandLine.SourceDelimiters, StringSplitOptions.RemoveEmptyEntries)
 
       If files.IsEmpty Then
         App.Logging.Add("No files specified for LoadSources.", Logging.LogLevel.Warning, "Automation")
-        ExitCode = 710
-        Return AutomationResults.CriticalError
+        Handler.ExitCode = 710
+        Return AutomationResults.HardFail
       End If
 
       If Active Is Nothing Then
         App.Logging.Add("Couldn't add sources due to no Profile being active.", Logging.LogLevel.Warning, "Automation")
-        ExitCode = 702
-        Return AutomationResults.CriticalError
+        Handler.ExitCode = 702
+        Return AutomationResults.HardFail
       End If
 
       Dim addCount As Integer = 0
@@ -223,42 +223,42 @@ Namespace Automation
       If addCount > 0 Then SetupSourceItemsGuiState()
       App.Logging.Add(String.Format("Added {0:N0} items from specified source files.", addCount), Logging.LogLevel.Success, "Automation")
 
-      Return If(addCount > 0, AutomationResults.Ok, AutomationResults.NamedPluginNotFound)
+      Return If(addCount > 0, AutomationResults.Success, AutomationResults.SoftFail)
     End Function
 
     Friend Shared Function PurgeSources() As AutomationResults
       Forms.Main.tbrSourceItems_Purge.PerformClick()
-      Return AutomationResults.Ok
+      Return AutomationResults.Success
     End Function
 
     Friend Shared Function SetDestination(path As String) As AutomationResults
 
       If path.IsEmpty(True) Then
         App.Logging.Add("No parameter specified for Destination.", Logging.LogLevel.Warning, "Automation")
-        ExitCode = 601
-        Return AutomationResults.CriticalError
+        Handler.ExitCode = 601
+        Return AutomationResults.HardFail
       End If
 
       ' Only a path that already exists is accepted. Item1 of ExistsOnDisk's result is the
       ' existence flag.
       If Not path.ExistsOnDisk.Item1 Then
         App.Logging.Add(String.Format("Path specified for destination does not exist on disk: {0}", path), Logging.LogLevel.Warning, "Automation")
-        ExitCode = 602
-        Return AutomationResults.CriticalError
+        Handler.ExitCode = 602
+        Return AutomationResults.HardFail
       End If
 
       Forms.Main.txtDestination_Destination.Text = path
       App.Logging.Add(String.Format("Destination path set to: {0}", path), Logging.LogLevel.Success, "Automation")
 
-      Return AutomationResults.Ok
+      Return AutomationResults.Success
     End Function
 
     Friend Shared Function SetMethod(methodName As String) As AutomationResults
 
       If methodName.IsEmpty(True) Then
         App.Logging.Add("No name/GUID specified for Method.", Logging.LogLevel.Error, "Automation")
-        ExitCode = 501
-        Return AutomationResults.CriticalError
+        Handler.ExitCode = 501
+        Return AutomationResults.HardFail
       End If
 
       ' A name match wins. The GUID lookup runs only when no method has that name.
@@ -267,8 +267,8 @@ Namespace Automation
 
       If methodplug Is Nothing Then
         App.Logging.Add(String.Format("A Method with the name/GUID of '{0}' was not found.", methodName), Logging.LogLevel.Error, "Automation")
-        ExitCode = 502
-        Return AutomationResults.CriticalError
+        Handler.ExitCode = 502
+        Return AutomationResults.HardFail
       End If
 
       Dim methodData As ProfileMethodData = Active.GetMethodData(methodplug.Guid)
@@ -289,15 +289,15 @@ Namespace Automation
         .ForeColor = If(methodData IsNot Nothing, Drawing.Color.Green, Drawing.Color.Red)
       End With
 
-      Return AutomationResults.Ok
+      Return AutomationResults.Success
     End Function
 
     Friend Shared Function SetModifiers(modifierNames As String) As AutomationResults
 
       If modifierNames.IsEmpty(True) Then
         App.Logging.Add("No name/GUID specified for Modifier.", Logging.LogLevel.Error, "Automation")
-        ExitCode = 601
-        Return AutomationResults.CriticalError
+        Handler.ExitCode = 601
+        Return AutomationResults.HardFail
       End If
 
       ' Names may be separated by comma or pipe. Each piece is looked up exactly as split, without
@@ -334,7 +334,7 @@ Namespace Automation
 
       Forms.Main.labOptions_Modifiers.Text = If(Active.ActiveModifiers.Count > 0, GetModifiersAsString(), "- none -")
 
-      Return If(Active.ActiveModifiers.Count > 0, AutomationResults.Ok, AutomationResults.CriticalError)
+      Return If(Active.ActiveModifiers.Count > 0, AutomationResults.Success, AutomationResults.HardFail)
     End Function
 
     Friend Shared Function ClearModifiers() As AutomationResults
@@ -344,15 +344,15 @@ Namespace Automation
       Forms.Main.labOptions_Modifiers.Text = If(Active.ActiveModifiers.Count > 0, GetModifiersAsString(), "- none -")
       App.Logging.Add(String.Format("Cleared {0:N0} Modifier(s).", count), Logging.LogLevel.Success, "Automation")
 
-      Return AutomationResults.Ok
+      Return AutomationResults.Success
     End Function
 
     Friend Shared Function SetWindowState(state As String) As AutomationResults
 
       If state.IsEmpty(True) Then
         App.Logging.Add("No parameter specified for SetWindow.", Logging.LogLevel.Warning, "Automation")
-        ExitCode = 101
-        Return AutomationResults.NamedPluginNotFound
+        Handler.ExitCode = 101
+        Return AutomationResults.SoftFail
       End If
 
       Select Case state.ToUpper
@@ -363,21 +363,21 @@ Namespace Automation
           Forms.Main.WindowState = FormWindowState.Normal
         Case Else
           App.Logging.Add(String.Format("Unable to determine SetWindow parameter: {0} ", state), Logging.LogLevel.Warning, "Automation")
-          ExitCode = 109
-          Return AutomationResults.NamedPluginNotFound
+          Handler.ExitCode = 109
+          Return AutomationResults.SoftFail
       End Select
 
       App.Logging.Add(String.Format("Window state set to: {0}", state.ToUpper), Logging.LogLevel.Success, "Automation")
 
-      Return AutomationResults.Ok
+      Return AutomationResults.Success
     End Function
 
     Friend Shared Function SetMainWindowLocation(location As String) As AutomationResults
 
       If location.IsEmpty(True) Then
         App.Logging.Add("No location parameters specified for SetWindowLocation.", Logging.LogLevel.Warning, "Automation")
-        ExitCode = 102
-        Return AutomationResults.NamedPluginNotFound
+        Handler.ExitCode = 102
+        Return AutomationResults.SoftFail
       End If
 
       Dim locationPoint As Drawing.Point
@@ -388,46 +388,46 @@ Namespace Automation
         locationPoint = location.ToPoint
       Catch ex As Exception
         App.Logging.Add(String.Format("The location passed to SetWindowLocation resulted in an error: {0}", ex.Message), Logging.LogLevel.Warning, "Automation")
-        ExitCode = 103
-        Return AutomationResults.NamedPluginNotFound
+        Handler.ExitCode = 103
+        Return AutomationResults.SoftFail
       End Try
 
       Forms.Main.Location = locationPoint
       App.Logging.Add(String.Format("SetWindowLocation moved the main window to: {0}", locationPoint), Logging.LogLevel.Warning, "Automation")
 
-      Return AutomationResults.Ok
+      Return AutomationResults.Success
     End Function
 
     Private Shared Function LoadSource(path As String) As AutomationResults
       ' The edition's source limit is checked before anything else, so a full list fails with exit
       ' code 99 even for a root drive.
       If Active.SourceItems.Count >= Features.MaximumSourceItems Then
-        ExitCode = 99
+        Handler.ExitCode = 99
         App.Logging.Add("Couldn't add source due to reaching Freeware Edition source limit.", Logging.LogLevel.Warning, "Automation")
         DisplayNoSourceItemsBanner()
         Common.Messages.Demo_SourceItemLimitReached()
-        Return AutomationResults.NamedPluginNotFound
+        Return AutomationResults.SoftFail
       End If
 
       If AppSettings.Advanced.SourceItemRootDriveCheck Then
         ' Matches drive roots such as "D:\". A bare "D:" does not end with ":\" and is not caught
         ' here.
         If path.EndsWith(":\", StringComparison.OrdinalIgnoreCase) Then
-          ExitCode = 703
+          Handler.ExitCode = 703
           App.Logging.Add(String.Format("Couldn't add source ('{0}') due to SourceItemRootDriveCheck being enabled.", path), Logging.LogLevel.Warning, "Automation")
           Common.Messages.Source_CannotAddRootOfDrive()
-          Return AutomationResults.NamedPluginNotFound
+          Return AutomationResults.SoftFail
         End If
       End If
 
       If AddSourceItem(path, True) Then
         App.Logging.Add(String.Format("Added source: {0}", path), Logging.LogLevel.Success, "Automation")
-        Return AutomationResults.Ok
+        Return AutomationResults.Success
       Else
-        ExitCode = 704
+        Handler.ExitCode = 704
         ' Only the last path segment is logged on failure.
         App.Logging.Add(String.Format("Couldn't add source. Already exists? ('{0}')", path.GetLastPath), Logging.LogLevel.Warning, "Automation")
-        Return AutomationResults.NamedPluginNotFound
+        Return AutomationResults.SoftFail
       End If
     End Function
 
@@ -436,7 +436,7 @@ Namespace Automation
     ''' </summary>
     Friend Shared Async Function Start() As Task(Of AutomationResults)
       App.Logging.Add("Starting processing.", Logging.LogLevel.Success, "Automation")
-      Gui.ShowPanel(Plugins.Enumerations.Panels.Process)
+      Gui.ShowPanel(Plugins.Enumerations.Panels.Processing)
       Forms.Main.cmdReviewSettings_Start.PerformClick()
 
       ' Polls every 1.5 seconds, so the command can finish up to that long after processing ends.
@@ -446,7 +446,7 @@ Namespace Automation
         Await Task.Delay(1500)
       End While
 
-      Return AutomationResults.Ok
+      Return AutomationResults.Success
     End Function
 
     Friend Shared Async Function Wait(value As String) As Task(Of AutomationResults)
@@ -456,19 +456,19 @@ Namespace Automation
       ' command never sets ExitCode.
       If Not Integer.TryParse(value, interval) Then
         App.Logging.Add(String.Format("Couldn't determine the wait interval: {0}", value), Logging.LogLevel.Warning, "Automation")
-        Return AutomationResults.NamedPluginNotFound
+        Return AutomationResults.SoftFail
       End If
 
       ' Accepted range is 1 to Integer.MaxValue - 1. For example, "2500" pauses for 2.5 seconds,
       ' and "0" is rejected.
       If interval < 1 OrElse interval >= Integer.MaxValue Then
         App.Logging.Add(String.Format("Wait interval is out of range: {0}. Minimum is 1, Maximum is {1}.", interval, Integer.MaxValue - 1), Logging.LogLevel.Warning, "Automation")
-        Return AutomationResults.NamedPluginNotFound
+        Return AutomationResults.SoftFail
       End If
 
       App.Logging.Add(String.Format("Halting automation for {0:N0} milliseconds.", interval), Logging.LogLevel.Success, "Automation")
       Await Task.Delay(interval)
-      Return AutomationResults.Ok
+      Return AutomationResults.Success
     End Function
   End Class
 End Namespace

@@ -86,7 +86,7 @@ Namespace Automation
                     ' ConfigureAwait(True) resumes on the captured context, which keeps later
                     ' command handling on the Windows Forms UI thread.
                     Case "WAIT" : Await Commands.Wait(value).ConfigureAwait(True)
-                    Case "AUTOFILE" : result = Await AutoFile.Run(value).ConfigureAwait(True)
+                    Case "AUTOFILE" : result = Await AutoFile.Process(value).ConfigureAwait(True)
                         ' AutoFileDepth is reset only when the automation feature is on.
                         If Main.Common.Features.Automation Then
                             Startup.App.Logging.Add(String.Format("AutoFile exited with a result of {0}.", result), FW.AppFramework.Logging.LogLevel.Information, CATEGORY) : AutoFile.AutoFileDepth = 0 : End If
@@ -132,7 +132,7 @@ Namespace Automation
             ' Starting or Complete.
             If Startup.App.Parameters.List.Count = 0 Then Exit Sub
 
-            _automationMode = AutomationStates.Starting
+            _automationMode = AutomationStates.Running
 
             Dim result As AutomationResults
             Dim index As Integer
@@ -161,7 +161,7 @@ Namespace Automation
 
             Next
 
-            _automationMode = AutomationStates.Complete
+            _automationMode = AutomationStates.Completed
             AddLog(FW.AppFramework.Logging.LogLevel.Information, "Automation completed.")
 
         End Sub

@@ -40,7 +40,7 @@ Namespace Automation
                 ' An unknown name is logged as a warning but still returns Success, not
                 ' InvalidValue.
                 Case Else
-                    FS.Main.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("Unknown SET property. Property: '{0}'  Value: '{1}'", prop, value))
+                    FS.Main.Automation.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("Unknown SET property. Property: '{0}'  Value: '{1}'", prop, value))
                     Return AutomationResults.Success
             End Select
         End Function
@@ -55,14 +55,14 @@ Namespace Automation
                 ' This value is kept on this class, not in Startup.AppSettings. The log line
                 ' carries only the new value.
                 AutoFileDepthLimit = Temp
-                FS.Main.Handler.AddLog(String.Format("[SET] Changed AutoFileDepthLimit to {0}.", Temp))
+                FS.Main.Automation.Handler.AddLog(String.Format("[SET] Changed AutoFileDepthLimit to {0}.", Temp))
                 Return AutomationResults.Success
             ElseIf Not Integer.TryParse(value, Temp) Then
-                FS.Main.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] Error trying to determine AutoFileDepthLimit value: {0}", value))
-                Return AutomationResults.InvalidValue
+                FS.Main.Automation.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] Error trying to determine AutoFileDepthLimit value: {0}", value))
+                Return AutomationResults.SoftFail
             Else
-                FS.Main.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] AutoFileDepthLimit value is out of range: {0}. Minimum is 0, maximum is {1}.", Temp, (Int32.MaxValue - 1)))
-                Return AutomationResults.InvalidValue
+                FS.Main.Automation.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] AutoFileDepthLimit value is out of range: {0}. Minimum is 0, maximum is {1}.", Temp, (Int32.MaxValue - 1)))
+                Return AutomationResults.SoftFail
             End If
         End Function
 
@@ -81,14 +81,14 @@ Namespace Automation
                 ' old value to the new one.
                 Dim OldValue As Integer = Startup.AppSettings.Advanced.CopyBufferSize
                 Startup.AppSettings.Advanced.CopyBufferSize = Temp
-                FS.Main.Handler.AddLog(String.Format("[SET] Changed CopyBufferSize from {0} to {1}.", OldValue, Temp))
+                FS.Main.Automation.Handler.AddLog(String.Format("[SET] Changed CopyBufferSize from {0} to {1}.", OldValue, Temp))
                 Return AutomationResults.Success
             ElseIf Not Integer.TryParse(value, Temp) Then
-                FS.Main.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] Error trying to determine CopyBufferSize value: {0}", value))
-                Return AutomationResults.InvalidValue
+                FS.Main.Automation.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] Error trying to determine CopyBufferSize value: {0}", value))
+                Return AutomationResults.SoftFail
             Else
-                FS.Main.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] CopyBufferSize value is out of range: {0}. Minimum is 0, maximum is {1}.", Temp, (Int32.MaxValue - 1)))
-                Return AutomationResults.InvalidValue
+                FS.Main.Automation.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] CopyBufferSize value is out of range: {0}. Minimum is 0, maximum is {1}.", Temp, (Int32.MaxValue - 1)))
+                Return AutomationResults.SoftFail
             End If
         End Function
 
@@ -100,14 +100,14 @@ Namespace Automation
             If Integer.TryParse(value, Temp) AndAlso Temp >= 0 AndAlso Temp <= Int32.MaxValue - 1 Then
                 Dim OldValue As Integer = Startup.AppSettings.Advanced.DirectoryWatcherBufferSize
                 Startup.AppSettings.Advanced.DirectoryWatcherBufferSize = Temp
-                FS.Main.Handler.AddLog(String.Format("[SET] Changed DirectoryWatcherBufferSize from {0} to {1}.", OldValue, Temp))
+                FS.Main.Automation.Handler.AddLog(String.Format("[SET] Changed DirectoryWatcherBufferSize from {0} to {1}.", OldValue, Temp))
                 Return AutomationResults.Success
             ElseIf Not Integer.TryParse(value, Temp) Then
-                FS.Main.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] Error trying to determine DirectoryWatcherBufferSize value: {0}", value))
-                Return AutomationResults.InvalidValue
+                FS.Main.Automation.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] Error trying to determine DirectoryWatcherBufferSize value: {0}", value))
+                Return AutomationResults.SoftFail
             Else
-                FS.Main.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] DirectoryWatcherBufferSize value is out of range: {0}. Minimum is 0, maximum is {1}.", Temp, (Int32.MaxValue - 1)))
-                Return AutomationResults.InvalidValue
+                FS.Main.Automation.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] DirectoryWatcherBufferSize value is out of range: {0}. Minimum is 0, maximum is {1}.", Temp, (Int32.MaxValue - 1)))
+                Return AutomationResults.SoftFail
             End If
         End Function
 
@@ -133,12 +133,12 @@ Namespace Automation
                 Case "HIGHEST"
                     Startup.AppSettings.Advanced.ProcessingPriority = Threading.ThreadPriority.Highest
                 Case Else
-                    FS.Main.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] ProcessingPriority value is out of range: {0}. Valid values: Lowest, BelowNormal, Normal, AboveNormal, Highest.", value))
-                    Return AutomationResults.InvalidValue
+                    FS.Main.Automation.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] ProcessingPriority value is out of range: {0}. Valid values: Lowest, BelowNormal, Normal, AboveNormal, Highest.", value))
+                    Return AutomationResults.SoftFail
             End Select
 
             ' This is logged even when the new priority equals the old one.
-            FS.Main.Handler.AddLog(String.Format("[SET] Changed ProcessingPriority from {0} to {1}.", OriginalValue, Startup.AppSettings.Advanced.ProcessingPriority))
+            FS.Main.Automation.Handler.AddLog(String.Format("[SET] Changed ProcessingPriority from {0} to {1}.", OriginalValue, Startup.AppSettings.Advanced.ProcessingPriority))
             Return AutomationResults.Success
         End Function
 
@@ -152,11 +152,11 @@ Namespace Automation
             If Boolean.TryParse(value, NewValue) Then
                 Dim OldValue As Boolean = Startup.AppSettings.Advanced.SourceItemRootDriveCheck
                 Startup.AppSettings.Advanced.SourceItemRootDriveCheck = NewValue
-                FS.Main.Handler.AddLog(String.Format("[SET] Changed SourceItemRootDriveCheck from {0} to {1}.", OldValue, NewValue))
+                FS.Main.Automation.Handler.AddLog(String.Format("[SET] Changed SourceItemRootDriveCheck from {0} to {1}.", OldValue, NewValue))
                 Return AutomationResults.Success
             Else
-                FS.Main.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] Error trying to determine SourceItemRootDriveCheck value: {0}", value))
-                Return AutomationResults.InvalidValue
+                FS.Main.Automation.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] Error trying to determine SourceItemRootDriveCheck value: {0}", value))
+                Return AutomationResults.SoftFail
             End If
         End Function
 
@@ -169,11 +169,11 @@ Namespace Automation
             If Boolean.TryParse(value, NewValue) Then
                 Dim OldValue As Boolean = Startup.AppSettings.Advanced.PerformGarbageCollectionAfterProcessing
                 Startup.AppSettings.Advanced.PerformGarbageCollectionAfterProcessing = NewValue
-                FS.Main.Handler.AddLog(String.Format("[SET] Changed PerformGarbageCollectionAfterProcessing from {0} to {1}.", OldValue, NewValue))
+                FS.Main.Automation.Handler.AddLog(String.Format("[SET] Changed PerformGarbageCollectionAfterProcessing from {0} to {1}.", OldValue, NewValue))
                 Return AutomationResults.Success
             Else
-                FS.Main.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] Error trying to determine PerformGarbageCollectionAfterProcessing value: {0}", value))
-                Return AutomationResults.InvalidValue
+                FS.Main.Automation.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] Error trying to determine PerformGarbageCollectionAfterProcessing value: {0}", value))
+                Return AutomationResults.SoftFail
             End If
         End Function
 
@@ -186,11 +186,11 @@ Namespace Automation
             If Boolean.TryParse(value, NewValue) Then
                 Dim OldValue As Boolean = Startup.AppSettings.Advanced.DeleteEmptySourceItemSubFoldersWhenProcessingComplete
                 Startup.AppSettings.Advanced.DeleteEmptySourceItemSubFoldersWhenProcessingComplete = NewValue
-                FS.Main.Handler.AddLog(String.Format("[SET] Changed DeleteEmptySourceItemSubFoldersWhenProcessingComplete from {0} to {1}.", OldValue, NewValue))
+                FS.Main.Automation.Handler.AddLog(String.Format("[SET] Changed DeleteEmptySourceItemSubFoldersWhenProcessingComplete from {0} to {1}.", OldValue, NewValue))
                 Return AutomationResults.Success
             Else
-                FS.Main.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] Error trying to determine DeleteEmptySourceItemSubFoldersWhenProcessingComplete value: {0}", value))
-                Return AutomationResults.InvalidValue
+                FS.Main.Automation.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] Error trying to determine DeleteEmptySourceItemSubFoldersWhenProcessingComplete value: {0}", value))
+                Return AutomationResults.SoftFail
             End If
         End Function
 
@@ -204,11 +204,11 @@ Namespace Automation
             If Boolean.TryParse(value, NewValue) Then
                 Dim OldValue As Boolean = Startup.AppSettings.Processing.BeepIfWindowInactive
                 Startup.AppSettings.Processing.BeepIfWindowInactive = NewValue
-                FS.Main.Handler.AddLog(String.Format("[SET] Changed BeepIfWindowInactive from {0} to {1}.", OldValue, NewValue))
+                FS.Main.Automation.Handler.AddLog(String.Format("[SET] Changed BeepIfWindowInactive from {0} to {1}.", OldValue, NewValue))
                 Return AutomationResults.Success
             Else
-                FS.Main.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] Error trying to determine BeepIfWindowInactive value: {0}", value))
-                Return AutomationResults.InvalidValue
+                FS.Main.Automation.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] Error trying to determine BeepIfWindowInactive value: {0}", value))
+                Return AutomationResults.SoftFail
             End If
         End Function
 
@@ -222,11 +222,11 @@ Namespace Automation
             If Boolean.TryParse(value, NewValue) Then
                 Dim OldValue As Boolean = Startup.AppSettings.Processing.LogStatistics
                 Startup.AppSettings.Processing.LogStatistics = NewValue
-                FS.Main.Handler.AddLog(String.Format("[SET] Changed LogStatistics from {0} to {1}.", OldValue, NewValue))
+                FS.Main.Automation.Handler.AddLog(String.Format("[SET] Changed LogStatistics from {0} to {1}.", OldValue, NewValue))
                 Return AutomationResults.Success
             Else
-                FS.Main.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] Error trying to determine LogStatistics value: {0}", value))
-                Return AutomationResults.InvalidValue
+                FS.Main.Automation.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] Error trying to determine LogStatistics value: {0}", value))
+                Return AutomationResults.SoftFail
             End If
         End Function
 

@@ -12,7 +12,7 @@ Namespace Common
             FW.EasterEggs.Diskmag.Controller.Show(New FW.EasterEggs.Diskmag.Database With {
                                                   .Name = "Built-In",
                                                   .Published = DateTime.Now,
-                                                  .Articles = {
+                                                  .Articles = New List(Of FW.EasterEggs.Diskmag.Article) From {
                                                   New FW.EasterEggs.Diskmag.Article With {
                                                       .Name = "What are you doing here?!",
                                                       .Category = "Editorial",

@@ -254,11 +254,11 @@ Public NotInheritable Class Gui
         Forms.Main.picSourceItems_Add.Visible = Not Core.Profiles.Active Is Nothing AndAlso Core.Profiles.Active.SourceItems.Count = 0
     End Sub
 
-    Private Delegate Sub SetProcessingCompletionStateDelegate(ByVal isComplete As Boolean, ByVal result As Plugins.Enumerations.Results)
+    Private Delegate Sub SetProcessingCompletionStateDelegate(ByVal isComplete As Boolean, ByVal result As FS.Plugins.Enumerations.Results)
     ''' <summary>
     ''' result defaults to the enum's zero value; only Errors changes the banner text and colour.
     ''' </summary>
-    Friend Shared Sub SetProcessingCompletionState(ByVal isComplete As Boolean, Optional ByVal result As Plugins.Enumerations.Results = Nothing)
+    Friend Shared Sub SetProcessingCompletionState(ByVal isComplete As Boolean, Optional ByVal result As FS.Plugins.Enumerations.Results = Nothing)
         If Forms.Main.InvokeRequired = True Then
             Dim d As New SetProcessingCompletionStateDelegate(AddressOf SetProcessingCompletionState)
             Forms.Main.BeginInvoke(d, New Object() {isComplete, result})
@@ -270,11 +270,11 @@ Public NotInheritable Class Gui
         Forms.Main.graProcessing_Complete.Visible = isComplete
         If isComplete = True Then
             Dim text As String = "- Processing has Completed; click this banner to open the Destination -"
-            Dim bannerColor As Color = Drawing.SystemColors.Info
+            Dim bannerColor As Drawing.Color = Drawing.SystemColors.Info
             Select Case result
-                Case Enumerations.Results.Errors
+                Case Enumerations.Results.Error
                     text = " - Processing has Completed; See Above/Log for Errors -"
-                    bannerColor = Color.FromArgb(255, 178, 175)
+                    bannerColor = Drawing.Color.FromArgb(255, 178, 175)
             End Select
             Forms.Main.graProcessing_Complete.TextString = text
             Forms.Main.graProcessing_Complete.MiddleColor = bannerColor
@@ -317,7 +317,7 @@ Public NotInheritable Class Gui
             ' The first selected list item is used as the sample; with no selection a random item
             ' from the active profile is used, and with no profile sourceItem is Nothing and the
             ' samples below stay empty.
-            Dim sourceItem As Plugins.SourceItem = If(.lvwSourceItems_List.SelectedItems.Count > 0, .lvwSourceItems_List.SelectedItems(0).Tag, Core.Profiles.Active?.GetRandomSourceItem(True))
+            Dim sourceItem As FS.Plugins.SourceItem = If(.lvwSourceItems_List.SelectedItems.Count > 0, .lvwSourceItems_List.SelectedItems(0).Tag, Core.Profiles.Active?.GetRandomSourceItem(True))
             .ctxDestination_Codes_PathNameComponents_ActiveSourceItem.Text = If(Not sourceItem Is Nothing, String.Format("Source Item: {0}", sourceItem.Name), "Source Item: <none>")
             .ctxDestination_Codes_PathNameComponents_SiNameLast.ShortcutKeyDisplayString = If(Not sourceItem Is Nothing, sourceItem.Path.GetLastPath(), "")
             .ctxDestination_Codes_PathNameComponents_SiNameRoot.ShortcutKeyDisplayString = If(Not sourceItem Is Nothing, sourceItem.Path.GetRootPath().SubstituteIllegalCharacters(True), "")
@@ -467,8 +467,8 @@ Public NotInheritable Class Gui
 
             .cboDestination_OverwriteRules_NoMatch.BeginUpdate()
             .cboDestination_OverwriteRules_NoMatch.Items.Clear()
-            .cboDestination_OverwriteRules_NoMatch.Items.Add(Plugins.Profile.OverwriteNoMatchActions.DoNotProcess, "Ignore and do not process Source item", .cboDestination_OverwriteRules_NoMatch.TransparentImage)
-            .cboDestination_OverwriteRules_NoMatch.Items.Add(Plugins.Profile.OverwriteNoMatchActions.Overwrite, "Overwrite Destination item", .cboDestination_OverwriteRules_NoMatch.TransparentImage)
+            .cboDestination_OverwriteRules_NoMatch.Items.Add(FS.Plugins.Profile.OverwriteNoMatchActions.Ignore, "Ignore and do not process Source item", .cboDestination_OverwriteRules_NoMatch.TransparentImage)
+            .cboDestination_OverwriteRules_NoMatch.Items.Add(FS.Plugins.Profile.OverwriteNoMatchActions.Overwrite, "Overwrite Destination item", .cboDestination_OverwriteRules_NoMatch.TransparentImage)
             .cboDestination_OverwriteRules_NoMatch.EndUpdate()
 
             ' Setup Tooltips
@@ -482,7 +482,7 @@ Public NotInheritable Class Gui
 
             ' Setup 'When complete' actions
             If .cboProcessing_WhenComplete.Items.Count = 0 Then
-                .cboProcessing_WhenComplete.Items.Add(FS.Plugins.Profile.CompleteActions.NoAction, "Do Nothing")
+                .cboProcessing_WhenComplete.Items.Add(FS.Plugins.Profile.CompleteActions.None, "Do Nothing")
                 .cboProcessing_WhenComplete.SelectedIndex = 0
             End If
 
@@ -511,9 +511,9 @@ Public NotInheritable Class Gui
         Next
         Dim picked As Integer = Randomisation.Pick(list)
         Select Case picked
-            Case 5 : Forms.Main.graHeader.MiddleColor = Color.PowderBlue
-            Case 6 : Forms.Main.graHeader.MiddleColor = Color.Pink
-            Case 7 : Forms.Main.graHeader.MiddleColor = Color.PeachPuff
+            Case 5 : Forms.Main.graHeader.MiddleColor = Drawing.Color.PowderBlue
+            Case 6 : Forms.Main.graHeader.MiddleColor = Drawing.Color.Pink
+            Case 7 : Forms.Main.graHeader.MiddleColor = Drawing.Color.PeachPuff
             Case 8
                 Forms.Main.picHeader_EasterEgg.Visible = True
         End Select

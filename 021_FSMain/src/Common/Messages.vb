@@ -41,7 +41,7 @@ Namespace Common
         Friend Shared Function Registered_PluginVersionNotMet() As Boolean
             ' Returns False when the user picks Yes, after the account page has opened. Any other
             ' answer, including closing the box, returns True.
-            Select Case Msg(String.Format("Your license needs to be updated as FileSieve has new features that the license may not be providing.||    Installed Version: {0}|    Required Version: {1}||You'll need to exit FileSieve by selecting Yes below, download and install the license installer from your account, and start FileSieve again.||Exit FileSieve and go to your account now?", FS.Main.Plugins.Handler.RegisteredPlugin.Version, Common.Features.REGISTERED_PLUGIN_MINIMUM_VERSION), "License Outdated", MessageBoxButtons.YesNo, MessageBoxIcon.Question, "\t\")
+            Select Case Msg(String.Format("Your license needs to be updated as FileSieve has new features that the license may not be providing.||    Installed Version: {0}|    Required Version: {1}||You'll need to exit FileSieve by selecting Yes below, download and install the license installer from your account, and start FileSieve again.||Exit FileSieve and go to your account now?", FS.Plugins.Handler.RegisteredPlugin.Version, Common.Features.REGISTERED_PLUGIN_MINIMUM_VERSION), "License Outdated", MessageBoxButtons.YesNo, MessageBoxIcon.Question, "\t\")
                 Case DialogResult.Yes : Call "https://account.vendor.example/".LaunchInBrowser() : Return False
                 Case Else : Return True
             End Select

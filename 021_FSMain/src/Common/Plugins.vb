@@ -8,12 +8,12 @@ Namespace Common
         ''' <summary>
         ''' One shared host for the whole application; Nothing until it is set.
         ''' </summary>
-        Private Shared _Host As Main.Plugins.Host
-        Friend Shared Property Host() As Main.Plugins.Host
+        Private Shared _Host As FS.Plugins.Host
+        Friend Shared Property Host() As FS.Plugins.Host
             Get
                 Return _Host
             End Get
-            Set(ByVal value As Main.Plugins.Host)
+            Set(ByVal value As FS.Plugins.Host)
                 _Host = value
             End Set
         End Property

@@ -35,22 +35,22 @@ Namespace Core
                 ' The completion action is skipped when the feature is off, when the action is
                 ' None, and in Simulate or WhatIf mode, so a dry run never locks, closes or shuts
                 ' down anything.
-                If Common.Features.WhenComplete AndAlso Not profile.CopyMode = FS.Plugins.Profile.CopyModes.Simulate AndAlso Not profile.CopyMode = FS.Plugins.Profile.CopyModes.WhatIf AndAlso Not profile.CompleteAction = FS.Plugins.Profile.CompleteActions.None Then
+                If Common.Features.WhenComplete AndAlso Not profile.CopyMode = FS.Plugins.Profile.CopyModes.Simulate AndAlso Not profile.CopyMode = FS.Plugins.Profile.CopyModes.Simulate AndAlso Not profile.CompleteAction = FS.Plugins.Profile.CompleteActions.None Then
                     ' Yield, pause 200 ms, then pump pending window messages, so queued UI work is
                     ' handled before the window or session changes.
                     Threading.Thread.Sleep(0)
                     Threading.Thread.Sleep(200)
                     Application.DoEvents()
                     Select Case profile.CompleteAction
-                        Case FS.Plugins.Profile.CompleteActions.OpenDestination
+                        Case FS.Plugins.Profile.CompleteActions.Profile_OpenDestination
                             ' Only the action value is passed on; the destination is read from
                             ' Profiles.Active.
                             PerformAction_Profile(profile.CompleteAction)
-                        Case FS.Plugins.Profile.CompleteActions.MinimiseWindow, FS.Plugins.Profile.CompleteActions.ShowWindow, FS.Plugins.Profile.CompleteActions.HideWindow
+                        Case FS.Plugins.Profile.CompleteActions.FileSieve_Minimise, FS.Plugins.Profile.CompleteActions.FileSieve_Show, FS.Plugins.Profile.CompleteActions.FileSieve_Hide
                             PerformAction_FileSieve(profile.CompleteAction)
-                        Case FS.Plugins.Profile.CompleteActions.CloseApplication
+                        Case FS.Plugins.Profile.CompleteActions.FileSieve_Exit
                             PerformAction_FileSieve(profile.CompleteAction)
-                        Case FS.Plugins.Profile.CompleteActions.Lock, FS.Plugins.Profile.CompleteActions.LogOff, FS.Plugins.Profile.CompleteActions.Restart, FS.Plugins.Profile.CompleteActions.Sleep, FS.Plugins.Profile.CompleteActions.Hibernate, FS.Plugins.Profile.CompleteActions.Shutdown
+                        Case FS.Plugins.Profile.CompleteActions.SystemLock, FS.Plugins.Profile.CompleteActions.SystemLogOff, FS.Plugins.Profile.CompleteActions.SystemRestart, FS.Plugins.Profile.CompleteActions.SystemSleep, FS.Plugins.Profile.CompleteActions.SystemHibernate, FS.Plugins.Profile.CompleteActions.SystemShutdown
                             PerformAction_Computer(profile.CompleteAction)
                         Case Else
                             Startup.App.Logging.Add(String.Format("Unknown Profile Completion Action: {0}", profile.CompleteAction), LogLevel.Information, "Action.ProfileJobComplete")
@@ -63,7 +63,7 @@ Namespace Core
         ''' </summary>
         Private Shared Sub PerformAction_Profile(action As FS.Plugins.Profile.CompleteActions)
             Select Case action
-                Case FS.Plugins.Profile.CompleteActions.OpenDestination
+                Case FS.Plugins.Profile.CompleteActions.Profile_OpenDestination
                     ' Item1 of the returned tuple is the existence flag. A missing destination is
                     ' logged and nothing is opened.
                     If Profiles.Active.DestinationEncoded.DirectoryExistsOnDisk().Item1 Then
@@ -80,9 +80,9 @@ Namespace Core
         ''' </summary>
         Private Shared Sub PerformAction_FileSieve(action As FS.Plugins.Profile.CompleteActions)
             Select Case action
-                Case FS.Plugins.Profile.CompleteActions.MinimiseWindow
+                Case FS.Plugins.Profile.CompleteActions.FileSieve_Minimise
                     FS.Main.Common.Forms.Main.WindowState = System.Windows.Forms.FormWindowState.Minimized
-                Case FS.Plugins.Profile.CompleteActions.ShowWindow
+                Case FS.Plugins.Profile.CompleteActions.FileSieve_Show
                     ' Show and Hide depend on the system tray being enabled; without it they are
                     ' logged and skipped.
                     If Startup.App.Systray.Enabled Then
@@ -90,13 +90,13 @@ Namespace Core
                     Else
                         Startup.App.Logging.Add("Completion action is set to Show but system tray (within Settings) isn't enabled. Skipping.", LogLevel.Information, Nothing)
                     End If
-                Case FS.Plugins.Profile.CompleteActions.HideWindow
+                Case FS.Plugins.Profile.CompleteActions.FileSieve_Hide
                     If Startup.App.Systray.Enabled Then
                         Startup.App.Systray.HideWindow()
                     Else
                         Startup.App.Logging.Add("Completion action is set to Hide but system tray (within Settings) isn't enabled. Skipping.", LogLevel.Information, Nothing)
                     End If
-                Case FS.Plugins.Profile.CompleteActions.CloseApplication
+                Case FS.Plugins.Profile.CompleteActions.FileSieve_Exit
                     ' Closing the main form runs its normal closing handlers.
                     FS.Main.Common.Forms.Main.Close()
                 Case Else
@@ -108,17 +108,17 @@ Namespace Core
         ''' </summary>
         Private Shared Sub PerformAction_Computer(action As FS.Plugins.Profile.CompleteActions)
             Select Case action
-                Case FS.Plugins.Profile.CompleteActions.Lock
+                Case FS.Plugins.Profile.CompleteActions.SystemLock
                     FW.Hardware.Computer.Session.Lock(FW.Hardware.Computer.Session.LockOptions.None)
-                Case FS.Plugins.Profile.CompleteActions.LogOff
+                Case FS.Plugins.Profile.CompleteActions.SystemLogOff
                     FW.Hardware.Computer.Session.LogOff(FW.Hardware.Computer.Session.LogOffOptions.None)
-                Case FS.Plugins.Profile.CompleteActions.Hibernate
+                Case FS.Plugins.Profile.CompleteActions.SystemHibernate
                     FW.Hardware.Computer.Session.Hibernate(FW.Hardware.Computer.Session.HibernateOptions.None)
-                Case FS.Plugins.Profile.CompleteActions.Restart
+                Case FS.Plugins.Profile.CompleteActions.SystemRestart
                     FW.Hardware.Computer.Session.Restart(FW.Hardware.Computer.Session.RestartOptions.None)
-                Case FS.Plugins.Profile.CompleteActions.Shutdown
+                Case FS.Plugins.Profile.CompleteActions.SystemShutdown
                     FW.Hardware.Computer.Session.Shutdown(FW.Hardware.Computer.Session.ShutdownOptions.None)
-                Case FS.Plugins.Profile.CompleteActions.Sleep
+                Case FS.Plugins.Profile.CompleteActions.SystemSleep
                     FW.Hardware.Computer.Session.Sleep(FW.Hardware.Computer.Session.SleepOptions.None)
                 Case Else
                     Startup.App.Logging.Add(String.Format("Unknown Profile Completion Action: {0}", action), LogLevel.Information, "PerformAction_Computer")

@@ -13,10 +13,10 @@ Namespace Core
             If profile.Conditions.NetworkConnectionPresent Then
                 Startup.App.Exceptions.AdditionalData.Add("Profile.Conditions.NetworkConnectionPresent", profile.Conditions.NetworkConnectionPresentModifier.ToString)
                 ' Available needs a network and Unavailable needs none; any other modifier passes.
-                If profile.Conditions.NetworkConnectionPresentModifier = FS.Plugins.ProfileConditions.NetworkConnectionPresentModifiers.Available AndAlso Not My.Computer.Network.IsAvailable Then
+                If profile.Conditions.NetworkConnectionPresentModifier = FS.Plugins.ProfileConditions.NetworkConnectionPresentModifiers.IsPresent AndAlso Not My.Computer.Network.IsAvailable Then
                     Return False
                 End If
-                If profile.Conditions.NetworkConnectionPresentModifier = FS.Plugins.ProfileConditions.NetworkConnectionPresentModifiers.Unavailable AndAlso My.Computer.Network.IsAvailable Then
+                If profile.Conditions.NetworkConnectionPresentModifier = FS.Plugins.ProfileConditions.NetworkConnectionPresentModifiers.IsNotPresent AndAlso My.Computer.Network.IsAvailable Then
                     Return False
                 End If
             End If

@@ -11,7 +11,7 @@ Imports FW.AppFramework.Configurations.Extensions
 Imports FW.AppFramework.Settings
 Imports FW.Tools.Core
 Imports FW.Tools.Core.Win32
-Imports FW.AppFramework
+Imports Logging = FW.AppFramework.Logging
 Imports FS.Main.Core.Enums
 Imports FS.Plugins.Interfaces
 Imports FW.AppFramework.Plugins
@@ -31,7 +31,7 @@ Namespace Core
       name = name.ToUpper()
       For i = 0 To App.Plugins.List.Count - 1
         Dim mi As Plugin = App.Plugins.List(i)
-        If mi.IPluginFS.Information.Type = PluginType.Method AndAlso
+        If mi.IPluginFS.Information.Type = FS.Plugins.PluginType.Method AndAlso
            mi.IPluginFS.Information.Name.ToUpper() = name Then Return mi
       Next
 
@@ -46,7 +46,7 @@ Namespace Core
       For i = 0 To App.Plugins.List.Count - 1
         Dim mi As Plugin = App.Plugins.List(i)
         ' Unlike the name lookup, the guid must match exactly, including case.
-        If mi.IPluginFS.Information.Type = PluginType.Method AndAlso mi.IPluginFS.Information.Guid = guid Then Return mi
+        If mi.IPluginFS.Information.Type = FS.Plugins.PluginType.Method AndAlso mi.IPluginFS.Information.Guid = guid Then Return mi
       Next
 
       Return Nothing

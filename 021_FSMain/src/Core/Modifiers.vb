@@ -16,7 +16,7 @@ Namespace Core
       name = name.ToUpper(CultureInfo.CurrentUICulture)
       For i = 0 To App.Plugins.List.Count - 1
         Dim mi As Plugin = App.Plugins.List(i)
-        If mi.IPluginFS.Information.Type = PluginType.Modifier AndAlso
+        If mi.IPluginFS.Information.Type = FS.Plugins.PluginType.Modifier AndAlso
            mi.IPluginFS.Information.Name.ToUpper(CultureInfo.CurrentUICulture) = name Then Return mi
       Next
 
@@ -28,7 +28,7 @@ Namespace Core
       guid = guid.ToUpper(CultureInfo.CurrentUICulture)
       For i = 0 To App.Plugins.List.Count - 1
         Dim mi As Plugin = App.Plugins.List(i)
-        If mi.IPluginFS.Information.Type = PluginType.Modifier AndAlso
+        If mi.IPluginFS.Information.Type = FS.Plugins.PluginType.Modifier AndAlso
            mi.IPluginFS.Information.Guid.ToUpper(CultureInfo.CurrentUICulture) = guid Then Return mi
       Next
 

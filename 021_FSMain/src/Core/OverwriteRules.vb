@@ -23,7 +23,7 @@ Namespace Core
             'Exit if item is considered duplicate
             If IsItemConsideredDuplicate(item) Then
                 item.IsProcessed = False
-                item.Status = Enumerations.Results.CannotOverwrite
+                item.Status = Enumerations.Results.Skipped
                 item.StatusMessage = "Item is considered a duplicate."
                 Exit Sub
             End If
@@ -38,27 +38,27 @@ Namespace Core
                 ' A field not listed below leaves the input text empty.
                 Select Case currentRule.Field
                     ' GetExtension keeps the dot, so "report.txt" yields ".txt".
-                    Case Fields.Metadata_OldFile_FileNameNoExt : inputText = IO.Path.GetFileNameWithoutExtension(item.OldFile.FileName)
-                    Case Fields.Metadata_OldFile_Extension : inputText = IO.Path.GetExtension(item.OldFile.FileName)
-                    Case Fields.Metadata_OldFile_Path : inputText = item.OldFile.PathAndFilename
-                    Case Fields.Metadata_OldFile_Directory : inputText = item.OldFile.Path
-                    Case Fields.Metadata_OldFile_Filename : inputText = item.OldFile.FileName
+                    Case Fields.OldFilename : inputText = IO.Path.GetFileNameWithoutExtension(item.OldFile.FileName)
+                    Case Fields.OldExtension : inputText = IO.Path.GetExtension(item.OldFile.FileName)
+                    Case Fields.OldPathFilenameExtension : inputText = item.OldFile.PathAndFilename
+                    Case Fields.OldPath : inputText = item.OldFile.Path
+                    Case Fields.OldFilenameExtension : inputText = item.OldFile.FileName
 
-                    Case Fields.Metadata_NewFile_FileNameNoExt : inputText = IO.Path.GetFileNameWithoutExtension(item.NewFile.FileName)
-                    Case Fields.Metadata_NewFile_Extension : inputText = IO.Path.GetExtension(item.NewFile.FileName)
-                    Case Fields.Metadata_NewFile_Path : inputText = item.NewFile.PathAndFileName
-                    Case Fields.Metadata_NewFile_Directory : inputText = item.NewFile.Path
-                    Case Fields.Metadata_NewFile_Filename : inputText = item.NewFile.FileName
+                    Case Fields.NewFilename : inputText = IO.Path.GetFileNameWithoutExtension(item.NewFile.FileName)
+                    Case Fields.NewExtension : inputText = IO.Path.GetExtension(item.NewFile.FileName)
+                    Case Fields.NewPathFilenameExtension : inputText = item.NewFile.PathAndFileName
+                    Case Fields.NewPath : inputText = item.NewFile.Path
+                    Case Fields.NewFilenameExtension : inputText = item.NewFile.FileName
 
                     ' Sizes are raw byte counts. Dates use the current culture's default format,
                     ' so date patterns depend on the machine's regional settings.
-                    Case Fields.Metadata_OldFile_Size : inputText = item.OldFile.FileSize.ToString
-                    Case Fields.Metadata_OldFile_AccessedDate : inputText = item.OldFile.LastAccessTime.ToString
-                    Case Fields.Metadata_OldFile_CreationDate : inputText = item.OldFile.CreationTime.ToString
-                    Case Fields.Metadata_OldFile_WriteDate : inputText = item.OldFile.LastWriteTime.ToString
+                    Case Fields.FileSize : inputText = item.OldFile.FileSize.ToString
+                    Case Fields.FileDateAccessed : inputText = item.OldFile.LastAccessTime.ToString
+                    Case Fields.FileDateCreated : inputText = item.OldFile.CreationTime.ToString
+                    Case Fields.FileDateModified : inputText = item.OldFile.LastWriteTime.ToString
                     ' Flag enums print as "ReadOnly, Archive". Removing the spaces gives
                     ' "ReadOnly,Archive" for patterns to match.
-                    Case Fields.Metadata_OldFile_Attributes : inputText = item.OldFile.Attributes.ToString.Replace(" ", "")
+                    Case Fields.FileAttributes : inputText = item.OldFile.Attributes.ToString.Replace(" ", "")
                 End Select
 
                 'Exit if regex rule does not match
@@ -75,7 +75,7 @@ Namespace Core
                 Select Case currentRule.Action
                     Case Rule.Actions.Ignore
                         item.IsProcessed = False
-                        item.Status = Enumerations.Results.CannotOverwrite
+                        item.Status = Enumerations.Results.Skipped
                         item.StatusMessage = "Overwrite rule is set to Ignore."
                         Exit Sub
 
@@ -86,11 +86,11 @@ Namespace Core
 
                     ' The mask result is a full path. An empty result cancels the item instead of
                     ' renaming it.
-                    Case Rule.Actions.UseMask
+                    Case Rule.Actions.RenameUsingMask
                         Dim output As String = GenerateRenameMask(currentRule, item)
                         If output.IsEmpty(True) = True Then
                             item.IsProcessed = False
-                            item.Status = Enumerations.Results.Cancelled
+                            item.Status = Enumerations.Results.Skipped
                             item.StatusMessage = "RenamingUsingMask was empty."
                             Exit Sub
                         End If
@@ -105,7 +105,7 @@ Namespace Core
             Select Case Profiles.Active.OverwriteNoMatchAction
                 Case Profile.OverwriteNoMatchActions.Ignore
                     item.IsProcessed = False
-                    item.Status = Enumerations.Results.CannotOverwrite
+                    item.Status = Enumerations.Results.Skipped
                     item.StatusMessage = "OverwriteNoMatchAction is set to Ignore."
                     Exit Sub
 
@@ -115,12 +115,12 @@ Namespace Core
                 Case Profile.OverwriteNoMatchActions.Ignore_IfDifferent
                     If item.OldFile.FileSize <> item.NewFile.FileSize Then
                         item.IsProcessed = False
-                        item.Status = Enumerations.Results.CannotOverwrite
+                        item.Status = Enumerations.Results.Skipped
                         item.StatusMessage = "OverwriteNoMatchAction.Ignore_IfDifferent set to FileSize: new/old item is different."
                         Exit Sub
 
                     ElseIf item.OldFile.LastWriteTime <> item.NewFile.LastWriteTime Then
-                        item.Status = Enumerations.Results.CannotOverwrite
+                        item.Status = Enumerations.Results.Skipped
                         item.StatusMessage = "OverwriteNoMatchAction.Ignore_IfDifferent set to LastWriteTime: new/old item is different."
                         item.IsProcessed = False
                         Exit Sub
@@ -133,7 +133,7 @@ Namespace Core
                         item.IsProcessed = sourceHash.ToUpperInvariant = destinationHash.ToUpperInvariant()
 
                         If item.IsProcessed = False Then
-                            item.Status = Enumerations.Results.CannotOverwrite
+                            item.Status = Enumerations.Results.Skipped
                             item.StatusMessage = "OverwriteNoMatchAction.Ignore_IfDifferent set to Hash: new/old item is different."
                             Exit Sub
                         End If
@@ -146,7 +146,7 @@ Namespace Core
                     item.IsProcessed = (item.OldFile.FileSize >= item.NewFile.FileSize)
 
                     If item.IsProcessed = False Then
-                        item.Status = Enumerations.Results.CannotOverwrite
+                        item.Status = Enumerations.Results.Skipped
                         item.StatusMessage = "OverwriteNoMatchAction.Ignore_IfSourceSmaller set to FileSize: source item is smaller."
                         Exit Sub
                     End If
@@ -157,7 +157,7 @@ Namespace Core
                     item.IsProcessed = (item.OldFile.FileSize <= item.NewFile.FileSize)
 
                     If item.IsProcessed = False Then
-                        item.Status = Enumerations.Results.CannotOverwrite
+                        item.Status = Enumerations.Results.Skipped
                         item.StatusMessage = "OverwriteNoMatchAction.Ignore_IfSourceBigger set to FileSize: source item is bigger."
                         Exit Sub
                     End If
@@ -168,7 +168,7 @@ Namespace Core
                     item.IsProcessed = (item.OldFile.LastWriteTime <= item.NewFile.LastWriteTime)
 
                     If item.IsProcessed = False Then
-                        item.Status = Enumerations.Results.CannotOverwrite
+                        item.Status = Enumerations.Results.Skipped
                         item.StatusMessage = "OverwriteNoMatchAction.Ignore_IfSourceNewer set to LastWriteTime: source item is newer."
                         Exit Sub
                     End If
@@ -178,7 +178,7 @@ Namespace Core
                     item.IsProcessed = (item.OldFile.LastWriteTime >= item.NewFile.LastWriteTime)
 
                     If item.IsProcessed = False Then
-                        item.Status = Enumerations.Results.CannotOverwrite
+                        item.Status = Enumerations.Results.Skipped
                         item.StatusMessage = "OverwriteNoMatchAction.Ignore_IfSourceOlder set to LastWriteTime: source item is older."
                         Exit Sub
                     End If
@@ -200,7 +200,7 @@ Namespace Core
                     item.IsProcessed = sourceHash.ToUpperInvariant <> destinationHash.ToUpperInvariant
 
                     If item.IsProcessed = False Then
-                        item.Status = Enumerations.Results.CannotOverwrite
+                        item.Status = Enumerations.Results.Skipped
                         item.StatusMessage = "OverwriteNoMatchAction.Overwrite_IfDifferent set to Hash: source item hash is different."
                         Exit Sub
                     End If
@@ -210,7 +210,7 @@ Namespace Core
                 Case Profile.OverwriteNoMatchActions.Overwrite_IfSourceSmaller
                     item.IsProcessed = (item.OldFile.FileSize < item.NewFile.FileSize)
                     If item.IsProcessed = False Then
-                        item.Status = Enumerations.Results.CannotOverwrite
+                        item.Status = Enumerations.Results.Skipped
                         item.StatusMessage = "OverwriteNoMatchAction.Overwrite_IfSourceSmaller set to FileSize: source item is bigger."
                         Exit Sub
                     End If
@@ -219,7 +219,7 @@ Namespace Core
                 Case Profile.OverwriteNoMatchActions.Overwrite_IfSourceBigger
                     item.IsProcessed = (item.OldFile.FileSize > item.NewFile.FileSize)
                     If item.IsProcessed = False Then
-                        item.Status = Enumerations.Results.CannotOverwrite
+                        item.Status = Enumerations.Results.Skipped
                         item.StatusMessage = "OverwriteNoMatchAction.Overwrite_IfSourceBigger set to FileSize: source item is smaller."
                         Exit Sub
                     End If
@@ -229,7 +229,7 @@ Namespace Core
                 Case Profile.OverwriteNoMatchActions.Overwrite_IfSourceNewer
                     item.IsProcessed = (item.OldFile.LastWriteTime > item.NewFile.LastWriteTime)
                     If item.IsProcessed = False Then
-                        item.Status = Enumerations.Results.CannotOverwrite
+                        item.Status = Enumerations.Results.Skipped
                         item.StatusMessage = "OverwriteNoMatchAction.Overwrite_IfSourceNewer set to LastWriteTime: source item is older."
                         Exit Sub
                     End If
@@ -238,7 +238,7 @@ Namespace Core
                 Case Profile.OverwriteNoMatchActions.Overwrite_IfSourceOlder
                     item.IsProcessed = (item.OldFile.LastWriteTime < item.NewFile.LastWriteTime)
                     If item.IsProcessed = False Then
-                        item.Status = Enumerations.Results.CannotOverwrite
+                        item.Status = Enumerations.Results.Skipped
                         item.StatusMessage = "OverwriteNoMatchAction.Overwrite_IfSourceOlder set to LastWriteTime: source item is newer."
                         Exit Sub
                     End If
@@ -315,7 +315,7 @@ Namespace Core
                     output = outputWithHash.Replace("%file_number%", hashCount.ToString)
 
                     'Exit loop if item doesn't exist
-                    Dim exists As Tuple(Of Boolean, String) = System.IO.Path.Combine(item.NewFile.DestinationPath, output).ExistsOnDisk()
+                    Dim exists As (Boolean, String) = System.IO.Path.Combine(item.NewFile.DestinationPath, output).ExistsOnDisk()
                     If exists.Item1 = True Then
                         'Duplicate detection
                         If IsItemConsideredDuplicate(item, IO.Path.Combine(item.NewFile.DestinationPath, output)) Then
@@ -475,12 +475,12 @@ Namespace Core
             If Profiles.Active.OverwriteOptions.ComparisonMetadataFields = Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonFields.None Then
                 Return False
             End If
-            If Profiles.Active.OverwriteOptions.ComparisonMethod <> Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonMethods.FileMetadata Then
+            If Profiles.Active.OverwriteOptions.ComparisonMethod <> Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonMethods.Metadata Then
                 Return True
             End If
 
             'Compare file name
-            If Profiles.Active.OverwriteOptions.ComparisonMetadataFields.HasFlag(Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonFields.Name) Then
+            If Profiles.Active.OverwriteOptions.ComparisonMetadataFields.HasFlag(Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonFields.FileName) Then
                 ' Only the candidate's file name is compared, not its folder.
                 If item.OldFile.FileName <> IO.Path.GetFileName(destinationFile) Then
                     Return False
@@ -499,7 +499,7 @@ Namespace Core
             End Try
 
             'Compare size
-            If Profiles.Active.OverwriteOptions.ComparisonMetadataFields.HasFlag(Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonFields.Size) Then
+            If Profiles.Active.OverwriteOptions.ComparisonMetadataFields.HasFlag(Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonFields.FileSize) Then
                 If item.OldFile.FileSize <> FI.Length Then
                     Return False
                 End If
@@ -513,7 +513,7 @@ Namespace Core
             End If
 
             'Compare date modified
-            If Profiles.Active.OverwriteOptions.ComparisonMetadataFields.HasFlag(Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonFields.DateWritten) Then
+            If Profiles.Active.OverwriteOptions.ComparisonMetadataFields.HasFlag(Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonFields.DateModified) Then
                 If item.OldFile.LastWriteTime <> FI.LastWriteTime Then
                     Return False
                 End If
@@ -535,16 +535,16 @@ Namespace Core
         ''' </summary>
         Friend Shared Function IsItemConsideredDuplicate(ByVal item As FS.Plugins.Item) As Boolean
             'Exit if comparing metadata and determine metadata is different
-            If Profiles.Active.OverwriteOptions.ComparisonMethod = Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonMethods.FileMetadata Then
+            If Profiles.Active.OverwriteOptions.ComparisonMethod = Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonMethods.Metadata Then
                 'Compare 'Name'
-                If Profiles.Active.OverwriteOptions.ComparisonMetadataFields.HasFlag(Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonFields.Name) Then
+                If Profiles.Active.OverwriteOptions.ComparisonMetadataFields.HasFlag(Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonFields.FileName) Then
                     If item.OldFile.FileName.ToUpper <> item.NewFile.FileName.ToUpper Then
                         Return False
                     End If
                 End If
 
                 'Compare 'Size'
-                If Profiles.Active.OverwriteOptions.ComparisonMetadataFields.HasFlag(Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonFields.Size) Then
+                If Profiles.Active.OverwriteOptions.ComparisonMetadataFields.HasFlag(Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonFields.FileSize) Then
                     If item.OldFile.FileSize <> item.NewFile.FileSize Then
                         Return False
                     End If
@@ -558,7 +558,7 @@ Namespace Core
                 End If
 
                 'Compare 'Date Written'
-                If Profiles.Active.OverwriteOptions.ComparisonMetadataFields.HasFlag(Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonFields.DateWritten) Then
+                If Profiles.Active.OverwriteOptions.ComparisonMetadataFields.HasFlag(Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonFields.DateModified) Then
                     If item.OldFile.LastWriteTime <> item.NewFile.LastWriteTime Then
                         Return False
                     End If
@@ -576,7 +576,7 @@ Namespace Core
             End If
 
             'Exit if method is set to content hash and hash is different
-            If Profiles.Active.OverwriteOptions.ComparisonMethod = Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonMethods.ContentHash Then
+            If Profiles.Active.OverwriteOptions.ComparisonMethod = Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonMethods.Content Then
                 If item.OldFile.FileSize <> item.NewFile.FileSize Then
                     Return False
                 End If

@@ -3,7 +3,7 @@ Option Compare Text
 Imports System.Runtime
 Imports System.Text.RegularExpressions
 Imports System.Xml.Serialization
-Imports FW.AppFramework
+Imports Logging = FW.AppFramework.Logging
 Imports FW.ExtensionMethods
 Imports FW.Forms.Controls
 Imports FW.Hardware
@@ -42,7 +42,7 @@ Partial Friend Class Process
     ''' change them.
     ''' </summary>
     Private Shared ReadOnly resultsOk As New ProcessItemResults(ProcessItemResults.Results.Ok)
-    Private Shared ReadOnly resultsSkipped As New ProcessItemResults(ProcessItemResults.Results.NonMatch)
+    Private Shared ReadOnly resultsSkipped As New ProcessItemResults(ProcessItemResults.Results.Skipped)
     Private Shared ReadOnly resultsError As New ProcessItemResults(ProcessItemResults.Results.Error)
     Private Shared threadProcess As Threading.Thread
     ''' <summary>
@@ -131,7 +131,7 @@ Partial Friend Class Process
                 End If
 
                 Results.ResultsControls.Taskbar.State = If(_isPaused, _
-                                                   Taskbar.ProgressStateFlag.Paused, Taskbar.ProgressStateFlag.Normal)
+                                                   FW.Forms.Common.TaskBar.ProgressState.Paused, FW.Forms.Common.TaskBar.ProgressState.Normal)
 
             End If
 
@@ -228,7 +228,7 @@ Partial Friend Class Process
 
         ' Simulate and DeleteSources write nothing into the destination, so it is neither created
         ' nor checked for writeability.
-        If Profiles.Active.CopyMode <> Profile.CopyModes.Simulate And Profiles.Active.CopyMode <> Profile.CopyModes.DeleteSources Then
+        If Profiles.Active.CopyMode <> Profile.CopyModes.Simulate And Profiles.Active.CopyMode <> Profile.CopyModes.Delete Then
 
             If Not Profiles.Active.DestinationEncoded.ExistsOnDisk.Item1 Then
 
@@ -467,7 +467,7 @@ Partial Friend Class Process
         Statistics.StartedTime = DateTime.Now
         Statistics.Status = "Gathering data on source items..."
         ' Update the interface
-        SetProcessingCompletionState(complete:=False)
+        SetProcessingCompletionState(isComplete:=False)
         ' Shared events have no instance, so the sender is Nothing.
         RaiseEvent ProcessingStarted(Nothing, New ProcessingStartedEventArgs(Profiles.Active))
         Events.ProcessingStarted(Profiles.Active)
@@ -510,7 +510,7 @@ Partial Friend Class Process
             Results.ResultsControls.Update()
             App.Logging.Add(If(Statistics.FileProgressTotal = 0, "No items found for processing. Aborted.", "User stopped sieving. Aborted."), 2, "Process.DoStart")
             UpdateInterfaceState()
-            SetProcessingCompletionState(complete:=True)
+            SetProcessingCompletionState(isComplete:=True)
 
             If AppSettings.Advanced.SetShutdownPreventationReason Then _
                 App.Logging.Add("Told Windows that it can now shutdown as we've only gone and finished " & _
@@ -542,7 +542,7 @@ Partial Friend Class Process
         App.Logging.Add(String.Format("Processing complete{0}", If(Statistics.ErroredItems <= 0, ".", "; please check Log for errors.")), 2, "Process.DoStart")
         Statistics.Status = String.Format("Processing complete{0}", If(Statistics.ErroredItems <= 0, ".", "; please check Log for errors."))
         Results.ResultsControls.Taskbar.Value = 0
-        Results.ResultsControls.Taskbar.State = Taskbar.ProgressStateFlag.NoProgress
+        Results.ResultsControls.Taskbar.State = FW.Forms.Common.TaskBar.ProgressState.NoProgress
         Results.ResultsControls.Update()
         LogProcessingAfterStatistics()
         Action.ProfileJobComplete(Profiles.Active)
@@ -561,7 +561,7 @@ Partial Friend Class Process
         RaiseEvent ProcessingFinished(Nothing, New ProcessingFinishedEventArgs(Profiles.Active))
         Events.ProcessingFinished(Profiles.Active)
 
-        If Profiles.Active.CopyMode = Profile.CopyModes.Simulate Then Forms.ShowSimulation()
+        If Profiles.Active.CopyMode = Profile.CopyModes.Simulate Then Common.Forms.ShowSimulation()
 
         ' The final UI update runs on its own thread so the processing thread can end first. It
         ' waits UiWaitForThreadExit milliseconds before touching the interface.
@@ -579,7 +579,7 @@ Partial Friend Class Process
     Private Shared Sub updateUi()
         If AppSettings.Advanced.UiWaitForThreadExit > 0 Then Threading.Thread.Sleep(AppSettings.Advanced.UiWaitForThreadExit)
         ' Any errored item turns the completion state into Error.
-        SetProcessingCompletionState(complete:=True, results:=If(Statistics.ErroredItems > 0, Enumerations.Results.Error, Enumerations.Results.None))
+        SetProcessingCompletionState(isComplete:=True, result:=If(Statistics.ErroredItems > 0, Enumerations.Results.Error, Enumerations.Results.OK))
         UpdateInterfaceState()
     End Sub
 
@@ -626,11 +626,11 @@ Partial Friend Class Process
                 ' Only Standard and Fast pass the search options. Pri lists the path without any
                 ' pattern, size, count or depth limits.
                 Select Case sourceItem.GetFilesMode
-                    Case SourceItem.GetFilesModes.Standard
+                    Case SourceItem.GetFilesModes.Yield
                         rawItems = Directory.EnumerateGetFiles(sourceItem.Path, searchOptions)
-                    Case SourceItem.GetFilesModes.Fast
+                    Case SourceItem.GetFilesModes.Burst
                         rawItems = Directory.GetFiles(sourceItem.Path, searchOptions).Items
-                    Case SourceItem.GetFilesModes.Pri
+                    Case SourceItem.GetFilesModes.BurstFast
                         rawItems = Directory.GetFilesFast(sourceItem.Path).Items
                     Case Else
                         App.Logging.Add(String.Format("Unknown GetFilesMode for '{0}' specified: {1}",
@@ -770,10 +770,10 @@ skip:
         ' Go through each source item and get the items for processing
         Select Case Profiles.Active.ActiveMethod.Method.IPluginFS.Capabilities.ProcessingMode
 
-            Case ProcessingModes.Immediate
+            Case ProcessingModes.Stream
                 Process_ProcessSourceItems_Stream()
 
-            Case ProcessingModes.CompleteQueue
+            Case ProcessingModes.Stage
                 Process_ProcessSourceItems_Stage()
 
             Case Else
@@ -835,14 +835,14 @@ skip:
                         ' Execute the regex
                         Dim comparison As Match = rx.PatternRegex.Match(item.PathAndFilename)
 
-                        If rx.PatternType = RegexPattern.RegexPatternTypes.Include Then
+                        If rx.PatternType = RegexPattern.RegexPatternTypes.Allow Then
 
                             ' We're looking for a match to add to the Items collection
                             If comparison.Success Then ' tough doobie - that's what he wants, matey!
                                 _result.Add(item)
                             End If
 
-                        ElseIf rx.PatternType = RegexPattern.RegexPatternTypes.Exclude Then
+                        ElseIf rx.PatternType = RegexPattern.RegexPatternTypes.Ignore Then
 
                             ' We're looking for a match to avoid adding the file to the Items collection
                             If comparison.Success Then ' tough doobie - that's it for you, matey!
@@ -898,7 +898,7 @@ skip:
                         ' Execute the regex
                         Dim comparison As Match = rx.PatternRegex.Match(item.PathAndFilename)
 
-                        If rx.PatternType = RegexPattern.RegexPatternTypes.Include Then
+                        If rx.PatternType = RegexPattern.RegexPatternTypes.Allow Then
 
                             ' We're looking for a match to add to the Items collection
                             If comparison.Success Then Continue For ' tough doobie - that's what he wants, matey!
@@ -906,7 +906,7 @@ skip:
                             ' not tried.
                             GoTo skip
 
-                        ElseIf rx.PatternType = RegexPattern.RegexPatternTypes.Exclude Then
+                        ElseIf rx.PatternType = RegexPattern.RegexPatternTypes.Ignore Then
 
                             ' We're looking for a match to avoid adding the file to the Items collection
                             If comparison.Success Then GoTo skip ' tough doobie - that's it for you, matey!
@@ -1053,7 +1053,7 @@ Skip:
                     ' ProcessItem results are discarded, so status and statistics reflect the main
                     ' destination only.
                     If Profiles.Active.Destinations.Count > 0 AndAlso Features._multipleDestinations _
-                     AndAlso Profiles.Active.CopyMode = Profile.CopyModes.Merge Then
+                     AndAlso Profiles.Active.CopyMode = Profile.CopyModes.Copy Then
                         ' While item.OldFile properties stay static, the item.NewFile properties are updated with
                         ' the destination it will be processed to; item.NewFile.UpdatePaths(<<directory>>) must be called
                         ' when .Path or .FileName are updated
@@ -1103,12 +1103,12 @@ Skip:
                     Case ProcessItemResults.Results.Ok
                         ' Trim the destination file so that is doesn't start with a slash
                         item.NewFile.Path = StringExtensions.TrimStart(item.NewFile.Path, New String() {"/", "\"})
-                        item.Status = Enumerations.Results.None
+                        item.Status = Enumerations.Results.OK
                     Case ProcessItemResults.Results.Error
                         item.Status = Enumerations.Results.Error
                         Statistics.ErroredItems += 1
-                    Case ProcessItemResults.Results.NonMatch
-                        item.Status = Enumerations.Results.NonMatch
+                    Case ProcessItemResults.Results.Skipped
+                        item.Status = Enumerations.Results.Skipped
                         Statistics.SkippedItems += 1
                 End Select
 
@@ -1328,7 +1328,7 @@ skip:
 
                     ' Clone resource file - for multi-destinations
                     ' In Merge mode with multiple destinations enabled, the item is also processed into each extra destination
-                    If Profiles.Active.Destinations.Count > 0 AndAlso Features._multipleDestinations AndAlso Profiles.Active.CopyMode = Profile.CopyModes.Merge Then
+                    If Profiles.Active.Destinations.Count > 0 AndAlso Features._multipleDestinations AndAlso Profiles.Active.CopyMode = Profile.CopyModes.Copy Then
                         ' While item.OldFile properties stay static, the item.NewFile properties are updated with
                         ' the destination it will be processed to; item.NewFile.UpdatePaths(<<directory>>) must be called
                         ' when .Path or .FileName are updated
@@ -1370,7 +1370,7 @@ skip:
                             ' Do nothing
                         Case ProcessItemResults.Results.Error
                             Statistics.ErroredItems += 1
-                        Case ProcessItemResults.Results.NonMatch
+                        Case ProcessItemResults.Results.Skipped
                             Statistics.SkippedItems += 1
                     End Select
 
@@ -1443,15 +1443,15 @@ skip:
         If Not Modifiers.Process(sourceItem, item) Then Statistics.ErroredItems += 1
 
         ' BEGIN copy mode: copy or move file
-        If Profiles.Active.CopyMode = Profile.CopyModes.Merge _
-         OrElse Profiles.Active.CopyMode = Profile.CopyModes.Transfer Then
+        If Profiles.Active.CopyMode = Profile.CopyModes.Copy _
+         OrElse Profiles.Active.CopyMode = Profile.CopyModes.Move Then
 
             ' Copy / move:
             '    Check the folder structure for the item and create it if it doesn't exist
             If Not ProcessItem_CreateFolder(item) Then Return Process.resultsError
 
             ' Merge mode: copy file from source to destination
-            If Profiles.Active.CopyMode = Profile.CopyModes.Merge Then
+            If Profiles.Active.CopyMode = Profile.CopyModes.Copy Then
                 ' Add the file to the destination folder
                 Dim overwrite As FW.IO.File.CopyOptions = FW.IO.File.CopyOptions.Overwrite
                 If Not AppSettings.Processing.PreallocateDestinationSpace Then overwrite = FW.IO.File.CopyOptions.Default
@@ -1482,7 +1482,7 @@ skip:
 
                 End If
 
-            ElseIf Profiles.Active.CopyMode = Profile.CopyModes.Transfer Then
+            ElseIf Profiles.Active.CopyMode = Profile.CopyModes.Move Then
 
                 ' Move the file
                 Dim moveSuccessful As (Successful As Boolean, ErrorMessage As String) =
@@ -1515,7 +1515,7 @@ skip:
 
             ' BEGIN 'STRUCTURE' copy mode
             ' Only the folder structure of the items is created in the destination
-        ElseIf Profiles.Active.CopyMode = Profile.CopyModes.[Structure] Then
+        ElseIf Profiles.Active.CopyMode = Profile.CopyModes.CreateFolders Then
 
             ' Structure: check the folder structure for the item and create it if it doesn't exist
             Dim folderResult As (Successful As Boolean, Existed As Boolean, ErrorMessage As String) =
@@ -1526,7 +1526,7 @@ skip:
                 If folderResult.Successful Then
                     Statistics.CreatedFolders += 1
                 Else
-                    item.Status = Enumerations.Results.NonMatch
+                    item.Status = Enumerations.Results.Skipped
                     item.StatusMessage = $"Error creating directory. Directory: '{item.NewFile.DestinationPath}'. Error: {folderResult.ErrorMessage}"
                     App.Logging.Add(item.StatusMessage, 3, "Process.ProcessItem")
                     Statistics.ErroredItems += 1
@@ -1536,7 +1536,7 @@ skip:
             End If
             ' END 'STRUCTURE' copy mode
 
-        ElseIf Profiles.Active.CopyMode = Profile.CopyModes.DeleteSources Then
+        ElseIf Profiles.Active.CopyMode = Profile.CopyModes.Delete Then
 
             ' Delete the file
             Dim moveSuccessful As (Successful As Boolean, ErrorMessage As String) = _
@@ -1574,15 +1574,15 @@ skip:
                 item.NewFile.DestinationPath.CreateDirectory
         If folderResult.Successful Then
             If Not folderResult.Existed Then
-                item.CreatedDirectory = DirectoryCreation.CreatedNew
+                item.CreatedDirectory = DirectoryCreation.Created
                 App.Logging.Add($"Created directory '{item.NewFile.DestinationPath}'", 0, "Process.ProcessItem")
                 Statistics.CreatedFolders += 1
             Else
-                item.CreatedDirectory = DirectoryCreation.ExistedAlready
+                item.CreatedDirectory = DirectoryCreation.AlreadyExists
             End If
         Else
             item.StatusMessage = $"Error creating directory '{item.NewFile.DestinationPath}'. Error: {folderResult.ErrorMessage}"
-            item.CreatedDirectory = DirectoryCreation.FailedToBeCreated
+            item.CreatedDirectory = DirectoryCreation.Error
             Statistics.ErroredItems += 1
             App.Logging.Add(item.StatusMessage, 4, "Process.ProcessItem")
             Return False
@@ -1658,8 +1658,8 @@ skip:
 
         ' Nested, Simulate, Structure and Merge never tidy source folders. Transfer and
         ' DeleteSources, which take files out of the sources, do.
-        If Profiles.Active.CopyMode = Profile.CopyModes.Nested OrElse Profiles.Active.CopyMode = Profile.CopyModes.Simulate OrElse Profiles.Active.CopyMode = Profile.CopyModes.[Structure] _
-         OrElse Profiles.Active.CopyMode = Profile.CopyModes.Merge OrElse Profiles.Active.CopyMode = Profile.CopyModes.[Structure] Then Return
+        If Profiles.Active.CopyMode = Profile.CopyModes.None OrElse Profiles.Active.CopyMode = Profile.CopyModes.Simulate OrElse Profiles.Active.CopyMode = Profile.CopyModes.CreateFolders _
+         OrElse Profiles.Active.CopyMode = Profile.CopyModes.Copy OrElse Profiles.Active.CopyMode = Profile.CopyModes.CreateFolders Then Return
 
         ' Go through the enabled source items that had items and delete their empty sub-folders
         For index As Integer = 0 To Profiles.Active.SourceItems.Count - 1
@@ -1686,10 +1686,10 @@ skip:
     ''' never tidied.
     ''' </summary>
     Private Shared Sub ProcessSourceItem_DeleteEmptySubFolder(ByVal si As SourceItem)
-        If Profiles.Active.CopyMode = Profile.CopyModes.Nested _
+        If Profiles.Active.CopyMode = Profile.CopyModes.None _
          OrElse Profiles.Active.CopyMode = Profile.CopyModes.Simulate _
-         OrElse Profiles.Active.CopyMode = Profile.CopyModes.[Structure] _
-         OrElse Profiles.Active.CopyMode = Profile.CopyModes.Merge _
+         OrElse Profiles.Active.CopyMode = Profile.CopyModes.CreateFolders _
+         OrElse Profiles.Active.CopyMode = Profile.CopyModes.Copy _
          OrElse Not si.DeleteEmptySubFolders _
          OrElse si.SearchOption = IO.SearchOption.TopDirectoryOnly _
          Then Return
@@ -1703,7 +1703,7 @@ skip:
                 $"under '{si.Name}'.", 2, Nothing)
             si.Path.DeleteDirectoryFromDisk(True,
                                             AppSettings.Advanced.DeleteEmptySourceItemFolderWhenProcessingCompleteMode =
-                                                              DeleteSourceItemFolderModes.Default)
+                                                              DeleteSourceItemFolderModes.DeleteSubFolders)
         ElseIf fileCount > 0 Then
             App.Logging.Add(
                 $"Delete Empty Sub-Folders is enabled but there are {fileCount:N0} remaining file(s) found. " &

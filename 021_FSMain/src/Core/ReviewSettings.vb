@@ -103,7 +103,7 @@ Namespace Core
                             ' Written as "Field -> Action". Rename rules also get their mask in
                             ' gray inside parentheses.
                             .Add(String.Format("            {0} -> {1}", rule.Field, rule.Action))
-                            If rule.Action = Plugins.Rule.Actions.Rename Then
+                            If rule.Action = Plugins.Rule.Actions.RenameUsingMask Then
                                 .Add(" (")
                                 .Add(rule.RenameMask, FontStyle.Regular, SystemColors.GrayText)
                                 .AddLine(")", FontStyle.Regular, SystemColors.WindowText)

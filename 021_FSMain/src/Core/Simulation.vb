@@ -35,7 +35,7 @@ Namespace Core
 			End Set
 		End Property
 
-		Private Shared _filterField As FilterFields = FilterFields.All
+		Private Shared _filterField As FilterFields = FilterFields.OldPathAndFilename
 		Friend Shared Property FilterField As FilterFields
 			Get
 				Return _filterField

@@ -179,8 +179,8 @@ Namespace Core
                                                           profileTriggerData.Profile.Name),
                                             Logging.LogLevel.Important, "Triggers")
             ' This is set before the click so the run records that a trigger started it.
-            Process.SievingStartedSource = Plugins.Enumerations.SievingStartedSources.TriggerFired
-            Common.Gui.ShowPanel(Plugins.Enumerations.Panels.Progress)
+            Process.SievingStartedSource = Plugins.Enumerations.SievingStartedSources.Trigger
+            Common.Gui.ShowPanel(Plugins.Enumerations.Panels.Processing)
             ' OK only means the start button's click was raised, not that the run finished.
             Common.Forms.Main.cmdReviewSettings_Start.PerformClick()
             Return TriggerFiredResults.OK
@@ -208,8 +208,8 @@ Namespace Core
                 ' IsRunning takes whatever SetState returns. If SetState throws, IsRunning keeps
                 ' its previous value.
                 ptd.IsRunning =
-                    ptd.Trigger.SetState(ptd.Profile, Plugins.ProfileTriggerData.States.Started,
-                                                   Plugins.ProfileTriggerData.StateReasons.MonitorModeStarted)
+                    ptd.Trigger.SetState(ptd.Profile, Plugins.ProfileTriggerData.States.Enabled,
+                                                   Plugins.ProfileTriggerData.StateReasons.TriggersEnabled)
             Catch ex As Exception
                 Startup.App.Logging.Add(
                     String.Format("Error starting the {0} trigger for the {1} Profile.",
@@ -229,8 +229,8 @@ Namespace Core
                 If ptd.IsEnabled = False Then Continue For
                 If ptd.Trigger Is Nothing Then Continue For
                 If ptd.Profile Is Nothing Then Continue For
-                If ptd.Profile.CopyMode = Plugins.Profile.CopyModes.Normal OrElse
-                   ptd.Profile.CopyMode = Plugins.Profile.CopyModes.Simulation Then
+                If ptd.Profile.CopyMode = Plugins.Profile.CopyModes.None OrElse
+                   ptd.Profile.CopyMode = Plugins.Profile.CopyModes.Simulate Then
                     Startup.App.Logging.Add(
                         String.Format(
                             "Triggers haven't been started for {0} as it's set to {1} mode. Change the Mode and re-open/close the Triggers window to re-enable Triggers.",
@@ -247,8 +247,8 @@ Namespace Core
                 End Try
                 Try
                     ptd.IsRunning =
-                        ptd.Trigger.SetState(ptd.Profile, Plugins.ProfileTriggerData.States.Started,
-                                                       Plugins.ProfileTriggerData.StateReasons.MonitorModeStarted)
+                        ptd.Trigger.SetState(ptd.Profile, Plugins.ProfileTriggerData.States.Enabled,
+                                                       Plugins.ProfileTriggerData.StateReasons.TriggersEnabled)
                 Catch ex As Exception
                     Startup.App.Logging.Add(
                         String.Format("Error starting the {0} trigger for the {1} Profile.",
@@ -268,8 +268,8 @@ Namespace Core
             If ptd.IsRunning = False Then Exit Sub
             Try
                 ptd.IsRunning =
-                    ptd.Trigger.SetState(ptd.Profile, Plugins.ProfileTriggerData.States.Stopped,
-                                                   Plugins.ProfileTriggerData.StateReasons.MonitorModeStopped)
+                    ptd.Trigger.SetState(ptd.Profile, Plugins.ProfileTriggerData.States.Disabled,
+                                                   Plugins.ProfileTriggerData.StateReasons.TriggersDisabled)
             Catch ex As Exception
                 Startup.App.Logging.Add(
                     String.Format("Error stopping the {0} trigger for the {1} Profile.",
@@ -290,8 +290,8 @@ Namespace Core
                 If ptd.IsRunning = False Then Continue For
                 Try
                     ptd.IsRunning =
-                        ptd.Trigger.SetState(ptd.Profile, Plugins.ProfileTriggerData.States.Stopped,
-                                                       Plugins.ProfileTriggerData.StateReasons.MonitorModeStopped)
+                        ptd.Trigger.SetState(ptd.Profile, Plugins.ProfileTriggerData.States.Disabled,
+                                                       Plugins.ProfileTriggerData.StateReasons.TriggersDisabled)
                 Catch ex As Exception
                     Startup.App.Logging.Add(
                         String.Format("Error stopping the {0} trigger for the {1} Profile.",

@@ -271,7 +271,7 @@ Partial Class Destinations
         Me.graHeader.BorderColor = System.Drawing.Color.Gray
         Me.graHeader.BorderHighlight = System.Drawing.SystemColors.ControlDark
         Me.graHeader.BorderLowlight = System.Drawing.SystemColors.ControlLightLight
-        Me.graHeader.BorderStyle = FW.Forms.Common.Structures.Borders.Flat
+        Me.graHeader.BorderStyle = FW.Forms.Common.Structures.Borders.SingleSolid
         Me.graHeader.EndColor = System.Drawing.Color.Gainsboro
         Me.graHeader.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0,Byte))
         Me.graHeader.ForeColor = System.Drawing.SystemColors.ControlText

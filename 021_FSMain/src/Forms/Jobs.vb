@@ -190,7 +190,7 @@ Public Class Jobs
 			End If
 
 			' Change panel.
-			Gui.ShowPanel(Panels.Queue)
+			Gui.ShowPanel(Panels.Processing)
 
 			' Run profiles.
 			AddHandler Core.Process.ProcessingStarted, AddressOf Me.Profile_ProcessingStarted

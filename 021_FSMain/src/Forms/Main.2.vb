@@ -180,7 +180,7 @@ Partial Public Class Main
             Case Keys.Snapshot
                 ' Print Screen copies an image of this window to the clipboard and beeps only if
                 ' the copy succeeded.
-                If GetAsImage(Me, False).ToClipboard.Item1 Then Media.SystemSounds.Beep.Play()
+                If Me.GetAsImage(False).ToClipboard.Item1 Then Media.SystemSounds.Beep.Play()
 
             Case Keys.T
                 If e.Alt Then txtDestination_Destination.Focus()

@@ -11,11 +11,11 @@ Imports CompleteActions = FS.Plugins.Profile.CompleteActions
 Imports FS.Main.Core
 Imports FS.Main.Common
 
-Imports FW = VellaZa.Framework
+Imports FW
 Imports FWD = VellaZa.Framework.DataTypes
 
 Imports FB = VellaZa.Framework.Forms.Base
-Imports FC = VellaZa.Framework.Forms.Controls
+Imports FC = FW.Forms.Controls
 Imports FM = VellaZa.Framework.Forms.Messages
 
 Imports System.IO

@@ -113,7 +113,7 @@ Namespace Forms
             Me.picReviewSettings_Start = New PictureBox()
             Me.chkReviewSettings_EnsureItemsExist = New CheckBox()
             Me.cmdReviewSettings_Start = New System.Windows.Forms.Button()
-            Me.rtbReviewSettings_Text = New RichTextBox()
+            Me.rtbReviewSettings_Text = New System.Windows.Forms.RichTextBox()
             Me.ListView1 = New System.Windows.Forms.ListView()
             Me.ColumnHeader1 = New ColumnHeader()
             Me.SimpleGradientPanel2 = New SimpleGradientPanel()
@@ -554,7 +554,7 @@ Namespace Forms
             Me.GradientPanel1.BorderHighlight = SystemColors.ControlDark
             Me.GradientPanel1.BorderLowlight = SystemColors.ControlLightLight
             Me.GradientPanel1.BordersStyle = Border3DStyle.Flat
-            Me.GradientPanel1.BorderStyle = CType(Borders.All, Borders)
+            Me.GradientPanel1.BorderStyle = CType(Borders.SingleSolid, Borders)
             Me.GradientPanel1.Controls.Add(Me.Label2)
             Me.GradientPanel1.EndColor = Color.White
             Me.GradientPanel1.Font = New Font("Tahoma", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
@@ -1319,7 +1319,7 @@ Namespace Forms
             Me.GradientPanel2.BorderHighlight = SystemColors.ControlDark
             Me.GradientPanel2.BorderLowlight = SystemColors.ControlLightLight
             Me.GradientPanel2.BordersStyle = Border3DStyle.Flat
-            Me.GradientPanel2.BorderStyle = CType(Borders.All, Borders)
+            Me.GradientPanel2.BorderStyle = CType(Borders.SingleSolid, Borders)
             Me.GradientPanel2.Controls.Add(Me.labVerificationIsOk)
             Me.GradientPanel2.Controls.Add(Me.lnkReviewSettings_CopyModeModeState)
             Me.GradientPanel2.Controls.Add(Me.lnkReviewSettings_Verify)
@@ -2631,7 +2631,7 @@ Namespace Forms
             Me.graHeader.BorderColor = Color.Gray
             Me.graHeader.BorderHighlight = SystemColors.ControlDark
             Me.graHeader.BorderLowlight = SystemColors.ControlLightLight
-            Me.graHeader.BorderStyle = CType(Borders.All, Borders)
+            Me.graHeader.BorderStyle = CType(Borders.SingleSolid, Borders)
             Me.graHeader.Controls.Add(Me.picHeader_EasterEgg)
             Me.graHeader.EndColor = Color.Gainsboro
             Me.graHeader.Font = New Font("Tahoma", 8.25!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))

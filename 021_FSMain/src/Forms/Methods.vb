@@ -269,7 +269,7 @@ Friend Class Methods
         Core.Profiles.Active.ActiveMethod = _selectedMethod
 
         ' Ensure the settings are up-to-snuff.
-        If Verify(True).Status = ValidateResult.ValidateStatuses.Valid Then
+        If Verify(True).Status = ValidateResult.ValidateStatuses.OK Then
 
             ' Deactivate the current method
             If _selectedMethod IsNot Nothing AndAlso Core.Profiles.Active.ActiveMethod.Method.IPluginFS.SettingsEditor IsNot Nothing Then
@@ -393,7 +393,7 @@ Friend Class Methods
 
         ' No selection counts as valid.
         If _selectedMethod Is Nothing Then
-            Return New ValidateResult(ValidateResult.ValidateStatuses.Valid)
+            Return New ValidateResult(ValidateResult.ValidateStatuses.OK)
         End If
 
         Dim result As ValidateResult = _selectedMethod.Method.IPluginFS.Validate(Core.Profiles.Active)
@@ -405,21 +405,21 @@ Friend Class Methods
                                     System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error, "\t\")
             ' A plugin returning no result is shown an error and reported Inconclusive, so OK will
             ' not close the dialog.
-            Return New ValidateResult(ValidateResult.ValidateStatuses.Inconclusive, "The Method doesn't appear to support settings validation.")
+            Return New ValidateResult(ValidateResult.ValidateStatuses.Unsupported, "The Method doesn't appear to support settings validation.")
 
         Else
 
             Select Case result.Status
 
-                Case ValidateResult.ValidateStatuses.Valid
+                Case ValidateResult.ValidateStatuses.OK
                     ' The notice shows for 2000 ms and is skipped when only errors are wanted.
                     If Not onlyShowErrors Then labVerificationIsOk.VisibleForDuration(2000)
 
-                Case ValidateResult.ValidateStatuses.Invalid
+                Case ValidateResult.ValidateStatuses.Failed
                     Common.Messages.Msg(result.Message, _selectedMethod.Method.Name,
                                          MessageBoxButtons.OK, MessageBoxIcon.Error, "\t\")
 
-                Case ValidateResult.ValidateStatuses.Inconclusive
+                Case ValidateResult.ValidateStatuses.Unsupported
                     Startup.App.Message($"The {_selectedMethod.Method.Name} method has indicated that it doesn't support settings verification.", Nothing,
                                          MessageBoxButtons.OK, MessageBoxIcon.Information, "\t\", "|")
 

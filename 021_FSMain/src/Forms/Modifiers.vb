@@ -5,7 +5,7 @@ Imports FS.Plugins
 Imports FW.AppFramework.AppForms
 Imports FW.AppFramework.Plugins
 Imports FW.Forms.Controls.TextEdit
-Imports VellaZa.Framework
+Imports FW
 Imports FW.Forms.Common.Structures
 
 Namespace Forms
@@ -99,7 +99,7 @@ Friend Class Modifiers
     ''' </summary>
     Private Sub Modifiers_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         'Ensure the modifiers list is saved to the current profile.
-        Profiles.Active.UpdateModifierMetadata()
+        Core.Profiles.Active.UpdateModifierMetadata()
 
         'Close each editor, so the settings are saved prior to deselection (this could be changed to provide a parameter that allows for discarding
         'of changes.
@@ -118,7 +118,7 @@ Friend Class Modifiers
     Private Sub lvwModifiers_ItemChecked(sender As Object, e As ItemCheckedEventArgs) Handles lvwModifiers.ItemChecked
         If userFired Then
             Dim modifier As Plugin = e.Item.Tag
-            Dim modifierData = Profiles.Active.GetModifierData(modifier.Guid)
+            Dim modifierData = Core.Profiles.Active.GetModifierData(modifier.Guid)
             If e.Item.Checked Then
                 If modifierData Is Nothing Then
                     ' Activator.CreateInstance needs a public parameterless constructor on the
@@ -126,11 +126,11 @@ Friend Class Modifiers
                     ' assigned to the plugin's Settings.
                     modifier.Settings = Activator.CreateInstance(modifier.IPluginFS.Settings.GetType)
                     modifierData = New ProfileModifierData With {.Modifier = modifier, .ModifierSettings = modifier.Settings}
-                    Profiles.Active.Modifiers.Add(modifierData)
+                    Core.Profiles.Active.Modifiers.Add(modifierData)
                 End If
                 ' Rechecking a modifier that is already active must not add it twice.
-                If Not Profiles.Active.ActiveModifiers.Contains(modifierData) Then
-                    Profiles.Active.ActiveModifiers.Add(modifierData)
+                If Not Core.Profiles.Active.ActiveModifiers.Contains(modifierData) Then
+                    Core.Profiles.Active.ActiveModifiers.Add(modifierData)
                 End If
                 If Not modifierData.Modifier.IPluginFS.SettingsEditor Is Nothing Then
                     ' The plugin is reinitialized with this profile's settings before
@@ -141,8 +141,8 @@ Friend Class Modifiers
             ElseIf userFired Then
                 ' Unchecking only removes a modifier that is active. A plugin the profile never
                 ' had is ignored.
-                If Not modifierData Is Nothing AndAlso Profiles.Active.ActiveModifiers.Contains(modifierData) Then
-                    Profiles.Active.RemoveModifier(modifierData.ModifierGuid)
+                If Not modifierData Is Nothing AndAlso Core.Profiles.Active.ActiveModifiers.Contains(modifierData) Then
+                    Core.Profiles.Active.RemoveModifier(modifierData.ModifierGuid)
                 End If
             End If
         End If
@@ -160,13 +160,13 @@ Friend Class Modifiers
         'No modifiers are now checked, clear the active modifiers collection.
         If lvwModifiers.CheckedItems.Count = 0 Then
             ' With nothing checked, the active list is emptied before verification.
-            Profiles.Active.ActiveModifiers.Clear()
+            Core.Profiles.Active.ActiveModifiers.Clear()
         End If
 
         ' Only the selected modifier is verified, and only Success closes the dialog. Warning,
         ' NotSupported and Failure keep it open after their message. Passing True suppresses the
         ' OK label.
-        If Verify(True).Status = ValidateResult.ValidateStatuses.Success Then
+        If Verify(True).Status = ValidateResult.ValidateStatuses.OK Then
             'Raise the deselected event for the modifier editor to ensure itself is updated to match controls (in case it hasn't been already updated.
             If Not _selectedModifier Is Nothing AndAlso Not _selectedModifier.IPluginFS.SettingsEditor Is Nothing Then
                 ' This pushes the editor's control values into the settings before the form
@@ -193,7 +193,7 @@ Friend Class Modifiers
         Dim selectItem As ListViewItem = Nothing
         For Each mdlModifiers As Plugin In App.Plugins.List
             'Only show add modifiers if converted to user defined or modifier.
-            If mdlModifiers.IPluginFS.Information.Type = PluginType.Modifier Then
+            If mdlModifiers.IPluginFS.Information.Type = FS.Plugins.PluginType.Modifier Then
                 'Add a 16x16 image to the image list for the method.
                 If Not imlImages.Images.ContainsKey(mdlModifiers.IPluginFS.Information.Name) AndAlso mdlModifiers.IPluginFS.Information.Logo16 IsNot Nothing Then
                     imlImages.Images.Add(mdlModifiers.IPluginFS.Information.Name, mdlModifiers.IPluginFS.Information.Logo16)
@@ -209,7 +209,7 @@ Friend Class Modifiers
                 }
 
                 'Check to see if the modifier has already been added, if so, mark it for selection.
-                For Each modifierData In Profiles.Active.ActiveModifiers
+                For Each modifierData In Core.Profiles.Active.ActiveModifiers
                     If modifierData.Modifier.Guid = mdlModifiers.IPluginFS.Information.Guid Then
                         lvwModifier.Checked = True
                         'Only change the selectItem if not already set to the first occurrence.
@@ -252,19 +252,19 @@ Friend Class Modifiers
     Private Function Verify(Optional onlyShowErrors As Boolean = False) As ValidateResult
         ' With nothing selected there is nothing to check, so OK can still close.
         If _selectedModifier Is Nothing Then
-            Return New ValidateResult(ValidateResult.ValidateStatuses.Success)
+            Return New ValidateResult(ValidateResult.ValidateStatuses.OK)
         End If
 
-        Dim result = _selectedModifier.IPluginFS.Validate(Profiles.Active)
+        Dim result = _selectedModifier.IPluginFS.Validate(Core.Profiles.Active)
         Select Case result.Status
-            Case ValidateResult.ValidateStatuses.Success
+            Case ValidateResult.ValidateStatuses.OK
                 ' Only an explicit verify shows the OK label.
                 If onlyShowErrors = False Then
                     labVerificationIsOk.VisibleForDuration(2000)
                 End If
-            Case ValidateResult.ValidateStatuses.Failure
+            Case ValidateResult.ValidateStatuses.Failed
                 Common.Messages.Msg(result.Message, _selectedModifier.Name, MessageBoxButtons.OK, MessageBoxIcon.Error, "\t\")
-            Case ValidateResult.ValidateStatuses.NotSupported
+            Case ValidateResult.ValidateStatuses.Unsupported
                 App.Message(String.Format("The {0} modifier has indicated that it doesn't support settings verification.", _selectedModifier.Name), Nothing, MessageBoxButtons.OK, MessageBoxIcon.Information, "\t\", "|")
             Case ValidateResult.ValidateStatuses.Warning
                 App.Message(result.Message, String.Format("{0} Warning", _selectedModifier.Name), MessageBoxButtons.OK, MessageBoxIcon.Warning, "\t\", "|")

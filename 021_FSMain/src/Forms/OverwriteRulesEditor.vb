@@ -128,7 +128,7 @@ Friend Class OverwriteRulesEditor
     Private Sub tbrRules_New_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tbrRules_New.Click
         ' A new rule starts on the Destination field and is added checked, at the bottom of the
         ' list.
-        Dim overwriteRule As New Rule(Fields.Destination)
+        Dim overwriteRule As New Rule(Fields.NewPathFilenameExtension)
         Dim li As New ListViewItem(overwriteRule.Field.ToString) With {.Checked = True, .Tag = overwriteRule}
         li.SubItems.Add(overwriteRule.Action.ToString)
         li.SubItems.Add(overwriteRule.RegEx)
@@ -218,7 +218,7 @@ Friend Class OverwriteRulesEditor
         lvwRules.BeginUpdate()
         ' ".*" matches every file name. The mask keeps the name and extension and puts the copy
         ' number in brackets, giving a name of the form "report (n).txt".
-        Dim overwriteRule As New Rule(Fields.Filename, ".*") With {.Action = Rule.Actions.UseMask,
+        Dim overwriteRule As New Rule(Fields.NewFilenameExtension, ".*") With {.Action = Rule.Actions.RenameUsingMask,
                                                                     .RenameMask = "%file_name% (%file_number%).%file_ext%"}
         Dim li As New ListViewItem(overwriteRule.Field.ToString) With {.Checked = overwriteRule.IsEnabled, .Tag = overwriteRule}
         li.SubItems.Add(overwriteRule.Action.ToString)
@@ -269,7 +269,7 @@ Friend Class OverwriteRulesEditor
             End If
 
             ' The rename mask controls are usable only for the UseMask action.
-            labRenameMask.Enabled = (CType(cboAction.SelectedItem, FW.Forms.Controls.ComboBoxEx.ComboBoxExItem).Data = Rule.Actions.UseMask)
+            labRenameMask.Enabled = (CType(cboAction.SelectedItem, FW.Forms.Controls.ComboBoxEx.ComboBoxExItem).Data = Rule.Actions.RenameUsingMask)
             txtRenameMask.Enabled = labRenameMask.Enabled
             cmdRenameMask.Enabled = labRenameMask.Enabled
 
@@ -509,7 +509,7 @@ Friend Class OverwriteRulesEditor
                 End If
 
                 ' A UseMask rule without a mask would have no name to rename to.
-                If overwriteRule.Action = Rule.Actions.UseMask AndAlso overwriteRule.RenameMask.IsEmpty(True) = True Then
+                If overwriteRule.Action = Rule.Actions.RenameUsingMask AndAlso overwriteRule.RenameMask.IsEmpty(True) = True Then
                     Startup.App.Message("There is a rule that is set as a rename mask but has an empty rename mask " &
                                         "value; please either set the rename mask value, disable the rule, or delete it.",
                                         "Invalid Rule", MessageBoxButtons.OK, MessageBoxIcon.Warning, "\t\", "|")
@@ -551,7 +551,7 @@ Friend Class OverwriteRulesEditor
             Value = fieldValue
         End Sub
 
-        Friend ReadOnly Property Value As Fields = Fields.Destination
+        Friend ReadOnly Property Value As Fields = Fields.NewPathFilenameExtension
 
         Public Overrides Function ToString() As String
             Return Value.ToString

@@ -41,12 +41,12 @@ Friend Class PluginDetails
         If Not trigger Is Nothing Then DisplayDetails_Trigger()
     End Sub
     Private Sub PluginDetails_HelpButtonClicked(sender As Object, e As CancelEventArgs) Handles Me.HelpButtonClicked
-        If Not plugin Is Nothing Then Main.Common.Help.Show("https://product.example/documentation/usage/plugin-details")
+        If Not plugin Is Nothing Then FS.Main.Common.Help.Show("https://product.example/documentation/usage/plugin-details")
     End Sub
     Private Sub PluginDetails_KeyUp(sender As Object, e As KeyEventArgs) Handles Me.KeyUp
         Select Case e.KeyCode
             Case Keys.Help, Keys.F1
-                Main.Common.Help.Show("https://product.example/documentation/usage/plugin-details")
+                FS.Main.Common.Help.Show("https://product.example/documentation/usage/plugin-details")
 
             Case Keys.F2
                 tabMain.SelectedTab = tabMain_Details
@@ -60,11 +60,11 @@ Friend Class PluginDetails
         End Select
     End Sub
     ''' <summary>
-    ''' Clears the reference held in Main.Common.Forms when this dialog closes.
+    ''' Clears the reference held in FS.Main.Common.Forms when this dialog closes.
     ''' </summary>
     Private Sub PluginDetails_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' Mark form as gone
-        Main.Common.Forms.PluginDetails = Nothing
+        FS.Main.Common.Forms.PluginDetails = Nothing
     End Sub
 
 #End Region
@@ -95,9 +95,9 @@ Friend Class PluginDetails
         If Not plugin Is Nothing Then
             ' The feedback topic is "Type\Name" for plugins and "Trigger\Name" for triggers. The
             ' dialog closes only when the feedback form returns OK.
-            If Main.Common.Account.Service.Feedback.ShowForm(Main.Common.Account.Service, String.Format("{0}\{1}", plugin.IPluginFS().Information.Type, plugin.Name), Me) = Windows.Forms.DialogResult.OK Then Close()
+            If FS.Main.Common.Account.Service.Feedback.ShowForm(FS.Main.Common.Account.Service, String.Format("{0}\{1}", plugin.IPluginFS().Information.Type, plugin.Name), Me) = Windows.Forms.DialogResult.OK Then Close()
         Else
-            If Main.Common.Account.Service.Feedback.ShowForm(Main.Common.Account.Service, String.Format("Trigger\{0}", trigger.Trigger.Information.Name), Me) = Windows.Forms.DialogResult.OK Then Close()
+            If FS.Main.Common.Account.Service.Feedback.ShowForm(FS.Main.Common.Account.Service, String.Format("Trigger\{0}", trigger.Trigger.Information.Name), Me) = Windows.Forms.DialogResult.OK Then Close()
         End If
     End Sub
 

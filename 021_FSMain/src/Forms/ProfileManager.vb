@@ -66,8 +66,8 @@ Partial Friend Class ProfileManager
             .Items.Clear()
             ' Each entry carries its enum value as item data, which SelectedItemData returns and
             ' SelectItemByData matches against.
-            .Items.Add(Plugins.ProfileConditions.NetworkConnectionPresentModifiers.Is, "is")
-            .Items.Add(Plugins.ProfileConditions.NetworkConnectionPresentModifiers.IsNot, "is not")
+            .Items.Add(Plugins.ProfileConditions.NetworkConnectionPresentModifiers.IsPresent, "is")
+            .Items.Add(Plugins.ProfileConditions.NetworkConnectionPresentModifiers.IsNotPresent, "is not")
             .EndUpdate()
             ' userFired is still False (its default) during Load, so selecting "is" here and the
             ' other programmatic changes below do not write into any profile.
@@ -84,7 +84,7 @@ Partial Friend Class ProfileManager
             For Each li As ListViewItem In Me.lvwProfiles.Items
                 ' Compared by reference, so only the same profile instance as the active one is
                 ' reselected.
-                If CType(li.Tag, Plugins.Profile) Is Main.Core.Profiles.Active Then
+                If CType(li.Tag, Plugins.Profile) Is FS.Main.Core.Profiles.Active Then
                     li.[Select](False, True)
                     Exit For
                 End If
@@ -219,10 +219,10 @@ Partial Friend Class ProfileManager
         newProfile.Save()
 
         ' Add the new profile object to the Profile collection.
-        Call Main.Core.Profiles.List.Add(newProfile)
+        Call FS.Main.Core.Profiles.List.Add(newProfile)
 
         ' Notify the registered Sieves of a new profile in the collection.
-        Call Main.Core.Profiles.RaiseEvent_ProfilesListChanged()
+        Call FS.Main.Core.Profiles.RaiseEvent_ProfilesListChanged()
 
         ' Add the new profile to the Profiles list.
         Call Me.lvwProfiles.Items.Add(NewLi)
@@ -294,8 +294,8 @@ Partial Friend Class ProfileManager
 
                     ' Add modes to sub-item, link metadata, and add to list.
                     listItem.SubItems.Add(duplicatedProfile.AllowedModes.ToString())
-                    Call Main.Core.Profiles.LinkProfileMetadata(duplicatedProfile)
-                    Call Main.Core.Profiles.List.Add(duplicatedProfile)
+                    Call FS.Main.Core.Profiles.LinkProfileMetadata(duplicatedProfile)
+                    Call FS.Main.Core.Profiles.List.Add(duplicatedProfile)
                 End If
             End If
         Next
@@ -307,7 +307,7 @@ Partial Friend Class ProfileManager
             For Each li As ListViewItem In duplicatedListItems
                 li.Select(False, False)
             Next
-            Call Main.Core.Profiles.RaiseEvent_ProfilesListChanged()
+            Call FS.Main.Core.Profiles.RaiseEvent_ProfilesListChanged()
         End If
 
         Call Me.UpdateSelectedState()
@@ -361,10 +361,10 @@ Partial Friend Class ProfileManager
             If profileBeingDeleted.Delete(True) Then
 
                 ' Remove the profile from the list of Jobs.
-                Call Main.Core.Jobs.RemoveJobByProfile(profileBeingDeleted)
+                Call FS.Main.Core.Jobs.RemoveJobByProfile(profileBeingDeleted)
 
                 ' Remove the profile from the Profile table.
-                Call Main.Core.Profiles.List.Remove(profileBeingDeleted)
+                Call FS.Main.Core.Profiles.List.Remove(profileBeingDeleted)
 
                 ' Remove the profile from the Profile ListView.
                 Me.lvwProfiles.Items(i).Remove()
@@ -387,7 +387,7 @@ Partial Friend Class ProfileManager
 
         ' Buttons and the list-changed event are updated even if some deletions failed.
         Call Me.UpdateSelectedState()
-        Call Main.Core.Profiles.RaiseEvent_ProfilesListChanged()
+        Call FS.Main.Core.Profiles.RaiseEvent_ProfilesListChanged()
 
     End Sub
 
@@ -424,7 +424,7 @@ Partial Friend Class ProfileManager
         Call preProfile.Save()
 
         ' Create the new ListViewItem entry for the newly-created profile.
-        Call Main.Core.Profiles.List.Add(preProfile)
+        Call FS.Main.Core.Profiles.List.Add(preProfile)
         Dim NewLi As New ListViewItem(preProfile.Name) With {
             .Checked = preProfile.IsEnabled,
             .Tag = preProfile
@@ -440,7 +440,7 @@ Partial Friend Class ProfileManager
         Call Me.UpdateSelectedState()
 
         ' Notify the registered Sieves of a new profile in the collection.
-        Call Main.Core.Profiles.RaiseEvent_ProfilesListChanged()
+        Call FS.Main.Core.Profiles.RaiseEvent_ProfilesListChanged()
 
     End Sub
 
@@ -471,7 +471,7 @@ Partial Friend Class ProfileManager
             ' Update display.
             Call Me.UpdateSelectedState()
             ' Listeners are notified after a successful export as well.
-            Call Main.Core.Profiles.RaiseEvent_ProfilesListChanged()
+            Call FS.Main.Core.Profiles.RaiseEvent_ProfilesListChanged()
 
         Else
             Common.Messages.Msg($"There was a problem exporting the {Profile.Name} profile.||    Error: {exportResult.ErrorMessage}",
@@ -610,7 +610,7 @@ Partial Friend Class ProfileManager
                     ' Follows the on-disk rename so that Save writes to the renamed file.
                     profile.RegenerateFileName(App.Locations.Path.Custom("AppData-Profiles"))
                     profile.Save()
-                    Call Main.Core.Profiles.RaiseEvent_ProfilesListChanged()
+                    Call FS.Main.Core.Profiles.RaiseEvent_ProfilesListChanged()
                 Else
                     App.Message("There was an error renaming the selected Profile on-disk.", Nothing, MessageBoxButtons.OK, MessageBoxIcon.Error, "\t\", "|")
                 End If
@@ -633,7 +633,7 @@ Partial Friend Class ProfileManager
         ' IsEnabled and raise the list-changed event.
         CType(e.Item.Tag, Plugins.Profile).IsEnabled = e.Item.Checked
 
-        Call Main.Core.Profiles.RaiseEvent_ProfilesListChanged()
+        Call FS.Main.Core.Profiles.RaiseEvent_ProfilesListChanged()
 
     End Sub
 
@@ -651,10 +651,10 @@ Partial Friend Class ProfileManager
 
             ' Removing and then inserting at the ListView's new index keeps Profiles.List in the
             ' ListView's order only if both were in the same order before the drag.
-            Main.Core.Profiles.List.Remove(moveItem)
-            Main.Core.Profiles.List.Insert(e.NewIndex, moveItem)
+            FS.Main.Core.Profiles.List.Remove(moveItem)
+            FS.Main.Core.Profiles.List.Insert(e.NewIndex, moveItem)
 
-            Call Main.Core.Profiles.RaiseEvent_ProfilesListChanged()
+            Call FS.Main.Core.Profiles.RaiseEvent_ProfilesListChanged()
 
         End If
 
@@ -677,7 +677,7 @@ Partial Friend Class ProfileManager
             ' Reload Profile List
             Case Keys.F5
                 ' Rebuilds the list from the profile collection.
-                Call Main.Core.Profiles.Display(Me.lvwProfiles)
+                Call FS.Main.Core.Profiles.Display(Me.lvwProfiles)
 
         End Select
 
@@ -904,7 +904,7 @@ Partial Friend Class ProfileManager
 
         ' Only the Close button (or F12) refreshes the main form's profile combo. Closing through
         ' the title bar skips this refresh.
-        Main.Core.Profiles.Display(Main.Common.Forms.Main.cboSourceItems_Profile)
+        FS.Main.Core.Profiles.Display(FS.Main.Common.Forms.Main.cboSourceItems_Profile)
         Call Me.Close()
 
     End Sub

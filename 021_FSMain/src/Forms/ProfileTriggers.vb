@@ -293,18 +293,18 @@ Friend Class ProfileTriggers
     ''' success message.
     ''' </summary>
     Private Function Verify(ByVal Optional onlyShowErrors As Boolean = False) As ValidateResult
-        If Me._selectedTriggerData Is Nothing Then Return New ValidateResult(ValidateResult.ValidateStatuses.Success)
+        If Me._selectedTriggerData Is Nothing Then Return New ValidateResult(ValidateResult.ValidateStatuses.OK)
 
         ' The editor's values are saved first so validation checks what the user entered.
         Me._selectedTriggerData.Trigger.SettingsEditor.SaveSettings()
         Dim result As ValidateResult = Me._selectedTriggerData.Trigger.Validate(Core.Profiles.Active)
         Select Case result.Status
-            Case ValidateResult.ValidateStatuses.Success
+            Case ValidateResult.ValidateStatuses.OK
                 If Not onlyShowErrors Then
                     Common.Messages.Msg("All settings appear to be valid.", Me._selectedTriggerData.Trigger.Information.Name, MessageBoxButtons.OK, MessageBoxIcon.Information, "\t\")
                 End If
 
-            Case ValidateResult.ValidateStatuses.Invalid
+            Case ValidateResult.ValidateStatuses.Failed
                 Common.Messages.Msg(result.Message, Me._selectedTriggerData.Trigger.Information.Name, MessageBoxButtons.OK, MessageBoxIcon.Error, "\t\")
 
             Case ValidateResult.ValidateStatuses.Unsupported

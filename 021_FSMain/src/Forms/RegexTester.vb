@@ -2,7 +2,7 @@ Imports FW.Clipboard
 Imports FW.Common
 Imports FW.ExtensionMethods
 Imports FS.Main.Common
-Imports FS.Main.Core
+Imports Profiles = FS.Main.Core.Profiles
 Imports FS.Main.Startup
 Imports System.ComponentModel
 Imports System.Text.RegularExpressions

@@ -182,7 +182,7 @@ Friend Class Settings
     End Sub
     Private Sub lnkOpenSettingsDirectory_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkOpenSettingsDirectory.LinkClicked
 
-        Dim response As Tuple(Of Boolean, String) = App.Locations.Path.ApplicationData.ExploreDirectory(False)
+        Dim response As (Boolean, String) = App.Locations.Path.ApplicationData.ExploreDirectory(False)
         ' Item1 is False when the settings folder could not be opened, and a message is shown
         ' instead.
         If Not response.Item1 Then

@@ -60,7 +60,7 @@ Public Class SourceItemEditor
             userFired = False
             If _searchRule IsNot Nothing Then
                 Select Case _searchRule.PatternType
-                    Case RegexPattern.RegexPatternTypes.Search
+                    Case RegexPattern.RegexPatternTypes.Allow
                         radSearchRules_Type_Search.Checked = True
                     Case RegexPattern.RegexPatternTypes.Ignore
                         radSearchRules_Type_Ignore.Checked = True
@@ -360,7 +360,7 @@ Public Class SourceItemEditor
 
     Private Sub tbrSearch_List_Add_Click(sender As Object, e As EventArgs) Handles tbrSearch_List_Add.Click
 
-        Dim regEx As New RegexPattern(RegexPattern.RegexPatternTypes.Search)
+        Dim regEx As New RegexPattern(RegexPattern.RegexPatternTypes.Allow)
         _sourceItem.RegexPatterns.Add(regEx)
         AddSearchRuleItem(regEx).Select(False, True)
 
@@ -473,7 +473,7 @@ Public Class SourceItemEditor
                 Exit Sub
             End If
 
-            Dim setPatternType As RegexPattern.RegexPatternTypes = If(sender Is radSearchRules_Type_Search, RegexPattern.RegexPatternTypes.Search, RegexPattern.RegexPatternTypes.Ignore)
+            Dim setPatternType As RegexPattern.RegexPatternTypes = If(sender Is radSearchRules_Type_Search, RegexPattern.RegexPatternTypes.Allow, RegexPattern.RegexPatternTypes.Ignore)
 
             For i As Integer = 0 To lvwSearch_List.SelectedItems.Count - 1
                 If TypeOf lvwSearch_List.SelectedItems(i).Tag Is RegexPattern Then
@@ -546,7 +546,7 @@ Public Class SourceItemEditor
             If result.Equals(TimeSpan.MinValue) = False Then
                 ' For example, 7.2 seconds shows as "7.200": Floor gives 7 and Milliseconds gives
                 ' 200.
-                Startup.App.Message($"The benchmark took {Math.Floor(result.TotalSeconds):N0}.{result.Milliseconds:000} seconds.", Nothing, MessageBoxButtons.OK, MessageBoxIcon.Information, "\t\", "|")
+                Startup.App.Message($"The benchmark took {System.Math.Floor(result.TotalSeconds):N0}.{result.Milliseconds:000} seconds.", Nothing, MessageBoxButtons.OK, MessageBoxIcon.Information, "\t\", "|")
             End If
         End If
     End Sub
@@ -655,7 +655,7 @@ Public Class SourceItemEditor
             End If
 
             ' ".*" matches every path. The rule is stored in _sourceItem, not just shown.
-            Dim regEx As New RegexPattern(RegexPattern.RegexPatternTypes.Search, ".*")
+            Dim regEx As New RegexPattern(RegexPattern.RegexPatternTypes.Allow, ".*")
             _sourceItem.RegexPatterns.Add(regEx)
             AddSearchRuleItem(regEx)
 

@@ -80,7 +80,7 @@ Public Class SourceItemEditor2
 
     ' With no item, all three options stay unchecked; otherwise only the one matching EnsureExists
     ' is checked.
-    radGeneral_EnsurePathExists_InheritFromProfile.Checked = (_sourceItem IsNot Nothing AndAlso _sourceItem.EnsureExists = AutoBoolean.Undefined)
+    radGeneral_EnsurePathExists_InheritFromProfile.Checked = (_sourceItem IsNot Nothing AndAlso _sourceItem.EnsureExists = AutoBoolean.Auto)
     radGeneral_EnsurePathExists_PathMustExist.Checked = (_sourceItem IsNot Nothing AndAlso _sourceItem.EnsureExists = AutoBoolean.True)
     radGeneral_EnsurePathExists_Ignore.Checked = (_sourceItem IsNot Nothing AndAlso _sourceItem.EnsureExists = AutoBoolean.False)
 

@@ -35,7 +35,7 @@ Namespace Forms
             Me.graHeader.BorderColor = System.Drawing.Color.Gray
             Me.graHeader.BorderHighlight = System.Drawing.SystemColors.ControlDark
             Me.graHeader.BorderLowlight = System.Drawing.SystemColors.ControlLightLight
-            Me.graHeader.BorderStyle = FW.Forms.Common.Structures.Borders.Entire
+            Me.graHeader.BorderStyle = FW.Forms.Common.Structures.Borders.SingleSolid
             Me.graHeader.Cursor = System.Windows.Forms.Cursors.AppStarting
             Me.graHeader.Dock = System.Windows.Forms.DockStyle.Fill
             Me.graHeader.EndColor = System.Drawing.Color.Gainsboro

@@ -3,7 +3,7 @@ Imports System.Windows.Forms
 Imports FW.AppFramework.Plugins
 Imports FW.Win32.Constants
 
-Namespace Plugins
+Namespace Global.FS.Plugins
 <System.Xml.Serialization.XmlType("FS.Plugins.Handler")> _
 Friend Class Handler
 
@@ -72,9 +72,9 @@ Friend Class Handler
         ' Without the registration plugin there is nothing to check; below the minimum version,
         ' the message's answer decides the result.
         If _registeredPlugin Is Nothing Then Return True
-        If _registeredPlugin.Version >= Common.Features.REGISTERED_PLUGIN_MINIMUM_VERSION Then Return True
+        If _registeredPlugin.Version >= FS.Main.Common.Features.REGISTERED_PLUGIN_MINIMUM_VERSION Then Return True
 
-        Return Common.Messages.Registered_PluginVersionNotMet()
+        Return FS.Main.Common.Messages.Registered_PluginVersionNotMet()
     End Function
 #End Region
 

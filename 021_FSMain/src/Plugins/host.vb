@@ -2,13 +2,13 @@ Imports FW.AppFramework
 Imports FW.AppFramework.Plugins
 Imports FW.ExtensionMethods
 
-Namespace Plugins
+Namespace Global.FS.Plugins
 <System.Xml.Serialization.XmlType("FS.Plugins.Host")> _
 Public Class Host
     Inherits PluginHost
 
 #Region "Member Variables"
-    Private _FormMain As Forms.Main
+    Private _FormMain As FS.Main.Forms.Main
     ''' <summary>
     ''' Not set by the constructor, so Settings stays Nothing until this is assigned inside this
     ''' assembly.
@@ -25,7 +25,7 @@ Public Class Host
 #End Region
 
 #Region "Properties"
-    Public ReadOnly Property FormMain() As Forms.Main
+    Public ReadOnly Property FormMain() As FS.Main.Forms.Main
         Get
             Return _FormMain
         End Get

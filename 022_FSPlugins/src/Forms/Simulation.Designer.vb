@@ -352,7 +352,7 @@ Partial Class Simulation
         Me.graHeader.BorderColor = System.Drawing.Color.Gray
         Me.graHeader.BorderHighlight = System.Drawing.SystemColors.ControlDark
         Me.graHeader.BorderLowlight = System.Drawing.SystemColors.ControlLightLight
-        Me.graHeader.BorderStyle = FW.Forms.Common.Structures.Borders.All
+        Me.graHeader.BorderStyle = FW.Forms.Common.Structures.Borders.SingleSolid
         Me.graHeader.EndColor = System.Drawing.Color.Gainsboro
         Me.graHeader.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.graHeader.ForeColor = System.Drawing.SystemColors.ControlText
@@ -407,7 +407,7 @@ Partial Class Simulation
         Me.graNoItemsProcessed.BorderColor = System.Drawing.SystemColors.InactiveCaption
         Me.graNoItemsProcessed.BorderHighlight = System.Drawing.SystemColors.ControlDark
         Me.graNoItemsProcessed.BorderLowlight = System.Drawing.SystemColors.ControlLightLight
-        Me.graNoItemsProcessed.Borders = FW.Forms.Common.Structures.Sides.Border
+        Me.graNoItemsProcessed.Borders = FW.Forms.Common.Structures.Sides.All
         Me.graNoItemsProcessed.BordersStyle = System.Windows.Forms.Border3DStyle.Flat
         Me.graNoItemsProcessed.ContextMenuStrip = Me.ctxFiles
         Me.graNoItemsProcessed.EndColor = System.Drawing.SystemColors.Window
@@ -433,7 +433,7 @@ Partial Class Simulation
         Me.graStatus.BorderColor = System.Drawing.SystemColors.InactiveCaption
         Me.graStatus.BorderHighlight = System.Drawing.SystemColors.ControlDark
         Me.graStatus.BorderLowlight = System.Drawing.SystemColors.ControlLightLight
-        Me.graStatus.Borders = FW.Forms.Common.Structures.Sides.Border
+        Me.graStatus.Borders = FW.Forms.Common.Structures.Sides.All
         Me.graStatus.BordersStyle = System.Windows.Forms.Border3DStyle.Flat
         Me.graStatus.ContextMenuStrip = Me.ctxFiles
         Me.graStatus.EndColor = System.Drawing.SystemColors.Window

@@ -45,7 +45,7 @@ Friend Class Examples
 
     Private Sub Examples_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        Plugin.Host.App.Forms.Register(Me, RegisterFormOptions.DisableSaveLoadFromRegistry)
+        Plugin.Host.App.Forms.Register(Me, RegisterFormOptions.None)
         txtImage.SetCueBanner("Select an image to view its EXIF tags, if it has any...")
         ExampleImage = _exampleImage
 

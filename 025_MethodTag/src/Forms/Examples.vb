@@ -8,13 +8,13 @@ Namespace Forms
 Friend Class Examples
     Inherits Form
 
-    Private parentTextBox As TextBox
+    Private parentTextBox As System.Windows.Forms.TextBox
     Private _settings As Settings
 
     ''' <summary>
     ''' The parent text box is optional; without it the form only displays tags.
     ''' </summary>
-    Public Sub New(pluginSettings As Settings, Optional parentTextBox As TextBox = Nothing)
+    Public Sub New(pluginSettings As Settings, Optional parentTextBox As System.Windows.Forms.TextBox = Nothing)
 
         InitializeComponent()
 
@@ -25,7 +25,7 @@ Friend Class Examples
     Private Sub Examples_Load(sender As Object, e As EventArgs) _
         Handles Me.Load
 
-        Plugin.Host.App.Forms.Register(Me, RegisterFormOptions.DoDependencyCheck)
+        Plugin.Host.App.Forms.Register(Me, RegisterFormOptions.Auto)
 
         txtAudio.SetCueBanner("Select an image to view its EXIF tags, if it has any...")
     End Sub
@@ -151,7 +151,7 @@ Friend Class Examples
             AddItem("Amazon ID", tagFile.Tag.AmazonId,
                     "AMAZON_ID")
             AddItem("Album Artist", tagFile.Tag.AlbumArtists.AsString(""),
-                    "ALBUM_ARTIST")
+                    "ALBUM_ARTISTS")
             AddItem("Beats per Minute", If(tagFile.Tag.BeatsPerMinute > 0, tagFile.Tag.BeatsPerMinute.ToString(), ""),
                     "BPM")
             AddItem("Composers", tagFile.Tag.Composers.AsString(""),

@@ -317,7 +317,7 @@ Public Class BackupRestore
         busyIndicator.BackColor = If(active, MetroBackend.ActiveTheme.Colors.AccentLight, graBottom.BackColor)
         ' This overrides the line above, so the indicator always matches the bottom panel.
         busyIndicator.BackColor = graBottom.BackColor
-        busyIndicator.ForeTheme = If(active, Themes.AccentedColor.Accent, Themes.AccentedColor.Default)
+        busyIndicator.ForeTheme = If(active, Themes.AccentedColor.Accent, Themes.AccentedColor.ForeColor)
     End Sub
 
 End Class

@@ -32,7 +32,7 @@ Public NotInheritable Class Language
     ''' <summary>
     ''' The base file that was used to initialize this object, if file-based.
     ''' </summary>
-    <Xml.Serialization.XmlIgnore()>
+    <System.Xml.Serialization.XmlIgnore()>
     <JsonIgnore()>
     Public ReadOnly Property FileItem As FileItem
 
@@ -240,7 +240,7 @@ Public NotInheritable Class Language
         If fileName.IsEmpty(True) Then fileName = _FileItem.PathAndFilename
         ' Written as formatted JSON. Empty Dialogs and Messages lists are left out through their
         ' ShouldSerialize methods.
-        FW.IO.File.Serializer.SaveJson(Me, fileName, FW.IO.File.Serializer.SerializerOptions.Formatted)
+        FW.IO.File.Serializer.SaveJson(Me, fileName, FW.IO.File.Serializer.SerializerOptions.Indented)
     End Sub
 
     Public Overrides Function ToString() As String
@@ -255,7 +255,7 @@ Public NotInheritable Class Language
     ''' Contains information about a translated UI element (control).
     ''' </summary>
     <ComponentModel.EditorBrowsable(ComponentModel.EditorBrowsableState.Advanced)>
-    <Xml.Serialization.XmlType("VellaZa.Framework.AppFramework.Languages.Language.TranslatedString")>
+    <System.Xml.Serialization.XmlType("VellaZa.Framework.AppFramework.Languages.Language.TranslatedString")>
     Public Class TranslatedString
 
 #Region "Constructors"

@@ -4,7 +4,7 @@ Imports FW.IO.File.Serializer
 
 Namespace AppFramework.Plugins
 	<Serializable()>
-	<Xml.Serialization.XmlType("VellaZa.Framework.AppFramework.Plugins.PluginSettings")>
+	<System.Xml.Serialization.XmlType("VellaZa.Framework.AppFramework.Plugins.PluginSettings")>
 	Public Class PluginSettings
 
 #Region "Constructors"

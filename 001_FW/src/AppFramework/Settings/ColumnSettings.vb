@@ -5,7 +5,7 @@ Imports Newtonsoft.Json
 Imports FW.ExtensionMethods
 
 Namespace AppFramework.Settings
-<Editorbrowsable(ComponentModel.EditorBrowsableState.Advanced)>
+<Editorbrowsable(System.ComponentModel.EditorBrowsableState.Advanced)>
 <XmlType("VellaZa.Framework.AppFramework.Settings.ColumnSettings")>
 Public Class ColumnSettings
     Private _List As New List(Of Column)

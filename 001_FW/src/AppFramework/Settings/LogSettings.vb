@@ -69,7 +69,7 @@ Namespace AppFramework.Settings
       Else
         ' Math.Min keeps GetRange in bounds when there are fewer files than the limit. For
         ' example, 3 files with a limit of 10 gives max 3 and a delete range of length 0.
-        Dim max As Int32 = Math.Min(Parent.Settings.Logging.MaximumLogFiles, fileItems.Items.Count)
+        Dim max As Int32 = System.Math.Min(Parent.Settings.Logging.MaximumLogFiles, fileItems.Items.Count)
         keep.AddRange(fileItems.Items.GetRange(0, max))
         toDelete.AddRange(fileItems.Items.GetRange(max, fileItems.Items.Count - max))
       End If

@@ -136,7 +136,7 @@ Namespace AppFramework.Updates
         Next
       End If
       ' Save the database information.
-      Dim success = Serializer.SaveJson(Of Database)(Me, fileName, Serializer.SerializerOptions.Formatted)
+      Dim success = Serializer.SaveJson(Of Database)(Me, fileName, Serializer.SerializerOptions.Indented)
       ' This restore runs only if SaveJson returns. If SaveJson throws, the files keep their
       ' blanked names.
       If redistributable Then

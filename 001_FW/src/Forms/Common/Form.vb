@@ -1,7 +1,7 @@
 Imports System.Windows.Forms
 Imports FW.Win32.Constants
 Imports FW.Win32.Shell32
-Imports FW.Win32.Structures
+Imports APPBARDATA = FW.Win32.Structures.APPBARDATA
 Imports System.ComponentModel
 Imports System.Drawing
 Imports System.Runtime.InteropServices

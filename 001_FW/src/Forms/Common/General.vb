@@ -39,7 +39,7 @@ Namespace Forms.Common
     ''' </summary>
     ''' <param name="form">The form to be used.</param>
     ''' <param name="enableRedrawing">True to enable drawmode, false to disable.</param>
-    Public Shared Sub SetDrawingMode(ByVal form As Form, ByVal enableRedrawing As Boolean)
+    Public Shared Sub SetDrawingMode(ByVal form As System.Windows.Forms.Form, ByVal enableRedrawing As Boolean)
       ' WM_SETREDRAW with false stops painting. Refresh after re-enabling repaints whatever was
       ' invalidated during the pause. The form is not checked for Nothing.
       FW.Win32.User32.UnsafeNativeMethods.Message.SendMessage(form.Handle, WinMessages.WM_SETREDRAW, enableRedrawing, IntPtr.Zero)
@@ -326,6 +326,7 @@ Namespace Forms.Common
     Public Enum BorderStyles
       None
       Flat
+      Raised
     End Enum
 
     ''' <summary>

@@ -68,7 +68,7 @@ Namespace Forms.Common
         ''' Shared, so every TaskBar instance uses one COM object.
         ''' </summary>
         Private Shared taskbarList As Internals.ITaskBarList4
-        Private _form As Form
+        Private _form As System.Windows.Forms.Form
         Private _isTaskProgressSupported As Boolean
         Private _enableTaskProgress As Boolean = True
         Private _overlayImage As Bitmap
@@ -78,7 +78,7 @@ Namespace Forms.Common
         Private _state As ProgressState = ProgressState.Normal
         Private Shared syncLocker As New Object
 
-        Public Sub New(form As Form)
+        Public Sub New(form As System.Windows.Forms.Form)
 
             If form Is Nothing Then Throw New ArgumentNullException("form", "The parent form parameter cannot be null (Nothing in Visual Basic).")
             _form = form
@@ -90,7 +90,7 @@ Namespace Forms.Common
             If _isTaskProgressSupported AndAlso taskbarList Is Nothing Then
                 SyncLock syncLocker
                     If taskbarList Is Nothing Then
-                        taskbarList = New Internals.CTaskBarList
+                        taskbarList = New Internals.TaskBarList
                         taskbarList.HrInit()
                     End If
                 End SyncLock
@@ -98,7 +98,7 @@ Namespace Forms.Common
 
         End Sub
 
-        Public ReadOnly Property Form() As Form
+        Public ReadOnly Property Form() As System.Windows.Forms.Form
             Get
                 Return _form
             End Get

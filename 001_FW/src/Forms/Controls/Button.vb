@@ -655,6 +655,10 @@ Partial Public Class Button
         Normal
         Cold
         Hot
+        ''' <summary>
+        ''' No image is drawn.
+        ''' </summary>
+        None
 
     End Enum
 
@@ -682,6 +686,8 @@ Partial Public Class Button
                         _imageToDraw = _imageCold
                     Case ImageModeFlag.Hot
                         _imageToDraw = _imageHot
+                    Case ImageModeFlag.None
+                        _imageToDraw = Nothing
                 End Select
 
                 Me.Invalidate()

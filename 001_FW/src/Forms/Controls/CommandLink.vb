@@ -2,7 +2,6 @@
 
 Imports System.ComponentModel
 Imports System.Drawing
-Imports System.Windows.Forms
 Imports System.Xml.Serialization
 Imports FW.Win32.Advapi32.UnsafeNativeMethods
 Imports FW.Win32.Kernel32.UnsafeNativeMethods
@@ -33,7 +32,7 @@ Namespace Forms.Controls
 	<DefaultEvent("Click"), DefaultProperty("Text"), ToolboxBitmap(GetType(Button))>
 	<XmlType("VellaZa.Framework.Forms.Controls.CommandLink")>
 	Public Class CommandLink
-		Inherits Button
+		Inherits System.Windows.Forms.Button
 
 #Region "Variables"
 

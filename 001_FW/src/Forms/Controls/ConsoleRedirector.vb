@@ -14,7 +14,7 @@ Namespace Forms.Controls
 	''' TextWriter that appends everything written to a RichTextBox, putting the line prefix in
 	''' front of each Write and WriteLine call.
 	''' </summary>
-	<DefaultProperty(NameOf(LinePrefix))>
+	<DefaultProperty(NameOf(ConsoleRedirector.LinePrefix))>
 	<XmlType("VellaZa.Framework.Forms.Controls.ConsoleRedirector")>
 	Public Class ConsoleRedirector
 		Inherits TextWriter

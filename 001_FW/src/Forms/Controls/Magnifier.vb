@@ -333,7 +333,7 @@ Namespace Forms.Controls
 
         Public Sub ZoomOut(amount As Single)
             ' Never asks for less than 1; for example, 1.5 less 1 gives 1, not 0.5.
-            Me.Magnification = Math.Max(_magnification - amount, 1)
+            Me.Magnification = System.Math.Max(_magnification - amount, 1)
         End Sub
 
 #End Region
@@ -558,34 +558,6 @@ Namespace Forms.Controls
 #End Region
 
 #Region "Nested Types"
-
-        ''' <summary>
-        ''' A 3x3 single-precision matrix with fields named by row and column.
-        ''' </summary>
-        <XmlType("VellaZa.Framework.Forms.Controls.Magnifier.Transformation")>
-        Friend Structure Transformation
-
-            Public m00 As Single
-            Public m10 As Single
-            Public m20 As Single
-            Public m01 As Single
-            Public m11 As Single
-            Public m21 As Single
-            Public m02 As Single
-            Public m12 As Single
-            Public m22 As Single
-
-            ''' <summary>
-            ''' Builds a uniform scale; factor 2 gives a diagonal of (2, 2, 1), and all other fields
-            ''' stay 0.
-            ''' </summary>
-            Public Sub New(ByVal magnificatorFactor As Single)
-                m00 = magnificatorFactor
-                m11 = magnificatorFactor
-                m22 = 1
-            End Sub
-
-        End Structure
 
         ''' <summary>
         ''' Contains information about a MagnificationChanged event.

@@ -398,7 +398,7 @@ Namespace Forms.Controls
                 ' Title is read-only, so the fallback writes the Protected Friend field directly.
                 ' Math.Min keeps Substring from throwing when the control text is shorter than 64
                 ' characters.
-                activeToolTipProperties._title = e.AssociatedControl.Text.Substring(0, Math.Min(e.AssociatedControl.Text.Length, 64))
+                activeToolTipProperties._title = e.AssociatedControl.Text.Substring(0, System.Math.Min(e.AssociatedControl.Text.Length, 64))
             End If
 
             ' Setup some variables to help calculate the needed popup window size.
@@ -412,7 +412,7 @@ Namespace Forms.Controls
                 Dim titleSize As Size = TextRenderer.MeasureText(g, activeToolTipProperties.Title, Me.titleFont, New Size(Int32.MaxValue, Int32.MaxValue), TextFormatFlags.NoPadding)
 
                 ' Restrict textWidth based on specific limits.
-                Dim restricted As Size = New Size(Math.Max(windowWidth, titleSize.Width + 5), windowHeight)
+                Dim restricted As Size = New Size(System.Math.Max(windowWidth, titleSize.Width + 5), windowHeight)
 
                 ' These flags must match the ones used in Draw, so that the measured size is the
                 ' size actually drawn. If WordBreak or NoPadding is changed in only one place,
@@ -420,7 +420,7 @@ Namespace Forms.Controls
                 Dim bodySize As Size = TextRenderer.MeasureText(g, activeToolTipProperties.Body, Me.bodyFont, restricted, TextFormatFlags.WordBreak Or TextFormatFlags.NoPadding)
 
                 ' Calculate the final dimensions of the popup window.
-                windowWidth = BODY_PADDING_HORIZONTAL + Math.Max(titleSize.Width, bodySize.Width) + BODY_PADDING_HORIZONTAL
+                windowWidth = BODY_PADDING_HORIZONTAL + System.Math.Max(titleSize.Width, bodySize.Width) + BODY_PADDING_HORIZONTAL
                 ' Worked example: a title of 120x15 and a body of 280x45 give a width of 20+280+20
                 ' = 320 and a height of 5+15+12+45+12 = 89.
                 windowHeight = TITLE_PADDING_VERTICAL + titleSize.Height + BODY_PADDING_VERTICAL + bodySize.Height + BODY_PADDING_VERTICAL

@@ -1,7 +1,7 @@
 Namespace Forms.Metro
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class InputBox
-    Inherits FW.Forms.Metro.MetroForm
+    Inherits FW.Forms.MetroForm
 
     'Form overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -145,8 +145,8 @@ Partial Class InputBox
         Me.Controls.Add(Me.graFooter)
         Me.Controls.Add(Me.panelTextInput)
         Me.Controls.Add(Me.panelUserCredentials)
-        Me.EscapeKeyAction = FW.Forms.Metro.MetroForm.FormActions.Close
-        Me.FormStyle = FW.Forms.Metro.MetroForm.FormStyles.Dialog
+        Me.EscapeKeyAction = FW.Forms.MetroForm.FormActions.Close
+        Me.FormStyle = FW.Forms.MetroForm.FormStyles.Dialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False
         Me.MinimumSize = New System.Drawing.Size(225, 67)

@@ -9,7 +9,7 @@ Imports FW.ExtensionMethods
 Namespace Forms.Metro
 <System.Xml.Serialization.XmlTypeAttribute("VellaZa.Framework.Forms.Metro.InputBox")>
 Public Class InputBox
-    Inherits FW.Forms.Metro.MetroForm
+    Inherits FW.Forms.MetroForm
 
 #Region "Variables"
 

@@ -78,7 +78,7 @@ Namespace IO.JsonConverters
       ' New Byte(64) creates 65 random entropy bytes. They are stored beside the data because
       ' Unprotect needs the same bytes.
       Dim entrophy As Byte() = New Byte(64) {}
-      Using provider As New Cryptography.RNGCryptoServiceProvider()
+      Using provider As New System.Security.Cryptography.RNGCryptoServiceProvider()
         provider.GetBytes(entrophy)
       End Using
 

@@ -488,9 +488,30 @@ Namespace Network.MagicPacket
 #End Region
 
 #Region "Status"
+    ''' <summary>
+    ''' The outcome of a wake-up. Waiting (0) is the value before anything was sent; WakeUp turns it into
+    ''' Successful when no error was recorded.
+    ''' </summary>
+    <System.Xml.Serialization.XmlType("VellaZa.Framework.Network.MagicPacket.Status")>
+    Public Enum Status As Integer
+        Waiting = 0
+        Successful = 1
+        Error_InvalidMacId = 2
+        Error_UdpConnect = 3
+        Error_NoHostName = 4
+        Error_InvalidHostName = 5
+    End Enum
 #End Region
 
 #Region "WakeMethod"
+    ''' <summary>
+    ''' How a device is woken: a UDP Magic Packet, or a request through a SAMBA share on the router.
+    ''' </summary>
+    <System.Xml.Serialization.XmlType("VellaZa.Framework.Network.MagicPacket.WakeMethod")>
+    Public Enum WakeMethod As Integer
+        MagicPacket = 0
+        Samba = 1
+    End Enum
 #End Region
 
 End Namespace
@@ -511,8 +532,8 @@ Namespace Network
             If fileName.IsEmpty(True) Then Return Nothing
             Dim exists = fileName.ExistsOnDisk
             If Not exists.Item1 Then Return Nothing
-            Using fs As New IO.FileStream(fileName, IO.FileMode.Open)
-                Using reader As New IO.BinaryReader(fs)
+            Using fs As New System.IO.FileStream(fileName, System.IO.FileMode.Open)
+                Using reader As New System.IO.BinaryReader(fs)
                     Return reader.ReadBytes(CInt(fs.Length))
                 End Using
             End Using

@@ -35,6 +35,12 @@ Namespace Win32.Shell32
 
 	<Xml.Serialization.XmlType("VellaZa.Framework.Win32.Shell32.Shell32")> _
 	Public Class Shell32
+		''Constants
+		Private Const SEE_MASK_INVOKEIDLIST As Integer = &HC
+		Private Const SEE_MASK_NOCLOSEPROCESS As Integer = &H40
+		Private Const SEE_MASK_FLAG_NO_UI As Integer = &H400
+		Private Const SW_SHOW As Integer = 5
+
 		<Xml.Serialization.XmlType("Shell32.UnsafeNativeMethods")> _
 		Public Class UnsafeNativeMethods
 			''P/Invoke functions
@@ -240,7 +246,7 @@ Namespace Win32.Shell32
 
 			Public Sub New(ByVal width As Integer, ByVal height As Integer)
 				' 32-bit depth keeps the alpha channel of shell icons.
-				_ImageList = New ImageList() With {.ColorDepth = ColorDepth.Depth32Bit, .ImageSize = New Size(width, height), .TransparentColor = Color.Transparent}
+				_ImageList = New ImageList() With {.ColorDepth = ColorDepth.Depth32Bit, .ImageSize = New System.Drawing.Size(width, height), .TransparentColor = Color.Transparent}
 			End Sub
 
 			Public ReadOnly Property ImageList() As ImageList
@@ -446,6 +452,14 @@ Namespace Win32.Shell32
 			Function SetPath(<MarshalAs(UnmanagedType.LPWStr)> pszFile As String) As FW.Win32.Constants.HRESULT
 
 		End Interface
+
+		''' <summary>
+		''' The shell link object (CLSID_ShellLink); it is used through IShellLinkW and
+		''' IPersistFile.
+		''' </summary>
+		<ComImport(), Guid("00021401-0000-0000-C000-000000000046"), ClassInterface(ClassInterfaceType.None)> _
+		Friend Class ShellLink
+		End Class
 
 		''' <summary>
 		''' Native IPersist, the base interface of IPersistFile.

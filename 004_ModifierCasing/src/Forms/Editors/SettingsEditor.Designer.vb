@@ -182,7 +182,7 @@ Partial Friend Class SettingsEditor
         Me.Separator1.Location = New System.Drawing.Point(19, 63)
         Me.Separator1.Name = "Separator1"
         Me.Separator1.SeparatorCustomColor = System.Drawing.SystemColors.AppWorkspace
-        Me.Separator1.SeparatorStyle = FW.Forms.Controls.Separator.StyleFlag.ThreeDimension
+        Me.Separator1.SeparatorStyle = FW.Forms.Controls.Separator.StyleFlag.Etched
         Me.Separator1.Size = New System.Drawing.Size(464, 6)
         Me.Separator1.TabIndex = 12
         '

@@ -122,32 +122,32 @@ Friend Class SettingsEditor
 
         With cboPath
             .Items.Add(New FS.Plugins.Collections.NameIntegerPair("- no change -", Settings.Casings.NoChange))
-            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("lowercase", Settings.Casings.Lower))
-            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("Initial case", Settings.Casings.Initial))
+            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("lowercase", Settings.Casings.LowerCase))
+            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("Initial case", Settings.Casings.InitialCase))
             .Items.Add(New FS.Plugins.Collections.NameIntegerPair("Word Case", Settings.Casings.Wordcase))
-            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("UPPER CASE", Settings.Casings.Upper))
-            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("aLeRnAtE CaSe", Settings.Casings.Alternate))
-            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("rANdOM caSE", Settings.Casings.Random))
+            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("UPPER CASE", Settings.Casings.UpperCase))
+            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("aLeRnAtE CaSe", Settings.Casings.AlternateCase))
+            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("rANdOM caSE", Settings.Casings.RandomCase))
         End With
 
         With cboFilename
             .Items.Add(New FS.Plugins.Collections.NameIntegerPair("- no change -", Settings.Casings.NoChange))
-            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("lowercase", Settings.Casings.Lower))
-            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("Initial case", Settings.Casings.Initial))
+            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("lowercase", Settings.Casings.LowerCase))
+            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("Initial case", Settings.Casings.InitialCase))
             .Items.Add(New FS.Plugins.Collections.NameIntegerPair("Word Case", Settings.Casings.Wordcase))
-            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("UPPER CASE", Settings.Casings.Upper))
-            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("aLeRnAtE CaSe", Settings.Casings.Alternate))
-            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("rANdOM caSE", Settings.Casings.Random))
+            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("UPPER CASE", Settings.Casings.UpperCase))
+            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("aLeRnAtE CaSe", Settings.Casings.AlternateCase))
+            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("rANdOM caSE", Settings.Casings.RandomCase))
         End With
 
         With cboExtension
             .Items.Add(New FS.Plugins.Collections.NameIntegerPair("- no change -", Settings.Casings.NoChange))
-            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("lowercase", Settings.Casings.Lower))
-            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("Initial case", Settings.Casings.Initial))
+            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("lowercase", Settings.Casings.LowerCase))
+            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("Initial case", Settings.Casings.InitialCase))
             ' The extension list has no Word Case entry.
-            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("UPPER CASE", Settings.Casings.Upper))
-            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("aLeRnAtE CaSe", Settings.Casings.Alternate))
-            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("rANdOM caSE", Settings.Casings.Random))
+            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("UPPER CASE", Settings.Casings.UpperCase))
+            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("aLeRnAtE CaSe", Settings.Casings.AlternateCase))
+            .Items.Add(New FS.Plugins.Collections.NameIntegerPair("rANdOM caSE", Settings.Casings.RandomCase))
         End With
 
         userFired = True

@@ -77,7 +77,7 @@ Partial Class SettingsEditor
         Me.cboMatchType.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cboMatchType.BackColor = System.Drawing.Color.White
-        Me.cboMatchType.ComboBoxStyle = FW.Forms.Controls.ComboBoxEx.ComboBoxStyleFlag.ThreeD
+        Me.cboMatchType.ComboBoxStyle = FW.Forms.Controls.ComboBoxEx.ComboBoxStyleFlag.Normal
         Me.cboMatchType.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawVariable
         Me.cboMatchType.DropDownBackEndColor = System.Drawing.SystemColors.Window
         Me.cboMatchType.DropDownBackStartColor = System.Drawing.SystemColors.Window
@@ -85,7 +85,7 @@ Partial Class SettingsEditor
         Me.cboMatchType.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboMatchType.FormattingEnabled = True
         Me.cboMatchType.HighlightOverrideColor = System.Drawing.Color.Empty
-        Me.cboMatchType.HighlightStyle = FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag.SelectedRowEndFade
+        Me.cboMatchType.HighlightStyle = FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag.Vista
         Me.cboMatchType.IntegralHeight = False
         Me.cboMatchType.Location = New System.Drawing.Point(90, 46)
         Me.cboMatchType.Name = "cboMatchType"

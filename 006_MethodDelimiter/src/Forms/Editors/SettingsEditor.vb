@@ -7,8 +7,8 @@ Imports FW.ExtensionMethods
 Namespace Forms.Editors
 Public Class SettingsEditor
     ''' <summary>
-    ''' Stays False until Load has filled the combo box, so the change handlers ignore events raised
-    ''' while the form is being built.
+    ''' Stays False until Load, so the change handlers ignore events raised while the form is
+    ''' being built.
     ''' </summary>
     Private userFired As Boolean
     Private pluginSettings As Settings
@@ -17,17 +17,12 @@ Public Class SettingsEditor
         MyBase.new(parentPlugin)
 
         InitializeComponent()
+        ' Filled here rather than in Load, so SettingsToGui can select an item before the editor
+        ' is first shown.
+        PopulateComboBoxes()
     End Sub
 
     Private Sub SettingsEditor_Load(sender As Object, e As EventArgs) Handles Me.Load
-        With cboMatchType
-            .BeginUpdate()
-            .Items.Clear()
-            .Items.Add(Settings.MatchTypeFlag.To, "To")
-            .Items.Add(Settings.MatchTypeFlag.From, "From")
-            .EndUpdate()
-        End With
-
         userFired = True
     End Sub
 
@@ -111,6 +106,13 @@ Public Class SettingsEditor
     End Sub
 
     Private Sub PopulateComboBoxes()
+        With cboMatchType
+            .BeginUpdate()
+            .Items.Clear()
+            .Items.Add(Settings.MatchTypeFlag.To, "To")
+            .Items.Add(Settings.MatchTypeFlag.From, "From")
+            .EndUpdate()
+        End With
     End Sub
 
     Private Sub SettingsToGui()

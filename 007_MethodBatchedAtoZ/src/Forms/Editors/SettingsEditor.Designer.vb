@@ -160,16 +160,7 @@ Partial Class SettingsEditor
         Me.txtProperties_MappedPath.CustomCharacters = CType(resources.GetObject("txtProperties_MappedPath.CustomCharacters"), System.Collections.Generic.List(Of Char))
         Me.txtProperties_MappedPath.Location = New System.Drawing.Point(239, 5)
         Me.txtProperties_MappedPath.Name = "txtProperties_MappedPath"
-        Me.txtProperties_MappedPath.Options = CType((((((((((FW.Forms.Controls.TextBoxEx.InputOptions.[Default] _
-            Or FW.Forms.Controls.TextBoxEx.InputOptions.AlphaNumerical) _
-            Or FW.Forms.Controls.TextBoxEx.InputOptions.DefinedCharacters) _
-            Or FW.Forms.Controls.TextBoxEx.InputOptions.Integers) _
-            Or FW.Forms.Controls.TextBoxEx.InputOptions.MathematicSymbols) _
-            Or FW.Forms.Controls.TextBoxEx.InputOptions.SingleCoordinate) _
-            Or FW.Forms.Controls.TextBoxEx.InputOptions.TimeCode) _
-            Or FW.Forms.Controls.TextBoxEx.InputOptions.Symbols) _
-            Or FW.Forms.Controls.TextBoxEx.InputOptions.CustomFilters) _
-            Or FW.Forms.Controls.TextBoxEx.InputOptions.MultilineCarriageReturn), FW.Forms.Controls.TextBoxEx.InputOptions)
+        Me.txtProperties_MappedPath.Options = FW.Forms.Controls.TextBoxEx.InputOptions.None
         Me.txtProperties_MappedPath.Size = New System.Drawing.Size(256, 21)
         Me.txtProperties_MappedPath.TabIndex = 3
         '

@@ -284,8 +284,7 @@ Public Class SettingsEditor
   End Sub
 
   ''' <summary>
-  ''' The checkboxes are set before the text boxes. Enabling a folder box depends on the
-  ''' CheckedChanged handler, and that handler returns early while userFired is False.
+  ''' The checkboxes are set before the text boxes; each folder box is enabled with its checkbox.
   ''' </summary>
   Private Sub SettingsToGui()
     chkCustom_Number.Checked = pluginSettings.CustomNumber
@@ -310,6 +309,14 @@ Public Class SettingsEditor
     chkCustom_Whitespace_Ignore.Checked = pluginSettings.CustomWhitespaceIgnore
     chkCustom_Uppercase_Ignore.Checked = pluginSettings.CustomUppercaseIgnore
     chkCustom_Lowercase_Ignore.Checked = pluginSettings.CustomLowercaseIgnore
+
+    txtCustom_Number.Enabled = pluginSettings.CustomNumber
+    txtCustom_Punctuation.Enabled = pluginSettings.CustomPunctuation
+    txtCustom_Separator.Enabled = pluginSettings.CustomSeparator
+    txtCustom_Symbol.Enabled = pluginSettings.CustomSymbol
+    txtCustom_Whitespace.Enabled = pluginSettings.CustomWhitespace
+    txtCustom_Uppercase.Enabled = pluginSettings.CustomUppercase
+    txtCustom_Lowercase.Enabled = pluginSettings.CustomLowercase
   End Sub
 
 #End Region

@@ -122,6 +122,7 @@ Partial Public Class SettingsEditor : Inherits FS.Plugins.Forms.Editors.Settings
         Me.chkAttributes_ReadOnly.CheckState = Me.pluginSettings.IsReadOnly.ToCheckState()
         Me.chkAttributes_System.CheckState = Me.pluginSettings.System.ToCheckState()
         Me.chkAttributes_Temporary.CheckState = Me.pluginSettings.Temporary.ToCheckState()
+        Me.labAttributesSetToIgnore.Visible = Me.pluginSettings.AreAllAttributeUnset()
 
         ' Turned back on so that later user clicks are saved.
         Me.userFired = True

@@ -271,7 +271,7 @@ Namespace Forms.Editors
 			lvwEntries.Items.Clear()
 
 			'Enter the filters
-			For Each filter In pluginSettings.FindReplaceEntries
+			For Each filter As Types.FindReplace In pluginSettings.FindReplaceEntries
 				PopulateEntry(filter)
 			Next
 			lvwEntries.EndUpdate()

@@ -147,7 +147,7 @@ Partial Class SettingsEditor
         'cboMode
         '
         Me.cboMode.BackColor = System.Drawing.Color.White
-        Me.cboMode.ComboBoxStyle = FW.Forms.Controls.ComboBoxEx.ComboBoxStyleFlag.WindowsXP
+        Me.cboMode.ComboBoxStyle = FW.Forms.Controls.ComboBoxEx.ComboBoxStyleFlag.Normal
         Me.cboMode.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawVariable
         Me.cboMode.DropDownBackEndColor = System.Drawing.SystemColors.Window
         Me.cboMode.DropDownBackStartColor = System.Drawing.SystemColors.Window
@@ -155,7 +155,7 @@ Partial Class SettingsEditor
         Me.cboMode.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboMode.FormattingEnabled = True
         Me.cboMode.HighlightOverrideColor = System.Drawing.Color.Empty
-        Me.cboMode.HighlightStyle = FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag.ArrowItemAndBorder
+        Me.cboMode.HighlightStyle = FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag.Normal
         Me.cboMode.IntegralHeight = False
         Me.cboMode.Location = New System.Drawing.Point(53, 8)
         Me.cboMode.Name = "cboMode"
@@ -275,7 +275,7 @@ Partial Class SettingsEditor
         Me.txtCatchAllDirectory.CustomCharacters = CType(resources.GetObject("txtCatchAllDirectory.CustomCharacters"), System.Collections.Generic.List(Of Char))
         Me.txtCatchAllDirectory.Location = New System.Drawing.Point(21, 282)
         Me.txtCatchAllDirectory.Name = "txtCatchAllDirectory"
-        Me.txtCatchAllDirectory.Options = FW.Forms.Controls.TextBoxEx.InputOptions.ValidFilenamesOnly
+        Me.txtCatchAllDirectory.Options = FW.Forms.Controls.TextBoxEx.InputOptions.FileSystemSafe
         Me.txtCatchAllDirectory.Size = New System.Drawing.Size(459, 21)
         Me.txtCatchAllDirectory.TabIndex = 5
         Me.txtCatchAllDirectory.TextAlign = System.Windows.Forms.HorizontalAlignment.Center
@@ -299,7 +299,7 @@ Partial Class SettingsEditor
         Me.sepCatchAllDirectory.Location = New System.Drawing.Point(3, 231)
         Me.sepCatchAllDirectory.Name = "sepCatchAllDirectory"
         Me.sepCatchAllDirectory.SeparatorCustomColor = System.Drawing.SystemColors.AppWorkspace
-        Me.sepCatchAllDirectory.SeparatorStyle = FW.Forms.Controls.Separator.StyleFlag.GradientStandard
+        Me.sepCatchAllDirectory.SeparatorStyle = FW.Forms.Controls.Separator.StyleFlag.GradientHorizontal
         Me.sepCatchAllDirectory.Size = New System.Drawing.Size(381, 14)
         Me.sepCatchAllDirectory.TabIndex = 4
         Me.sepCatchAllDirectory.Text = "Catch-All Directory Name"

@@ -254,7 +254,6 @@ Partial Class SettingsEditor
         Me.chkNormal.AutoSize = True
         Me.chkNormal.BackColor = System.Drawing.Color.Transparent
         Me.chkNormal.CheckAlign = System.Drawing.ContentAlignment.MiddleRight
-        Me.chkNormal.Enabled = False
         Me.chkNormal.FlatStyle = System.Windows.Forms.FlatStyle.System
         Me.chkNormal.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.chkNormal.Location = New System.Drawing.Point(265, 240)

@@ -208,8 +208,8 @@ Public Class SettingsEditor : Inherits Global.FS.Plugins.Forms.Editors.SettingsE
         chkIgnoreAttributelessItems.Checked = pluginSettings.IgnoreAttributelessItems
 #End Region
 
-        'This enforces the logical relationship between chkNormal.Enabled and chkNormal.Checked.
-        chkNormal.Enabled = chkNormal.Checked
+        'This enforces the logical relationship between txtNormal.Enabled and chkNormal.Checked.
+        txtNormal.Enabled = chkNormal.Checked
 
         'Give control back to the user - all the form fields are loaded.
         userFired = True

@@ -484,7 +484,7 @@ Partial Class SettingsEditor
         Me.Separator1.Location = New System.Drawing.Point(29, 66)
         Me.Separator1.Name = "Separator1"
         Me.Separator1.SeparatorCustomColor = System.Drawing.SystemColors.ScrollBar
-        Me.Separator1.SeparatorStyle = FW.Forms.Controls.Separator.StyleFlag.Horizontal
+        Me.Separator1.SeparatorStyle = FW.Forms.Controls.Separator.StyleFlag.Custom
         Me.Separator1.Size = New System.Drawing.Size(440, 2)
         Me.Separator1.TabIndex = 48
         '
@@ -496,7 +496,7 @@ Partial Class SettingsEditor
         Me.Separator2.Location = New System.Drawing.Point(30, 156)
         Me.Separator2.Name = "Separator2"
         Me.Separator2.SeparatorCustomColor = System.Drawing.SystemColors.ScrollBar
-        Me.Separator2.SeparatorStyle = FW.Forms.Controls.Separator.StyleFlag.Horizontal
+        Me.Separator2.SeparatorStyle = FW.Forms.Controls.Separator.StyleFlag.Custom
         Me.Separator2.Size = New System.Drawing.Size(440, 2)
         Me.Separator2.TabIndex = 49
         '
@@ -508,7 +508,7 @@ Partial Class SettingsEditor
         Me.Separator3.Location = New System.Drawing.Point(30, 259)
         Me.Separator3.Name = "Separator3"
         Me.Separator3.SeparatorCustomColor = System.Drawing.SystemColors.ScrollBar
-        Me.Separator3.SeparatorStyle = FW.Forms.Controls.Separator.StyleFlag.Horizontal
+        Me.Separator3.SeparatorStyle = FW.Forms.Controls.Separator.StyleFlag.Custom
         Me.Separator3.Size = New System.Drawing.Size(440, 2)
         Me.Separator3.TabIndex = 50
         '

@@ -78,7 +78,7 @@ Partial Public Class SettingsEditor
         ctxDateFormatting.Show(cmdDateFormatting, 1, cmdDateFormatting.Height)
     End Sub
 
-    Private Sub ctxDateFormatting_Item_Click(sender As Object, e As EventArgs) Handles ctxDateFormatting_MoreInformation.Click
+    Private Sub ctxDateFormatting_Item_Click(sender As Object, e As EventArgs)
         Dim thisMenuItem As ToolStripMenuItem = sender
 
         Dim replacementText As String = thisMenuItem.Tag

@@ -63,8 +63,8 @@ Public Class SettingsEditor
         Me.txtTestData.SetCueBanner("Enter the data to test against...")
 
         Me.txtFile_Find.SetCueBanner("Regex (capture groups supported) to search filenames...")
-        Me.txtFile_Replace.SetCueBanner("The path to insert into...")
-        Me.txtPath_Replace.SetCueBanner("The file to insert into...")
+        Me.txtFile_Replace.SetCueBanner("The file to insert into...")
+        Me.txtPath_Replace.SetCueBanner("The path to insert into...")
 
         Me.txtTestData.Text = Me.pluginSettings.TestData
         Me.userFired = True
@@ -91,6 +91,14 @@ Public Class SettingsEditor
     ''' so that Verify, which walks the list items, and ProcessRegEx, which walks the settings,
     ''' agree.
     ''' </summary>
+    ''' <summary>
+    ''' The rule's checkbox enables or disables it.
+    ''' </summary>
+    Private Sub lvwEntries_ItemChecked(ByVal sender As Object, ByVal e As ItemCheckedEventArgs) Handles lvwEntries.ItemChecked
+        If Not Me.userFired OrElse e.Item.Tag Is Nothing Then Return
+        DirectCast(e.Item.Tag, Types.FindReplace).IsEnabled = e.Item.Checked
+    End Sub
+
     Private Sub lvwEntries_ItemDragged(ByVal sender As Object, ByVal e As FW.Forms.Controls.ListView.ListViewItemDraggedEventArgs) Handles lvwEntries.ItemDragged
 
         If e.When = FW.Forms.Controls.TreeView.ItemMoving.After Then
@@ -193,8 +201,8 @@ Public Class SettingsEditor
     End Sub
 
     ''' <summary>
-    ''' These handlers use _selectedEntry without a null check. They depend on panelProperties being
-    ''' disabled whenever nothing is selected.
+    ''' The Find/Replace handlers use _selectedEntry without a null check. They depend on
+    ''' panelProperties being disabled whenever nothing is selected.
     ''' </summary>
     Private Sub txtTestData_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtTestData.TextChanged
 
@@ -202,7 +210,7 @@ Public Class SettingsEditor
 
         Me.pluginSettings.TestData = Me.txtTestData.Text
 
-        Me._selectedEntry.Initialize(True, False)
+        If Me._selectedEntry IsNot Nothing Then Me._selectedEntry.Initialize(True, False)
         Me.UpdateExample()
 
     End Sub

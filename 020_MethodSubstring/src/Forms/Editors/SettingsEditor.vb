@@ -32,7 +32,7 @@ Public Class SettingsEditor
             .Items.Add(New NameIntegerPair("FileName", 4))
             .Items.Add(New NameIntegerPair("Extension", 5))
 
-            .SelectedIndex = 0
+            .SelectedIndex = pluginSettings.CaptureMode
         End With
 
         userFired = True
@@ -112,6 +112,7 @@ Public Class SettingsEditor
 
         ' NumericUpDown.Value throws if set outside Minimum to Maximum, so StartIndex must be 1 to
         ' 512 and Length 0 to 512.
+        If cboCaptureMode.Items.Count > 0 Then cboCaptureMode.SelectedIndex = pluginSettings.CaptureMode
         numStartIndex.Value = pluginSettings.StartIndex
         numLength.Value = pluginSettings.Length
         chkIgnoreSpaces.Checked = pluginSettings.IgnoreSpaces

@@ -248,12 +248,12 @@ Friend Class InterfaceEditor
 
                 SetupGui()
 
-                Main.Theming.Theme.Apply(CType(Common.Forms.Main, System.Windows.Forms.Form))
-                Main.Theming.Theme.Apply(CType(Common.Forms.Main.graMenu, System.Windows.Forms.Panel))
+                FS.Main.Theming.Theme.Apply(CType(Common.Forms.Main, System.Windows.Forms.Form))
+                FS.Main.Theming.Theme.Apply(CType(Common.Forms.Main.graMenu, System.Windows.Forms.Panel))
 
                 ' The Jobs window may not be open. When Common.Forms.Jobs is Nothing it is
                 ' skipped, and Main is always themed.
-                If Not Common.Forms.Jobs Is Nothing Then Main.Theming.Theme.Apply(CType(Common.Forms.Jobs, System.Windows.Forms.Form))
+                If Not Common.Forms.Jobs Is Nothing Then FS.Main.Theming.Theme.Apply(CType(Common.Forms.Jobs, System.Windows.Forms.Form))
 
             Else
 
@@ -295,14 +295,14 @@ Friend Class InterfaceEditor
 
         ' This follows the same sequence as loading a file. The settings are reset, then the
         ' dialog is refreshed, then Main, its graMenu panel and an open Jobs window are re-themed.
-        Main.Theming.Theme.Reset()
+        FS.Main.Theming.Theme.Reset()
 
         SetupGui()
 
-        Main.Theming.Theme.Apply(CType(Common.Forms.Main, System.Windows.Forms.Form))
-        Main.Theming.Theme.Apply(CType(Common.Forms.Main.graMenu, System.Windows.Forms.Panel))
+        FS.Main.Theming.Theme.Apply(CType(Common.Forms.Main, System.Windows.Forms.Form))
+        FS.Main.Theming.Theme.Apply(CType(Common.Forms.Main.graMenu, System.Windows.Forms.Panel))
 
-        If Not Common.Forms.Jobs Is Nothing Then Main.Theming.Theme.Apply(CType(Common.Forms.Jobs, System.Windows.Forms.Form))
+        If Not Common.Forms.Jobs Is Nothing Then FS.Main.Theming.Theme.Apply(CType(Common.Forms.Jobs, System.Windows.Forms.Form))
 
     End Sub
 

@@ -225,7 +225,7 @@ Partial Class SettingsEditor
         'cboCreateDatabase_HashType
         '
         Me.cboCreateDatabase_HashType.BackColor = System.Drawing.Color.White
-        Me.cboCreateDatabase_HashType.ComboBoxStyle = FW.Forms.Controls.ComboBoxEx.ComboBoxStyleFlag.FlatLook
+        Me.cboCreateDatabase_HashType.ComboBoxStyle = FW.Forms.Controls.ComboBoxEx.ComboBoxStyleFlag.Metro
         Me.cboCreateDatabase_HashType.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawVariable
         Me.cboCreateDatabase_HashType.DropDownBackEndColor = System.Drawing.SystemColors.Window
         Me.cboCreateDatabase_HashType.DropDownBackStartColor = System.Drawing.SystemColors.Window
@@ -233,7 +233,7 @@ Partial Class SettingsEditor
         Me.cboCreateDatabase_HashType.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboCreateDatabase_HashType.FormattingEnabled = True
         Me.cboCreateDatabase_HashType.HighlightOverrideColor = System.Drawing.Color.Empty
-        Me.cboCreateDatabase_HashType.HighlightStyle = FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag.BorderImage
+        Me.cboCreateDatabase_HashType.HighlightStyle = FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag.Normal
         Me.cboCreateDatabase_HashType.IntegralHeight = False
         Me.cboCreateDatabase_HashType.Location = New System.Drawing.Point(72, 279)
         Me.cboCreateDatabase_HashType.Name = "cboCreateDatabase_HashType"

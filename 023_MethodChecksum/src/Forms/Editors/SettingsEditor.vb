@@ -170,7 +170,7 @@ Partial Public Class SettingsEditor : Inherits FS.Plugins.Forms.Editors.Settings
 
         ' The whole settings object is passed, so its hash type and options are what Create
         ' receives.
-        Dim result As (succeeded As Boolean, seconds As Long) = Await Database.Create(txtCreateDatabase_Database.Text, pluginSettings)
+        Dim result As (succeeded As Boolean, itemCount As Long) = Await Database.Create(txtCreateDatabase_Database.Text, pluginSettings)
 
         labCreateDatabase_Status.Text = If(result.succeeded, "Created!", "Failed!")
         labCreateDatabase_Status.ForeColor = If(result.succeeded, Color.ForestGreen, Color.Firebrick)

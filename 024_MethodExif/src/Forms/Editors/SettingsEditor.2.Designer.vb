@@ -1,4 +1,4 @@
-Imports VellaZa.Framework
+Imports FW
 
 Namespace Forms.Editors
 Partial Class SettingsEditor

@@ -1,7 +1,7 @@
 Imports System.ComponentModel
-Imports FileSieve.Plugins.Interfaces
-Imports FileSieve.Plugins.Objects
-Imports FileSieve.Plugins.Forms.Editors
+Imports FS.Plugins.Interfaces
+Imports FS.Plugins.Objects
+Imports FS.Plugins.Forms.Editors
 
 Namespace Forms.Editors
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _

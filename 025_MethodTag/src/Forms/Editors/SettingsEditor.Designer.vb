@@ -1,5 +1,3 @@
-Imports FW = VellaZa.Framework
-Imports FS = FileSieve4
 Imports System.ComponentModel
 
 Namespace Forms.Editors

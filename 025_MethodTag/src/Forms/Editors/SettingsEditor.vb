@@ -1,5 +1,4 @@
-Imports FS = FileSieve4
-Imports VellaZa.Framework.ExtensionMethods
+Imports FW.ExtensionMethods
 Imports System.ComponentModel
 
 Namespace Forms.Editors

@@ -1,8 +1,8 @@
 Imports System.Runtime.ExceptionServices
 Imports System.Threading
-Imports FW.AppFramework.ExceptionHandlers.Logging
+Imports FW.AppFramework.Logging
 Imports Newtonsoft.Json
-Imports App = FW.AppFramework.Core
+Imports App = FW.AppFramework.App
 
 Namespace AppFramework.ExceptionHandlers.Handlers
     ''' <summary>

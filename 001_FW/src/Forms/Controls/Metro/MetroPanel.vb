@@ -2,7 +2,7 @@ Imports FW.Themes
 Imports FW.ExtensionMethods
 Namespace Forms.Controls.Metro
 
-    <System.ComponentModel.DefaultProperty(NameOf(BackTheme))>
+    <System.ComponentModel.DefaultProperty(NameOf(MetroPanel.BackTheme))>
     <System.Xml.Serialization.XmlType("VellaZa.Framework.Forms.Controls.Metro.MetroPanel")>
     Partial Public Class MetroPanel
         Inherits Panel

@@ -274,7 +274,7 @@ Namespace Forms.Controls.Metro
             ' Worked example: Width 382, a 200×100 image and a tab height of 35 give x = 191 − 100
             ' = 91 and y = 50 − 17 = 33, so the offset is (91, −|33 − 35|) = (91, −2). The Y
             ' offset is never positive.
-            WatermarkImageOffset = New Point(x, -Math.Abs(y - _tabHeight))
+            WatermarkImageOffset = New Point(x, -System.Math.Abs(y - _tabHeight))
             Return WatermarkImageOffset
         End Function
 

@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 Imports System.Drawing.Design
-Imports FW.Utility
+Imports FW.Utility.Image
 Imports FW.ExtensionMethods
 Imports System.Runtime.InteropServices
 Imports System.Security.Permissions

@@ -69,7 +69,7 @@ Partial Public Class KeyValueContainer
 
     ' With Unique set, every text change in the owner rebuilds the list, so a key just inserted
     ' drops out of it at once.
-    If (options And FW.Forms.Popup.KeyDescriptionOptions.Unique) = FW.Forms.Popup.KeyDescriptionOptions.Unique Then
+    If (options And FW.Forms.Controls.Popup.KeyDescriptionOptions.Unique) = FW.Forms.Controls.Popup.KeyDescriptionOptions.Unique Then
       If parentTextBox IsNot Nothing Then
         AddHandler parentTextBox.TextChanged, AddressOf parentTextBox_TextChanged
       ElseIf parentComboBox IsNot Nothing Then
@@ -150,7 +150,7 @@ Partial Public Class KeyValueContainer
 
     For Each kv As KeyDescription In keyValues
       'If a unique condition is set, continue if any item for Key is found in existing items
-      If (options And FW.Forms.Popup.KeyDescriptionOptions.Unique) = FW.Forms.Popup.KeyDescriptionOptions.Unique Then
+      If (options And FW.Forms.Controls.Popup.KeyDescriptionOptions.Unique) = FW.Forms.Controls.Popup.KeyDescriptionOptions.Unique Then
         ' Matching ignores case: both sides are upper-cased in the current UI culture, so an
         ' entered "f1" hides key "F1".
         If existingItems.Any(Function(existing) existing.ToUpper(Globalization.CultureInfo.CurrentUICulture) = kv.Key.ToUpper(Globalization.CultureInfo.CurrentUICulture)) Then

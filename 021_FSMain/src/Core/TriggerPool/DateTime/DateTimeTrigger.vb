@@ -100,22 +100,22 @@ Namespace Core.TriggerPool.DateTime
 
 #Region "Code"
 
-			If profile.CopyMode = Profile.CopyModes.None Then Return New ValidateResult(ValidateResult.ValidateStatuses.Fail, "Profile has no Copy Mode set.")
-			If profile.CopyMode = Profile.CopyModes.Simulate Then Return New ValidateResult(ValidateResult.ValidateStatuses.Fail, "Simulate mode not supported for Triggering; set to Copy or Move instead.")
+			If profile.CopyMode = Profile.CopyModes.None Then Return New ValidateResult(ValidateResult.ValidateStatuses.Failed, "Profile has no Copy Mode set.")
+			If profile.CopyMode = Profile.CopyModes.Simulate Then Return New ValidateResult(ValidateResult.ValidateStatuses.Failed, "Simulate mode not supported for Triggering; set to Copy or Move instead.")
 			If settingsCustom.Mode = DateTimeTriggerSettings.Modes.Elapsed Then
 				' Anything under 5 seconds fails; exactly 5 passes.
-				If settingsCustom.ElapsedTimeSpan.TotalSeconds < 5 Then Return New ValidateResult(ValidateResult.ValidateStatuses.Fail, "Elapsed time is set to 5 seconds or lower; please increase.")
+				If settingsCustom.ElapsedTimeSpan.TotalSeconds < 5 Then Return New ValidateResult(ValidateResult.ValidateStatuses.Failed, "Elapsed time is set to 5 seconds or lower; please increase.")
 			ElseIf settingsCustom.Mode = DateTimeTriggerSettings.Modes.Target Then
-				If settingsCustom.ActiveDays = DateTimeTriggerSettings.Days.None Then Return New ValidateResult(ValidateResult.ValidateStatuses.Fail, "No days are specified; please select at least one day to trigger upon.")
+				If settingsCustom.ActiveDays = DateTimeTriggerSettings.Days.None Then Return New ValidateResult(ValidateResult.ValidateStatuses.Failed, "No days are specified; please select at least one day to trigger upon.")
 				' Count includes disabled entries, so a list holding only disabled times passes
 				' this check.
-				If settingsCustom.Times.Count = 0 Then Return New ValidateResult(ValidateResult.ValidateStatuses.Fail, "Please enter at least one time to trigger upon for the selected days.")
+				If settingsCustom.Times.Count = 0 Then Return New ValidateResult(ValidateResult.ValidateStatuses.Failed, "Please enter at least one time to trigger upon for the selected days.")
 				Dim times As New List(Of Double)
 				For Each tc As DateTimeTriggerSettings.TimeComponent In settingsCustom.Times
 					If tc.IsEnabled Then
 						' Duplicates are compared by total seconds, among enabled times only. For
 						' example, two enabled 08:30:00 entries fail.
-						If Not times.Contains(tc.TimeSpan.TotalSeconds) Then times.Add(tc.TimeSpan.TotalSeconds) Else Return New ValidateResult(ValidateResult.ValidateStatuses.Fail, $"There is at least one duplicate time of '{tc.TimeSpan.ToString()}'.")
+						If Not times.Contains(tc.TimeSpan.TotalSeconds) Then times.Add(tc.TimeSpan.TotalSeconds) Else Return New ValidateResult(ValidateResult.ValidateStatuses.Failed, $"There is at least one duplicate time of '{tc.TimeSpan.ToString()}'.")
 					End If
 				Next
 			End If
@@ -141,7 +141,7 @@ Namespace Core.TriggerPool.DateTime
 			tmrElapsedTime.Enabled = False
 			settingsCustom.RepeatCount = 0
 			If state = ProfileTriggerData.States.Disabled Then Return False
-			If Not Validate(profile).Status = ValidateResult.ValidateStatuses.Pass Then
+			If Not Validate(profile).Status = ValidateResult.ValidateStatuses.OK Then
 				Startup.App.Logging.Add($"Trigger aborted due to {profile.Name} profile not being valid.", LogLevel.Warning, "Triggers")
 				Return False
 			End If
@@ -168,7 +168,7 @@ Namespace Core.TriggerPool.DateTime
 			' while it runs. Only a Failed result restarts it; otherwise the timer stays off until
 			' SetState runs.
 			tmrElapsedTime.Enabled = False
-			If Triggers.TriggerFired(_profileTriggerData) = TriggerFireResults.Failed Then tmrElapsedTime.Enabled = True
+			If Triggers.TriggerFired(_profileTriggerData) = Triggers.TriggerFiredResults.[Error] Then tmrElapsedTime.Enabled = True
 		End Sub
 
 		Private Sub tmrTargetTime_Elapsed(sender As Object, e As Timers.ElapsedEventArgs) Handles tmrTargetTime.Elapsed

@@ -17,7 +17,7 @@ Namespace Core.TriggerPool.UserIdle
 
 #Region "Fields"
 
-        Private _information As New Plugins.TriggerInformation("User Idle", New Version("1.1.0.0"), "D4E43E47-3454-481F-94F3-14481AE195B7", FS.Plugins.PluginType.Core, "System", "Alex Morgan")
+        Private _information As New Plugins.TriggerInformation("User Idle", New Version("1.1.0.0"), "D4E43E47-3454-481F-94F3-14481AE195B7", FS.Plugins.PluginType.Trigger, "System", "Alex Morgan")
         Private _capabilities As New Plugins.TriggerCapabilities(False)
         Private _profileTriggerData As Plugins.ProfileTriggerData
         Private _settings As New UserIdleTriggerSettings()
@@ -88,12 +88,12 @@ Namespace Core.TriggerPool.UserIdle
         End Function
 
         Public Function SetState(profile As Plugins.Profile, state As Plugins.ProfileTriggerData.States, reason As Plugins.ProfileTriggerData.StateReasons) As Boolean Implements ITrigger.SetState
-            If state = Plugins.ProfileTriggerData.States.Set Then
+            If state = Plugins.ProfileTriggerData.States.Enabled Then
                 ' The interval is copied only on Set, so a later edit takes effect at the next
                 ' Set.
                 userIdleComponent.Duration = _settings.Interval
                 userIdleComponent.Enabled = True
-            ElseIf state = Plugins.ProfileTriggerData.States.Reset Then
+            ElseIf state = Plugins.ProfileTriggerData.States.Disabled Then
                 userIdleComponent.Enabled = False
             End If
 

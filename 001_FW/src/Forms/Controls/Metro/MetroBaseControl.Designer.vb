@@ -1,0 +1,31 @@
+Namespace Forms.Controls.Metro
+    <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
+    Partial Class MetroBaseControl
+        Inherits System.Windows.Forms.UserControl
+
+        'UserControl-Modell überschreibt den Löschvorgang, um die Komponentenliste zu bereinigen.
+        <DebuggerNonUserCode()>
+        Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+            Try
+                If disposing AndAlso Subscription IsNot Nothing Then MetroBackend.RemoveSubscription(Subscription)
+                If disposing AndAlso components IsNot Nothing Then
+                    components.Dispose()
+                End If
+            Finally
+                MyBase.Dispose(disposing)
+            End Try
+        End Sub
+
+        'Wird vom Windows Form-Designer benötigt.
+        Private components As System.ComponentModel.IContainer
+
+        'Hinweis: Die folgende Prozedur ist für den Windows Form-Designer erforderlich.
+        'Das Bearbeiten ist mit dem Windows Form-Designer möglich.  
+        'Das Bearbeiten mit dem Code-Editor ist nicht möglich.
+        <DebuggerStepThrough()>
+        Private Sub InitializeComponent()
+            components = New ComponentModel.Container()
+            AutoScaleMode = AutoScaleMode.Font
+        End Sub
+    End Class
+End Namespace
