@@ -245,8 +245,11 @@ Public Class Item
     Return True
   End Function
 
+  ''' <summary>
+  ''' The path of the folder this rule sends files to (its parent folder's path).
+  ''' </summary>
   Friend Function GetFullPath() As String
-    Throw New NotImplementedException("Not actually been tested!")
+    Return If(_parent IsNot Nothing, _parent.GetFullPath(), "")
   End Function
 
 
@@ -280,7 +283,7 @@ Public Class Item
 
 End Class
 
-<FW.AppFramework.Plugins.PluginAttribute(FW.AppFramework.Plugins.PluginType.Method, FW.AppFramework.Plugins.PluginEditor.ContentManager, "05B219BF-4C51-4326-92EA-F758FDF8D1A4", "Classification", "1.12.0.0", "Sort files into a folder hierarchy based on portions of their path and filename.", "", "Metadata",
+<FW.AppFramework.Plugins.PluginAttribute(FW.AppFramework.Plugins.PluginType.Standard, FW.AppFramework.Plugins.PluginEditor.CustomEditor, "05B219BF-4C51-4326-92EA-F758FDF8D1A4", "Classification", "1.12.0.0", "Sort files into a folder hierarchy based on portions of their path and filename.", "", "Metadata",
                               GetType(Classification.Settings), "Jordan Avery", "https://filesieve.example/", True, True, False)>
 Public Class Plugin
   Implements FS.Plugins.Interfaces.IPlugin
@@ -308,8 +311,8 @@ Public Class Plugin
                                                                        .Documentation = "https://filesieve.example/documentation/method/classification",
                                                                        .Logo16 = My.Resources.text_tree
                                                                      }
-  Friend Property _capabilities() As FS.Plugins.Capabilities = New FS.Plugins.Capabilities(False, FS.Plugins.ProcessingModes.Move, FS.Plugins.Profile.CopyModes.All)
-  Public Property _settings() As Settings
+  Friend Property _capabilities() As FS.Plugins.Capabilities = New FS.Plugins.Capabilities(False, FS.Plugins.ProcessingModes.Stream, FS.Plugins.Profile.CopyModes.All)
+  Public Property _settings() As New Settings
   Friend Property _settingsEditor() As SettingsEditor
 
   Public ReadOnly Property Information As FS.Plugins.Information Implements FS.Plugins.Interfaces.IPlugin.Information
@@ -350,7 +353,7 @@ Public Class Plugin
     ' prep settings for use
     Method.Classification.Folder.SetupMetadata(Me._settings.Folders)
 
-    Return FW.AppFramework.Plugins.PluginInitializationResult.Success
+    Return FW.AppFramework.Plugins.PluginInitializationResult.OK
   End Function
 
   Public Function Validate(profile As FS.Plugins.Profile) As FS.Plugins.ValidateResult Implements FS.Plugins.Interfaces.IPlugin.Validate
@@ -369,9 +372,8 @@ Public Class Plugin
   End Sub
 
   Public Sub Process(sourceItem As FS.Plugins.SourceItem, item As FS.Plugins.Item) Implements FS.Plugins.Interfaces.IPlugin.Process
-    ' Rules are tested against the old file's extension only, whatever each item's Field is set
-    ' to.
-    Dim result = GetFolderMatch(Me._settings.Folders, item.OldFile.Extension)
+    ' Each rule is tested against the part of the old file's path its Field names.
+    Dim result = GetFolderMatch(Me._settings.Folders, item.OldFile.PathAndFilename)
     If result.Item1 IsNot Nothing Then
 
       ' Only the first item that has content text and a compiled content pattern decides. If its
@@ -382,8 +384,9 @@ Public Class Plugin
         ' see if it contains a content, and if it's valid, if so read the file and test the content against the regular expression
         If classificationItem.ContentText.IsNotEmpty AndAlso classificationItem.ContentMatchRegexOk Then
 
-          ' open the file
-          Using sr As New StreamReader(item.OldFile.PathAndFilename)
+          ' open the file; Binary reads each byte as one character (Latin-1) and matches the whole file
+          Dim isBinary = (classificationItem.ContentReadType = Classification.Item.ContentReadTypes.Binary)
+          Using sr As New StreamReader(item.OldFile.PathAndFilename, If(isBinary, System.Text.Encoding.GetEncoding(28591), System.Text.Encoding.UTF8), Not isBinary)
 
             Dim otherText As String = Nothing
             Dim newFilename As String = Nothing
@@ -392,7 +395,7 @@ Public Class Plugin
             While sr.Peek > -1
 
               ' read software file
-              otherText = If(classificationItem.MatchMultipleLines, sr.ReadToEnd, sr.ReadLine)
+              otherText = If(classificationItem.MatchMultipleLines OrElse isBinary, sr.ReadToEnd, sr.ReadLine)
 
               ' perform match
               Dim otherm As Match = classificationItem.ContentMatchRegex.Match(otherText)
@@ -468,11 +471,11 @@ Public Class Plugin
   End Sub
 
   Private Function Perform(Optional data As Object = Nothing) As FW.AppFramework.Plugins.PerformResult Implements FW.AppFramework.Plugins.IPlugin.Perform
-    ' This always reports HasError combined with NoAction.
-    Return (FW.AppFramework.Plugins.PerformResult.HasError Or FW.AppFramework.Plugins.PerformResult.NoAction)
+    ' Nothing to perform.
+    Return FW.AppFramework.Plugins.PerformResult.Unimplemented
   End Function
 
-  Sub ShuttingDown(sender As Object, e As System.EventArgs)
+  Sub ShuttingDown(sender As Object, e As System.EventArgs) Implements FW.AppFramework.Plugins.IPlugin.ShuttingDown
   End Sub
 
   ' **********************************************************************************************************************************************
@@ -480,24 +483,29 @@ Public Class Plugin
   ' **********************************************************************************************************************************************
   Private Function GetFolderMatch(folders As List(Of Folder), value As String) As ValueTuple(Of Folder, Match)
     ' Search is depth first: a folder's items are tried before its subfolders. A disabled folder's
-    ' items are skipped, but its subfolders are still searched.
+    ' items are skipped, but its subfolders are still searched. value is the full old path and
+    ' file name; each rule tests the part its Field names. A matching Disallow rule keeps its
+    ' folder from being used.
     For index = 0 To folders.Count - 1
       Dim folder = folders(index)
       If folder.IsEnabled Then
 
         ' run through the items and check if that matches that the filename
+        Dim allowed As Match = Nothing
         For itemIndex = 0 To folder.Items.Count - 1
           Dim item = folder.Items(itemIndex)
           If item.IsEnabled Then
 
             ' match rules
-            Dim m = item.RegEx.Match(value)
+            Dim m = item.RegEx.Match(GetFieldValue(value, item.Field))
             If m.Success Then
-              Return New ValueTuple(Of Folder, Match)(folder, m)
+              If item.MatchType = Classification.Item.MatchTypes.Disallow Then allowed = Nothing : Exit For
+              If allowed Is Nothing Then allowed = m
             End If
 
           End If
         Next
+        If allowed IsNot Nothing Then Return New ValueTuple(Of Folder, Match)(folder, allowed)
 
       End If
 
@@ -510,6 +518,24 @@ Public Class Plugin
     Next
     ' For a ValueTuple this is the default value, so callers test Item1 for Nothing.
     Return Nothing
+  End Function
+
+  ''' <summary>
+  ''' The part of a full path and file name that a rule's Field names, e.g. Extension ".jpg".
+  ''' </summary>
+  Friend Shared Function GetFieldValue(pathAndFilename As String, field As Item.Fields) As String
+    Select Case field
+      Case Item.Fields.PathFilenameExtension
+        Return pathAndFilename
+      Case Item.Fields.PathFilename
+        Return Path.Combine(Path.GetDirectoryName(pathAndFilename), Path.GetFileNameWithoutExtension(pathAndFilename))
+      Case Item.Fields.FilenameExtension
+        Return Path.GetFileName(pathAndFilename)
+      Case Item.Fields.Filename
+        Return Path.GetFileNameWithoutExtension(pathAndFilename)
+      Case Else
+        Return Path.GetExtension(pathAndFilename)
+    End Select
   End Function
 
   Private Function ValidateFolders(folders As List(Of Folder)) As ValueTuple(Of Boolean, String)

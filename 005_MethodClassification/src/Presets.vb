@@ -1,4 +1,4 @@
-Imports VellaZa.Framework
+Imports FW
 
 ''' <summary>
 ''' Shared builders for the default rule tree. Each Create method returns a new Folder whose Items

@@ -38,7 +38,7 @@ Public Class Startup
 
 		'- Create the Launchers main window.
 		Common.Forms._main = New Forms.Main
-		Startup.App.Run(Common.Forms.Main, AppForms.RegisterFormOptions.Default)
+		Startup.App.Run(Common.Forms.Main, AppForms.RegisterFormOptions.Auto)
 
 		' Reached only after Run returns.
 		Startup.App.Dispose()

@@ -1,15 +1,21 @@
 /*
  * fwwin32: a stand-in for the Windows DLLs that FW calls and that do not exist where FW runs on
- * Mono (uxtheme.dll, shlwapi.dll, shell32.dll). FW.dll.config maps those DLL names to this
- * library, which FW.vbproj builds next to FW.dll. It holds only the exports FW reaches:
+ * Mono (user32.dll, uxtheme.dll, shlwapi.dll, shell32.dll). FW.dll.config maps those DLL names
+ * to this library, which FW.vbproj builds next to FW.dll. It holds only the exports FW declares:
  *
  *   SetWindowTheme   (uxtheme)  there are no visual styles to switch: does nothing, S_OK.
  *   StrCmpLogicalW   (shlwapi)  compares as Explorer sorts names: digit runs by their value,
  *                               the rest without regard to case; returns -1, 0 or 1.
  *   SHGetFileInfo(W) (shell32)  there are no shell icons: fills nothing and returns 0, which
  *                               callers read as "no icon".
+ *   user32           there is no Win32 window manager behind the Mono windows: each call does
+ *                    nothing and answers as Windows does when nothing happened (0, NULL or
+ *                    FALSE); SendMessage returns 0, as Mono's own does. The exceptions: the
+ *                    shutdown block reason calls report success (there is no shutdown to hold
+ *                    up), and SetWindowPos, InvalidateRect, ReleaseCapture and DestroyIcon report
+ *                    success too.
  *
- * Strings arrive as UTF-16 (CharSet.Unicode / LPWStr).
+ * The strings StrCmpLogicalW reads arrive as UTF-16 (CharSet.Unicode / LPWStr).
  */
 #include <stdint.h>
 #include <stddef.h>
@@ -73,3 +79,56 @@ void *SHGetFileInfo(const WCHAR *pszPath, uint32_t dwFileAttributes, void *psfi,
 {
     return SHGetFileInfoW(pszPath, dwFileAttributes, psfi, cbFileInfo, uFlags);
 }
+
+/* ---- user32 ---- */
+
+typedef intptr_t LRESULT;
+typedef int BOOL;
+
+LRESULT SendMessage(void *hWnd, uint32_t Msg, intptr_t wParam, intptr_t lParam)
+{ (void)hWnd; (void)Msg; (void)wParam; (void)lParam; return 0; }
+LRESULT SendMessageW(void *hWnd, uint32_t Msg, intptr_t wParam, intptr_t lParam)
+{ return SendMessage(hWnd, Msg, wParam, lParam); }
+
+void *GetDC(void *hWnd) { (void)hWnd; return NULL; }
+int ReleaseDC(void *hWnd, void *hDC) { (void)hWnd; (void)hDC; return 0; }
+void *GetDesktopWindow(void) { return NULL; }
+BOOL GetWindowRect(void *hWnd, int32_t *lpRect)
+{ (void)hWnd; if (lpRect) { lpRect[0] = lpRect[1] = lpRect[2] = lpRect[3] = 0; } return 0; }
+BOOL InvalidateRect(void *hWnd, void *lpRect, BOOL bErase) { (void)hWnd; (void)lpRect; (void)bErase; return 1; }
+BOOL PrintWindow(void *hwnd, void *hdcBlt, uint32_t nFlags) { (void)hwnd; (void)hdcBlt; (void)nFlags; return 0; }
+BOOL MoveWindow(void *hWnd, int X, int Y, int nWidth, int nHeight, BOOL bRepaint)
+{ (void)hWnd; (void)X; (void)Y; (void)nWidth; (void)nHeight; (void)bRepaint; return 0; }
+BOOL SetWindowPos(void *hWnd, void *hWndInsertAfter, int X, int Y, int cx, int cy, uint32_t uFlags)
+{ (void)hWnd; (void)hWndInsertAfter; (void)X; (void)Y; (void)cx; (void)cy; (void)uFlags; return 1; }
+void *SetParent(void *hWndChild, void *hWndNewParent) { (void)hWndChild; (void)hWndNewParent; return NULL; }
+BOOL ReleaseCapture(void) { return 1; }
+int GetWindowLong(void *hWnd, int nIndex) { (void)hWnd; (void)nIndex; return 0; }
+int SetWindowLong(void *hWnd, int nIndex, int dwNewLong) { (void)hWnd; (void)nIndex; (void)dwNewLong; return 0; }
+BOOL SetLayeredWindowAttributes(void *hwnd, uint32_t crKey, uint8_t bAlpha, uint32_t dwFlags)
+{ (void)hwnd; (void)crKey; (void)bAlpha; (void)dwFlags; return 0; }
+void *CreateWindowEx(uint32_t dwExStyle, const WCHAR *lpClassName, const WCHAR *lpWindowName, uint32_t dwStyle,
+                     int x, int y, int nWidth, int nHeight, void *hWndParent, void *hMenu, void *hInstance, void *lpParam)
+{ (void)dwExStyle; (void)lpClassName; (void)lpWindowName; (void)dwStyle; (void)x; (void)y; (void)nWidth; (void)nHeight;
+  (void)hWndParent; (void)hMenu; (void)hInstance; (void)lpParam; return NULL; }
+BOOL GetCursorPos(int32_t *lpPoint) { (void)lpPoint; return 0; }
+uint32_t RegisterWindowMessage(const WCHAR *lpString) { (void)lpString; return 0; }
+BOOL RegisterHotKey(void *hWnd, int id, uint32_t fsModifiers, uint32_t vk) { (void)hWnd; (void)id; (void)fsModifiers; (void)vk; return 0; }
+BOOL UnregisterHotKey(void *hWnd, int id) { (void)hWnd; (void)id; return 0; }
+int GetScrollPos(void *hWnd, int nBar) { (void)hWnd; (void)nBar; return 0; }
+BOOL GetScrollInfo(void *hwnd, int fnBar, void *lpsi) { (void)hwnd; (void)fnBar; (void)lpsi; return 0; }
+int SetScrollInfo(void *hwnd, int fnBar, void *lpsi, BOOL fRedraw) { (void)hwnd; (void)fnBar; (void)lpsi; (void)fRedraw; return 0; }
+BOOL AddClipboardFormatListener(void *hwnd) { (void)hwnd; return 0; }
+BOOL RemoveClipboardFormatListener(void *hwnd) { (void)hwnd; return 0; }
+BOOL ShutdownBlockReasonCreate(void *hWnd, const WCHAR *pwszReason) { (void)hWnd; (void)pwszReason; return 1; }
+BOOL ShutdownBlockReasonDestroy(void *hWnd) { (void)hWnd; return 1; }
+BOOL ShutdownBlockReasonQuery(void *hWnd, WCHAR *pwszBuff, uint32_t *pcchBuff)
+{ (void)hWnd; (void)pwszBuff; if (pcchBuff) *pcchBuff = 0; return 0; }
+BOOL LockWorkStation(void) { return 0; }
+BOOL DestroyIcon(void *hIcon) { (void)hIcon; return 1; }
+int DrawText(void *hDC, const WCHAR *lpString, int nCount, int32_t *lpRect, uint32_t uFormat)
+{ (void)hDC; (void)lpString; (void)nCount; (void)lpRect; (void)uFormat; return 0; }
+BOOL GetLastInputInfo(void *plii) { (void)plii; return 0; }
+void *GetSystemMenu(void *hWnd, BOOL bRevert) { (void)hWnd; (void)bRevert; return NULL; }
+BOOL AppendMenu(void *hMenu, uint32_t uFlags, uintptr_t uIDNewItem, const WCHAR *lpNewItem)
+{ (void)hMenu; (void)uFlags; (void)uIDNewItem; (void)lpNewItem; return 0; }

@@ -104,8 +104,6 @@ Namespace AppFramework
         _parameters = New Parameters(If(args, New String() {}), parameterSwitches)
       End If
 
-      Core._parent = Me
-
       ' Only a date passed by the caller can expire the program.
       If expiryDate.HasValue AndAlso Date.Now > expiryDate.Value Then
         _state = AppState.Expired
@@ -473,6 +471,7 @@ Namespace AppFramework
     ''' Attaches the handlers chosen by Exceptions.Handler and CatchFirstChanceExceptions.
     ''' </summary>
     Private Sub SetupExceptionHandlers()
+      Core._parent = Me
       Select Case _exceptions.Handler
         Case ExceptionsSettings.HandlingMode.MantisBT
           AddHandler Application.ThreadException, AddressOf MantisBT.CatchException

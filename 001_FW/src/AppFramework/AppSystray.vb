@@ -41,7 +41,7 @@ Namespace AppFramework
         If value = Enabled Then Exit Property
         If value Then
           _notifyIcon = New NotifyIcon() With {
-            .Text = Left(_parent.Settings.Application.NameReadable, 63),
+            .Text = Strings.Left(_parent.Settings.Application.NameReadable, 63),
             .Icon = If(_parent.MainForm IsNot Nothing AndAlso _parent.MainForm.Icon IsNot Nothing, _parent.MainForm.Icon, Drawing.SystemIcons.Application),
             .Visible = True
           }

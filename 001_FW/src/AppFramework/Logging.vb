@@ -429,6 +429,11 @@ Namespace AppFramework
       Warning
 
       ''' <summary>
+      ''' Represents a log type that indicates an error after which the application can continue.
+      ''' </summary>
+      [Error]
+
+      ''' <summary>
       ''' Represents a log type that indicates serious event errors where the application must stop, such as an error in the configuration file.
       ''' </summary>
       Fatal

@@ -58,6 +58,37 @@ Public Module ArrayExtensions
     Public Function IsNotEmpty(ByVal aList As ICollection) As Boolean
         Return Not IsEmpty(aList)
     End Function
+    
+    ''' <summary>
+    '''     Picks an item of the list at random, as a T (Nothing for an empty list)
+    ''' </summary>
+    <Extension()> _
+    Public Function GetRandomElement(Of T)(ByVal aList As IList) As T
+        If aList Is Nothing OrElse aList.Count = 0 Then Return Nothing
+        Return DirectCast(aList(Utility.Randomisation.Random.Next(0, aList.Count)), T)
+    End Function
+    
+    ''' <summary>
+    '''     Keeps the first count items of the list and removes the rest
+    ''' </summary>
+    ''' <returns>The number of items removed</returns>
+    <Extension()> _
+    Public Function KeepFirst(Of T)(ByVal aList As List(Of T), ByVal count As Integer) As Integer
+        If aList Is Nothing OrElse aList.Count <= count Then Return 0
+        If count < 0 Then count = 0
+        Dim removed As Integer = aList.Count - count
+        aList.RemoveRange(count, removed)
+        Return removed
+    End Function
+    
+    ''' <summary>
+    '''     Sets every element of the array to its default value (zero for bytes)
+    ''' </summary>
+    <Extension()> _
+    Public Sub Clear(ByVal aArray As Array)
+        If aArray Is Nothing Then Return
+        Array.Clear(aArray, 0, aArray.Length)
+    End Sub
 End Module
 
 End Namespace

@@ -225,4 +225,20 @@ Namespace ExtensionMethods
 #End Region
 
   End Module
+
+  ''' <summary>
+  ''' Extensions for <see cref="System.IO.FileAttributes"/>.
+  ''' </summary>
+  Public Module FileAttributesExtensions
+
+    ''' <summary>
+    ''' The read-only, hidden, system and archive attributes as "RHSA", each one not set written as
+    ''' <paramref name="placeholder"/> (ReadOnly Or Archive with "-" gives "R--A").
+    ''' </summary>
+    <Extension>
+    Public Function ToAbbreviatedString(attributes As System.IO.FileAttributes, Optional placeholder As String = "-") As String
+      Return IO.File.GetFileAttributesAsAbbreviatedString(attributes, IO.File.FileAttributesOption.DefaultAttributes, placeholder)
+    End Function
+
+  End Module
 End Namespace

@@ -32,9 +32,12 @@ Namespace ExtensionMethods
             Return Path.GetDirectoryName(value)
         End Function
 
+        ''' <summary>
+        ''' Gets the last part of a path (see <see cref="IO.Path.GetLastPath"/>).
+        ''' </summary>
         <Runtime.CompilerServices.Extension()>
         Public Function GetLastPath(ByVal value As String) As String
-            Return FileSystem.IO.Path.GetLastPath(value)
+            Return FW.IO.Path.GetLastPath(value)
         End Function
 
     End Module

@@ -9,9 +9,9 @@ Public Module ProgressBarExtensions
     <System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Advanced)>
     <System.Xml.Serialization.XmlType("VellaZa.Framework.ExtensionMethods.ProgressBarExtensions.ProgressState")>
     Public Enum ProgressState As Integer
-        Normal = 1
+        Running = 1
         [Error] = 2
-        Pause = 3
+        Paused = 3
     End Enum
 
     <Extension()>

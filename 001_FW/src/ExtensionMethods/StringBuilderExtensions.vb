@@ -13,6 +13,7 @@ Public Module StringBuilderExtensions
         ''' <param name="length">The number of characters to remove.</param>
         ''' <param name="startIndex">The position to start removing from.</param>
         ''' <returns>The substring as a <see cref="System.String"/>.</returns>
+        <Runtime.CompilerServices.Extension()>
         Public Function RemoveRight(ByVal value As StringBuilder,
                                     Optional ByVal length As Integer = 2, Optional ByVal startIndex As Integer = 0) As String
         If value Is Nothing Then

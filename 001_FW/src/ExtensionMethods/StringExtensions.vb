@@ -227,6 +227,55 @@ Namespace ExtensionMethods
         End Function
 
         ''' <summary>
+        ''' True for Nothing or "". With trim True, text of nothing but whitespace counts as empty too.
+        ''' </summary>
+        <Extension()>
+        Public Function IsEmpty(text As String, trim As Boolean) As Boolean
+
+            If text Is Nothing Then
+                Return True
+            ElseIf trim Then
+                Return text.Trim.Length = 0
+            End If
+
+            Return text.Length = 0
+
+        End Function
+
+        <Extension()>
+        Public Function IsEmpty(text As String) As Boolean
+
+            Return text Is Nothing OrElse text.Length = 0
+
+        End Function
+
+        <Extension()>
+        Public Function IsNotEmpty(text As String, trim As Boolean) As Boolean
+
+            Return Not IsEmpty(text, trim)
+
+        End Function
+
+        <Extension()>
+        Public Function IsNotEmpty(text As String) As Boolean
+
+            Return Not IsEmpty(text)
+
+        End Function
+
+        ''' <summary>
+        ''' Returns emptyValue when the text is Nothing or ""; otherwise notEmptyValue, or the text
+        ''' itself when notEmptyValue is Nothing.
+        ''' </summary>
+        <Extension()>
+        Public Function IfEmpty(text As String, emptyValue As String, Optional notEmptyValue As String = Nothing) As String
+
+            If IsEmpty(text) Then Return emptyValue
+            Return If(notEmptyValue, text)
+
+        End Function
+
+        ''' <summary>
         ''' Repeats the specified string multiple times, putting them together in a group.
         ''' Calling a function is used to prevent unwanted operator precedence calculations in VB.NET
         ''' </summary>
@@ -289,6 +338,21 @@ Namespace ExtensionMethods
             ' RelativeOrAbsolute accepts most text as a relative Uri, so Nothing is returned only
             ' for text Uri rejects outright, such as Nothing itself.
             If Uri.TryCreate(text, UriKind.RelativeOrAbsolute, result) Then Return result
+            Return Nothing
+
+        End Function
+
+        ''' <summary>
+        ''' Returns a URI of the given kind from the text. With suppressErrors True, text that is not
+        ''' a valid URI gives Nothing; with False, the Uri constructor's exception reaches the caller.
+        ''' </summary>
+        <Extension()>
+        Public Function ToUri(text As String, suppressErrors As Boolean, uriKind As UriKind) As Uri
+
+            If Not suppressErrors Then Return New Uri(text, uriKind)
+
+            Dim result As Uri = Nothing
+            If Uri.TryCreate(text, uriKind, result) Then Return result
             Return Nothing
 
         End Function
@@ -1451,6 +1515,350 @@ Namespace ExtensionMethods
         Public Function SizeOnDisk(fileName As String) As (Successful As Boolean, Size As Int64)
 
             Return IO.File.FileSize(fileName)
+
+        End Function
+
+        ''' <summary>
+        ''' Saves the text to a file without blocking the caller.
+        ''' </summary>
+        ''' <returns>Item1 True if the file was written, Item2 the error message if not.</returns>
+        <Extension()>
+        Public Function ToFileAsync(value As String, fileName As String) As Task(Of (Successful As Boolean, ErrorMessage As String))
+
+            Return Task.Run(Function() IO.File.ToFile(fileName, value))
+
+        End Function
+
+        ''' <summary>
+        ''' Puts the text on the clipboard in the given format, trying up to attempts times while
+        ''' another process holds the clipboard.
+        ''' </summary>
+        ''' <returns>Item1 True if the text was set, Item2 an error message if not.</returns>
+        <Extension()>
+        Public Function ToClipboard(value As String, format As TextDataFormat, attempts As Integer) As (Success As Boolean, ErrorMessage As String)
+
+            If Clipboard.SetText(value, format, attempts) Then Return (True, Nothing)
+            Return (False, "The clipboard could not be opened.")
+
+        End Function
+
+        ''' <summary>
+        ''' Puts the text on the clipboard as Unicode text, trying up to attempts times.
+        ''' </summary>
+        <Extension()>
+        Public Function ToClipboard(value As String, attempts As Integer) As (Success As Boolean, ErrorMessage As String)
+
+            Return ToClipboard(value, TextDataFormat.UnicodeText, attempts)
+
+        End Function
+
+        ''' <summary>
+        ''' Escapes the characters Markdown gives a meaning to (\ ` * _ { } [ ] ( ) # + - . ! | &lt; &gt;) with a
+        ''' backslash, so the text shows as written. Nothing stays Nothing.
+        ''' </summary>
+        <Extension()>
+        Public Function ToEscapedMarkdown(text As String) As String
+
+            If IsEmpty(text) Then Return text
+
+            Const specials As String = "\`*_{}[]()#+-.!|<>"
+            Dim result As New StringBuilder(text.Length * 2)
+            For Each c As Char In text
+                If specials.IndexOf(c) >= 0 Then result.Append("\"c)
+                result.Append(c)
+            Next
+            Return result.ToString
+
+        End Function
+
+        ''' <summary>
+        ''' Puts prefix before every line of the text, e.g. "> " to quote it.
+        ''' </summary>
+        <Extension()>
+        Public Function PrefixEachLine(text As String, prefix As String) As String
+
+            If text Is Nothing Then Return Nothing
+
+            Dim lines As String() = text.Replace(vbCrLf, vbLf).Replace(vbCr, vbLf).Split(New Char() {ChrW(10)})
+            Return String.Join(Environment.NewLine, lines.Select(Function(line) prefix & line))
+
+        End Function
+
+        ''' <summary>
+        ''' Replaces only the first occurrence of find (case-sensitive); text without it comes back unchanged.
+        ''' </summary>
+        <Extension()>
+        Public Function ReplaceFirst(text As String, find As String, replaceWith As String) As String
+
+            If IsEmpty(text) OrElse IsEmpty(find) Then Return text
+
+            Dim index As Integer = text.IndexOf(find, StringComparison.Ordinal)
+            If index < 0 Then Return text
+            Return text.Substring(0, index) & replaceWith & text.Substring(index + find.Length)
+
+        End Function
+
+        ''' <summary>
+        ''' As <see cref="SubstituteIllegalCharacters(String)"/>; with removeCharacters True every character
+        ''' a file name can't hold is dropped instead, so "C:\" gives "C".
+        ''' </summary>
+        <Extension()>
+        Public Function SubstituteIllegalCharacters(value As String, removeCharacters As Boolean) As String
+
+            If Not removeCharacters Then Return SubstituteIllegalCharacters(value)
+            If value Is Nothing Then Return Nothing
+
+            Return New String(value.Where(Function(c) Array.IndexOf(IO.File.IllegalFilenameCharacters, c) < 0).ToArray)
+
+        End Function
+
+        ''' <summary>
+        ''' The root of the path: "C:\Music\Rock" gives "C:\", "\\server\share\x" gives "\\server\share";
+        ''' a relative path gives "".
+        ''' </summary>
+        <Extension()>
+        Public Function GetRootPath(path As String) As String
+
+            If IsEmpty(path) Then Return String.Empty
+
+            Try
+                Return If(System.IO.Path.GetPathRoot(path), String.Empty)
+            Catch ex As Exception
+                Return String.Empty
+            End Try
+
+        End Function
+
+        ''' <summary>
+        ''' The component of the path at the given position counted from the start, 1 being the root:
+        ''' for "C:\Music\Rock" 1 gives "C:", 2 "Music" and 3 "Rock". A position past the path's depth gives
+        ''' what fallback says.
+        ''' </summary>
+        <Extension()>
+        Public Function GetPathComponentFromStart(path As String, index As Integer, fallback As PathComponentFallback, defaultValue As String) As String
+
+            Dim components As String() = If(path, String.Empty).Split(New Char() {"\"c, "/"c}, StringSplitOptions.RemoveEmptyEntries)
+            If index >= 1 AndAlso index <= components.Length Then Return components(index - 1)
+
+            Return If(fallback = PathComponentFallback.DefaultValue, defaultValue, String.Empty)
+
+        End Function
+
+        ''' <summary>
+        ''' What <see cref="GetPathComponentFromStart"/> gives for a position the path doesn't have.
+        ''' </summary>
+        Public Enum PathComponentFallback As Integer
+            ''' <summary>An empty string.</summary>
+            Empty = 0
+            ''' <summary>The defaultValue passed in.</summary>
+            DefaultValue = 1
+        End Enum
+
+        ''' <summary>
+        ''' Opens the file with the program registered for it, without blocking the caller.
+        ''' </summary>
+        ''' <returns>Item1 True if it was started, Item2 the error message if not.</returns>
+        <Extension()>
+        Public Function LaunchAsync(fileName As String) As Task(Of (Successful As Boolean, ErrorMessage As String))
+
+            Return Task.Run(Function()
+                                Dim result = Shell.Launch(fileName)
+                                Return (result.Item1, result.Item2)
+                            End Function)
+
+        End Function
+
+        ''' <summary>
+        ''' Opens the folder in the file manager without blocking the caller (see <see cref="ExploreDirectory"/>).
+        ''' </summary>
+        <Extension()>
+        Public Function ExploreDirectoryAsync(path As String, Optional preSelect As Boolean = False) As Task(Of (Successful As Boolean, ErrorMessage As String))
+
+            Return Task.Run(Function() IO.Directory.Explore(path, preSelect))
+
+        End Function
+
+        ''' <summary>
+        ''' Loads the file as an image without blocking the caller.
+        ''' </summary>
+        ''' <returns>Item1 the image (Nothing if it couldn't be loaded), Item2 the error message then.</returns>
+        <Extension()>
+        Public Function LoadAsImageAsync(fileName As String, Optional convertToPixelFormat As PixelFormat = PixelFormat.Undefined) As Task(Of (Image As Image, ErrorMessage As String))
+
+            Return Task.Run(Function()
+                                Dim image As Image = IO.File.LoadImage(fileName, convertToPixelFormat)
+                                Return (image, If(image Is Nothing, $"'{fileName}' could not be loaded as an image.", Nothing))
+                            End Function)
+
+        End Function
+
+        ''' <summary>
+        ''' Loads the file as text without blocking the caller (see <see cref="LoadAsString"/>).
+        ''' </summary>
+        <Extension()>
+        Public Function LoadAsStringAsync(fileName As String, Optional defaultString As String = Nothing) As Task(Of (Text As String, ErrorMessage As String))
+
+            Return Task.Run(Function() IO.File.LoadString(fileName, defaultString))
+
+        End Function
+
+        ''' <summary>
+        ''' True when the text starts with any of the values; ignoreCase compares without regard to case.
+        ''' </summary>
+        <Extension()>
+        Public Function StartsWith(text As String, values As String(), ignoreCase As Boolean) As Boolean
+
+            If values Is Nothing OrElse values.Length = 0 Then
+                Throw New ArgumentException("values cannot be null (Nothing in Visual Basic) or empty.", NameOf(values))
+            End If
+
+            For Each v As String In values
+                If text.StartsWith(v, ignoreCase, Globalization.CultureInfo.InvariantCulture) Then Return True
+            Next
+
+            Return False
+
+        End Function
+
+        ''' <summary>
+        ''' The text without the given ending, when it ends with it (case-sensitive); "C:\Data\" with "\" gives "C:\Data".
+        ''' </summary>
+        <Extension()>
+        Public Function RemoveIfEndsWith(text As String, ending As String) As String
+
+            If IsEmpty(text) OrElse IsEmpty(ending) Then Return text
+            If text.EndsWith(ending, StringComparison.Ordinal) Then Return text.Substring(0, text.Length - ending.Length)
+            Return text
+
+        End Function
+
+        ''' <summary>
+        ''' The text without the given start, when it starts with it (case-sensitive); "\Music" with "\" gives "Music".
+        ''' </summary>
+        <Extension()>
+        Public Function RemoveIfStartsWith(text As String, start As String) As String
+
+            If IsEmpty(text) OrElse IsEmpty(start) Then Return text
+            If text.StartsWith(start, StringComparison.Ordinal) Then Return text.Substring(start.Length)
+            Return text
+
+        End Function
+
+        ''' <summary>
+        ''' The text cut to at most length characters (no ellipsis); a length of 0 or less gives "".
+        ''' </summary>
+        <Extension()>
+        Public Function MaxLength(text As String, length As Integer) As String
+
+            If text Is Nothing Then Return Nothing
+            If length <= 0 Then Return String.Empty
+            Return If(text.Length <= length, text, text.Substring(0, length))
+
+        End Function
+
+        ''' <summary>
+        ''' The path one folder up: "C:\Music\Rock\" and "C:\Music\Rock" both give "C:\Music". A root has no parent,
+        ''' and gives Nothing.
+        ''' </summary>
+        <Extension()>
+        Public Function BackOnePath(path As String) As String
+
+            If IsEmpty(path) Then Return path
+            Dim trimmed As String = path.TrimEnd("\"c, "/"c)
+            If trimmed.Length = 0 Then Return Nothing
+            If trimmed.EndsWith(":") Then trimmed &= System.IO.Path.DirectorySeparatorChar
+            Return System.IO.Path.GetDirectoryName(trimmed)
+
+        End Function
+
+        ''' <summary>
+        ''' The component of the path at the given position counted from the start, "" past the path's depth.
+        ''' </summary>
+        <Extension()>
+        Public Function GetPathComponentFromStart(path As String, index As Integer) As String
+
+            Return GetPathComponentFromStart(path, index, PathComponentFallback.Empty, String.Empty)
+
+        End Function
+
+        ''' <summary>
+        ''' Reads "x,y" (also "x;y" or "x y") as a point. Text that isn't two whole numbers throws a FormatException.
+        ''' </summary>
+        <Extension()>
+        Public Function ToPoint(text As String) As Point
+
+            If text Is Nothing Then Throw New ArgumentNullException(NameOf(text))
+            Dim parts As String() = text.Split(New Char() {","c, ";"c, " "c}, StringSplitOptions.RemoveEmptyEntries)
+            If parts.Length <> 2 Then Throw New FormatException($"'{text}' is not a point written as x,y.")
+            Return New Point(Integer.Parse(parts(0).Trim, Globalization.CultureInfo.InvariantCulture), Integer.Parse(parts(1).Trim, Globalization.CultureInfo.InvariantCulture))
+
+        End Function
+
+        ''' <summary>
+        ''' Picks one of the entries of the text at random (see <see cref="Utility.Randomisation.Pick(String, String, String)"/>).
+        ''' </summary>
+        <Extension()>
+        Public Function Pick(text As String, Optional splitOn As String = vbCrLf, Optional encodeLineFeeds As String = "|") As String
+
+            Return Utility.Randomisation.Pick(text, splitOn, encodeLineFeeds)
+
+        End Function
+
+        ''' <summary>
+        ''' Opens the file with the program registered for it.
+        ''' </summary>
+        ''' <returns>Item1 True if it was started, Item2 the error message if not.</returns>
+        <Extension()>
+        Public Function Launch(fileName As String) As (Successful As Boolean, ErrorMessage As String)
+
+            Dim result = Shell.Launch(fileName)
+            Return (result.Item1, result.Item2)
+
+        End Function
+
+        ''' <summary>
+        ''' The full paths of the folder's subfolders, at every depth; Nothing when the folder can't be read.
+        ''' </summary>
+        <Extension()>
+        Public Function GetDirectories(path As String) As List(Of String)
+
+            Try
+                Return System.IO.Directory.GetDirectories(path, "*", SearchOption.AllDirectories).ToList
+            Catch ex As Exception
+                Return Nothing
+            End Try
+
+        End Function
+
+        ''' <summary>
+        ''' Lists the folder's files at every depth (see <see cref="IO.Directory.GetFilesFast"/>).
+        ''' </summary>
+        <Extension()>
+        Public Function GetFilesFast(path As String, Optional searchPattern As String = "*") As IO.Directory.FileItems
+
+            Return IO.Directory.GetFilesFast(path, searchPattern)
+
+        End Function
+
+        ''' <summary>
+        ''' The file name with another extension (see <see cref="System.IO.Path.ChangeExtension"/>); Nothing removes it.
+        ''' </summary>
+        <Extension()>
+        Public Function ChangeExtension(fileName As String, extension As String) As String
+
+            Return System.IO.Path.ChangeExtension(fileName, extension)
+
+        End Function
+
+        ''' <summary>
+        ''' True when the name, or any folder name in the path, is one Windows keeps for a device, such as CON, NUL,
+        ''' COM1 or LPT1 (with or without an extension).
+        ''' </summary>
+        <Extension()>
+        Public Function IsReservedFileName(fileName As String) As Boolean
+
+            If IsEmpty(fileName, True) Then Return False
+            Return fileName.Split(New Char() {"\"c, "/"c}).Any(Function(part) IO.File.IsReservedName(part))
 
         End Function
 

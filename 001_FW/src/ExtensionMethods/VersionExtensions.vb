@@ -16,6 +16,7 @@ Namespace ExtensionMethods
         ''' <param name="version">The <see cref="Version"/> instance.</param>
         ''' <param name="value">The <see cref="Version"/> to compare to.</param>
         ''' <returns><c>true</c> if <paramref name="version"/> is greater than <paramref name="value"/>; otherwise <c>false</c>.</returns>
+        <Runtime.CompilerServices.Extension()>
         Public Function IsGreaterThan(ByVal version As Version, ByVal value As Version) As Boolean
             ' Nothing is never greater than anything, the opposite case of IsLesserThan.
             Return If(version Is Nothing, False, version > value)
@@ -30,6 +31,7 @@ Namespace ExtensionMethods
         ''' <param name="version">The <see cref="Version"/> instance.</param>
         ''' <param name="value">The <see cref="Version"/> to compare to.</param>
         ''' <returns><c>true</c> if <paramref name="version"/> is less than <paramref name="value"/>; otherwise <c>false</c>.</returns>
+        <Runtime.CompilerServices.Extension()>
         Public Function IsLesserThan(ByVal version As Version, ByVal value As Version) As Boolean
             ' Nothing counts as lower than any value, so IsLesserThan(Nothing, Nothing) is True.
             Return If(version Is Nothing, True, version < value)
@@ -43,6 +45,7 @@ Namespace ExtensionMethods
         ''' </summary>
         ''' <param name="value">The <see cref="Version"/> instance.</param>
         ''' <returns>A formatted <see cref="Version"/> representation.</returns>
+        <Runtime.CompilerServices.Extension()>
         Public Function TrimZeroesToString(ByVal value As Version) As String
             If IsEmpty(value) Then
                 Throw New ArgumentNullException(NameOf(value), String.Format("{0} is null (Nothing in Visual Basic).", NameOf(value)))
@@ -63,6 +66,7 @@ Namespace ExtensionMethods
         ''' </summary>
         ''' <param name="version">The <see cref="Version"/> instance.</param>
         ''' <returns><c>true</c> if <paramref name="version"/> is empty; otherwise <c>false</c>.</returns>
+        <Runtime.CompilerServices.Extension()>
         Public Function IsEmpty(ByVal version As Version) As Boolean
             Return If(version Is Nothing, True, version.Major = 0 AndAlso version.Minor = 0 AndAlso version.Build = 0 AndAlso version.Revision = 0)
         End Function
@@ -75,6 +79,7 @@ Namespace ExtensionMethods
         ''' </summary>
         ''' <param name="version">The <see cref="Version"/> instance.</param>
         ''' <returns><c>true</c> if <paramref name="version"/> is not empty; otherwise <c>false</c>.</returns>
+        <Runtime.CompilerServices.Extension()>
         Public Function IsNotEmpty(ByVal version As Version) As Boolean
             ' There is no Nothing branch here, unlike IsEmpty, so callers must pass an instance;
             ' 0.0 returns True because its unset parts are -1.

@@ -118,7 +118,7 @@ Namespace IO
                     Me.FileName = System.IO.Path.GetFileName(fullName)
                     Me.Path = System.IO.Path.GetDirectoryName(fullName)
                     If Me.Path Is Nothing Then Me.Path = String.Empty
-                    Me.PathName = IO.Path.GetLastPath(Me.Path)
+                    Me.PathName = Me.Path.GetLastPath()
                     Me.Name = System.IO.Path.GetFileNameWithoutExtension(fullName)
                     Me.Extension = System.IO.Path.GetExtension(fullName)
                     Me.ExtensionNoDot = If(Me.Extension.StartsWith("."), Me.Extension.Substring(1), Me.Extension)

@@ -109,6 +109,19 @@ Namespace IO
         End Function
 
         ''' <summary>
+        ''' Counts the files in the folder and all its subfolders.
+        ''' </summary>
+        ''' <returns>The number of files; -1 when the folder is missing or can't be read.</returns>
+        Public Shared Function GetFileCount(ByVal path As String) As Long
+            If path Is Nothing OrElse path.Length = 0 OrElse Not System.IO.Directory.Exists(path) Then Return -1
+            Try
+                Return System.IO.Directory.EnumerateFiles(path, "*", SearchOption.AllDirectories).LongCount()
+            Catch ex As Exception
+                Return -1
+            End Try
+        End Function
+
+        ''' <summary>
         ''' Copies the folder with everything in it. Files that exist in the destination are replaced.
         ''' </summary>
         Public Shared Function Copy(ByVal source As String, ByVal destination As String) As (Successful As Boolean, ErrorMessage As String)

@@ -33,6 +33,12 @@ Namespace IO
                 UseDefaultsIfFileNotFound = 16
                 ''' <summary>Loading a file that does not exist throws <see cref="System.IO.FileNotFoundException"/>.</summary>
                 ThrowIfFileNotFound = 32
+                ''' <summary>Same as Indented.</summary>
+                <System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)>
+                Formatted = Indented
+                ''' <summary>Same as Indented.</summary>
+                <System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)>
+                FormatJson = Indented
             End Enum
 
             ''' <summary>

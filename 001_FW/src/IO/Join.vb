@@ -230,7 +230,7 @@ Namespace IO
       ' of the next parts of the same file.
 
       Dim formatstring As String = Nothing
-      Dim filename As String = Path.GetFileNameWithoutExtension(Me.InputFile)
+      Dim filename As String = System.IO.Path.GetFileNameWithoutExtension(Me.InputFile)
       Dim numerical_int As Int32 = Nothing
 
       ' Find the index of the "PART##### or ####" string
@@ -261,10 +261,10 @@ Namespace IO
       numerical_int += 1
 
       ' Set the folder on which to operate
-      Dim fullPath As String = Path.GetDirectoryName(Me.InputFile)
+      Dim fullPath As String = System.IO.Path.GetDirectoryName(Me.InputFile)
       ' The extension comes from InputFile and is reused for every part, so all parts must share
       ' it.
-      Dim FileExtension As String = Path.GetExtension(Me.InputFile)
+      Dim FileExtension As String = System.IO.Path.GetExtension(Me.InputFile)
 
       ' Set the maximum number of files to examine.
       ' This is just to avoid crashing the program if something goes wrong.
@@ -275,7 +275,7 @@ Namespace IO
       ' Numbers wider than the pad just use more digits, as in 1000.
       For i As Integer = 1 To maxFiles
         ' Format the file names.
-        sTestFile = Path.Combine(fullPath, formatstring.Replace("?", i.ToString(New String("0"c, numerical_int)))) & FileExtension
+        sTestFile = System.IO.Path.Combine(fullPath, formatstring.Replace("?", i.ToString(New String("0"c, numerical_int)))) & FileExtension
 
         ' The search stops at the first missing number, so a gap ends the list even if later parts
         ' exist.

@@ -236,11 +236,12 @@ Public Class User32
             End Function
 
             ''' <summary>
-            ''' pwszBuff is written back into the caller's string, which must already be
-            ''' pcchBuff characters long; Nothing asks only for the size needed.
+            ''' The reason is written into the caller's string, which must already be pcchBuff
+            ''' characters long (a Unicode string is passed pinned, not copied); Nothing asks only
+            ''' for the size needed.
             ''' </summary>
             <DllImport("user32.dll", CharSet:=CharSet.Unicode, SetLastError:=True)>
-            Public Shared Function ShutdownBlockReasonQuery(ByVal hWnd As IntPtr, <MarshalAs(UnmanagedType.VBByRefStr)> ByRef pwszBuff As String, ByRef pcchBuff As UInteger) As Boolean
+            Public Shared Function ShutdownBlockReasonQuery(ByVal hWnd As IntPtr, ByVal pwszBuff As String, ByRef pcchBuff As UInteger) As Boolean
             End Function
 
             <DllImport("user32.dll", SetLastError:=True)>

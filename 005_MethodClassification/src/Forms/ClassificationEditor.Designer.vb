@@ -539,7 +539,7 @@ Partial Class ClassificationEditor
         'cboProperties_Filename_Field
         '
         Me.cboProperties_Filename_Field.BackColor = System.Drawing.Color.White
-        Me.cboProperties_Filename_Field.ComboBoxStyle = FW.Forms.Controls.ComboBoxEx.ComboBoxStyleFlag.ConditionallyRoundedDark
+        Me.cboProperties_Filename_Field.ComboBoxStyle = FW.Forms.Controls.ComboBoxEx.ComboBoxStyleFlag.Normal
         Me.cboProperties_Filename_Field.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawVariable
         Me.cboProperties_Filename_Field.DropDownBackEndColor = System.Drawing.SystemColors.Window
         Me.cboProperties_Filename_Field.DropDownBackStartColor = System.Drawing.SystemColors.Window
@@ -663,7 +663,7 @@ Partial Class ClassificationEditor
         'cboProperties_Content_ReadType
         '
         Me.cboProperties_Content_ReadType.BackColor = System.Drawing.Color.White
-        Me.cboProperties_Content_ReadType.ComboBoxStyle = FW.Forms.Controls.ComboBoxEx.ComboBoxStyleFlag.ConditionallyRoundedDark
+        Me.cboProperties_Content_ReadType.ComboBoxStyle = FW.Forms.Controls.ComboBoxEx.ComboBoxStyleFlag.Normal
         Me.cboProperties_Content_ReadType.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawVariable
         Me.cboProperties_Content_ReadType.DropDownBackEndColor = System.Drawing.SystemColors.Window
         Me.cboProperties_Content_ReadType.DropDownBackStartColor = System.Drawing.SystemColors.Window
@@ -701,7 +701,7 @@ Partial Class ClassificationEditor
         'cboProperties_Options_MatchType
         '
         Me.cboProperties_Options_MatchType.BackColor = System.Drawing.Color.White
-        Me.cboProperties_Options_MatchType.ComboBoxStyle = FW.Forms.Controls.ComboBoxEx.ComboBoxStyleFlag.ConditionallyRoundedDark
+        Me.cboProperties_Options_MatchType.ComboBoxStyle = FW.Forms.Controls.ComboBoxEx.ComboBoxStyleFlag.Normal
         Me.cboProperties_Options_MatchType.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawVariable
         Me.cboProperties_Options_MatchType.DropDownBackEndColor = System.Drawing.SystemColors.Window
         Me.cboProperties_Options_MatchType.DropDownBackStartColor = System.Drawing.SystemColors.Window

@@ -466,16 +466,34 @@ Partial Class ClassificationEditor
         dlgOpen.Title = "Import Categories list..."
         dlgOpen.Filter = String.Format("FileSieve Classification Folders (*.{0})|*.{1}|All Files (*.*)|*.*", "fsc", "fsc")
         If dlgOpen.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-            If Folder.Load(dlgOpen.FileName) Is Nothing Then
+            Dim importedFolder As Folder = Folder.Load(dlgOpen.FileName)
+            If importedFolder Is Nothing Then
                 Plugin.Host.App.Message("The selected file does not appear to be a valid FileSieve Classification Folders list.", Nothing, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error, "\t\", "|")
                 Exit Sub
             End If
+            ' The imported list replaces the structure under the root, as the All preset does.
+            RootFolder.Folders.Clear()
+            RootFolder.Folders.AddRange(importedFolder.Folders)
+            RootFolder.Items.Clear()
+            RootFolder.Items.AddRange(importedFolder.Items)
+            Folder.SetupMetadata(pluginSettings.Folders)
+            tvwFolders.Nodes.Clear()
+            SettingsToGui()
+            RootFolder.TreeNode.Expand()
             ShowNoFoldersBanner()
         End If
     End Sub
 
     Private Sub tbrFolders_Export_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tbrFolders_Export.Click
-
+        dlgSave.Title = "Export Categories list..."
+        dlgSave.Filter = String.Format("FileSieve Classification Folders (*.{0})|*.{1}|All Files (*.*)|*.*", "fsc", "fsc")
+        If dlgSave.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+            ' The tree's order is written, the same as when the editor closes.
+            GuiToSettings()
+            If Not RootFolder.Save(dlgSave.FileName) Then
+                Plugin.Host.App.Message("The Classification Folders list could not be saved to the selected file.", Nothing, Windows.Forms.MessageBoxButtons.OK, Windows.Forms.MessageBoxIcon.Error, "\t\", "|")
+            End If
+        End If
     End Sub
 
     Private Sub tbrFolders_Presets_All_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tbrFolders_Presets_All.Click
@@ -500,23 +518,51 @@ Partial Class ClassificationEditor
     End Sub
 
     Private Sub tbrFolders_Presets_Media_All_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tbrFolders_Presets_Media_All.Click
-
+        ' The same Media tree as the All preset builds.
+        Dim mediaFolder As New Folder("Media")
+        Dim graphicFolder As New Folder("Graphics")
+        graphicFolder.Folders.AddRange({
+           Presets.CreateMedia_Graphics_3D(),
+           Presets.CreateMedia_Graphics_Images_Bitmap(),
+           Presets.CreateMedia_Graphics_Images_DigitalCameraRaw(),
+           Presets.CreateMedia_Graphics_Images_Vector()
+        })
+        mediaFolder.Folders.AddRange({
+           Presets.CreateMedia_Audio(),
+           graphicFolder,
+           Presets.CreateMedia_Fonts(),
+           Presets.CreateMedia_Video()
+        })
+        AddPresetFolder(mediaFolder)
     End Sub
 
     Private Sub tbrFolders_Presets_Media_Bitmap_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tbrFolders_Presets_Media_Bitmap.Click
-
+        AddPresetFolder(Presets.CreateMedia_Graphics_Images_Bitmap())
     End Sub
 
     Private Sub tbrFolders_Presets_Media_DigitalCameraRaw_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tbrFolders_Presets_Media_DigitalCameraRaw.Click
-
+        AddPresetFolder(Presets.CreateMedia_Graphics_Images_DigitalCameraRaw())
     End Sub
 
     Private Sub tbrFolders_Presets_Media_Vector_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tbrFolders_Presets_Media_Vector.Click
-
+        AddPresetFolder(Presets.CreateMedia_Graphics_Images_Vector())
     End Sub
 
     Private Sub tbrFolders_Presets_Media_Video_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tbrFolders_Presets_Media_Video.Click
+        AddPresetFolder(Presets.CreateMedia_Video())
+    End Sub
 
+    ''' <summary>
+    ''' Adds a preset folder under the root and selects it, as the Email preset does.
+    ''' </summary>
+    Private Sub AddPresetFolder(presetFolder As Folder)
+        RootFolder.Folders.Add(presetFolder)
+
+        SettingsToGui()
+
+        presetFolder.TreeNode.EnsureVisible()
+        RootFolder.TreeNode.Expand()
+        tvwFolders.SelectedNode = presetFolder.TreeNode
     End Sub
 
 #End Region
@@ -687,8 +733,18 @@ Partial Class ClassificationEditor
         ShowNoFoldersBanner()
     End Sub
 
+    ''' <summary>
+    ''' Brings each folder's sub-folder list into the order the tree shows (drag and drop moves
+    ''' nodes to any position, the model only to the end).
+    ''' </summary>
     Private Sub GuiToSettings()
-
+        For Each node As TreeNode In tvwFolders.GetAllNodes()
+            Dim nodeFolder As Folder = CType(node.Tag, Folder)
+            nodeFolder.Folders.Clear()
+            For Each childNode As TreeNode In node.Nodes
+                nodeFolder.Folders.Add(CType(childNode.Tag, Folder))
+            Next
+        Next
     End Sub
 
     ''' <summary>Validates the folder structure to ensure it can be saved and used</summary>

@@ -295,7 +295,7 @@ Namespace Forms
 
         Private Sub lvwSources_DoubleClick(ByVal sender As Object, ByVal e As MouseEventArgs) Handles lvwSources.DoubleClick
 
-            If Me.cmdSources_Edit.Enabled = True Then Me.cmdSources_Edit.PerformClick(False)
+            If Me.cmdSources_Edit.Enabled = True Then Me.cmdSources_Edit.PerformClick()
 
         End Sub
 
@@ -552,7 +552,7 @@ Namespace Forms
             ' True so the new source is included by default.
             Dim item As ListViewItem = New ListViewItem(path) With {.ImageKey = "folder", .Checked = True, .Tag = path}
             Me.lvwSources.Items.Add(item)
-            Me.lvwSources.SetLastColumnSize(FW.Forms.Controls.ListView.ColumnSizeFlag.FillSpace, 0)
+            Me.lvwSources.SetLastColumnSize(FW.Forms.Controls.ListView.ColumnSizeFlag.Full, 0)
             Return item
 
         End Function

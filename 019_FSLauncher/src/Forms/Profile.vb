@@ -47,7 +47,7 @@ Friend Class Profile
 		Me.graFooter.SetupDefaultButtons()
 
 		'- App framework integration.
-		Startup.App.Forms.Register(Me, AppForms.RegisterFormOptions.Default)
+		Startup.App.Forms.Register(Me, AppForms.RegisterFormOptions.Auto)
 
 		'- Load the details of the current profile.
 		Me.Profile = Me._Profile

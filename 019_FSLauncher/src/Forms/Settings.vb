@@ -21,7 +21,7 @@ Friend Class Settings
 	''' </summary>
 	Private Sub Settings_Load(sender As Object, e As EventArgs) Handles Me.Load
 		'- App framework integration.
-		Startup.App.Forms.Register(Me, AppForms.RegisterFormOptions.Default)
+		Startup.App.Forms.Register(Me, AppForms.RegisterFormOptions.Auto)
 	End Sub
 
 	Private Sub Settings_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing

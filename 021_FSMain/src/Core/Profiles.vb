@@ -94,7 +94,9 @@ Namespace Core
             If profile.Methods IsNot Nothing Then
                 For Each methodData As ProfileMethodData In profile.Methods
                     Dim plugin As FW.AppFramework.Plugins.Plugin = Common.Plugins.Host.GetPlugin(methodData.MethodGuid)
-                    If plugin IsNot Nothing Then methodData.Method = plugin
+                    If plugin Is Nothing Then Continue For
+                    methodData.Method = plugin
+                    methodData.MethodSettings = ToPluginSettings(methodData.MethodSettings, plugin)
                 Next
             End If
             Dim activeMethod As ProfileMethodData = profile.GetMethodData(profile.ActiveMethodGuid)
@@ -103,7 +105,9 @@ Namespace Core
             If profile.Modifiers IsNot Nothing Then
                 For Each modifierData As ProfileModifierData In profile.Modifiers
                     Dim plugin As FW.AppFramework.Plugins.Plugin = Common.Plugins.Host.GetPlugin(modifierData.ModifierGuid)
-                    If plugin IsNot Nothing Then modifierData.Modifier = plugin
+                    If plugin Is Nothing Then Continue For
+                    modifierData.Modifier = plugin
+                    modifierData.ModifierSettings = ToPluginSettings(modifierData.ModifierSettings, plugin)
                 Next
                 If profile.ActiveModifiers.Count = 0 Then
                     For Each guid As String In profile.ActiveModifierGuids
@@ -113,6 +117,21 @@ Namespace Core
                 End If
             End If
         End Sub
+
+        ''' <summary>
+        ''' Settings read from a profile file without their type come back as JSON objects; they are
+        ''' converted to the plugin's settings type.
+        ''' </summary>
+        Private Shared Function ToPluginSettings(settings As Object, plugin As FW.AppFramework.Plugins.Plugin) As Object
+            Dim json As Newtonsoft.Json.Linq.JObject = TryCast(settings, Newtonsoft.Json.Linq.JObject)
+            If json Is Nothing OrElse plugin.IPluginFS?.Settings Is Nothing Then Return settings
+            Try
+                Return json.ToObject(plugin.IPluginFS.Settings.GetType)
+            Catch ex As Newtonsoft.Json.JsonException
+                Startup.App.Logging.Add($"Couldn't read the {plugin.Name} settings of a profile: {ex.Message}", LogLevel.Warning, "Profiles.LinkProfileMetadata")
+                Return settings
+            End Try
+        End Function
 
         ''' <summary>
         ''' Saves the active profile to its file.
@@ -133,7 +152,7 @@ Namespace Core
         Friend Shared Function Export(profile As Profile, fileName As String) As (Successful As Boolean, ErrorMessage As String)
             If profile Is Nothing Then Return (False, "No profile.")
             profile.UpdateModifierMetadata()
-            Dim result As (Boolean, String) = profile.SaveAsJson(fileName, FW.IO.File.Serializer.SerializerOptions.FormatJson)
+            Dim result As (Boolean, String) = profile.SaveAsJson(fileName, FW.IO.File.Serializer.SerializerOptions.Indented)
             Return (result.Item1, result.Item2)
         End Function
 
@@ -379,7 +398,7 @@ Namespace Core
         ''' Shows the active profile's source items, destination and options in the main window.
         ''' The controls' change handlers don't save while this runs.
         ''' </summary>
-        Private Shared Sub DisplayActive()
+        Friend Shared Sub DisplayActive()
             Dim main As FS.Main.Forms.Main = Common.Forms.Main
             If main Is Nothing OrElse _active Is Nothing Then Exit Sub
 
@@ -397,6 +416,11 @@ Namespace Core
                 main.radOptions_CopyMode_Delete.Checked = (_active.CopyMode = Profile.CopyModes.Delete)
                 main.radOptions_CopyMode_CreateFolders.Checked = (_active.CopyMode = Profile.CopyModes.CreateFolders)
                 main.chkOptions_CopyMode_Delete_ToRecycleBin.Checked = _active.DeleteCopyModeToRecycleBin
+                main.ctxReviewSettings_CopyModeState_Simulation.Checked = main.radOptions_CopyMode_Simulate.Checked
+                main.ctxReviewSettings_CopyModeState_Copy.Checked = main.radOptions_CopyMode_Copy.Checked
+                main.ctxReviewSettings_CopyModeState_Move.Checked = main.radOptions_CopyMode_Move.Checked
+                main.ctxReviewSettings_CopyModeState_Delete.Checked = main.radOptions_CopyMode_Delete.Checked
+                main.picOptions_CopyMode_Delete.Visible = (_active.CopyMode = Profile.CopyModes.Delete)
 
                 Dim hasMethod As Boolean = _active.ActiveMethod IsNot Nothing AndAlso _active.ActiveMethod.Method IsNot Nothing
                 main.labOptions_Method.Text = If(hasMethod, _active.ActiveMethod.Method.IPluginFS().Information.NameExtended, " - none -")

@@ -10,10 +10,13 @@ Namespace Core
     Friend Class Results
 
         ''' <summary>
-        ''' The rows of the status list, in order.
+        ''' The rows of the status list, in order, with the key of their image in the main window's
+        ''' imlImages ("" for none).
         ''' </summary>
         Private Shared ReadOnly RowNames As String() = {"Status", "Current item", "Progress", "Elapsed", "Remaining", "Processed",
                                                         "Added", "Skipped", "Non-matches", "Deleted", "Folders created", "Errors"}
+        Private Shared ReadOnly RowImageKeys As String() = {"", "currentItem", "itemProgress", "elapsedTime", "remainingTime", "",
+                                                            "", "skippedItems", "", "", "createdFolders", "erroredItems"}
 
         ''' <summary>
         ''' Creates the taskbar progress and the status list's rows. Called once from Main's Load.
@@ -26,8 +29,8 @@ Namespace Core
             With main.lvwProcessing_Status
                 .BeginUpdate()
                 .Items.Clear()
-                For Each name As String In RowNames
-                    Dim lvi As New ListViewItem(name) With {.Name = name}
+                For i As Integer = 0 To RowNames.Length - 1
+                    Dim lvi As New ListViewItem(RowNames(i)) With {.Name = RowNames(i), .ImageKey = RowImageKeys(i)}
                     lvi.SubItems.Add("")
                     .Items.Add(lvi)
                 Next

@@ -113,7 +113,7 @@ Public Class Simulation
 #Region "Event Handlers"
 	Private Sub Simulation_Load(sender As Object, e As EventArgs) Handles Me.Load
 		Icon = My.Resources.symbol_questionmark16.ToIcon
-		AppFramework.Forms.Register(Me, RegisterFormOptions.ReloadPositionAndShownState)
+		AppFramework.Forms.Register(Me, RegisterFormOptions.MetricsLocation Or AppForms.RegisterFormOptions.OpenState)
 
 		AppFramework.Settings.System.SplitterContainers.Apply(splitContainerFoldersFiles)
 		AppFramework.Settings.System.SplitterContainers.Apply(splitContainerFileDetails)

@@ -59,6 +59,7 @@ Partial Class Form
         Me.labUpdate.Cursor = System.Windows.Forms.Cursors.Hand
         Me.labUpdate.Dock = System.Windows.Forms.DockStyle.Left
         Me.labUpdate.Name = "labUpdate"
+        Me.labUpdate.Padding = New System.Windows.Forms.Padding(0, 0, 24, 0)
         Me.labUpdate.TabIndex = 1
         Me.labUpdate.Text = "Update"
         '
@@ -68,6 +69,7 @@ Partial Class Form
         Me.labIndex.Cursor = System.Windows.Forms.Cursors.Hand
         Me.labIndex.Dock = System.Windows.Forms.DockStyle.Left
         Me.labIndex.Name = "labIndex"
+        Me.labIndex.Padding = New System.Windows.Forms.Padding(0, 0, 24, 0)
         Me.labIndex.TabIndex = 0
         Me.labIndex.Text = "Index"
         '

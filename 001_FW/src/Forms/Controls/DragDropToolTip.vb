@@ -61,7 +61,7 @@ Namespace Forms.Controls
 
         Private ReadOnly Property Caption As String
             Get
-                Return If(_operation = TreeView.DragDropOperation.Copy, "Copy to ", "Move to ")
+                Return If(_operation = TreeView.DragDropOperation.Copy, "Copy to", "Move to")
             End Get
         End Property
 
@@ -72,7 +72,7 @@ Namespace Forms.Controls
             Dim flags As TextFormatFlags = TextFormatFlags.NoPrefix Or TextFormatFlags.NoPadding
             Dim captionSize As Size = TextRenderer.MeasureText(Caption, Font, Size.Empty, flags)
             Dim textSize As Size = TextRenderer.MeasureText(If(Text, ""), _boldFont, Size.Empty, flags)
-            Size = New Size(captionSize.Width + textSize.Width + 12, System.Math.Max(captionSize.Height, textSize.Height) + 8)
+            Size = New Size(captionSize.Width + 4 + textSize.Width + 12, System.Math.Max(captionSize.Height, textSize.Height) + 8)
             Invalidate()
         End Sub
 
@@ -81,7 +81,7 @@ Namespace Forms.Controls
             e.Graphics.Clear(BackColor)
             Dim captionSize As Size = TextRenderer.MeasureText(Caption, Font, Size.Empty, flags)
             TextRenderer.DrawText(e.Graphics, Caption, Font, New Point(6, 4), ForeColor, flags)
-            TextRenderer.DrawText(e.Graphics, If(Text, ""), _boldFont, New Point(6 + captionSize.Width, 4), ForeColor, flags)
+            TextRenderer.DrawText(e.Graphics, If(Text, ""), _boldFont, New Point(6 + captionSize.Width + 4, 4), ForeColor, flags)
             ControlPaint.DrawBorder(e.Graphics, ClientRectangle, SystemColors.InfoText, ButtonBorderStyle.Solid)
         End Sub
 

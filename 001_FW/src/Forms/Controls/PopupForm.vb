@@ -109,10 +109,12 @@ Namespace Forms
             StartPosition = FormStartPosition.Manual
             KeyPreview = True
             BackColor = SystemColors.Window
-            trackBar = New TrackBar With {.Minimum = minimum, .Maximum = System.Math.Max(minimum, maximum), .TickStyle = TickStyle.None, .AutoSize = False, .Height = 28}
-            trackBar.Value = System.Math.Max(trackBar.Minimum, System.Math.Min(trackBar.Maximum, value))
-            trackBar.SmallChange = 1
-            trackBar.LargeChange = System.Math.Max(1, (trackBar.Maximum - trackBar.Minimum) \ 10)
+            ' The starting value is set before the handler is attached, so only the user's moves
+            ' reach the callback.
+            Dim slider As New TrackBar With {.Minimum = minimum, .Maximum = System.Math.Max(minimum, maximum), .TickStyle = TickStyle.None, .AutoSize = False, .Height = 28, .SmallChange = 1}
+            slider.Value = System.Math.Max(slider.Minimum, System.Math.Min(slider.Maximum, value))
+            slider.LargeChange = System.Math.Max(1, (slider.Maximum - slider.Minimum) \ 10)
+            trackBar = slider
             Dim width As Integer = System.Math.Max(150, If(parentControl IsNot Nothing, parentControl.Width, 0))
             ClientSize = New Size(width, 32)
             trackBar.SetBounds(2, 2, width - 4, 28)

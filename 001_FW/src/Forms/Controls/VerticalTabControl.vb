@@ -31,6 +31,8 @@ Namespace Forms.Controls
         Private _selectedTabColor As Color = SystemColors.Highlight
         Private _selectedTabStartBackColor As Color = SystemColors.Window
         Private _selectedTabEndBackColor As Color = SystemColors.Window
+        Private _borderColor As Color = SystemColors.ControlDark
+        Private _minimumTabWidth As Integer = 118
 
         Public Sub New()
             SetStyle(ControlStyles.UserPaint Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or ControlStyles.ResizeRedraw, True)
@@ -183,6 +185,34 @@ Namespace Forms.Controls
             End Set
         End Property
 
+        ''' <summary>
+        ''' The line between the tab strip and the pages; Empty draws none.
+        ''' </summary>
+        <Category("Appearance"), DefaultValue(GetType(Color), "ControlDark"), Description("")>
+        Public Property BorderColor As Color
+            Get
+                Return _borderColor
+            End Get
+            Set(value As Color)
+                _borderColor = value
+                tabs.Invalidate()
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' The narrowest the tab strip gets; it widens to fit the longest tab.
+        ''' </summary>
+        <Category("Layout"), DefaultValue(118), Description("")>
+        Public Property MinimumTabWidth As Integer
+            Get
+                Return _minimumTabWidth
+            End Get
+            Set(value As Integer)
+                _minimumTabWidth = System.Math.Max(0, value)
+                PerformLayout()
+            End Set
+        End Property
+
 #End Region
 
 #Region " Methods "
@@ -228,10 +258,30 @@ Namespace Forms.Controls
                     If p IsNot _activePage Then p.Visible = False
                 Next
             End If
+            PerformLayout()
             tabs.Invalidate()
         End Sub
 
+        ''' <summary>
+        ''' The strip is MinimumTabWidth wide, or wider when a tab's image and text need more.
+        ''' </summary>
+        Private Function TabStripWidth() As Integer
+            Dim width As Integer = _minimumTabWidth
+            Using f As New Font(Font, FontStyle.Bold)
+                For Each p As VerticalTabPage In _tabPages
+                    Dim needed As Integer = 10 + TextRenderer.MeasureText(p.Text, f, Size.Empty, TextFormatFlags.NoPrefix).Width + 4
+                    If p.Image IsNot Nothing Then needed += System.Math.Min(p.Image.Width, _tabHeight - 8) + 4
+                    width = System.Math.Max(width, needed)
+                Next
+            End Using
+            Return width
+        End Function
+
         Protected Overrides Sub OnLayout(levent As LayoutEventArgs)
+            If tabs IsNot Nothing AndAlso _tabPages IsNot Nothing Then
+                Dim stripWidth As Integer = TabStripWidth()
+                If tabs.Width <> stripWidth Then tabs.Width = stripWidth
+            End If
             MyBase.OnLayout(levent)
             If _tabPages Is Nothing Then Return
             Dim bounds As Rectangle = PageBounds()
@@ -308,6 +358,11 @@ Namespace Forms.Controls
                     TextRenderer.DrawText(g, page.Text, f, New Rectangle(textLeft, r.Top, width - textLeft - 4, r.Height), textColor, TextFormatFlags.VerticalCenter Or TextFormatFlags.EndEllipsis Or TextFormatFlags.NoPrefix)
                 End Using
             Next
+            If Not _borderColor.IsEmpty AndAlso _borderColor.A > 0 Then
+                Using p As New Pen(_borderColor)
+                    g.DrawLine(p, width - 1, 0, width - 1, tabs.Height)
+                End Using
+            End If
         End Sub
 
 #End Region

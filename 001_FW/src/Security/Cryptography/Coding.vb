@@ -1,9 +1,9 @@
 Imports System.Security.Cryptography
 Imports System.Text
-Imports VellaZa.Suite.Core.Utility
-Imports VellaZa.Suite.Core.ExtensionMethodsStringEmpty
+Imports FW.Utility
+Imports FW.ExtensionMethods
 
-Namespace Cryptography
+Namespace Security.Cryptography
 
     ''' <summary>
     ''' Holds only Shared helpers; the private constructor keeps the class from being created.
@@ -105,6 +105,28 @@ Namespace Cryptography
 
         End Function
 
+        ''' <summary>
+        ''' Rotates each letter A-Z and a-z by 13 places ("Hello" gives "Uryyb"); other characters
+        ''' stay as they are. Applying it twice gives back the text.
+        ''' </summary>
+        Public Shared Function Rot13(ByVal text As String) As String
+
+            If text.IsEmpty Then Return text
+
+            Dim chars As Char() = text.ToCharArray
+            For i As Integer = 0 To chars.Length - 1
+                Dim c As Char = chars(i)
+                If c >= "a"c AndAlso c <= "z"c Then
+                    chars(i) = ChrW((AscW(c) - AscW("a"c) + 13) Mod 26 + AscW("a"c))
+                ElseIf c >= "A"c AndAlso c <= "Z"c Then
+                    chars(i) = ChrW((AscW(c) - AscW("A"c) + 13) Mod 26 + AscW("A"c))
+                End If
+            Next
+
+            Return New String(chars)
+
+        End Function
+
         Public Shared Function GenerateRandomString(ByVal length As Integer) As String
 
             Dim code As String = ""
@@ -128,7 +150,7 @@ Namespace Cryptography
             If size <= 0 Then Throw New ArgumentOutOfRangeException("size", "Size value needs to be a positive integer.")
             If iterations <= 0 Then Throw New ArgumentOutOfRangeException("iterations", "Iterations value needs to be a positive integer.")
 
-            Dim salt() As Byte = New Byte(Helpers.Random.Next(4096, 8192)) {}
+            Dim salt() As Byte = New Byte(Randomisation.Random.Next(4096, 8192)) {}
 
             Using rng As New RNGCryptoServiceProvider()
                 rng.GetBytes(salt)

@@ -28,6 +28,7 @@ Public Class SettingsEditor
     Using frmClassification = New ClassificationEditor(Me.pluginSettings)
       frmClassification.ShowDialog()
     End Using
+    MyBase.IsModified = True
   End Sub
 
   Public Overrides Sub SettingsLoaded()

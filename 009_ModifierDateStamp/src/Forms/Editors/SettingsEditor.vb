@@ -70,6 +70,7 @@ Public Class SettingsEditor
         If userFired = True Then
 
             pluginSettings.DateTimeMode = Modifier.DateStamp.Settings.DateTimeModes.PreserveDateTime
+            MyBase.IsModified = True
 
         End If
 
@@ -104,6 +105,7 @@ Public Class SettingsEditor
         If userFired = True Then
 
             pluginSettings.DateTimeMode = Modifier.DateStamp.Settings.DateTimeModes.OverrideDateTime
+            MyBase.IsModified = True
 
         End If
 
@@ -117,6 +119,7 @@ Public Class SettingsEditor
         If userFired = True Then
 
             pluginSettings.DateTimeMode = Modifier.DateStamp.Settings.DateTimeModes.DateTimeOfProcessing
+            MyBase.IsModified = True
 
         End If
 
@@ -138,6 +141,7 @@ Public Class SettingsEditor
         If userFired = True Then
 
             pluginSettings.ChangeDateTime_LastCreated = chkChangeDateTimes_LastCreated.Checked
+            MyBase.IsModified = True
 
         End If
 
@@ -151,6 +155,7 @@ Public Class SettingsEditor
         If userFired = True Then
 
             pluginSettings.ChangeDateTime_LastCreatedValue = dtpChangeDateTimes_LastCreated.Value
+            MyBase.IsModified = True
 
         End If
 
@@ -182,6 +187,7 @@ Public Class SettingsEditor
         If userFired = True Then
 
             pluginSettings.ChangeDateTime_LastAccessed = chkChangeDateTimes_LastAccessed.Checked
+            MyBase.IsModified = True
 
         End If
 
@@ -195,6 +201,7 @@ Public Class SettingsEditor
         If userFired = True Then
 
             pluginSettings.ChangeDateTime_LastAccessedValue = dtpChangeDateTimes_LastAccessed.Value
+            MyBase.IsModified = True
 
         End If
 
@@ -225,6 +232,7 @@ Public Class SettingsEditor
         If userFired = True Then
 
             pluginSettings.ChangeDateTime_LastWritten = chkChangeDateTimes_LastWritten.Checked
+            MyBase.IsModified = True
 
         End If
 
@@ -238,6 +246,7 @@ Public Class SettingsEditor
         If userFired = True Then
 
             pluginSettings.ChangeDateTime_LastWrittenValue = dtpChangeDateTimes_LastWritten.Value
+            MyBase.IsModified = True
 
         End If
 
@@ -265,6 +274,7 @@ Public Class SettingsEditor
         If userFired = True Then
 
             pluginSettings.PreserveDateTime_LastCreated = chkPreserveDateTimes_LastCreated.Checked
+            MyBase.IsModified = True
 
         End If
 
@@ -282,6 +292,7 @@ Public Class SettingsEditor
         If userFired = True Then
 
             pluginSettings.PreserveDateTime_LastAccessed = chkPreserveDateTimes_LastAccessed.Checked
+            MyBase.IsModified = True
 
         End If
 
@@ -299,6 +310,7 @@ Public Class SettingsEditor
         If userFired = True Then
 
             pluginSettings.PreserveDateTime_LastWritten = chkPreserveDateTimes_LastWritten.Checked
+            MyBase.IsModified = True
 
         End If
 

@@ -87,6 +87,7 @@ Namespace Forms.Editors
 			' Items added during PopulateEntries raise ItemChecked while userFired is False. The
 			' guard stops those code-driven events from overwriting IsEnabled.
 			If Me.userFired AndAlso e.Item IsNot Nothing Then
+				MyBase.IsModified = True
 				CType(e.Item.Tag, Types.FindReplace).IsEnabled = e.Item.Checked
 			End If
 		End Sub
@@ -176,6 +177,7 @@ Namespace Forms.Editors
 		Private Sub txtTestData_TextChanged(sender As Object, e As EventArgs) Handles txtProperties_Test.TextChanged
 			If Me.userFired Then
 				pluginSettings.TestData = txtProperties_Test.Text
+				MyBase.IsModified = True
 				UpdateExample()
 
 			End If
@@ -186,6 +188,7 @@ Namespace Forms.Editors
 				' being disabled whenever nothing is selected.
 				_selectedEntry.Find = txtProperties_Find.Text
 				_selectedEntry.Initialize(True, False)  'Create our runtime results
+				MyBase.IsModified = True
 				UpdateExample()
 
 			End If
@@ -197,6 +200,7 @@ Namespace Forms.Editors
 			If Me.userFired Then
 				_selectedEntry.Replace = txtProperties_Replace.Text
 				_selectedEntry.Initialize(True, False)  'Create our runtime results
+				MyBase.IsModified = True
 				UpdateExample()
 			End If
 		End Sub
@@ -204,6 +208,7 @@ Namespace Forms.Editors
 			If Me.userFired Then
 				' Unlike Find and Replace, a field change does not call Initialize.
 				_selectedEntry.Field = CType(CType(e.NewItem, ComboBoxEx.ComboBoxExBaseItem).Data, Types.FindReplace.Fields)
+				MyBase.IsModified = True
 				UpdateExample()
 			End If
 		End Sub
@@ -216,6 +221,7 @@ Namespace Forms.Editors
 					_selectedEntry.FindRegExOptions = _selectedEntry.FindRegExOptions.RemoveFlag(System.Text.RegularExpressions.RegexOptions.IgnoreCase)
 				End If
 				_selectedEntry.Initialize(True, False)  'Create our runtime results
+				MyBase.IsModified = True
 				UpdateExample()
 			End If
 		End Sub

@@ -111,6 +111,7 @@ Public Class SettingsEditor : Inherits Global.FS.Plugins.Forms.Editors.SettingsE
             pluginSettings.NormalEnabled = theCheckBox.Checked
             txtNormal.Enabled = theCheckBox.Checked
         End If
+        If userFired Then MyBase.IsModified = True
     End Sub
 
     Private Sub txtArchive_TextChanged(sender As Object, e As EventArgs) Handles txtArchive.TextChanged,
@@ -147,6 +148,7 @@ Public Class SettingsEditor : Inherits Global.FS.Plugins.Forms.Editors.SettingsE
         ElseIf thetxt Is txtNormal Then
             pluginSettings.Normal = thetxt.Text
         End If
+        If userFired Then MyBase.IsModified = True
     End Sub
 
     Private Sub chkIgnoreAttributelessItems_CheckedChanged(sender As Object, e As EventArgs) Handles chkIgnoreAttributelessItems.CheckedChanged
@@ -154,6 +156,7 @@ Public Class SettingsEditor : Inherits Global.FS.Plugins.Forms.Editors.SettingsE
         ' per-attribute handlers have no such guard.
         If userFired = True Then
             pluginSettings.IgnoreAttributelessItems = chkIgnoreAttributelessItems.Checked
+            MyBase.IsModified = True
         End If
     End Sub
 #End Region

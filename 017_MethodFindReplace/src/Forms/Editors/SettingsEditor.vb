@@ -97,6 +97,7 @@ Public Class SettingsEditor
     Private Sub lvwEntries_ItemChecked(ByVal sender As Object, ByVal e As ItemCheckedEventArgs) Handles lvwEntries.ItemChecked
         If Not Me.userFired OrElse e.Item.Tag Is Nothing Then Return
         DirectCast(e.Item.Tag, Types.FindReplace).IsEnabled = e.Item.Checked
+        MyBase.IsModified = True
     End Sub
 
     Private Sub lvwEntries_ItemDragged(ByVal sender As Object, ByVal e As FW.Forms.Controls.ListView.ListViewItemDraggedEventArgs) Handles lvwEntries.ItemDragged
@@ -211,6 +212,7 @@ Public Class SettingsEditor
         Me.pluginSettings.TestData = Me.txtTestData.Text
 
         If Me._selectedEntry IsNot Nothing Then Me._selectedEntry.Initialize(True, False)
+        MyBase.IsModified = True
         Me.UpdateExample()
 
     End Sub
@@ -222,6 +224,7 @@ Public Class SettingsEditor
         Me._selectedEntry.FileFindText = Me.txtFile_Find.Text
 
         Me._selectedEntry.Initialize(True, False)
+        MyBase.IsModified = True
         Me.UpdateExample()
 
     End Sub
@@ -233,6 +236,7 @@ Public Class SettingsEditor
         Me._selectedEntry.PathReplaceText = Me.txtPath_Replace.Text
 
         Me._selectedEntry.Initialize(True, False)
+        MyBase.IsModified = True
         Me.UpdateExample()
 
     End Sub
@@ -244,6 +248,7 @@ Public Class SettingsEditor
         Me._selectedEntry.FileReplaceText = Me.txtFile_Replace.Text
 
         Me._selectedEntry.Initialize(True, False)
+        MyBase.IsModified = True
         Me.UpdateExample()
 
     End Sub

@@ -36,7 +36,7 @@ Partial Class Main
         Me.chkReportError = New System.Windows.Forms.CheckBox()
         Me.txtEmail = New System.Windows.Forms.TextBox()
         Me.txtComments = New System.Windows.Forms.TextBox()
-        Me.lvwReportDetails_Details = New System.Windows.Forms.ListView()
+        Me.lvwReportDetails_Details = New FW.Forms.Controls.ListView()
         Me.colReportDetails_Name = New System.Windows.Forms.ColumnHeader()
         Me.colReportDetails_Value = New System.Windows.Forms.ColumnHeader()
         Me.chkIncludeLog = New System.Windows.Forms.CheckBox()
@@ -550,7 +550,7 @@ Partial Class Main
     Friend WithEvents optActionContinue As System.Windows.Forms.RadioButton
     Friend WithEvents grpSubmit As System.Windows.Forms.GroupBox
     Friend WithEvents chkReportError As System.Windows.Forms.CheckBox
-    Friend WithEvents lvwReportDetails_Details As System.Windows.Forms.ListView
+    Friend WithEvents lvwReportDetails_Details As FW.Forms.Controls.ListView
     Friend WithEvents colReportDetails_Name As System.Windows.Forms.ColumnHeader
     Friend WithEvents colReportDetails_Value As System.Windows.Forms.ColumnHeader
     Friend WithEvents chkIncludeLog As System.Windows.Forms.CheckBox

@@ -279,9 +279,13 @@ Namespace AppFramework.ExceptionHandlers.Handlers
       End If
 
       ' The battery row appears only on machines that report having a battery.
-      If SystemInformation.PowerStatus.BatteryChargeStatus <> BatteryChargeStatus.NoSystemBattery Then
-        BuildReport_AddItem(listView, "System Information", "Battery Status", SystemInformation.PowerStatus.BatteryChargeStatus.ToString & " at " & SystemInformation.PowerStatus.BatteryLifePercent.ToString & "%", ReportItems.System_BatteryStatus, "")
-      End If
+      ' Mono does not implement PowerStatus on every platform; the row is then left out.
+      Try
+        If SystemInformation.PowerStatus.BatteryChargeStatus <> BatteryChargeStatus.NoSystemBattery Then
+          BuildReport_AddItem(listView, "System Information", "Battery Status", SystemInformation.PowerStatus.BatteryChargeStatus.ToString & " at " & SystemInformation.PowerStatus.BatteryLifePercent.ToString & "%", ReportItems.System_BatteryStatus, "")
+        End If
+      Catch ex As NotImplementedException
+      End Try
 
       If SystemInformation.ScreenOrientation <> ScreenOrientation.Angle0 Then
         BuildReport_AddItem(listView, "System Information", "Screen Orientation", SystemInformation.ScreenOrientation.ToString, ReportItems.System_ScreenOrientation, "")
@@ -1007,13 +1011,17 @@ Namespace AppFramework.ExceptionHandlers.Handlers
         m_Sb.AppendLine(SystemInformation.BootMode.ToString)
       End If
 
-      If SystemInformation.PowerStatus.BatteryChargeStatus <> BatteryChargeStatus.NoSystemBattery Then
-        m_Sb.Append("* **Battery Status:** ")
-        m_Sb.Append(SystemInformation.PowerStatus.BatteryChargeStatus.ToString)
-        m_Sb.Append(" at `")
-        m_Sb.Append(SystemInformation.PowerStatus.BatteryLifePercent.ToString)
-        m_Sb.AppendLine("%`")
-      End If
+      ' Mono does not implement PowerStatus on every platform; the line is then left out.
+      Try
+        If SystemInformation.PowerStatus.BatteryChargeStatus <> BatteryChargeStatus.NoSystemBattery Then
+          m_Sb.Append("* **Battery Status:** ")
+          m_Sb.Append(SystemInformation.PowerStatus.BatteryChargeStatus.ToString)
+          m_Sb.Append(" at `")
+          m_Sb.Append(SystemInformation.PowerStatus.BatteryLifePercent.ToString)
+          m_Sb.AppendLine("%`")
+        End If
+      Catch ex As NotImplementedException
+      End Try
 
       If SystemInformation.ScreenOrientation <> ScreenOrientation.Angle0 Then
         m_Sb.Append("* **Screen Orientation:** ")

@@ -310,6 +310,17 @@ Partial Public Class MetroButton
         End If
     End Sub
 
+    ''' <summary>
+    ''' A button placed in a container before the container joined its form finds the form here.
+    ''' </summary>
+    Private Sub MetroButton_HandleCreated(sender As Object, e As EventArgs) Handles Me.HandleCreated
+        If _metroForm Is Nothing AndAlso TypeOf FindForm() Is MetroForm Then
+            _metroForm = CType(FindForm(), MetroForm)
+            InitialiseForParent()
+            RecreateColors()
+        End If
+    End Sub
+
     Private Sub MetroForm_WindowActivityChanged(sender As Object, e As MetroForm.WindowActivityChangedEventArgs)
         RecreateColors()
     End Sub

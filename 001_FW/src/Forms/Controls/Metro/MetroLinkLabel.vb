@@ -14,7 +14,6 @@ Namespace Forms.Controls.Metro
         Inherits MetroBaseLabelControl
 
         Private _hovering As Boolean
-        Private _textColor As Color
 
         Public Sub New()
             MyBase.New()
@@ -23,20 +22,17 @@ Namespace Forms.Controls.Metro
             ThemeColor = AccentedColor.Accent
         End Sub
 
-        Public Overrides Sub RecreateColors()
-            _themeForeColor = MetroBackend.GetThemedColor(_themeColor, BackColor, ForeColor)
-            If Not Enabled Then
-                _textColor = MetroBackend.ActiveTheme.Colors.ControlGreyText
-            ElseIf _metroForm IsNot Nothing AndAlso Not _metroForm.IsActive Then
-                _textColor = MetroBackend.ActiveTheme.Colors.AccentGreyText
-            Else
-                _textColor = _themeForeColor
-            End If
-            MyBase.RecreateColors()
-        End Sub
+        ''' <summary>
+        ''' The themed colour is resolved at paint time, so it follows ThemeColor, the theme and the
+        ''' form's activity.
+        ''' </summary>
+        Private Function TextColor() As Color
+            If Not Enabled Then Return MetroBackend.ActiveTheme.Colors.ControlGreyText
+            If _metroForm IsNot Nothing AndAlso Not _metroForm.IsActive Then Return MetroBackend.ActiveTheme.Colors.AccentGreyText
+            Return MetroBackend.GetThemedColor(_themeColor, BackColor, ForeColor)
+        End Function
 
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
-            If _textColor.IsEmpty Then RecreateColors()
             Dim flags As TextFormatFlags = TextFormatFlags.NoPrefix Or TextFormatFlags.EndEllipsis
             Select Case TextAlign
                 Case ContentAlignment.TopCenter, ContentAlignment.MiddleCenter, ContentAlignment.BottomCenter
@@ -51,7 +47,7 @@ Namespace Forms.Controls.Metro
                     flags = flags Or TextFormatFlags.Bottom
             End Select
             Using f As New Font(Font, If(_hovering AndAlso Enabled, Font.Style Or FontStyle.Underline, Font.Style))
-                TextRenderer.DrawText(e.Graphics, Text, f, ClientRectangle, _textColor, flags)
+                TextRenderer.DrawText(e.Graphics, Text, f, ClientRectangle, TextColor(), flags)
             End Using
             If Focused AndAlso ShowFocusCues Then ControlPaint.DrawFocusRectangle(e.Graphics, ClientRectangle)
         End Sub
@@ -70,7 +66,7 @@ Namespace Forms.Controls.Metro
 
         Protected Overrides Sub OnEnabledChanged(e As EventArgs)
             MyBase.OnEnabledChanged(e)
-            RecreateColors()
+            Invalidate()
         End Sub
 
         ''' <summary>

@@ -65,9 +65,9 @@ Friend Class Feedback
 
 		' With an API key, the box shows a placeholder and is read-only; SendFeedback then neither
 		' validates it nor copies it into the credentials.
-		If service.Credentials.ApiKey.IsNotEmpty(True, True) Then
+		If service.Credentials.ApiKey.IsNotEmpty(True) Then
 			txtEmailAddress.Text = "<using the email address linked to your API Key>"
-			txtEmailAddress.ReadOnly = (service.Credentials.ApiKey.IsNotEmpty(True, True))
+			txtEmailAddress.ReadOnly = (service.Credentials.ApiKey.IsNotEmpty(True))
 		Else
 			txtEmailAddress.Text = service.Credentials.Email
 		End If

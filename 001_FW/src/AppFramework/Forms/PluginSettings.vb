@@ -1,4 +1,3 @@
-Imports VellaZa.Suite.Controls.ExtensionMethods
 
 Namespace AppFramework.Forms
 ''' <summary>

@@ -1,7 +1,7 @@
 Imports System.Collections.ObjectModel
 Imports System.ComponentModel
 
-Namespace Controls
+Namespace Forms.Controls.Metro
 Partial Public Class MetroListView
 
 	Public Class MetroListViewItem

@@ -1,4 +1,4 @@
-Namespace Controls
+Namespace Forms.Controls.Metro
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class MetroPictureBox
     Inherits MetroBaseControl

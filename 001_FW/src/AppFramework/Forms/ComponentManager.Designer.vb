@@ -23,19 +23,19 @@ Partial Class ComponentManager
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.graFooter = New VellaZa.Suite.Controls.GradientPanel()
+        Me.graFooter = New FW.Forms.Controls.GradientPanel()
         Me.lnkRestart = New System.Windows.Forms.LinkLabel()
-        Me.graBackground = New VellaZa.Suite.Controls.GradientPanel()
+        Me.graBackground = New FW.Forms.Controls.GradientPanel()
         Me.tbrComponents = New System.Windows.Forms.ToolStrip()
         Me.tbrComponents_Uninstall = New System.Windows.Forms.ToolStripButton()
         Me.tbrComponents_InstallPlugin = New System.Windows.Forms.ToolStripDropDownButton()
         Me.tbrComponents_Install_FromFile = New System.Windows.Forms.ToolStripMenuItem()
-        Me.lvwComponents = New VellaZa.Suite.Controls.ListView()
+        Me.lvwComponents = New FW.Forms.Controls.ListView()
         Me.lvwComponents_Name = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.lvwComponents_Version = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.lvwComponents_Description = CType(New System.Windows.Forms.ColumnHeader(), System.Windows.Forms.ColumnHeader)
         Me.dlgOpen = New System.Windows.Forms.OpenFileDialog()
-        Me.graHeader = New VellaZa.Suite.Controls.GradientPanel()
+        Me.graHeader = New FW.Forms.Controls.GradientPanel()
         Me.graFooter.SuspendLayout()
         Me.graBackground.SuspendLayout()
         Me.tbrComponents.SuspendLayout()
@@ -45,7 +45,7 @@ Partial Class ComponentManager
         '
         Me.graFooter.BorderHighlight = System.Drawing.SystemColors.ControlDark
         Me.graFooter.BorderLowlight = System.Drawing.SystemColors.ControlLightLight
-        Me.graFooter.Borders = VellaZa.Suite.Controls.GradientPanel.BordersFlag.Top
+        Me.graFooter.Borders = FW.Forms.Common.Structures.Sides.Top
         Me.graFooter.Button1Text = "Close"
         Me.graFooter.Controls.Add(Me.lnkRestart)
         Me.graFooter.Dock = System.Windows.Forms.DockStyle.Bottom
@@ -63,7 +63,7 @@ Partial Class ComponentManager
         'lnkRestart
         '
         Me.lnkRestart.BackColor = System.Drawing.Color.Transparent
-        Me.lnkRestart.Image = Global.VellaZa.Suite.Core.My.Resources.Resources.sign_warning
+        Me.lnkRestart.Image = Global.FW.My.Resources.Resources.sign_warning
         Me.lnkRestart.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         Me.lnkRestart.Location = New System.Drawing.Point(9, 12)
         Me.lnkRestart.Name = "lnkRestart"
@@ -107,7 +107,7 @@ Partial Class ComponentManager
         'tbrComponents_Uninstall
         '
         Me.tbrComponents_Uninstall.Enabled = False
-        Me.tbrComponents_Uninstall.Image = Global.VellaZa.Suite.Core.My.Resources.Resources.component_blue_delete
+        Me.tbrComponents_Uninstall.Image = Global.FW.My.Resources.Resources.component_blue_delete
         Me.tbrComponents_Uninstall.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tbrComponents_Uninstall.Name = "tbrComponents_Uninstall"
         Me.tbrComponents_Uninstall.Size = New System.Drawing.Size(120, 22)
@@ -118,7 +118,7 @@ Partial Class ComponentManager
         '
         Me.tbrComponents_InstallPlugin.Alignment = System.Windows.Forms.ToolStripItemAlignment.Right
         Me.tbrComponents_InstallPlugin.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tbrComponents_Install_FromFile})
-        Me.tbrComponents_InstallPlugin.Image = Global.VellaZa.Suite.Core.My.Resources.Resources.component_blue_add
+        Me.tbrComponents_InstallPlugin.Image = Global.FW.My.Resources.Resources.component_blue_add
         Me.tbrComponents_InstallPlugin.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tbrComponents_InstallPlugin.Name = "tbrComponents_InstallPlugin"
         Me.tbrComponents_InstallPlugin.Size = New System.Drawing.Size(108, 22)
@@ -126,7 +126,7 @@ Partial Class ComponentManager
         '
         'tbrComponents_Install_FromFile
         '
-        Me.tbrComponents_Install_FromFile.Image = Global.VellaZa.Suite.Core.My.Resources.Resources.folder
+        Me.tbrComponents_Install_FromFile.Image = Global.FW.My.Resources.Resources.folder
         Me.tbrComponents_Install_FromFile.Name = "tbrComponents_Install_FromFile"
         Me.tbrComponents_Install_FromFile.ShortcutKeys = CType((System.Windows.Forms.Keys.Control Or System.Windows.Forms.Keys.O), System.Windows.Forms.Keys)
         Me.tbrComponents_Install_FromFile.Size = New System.Drawing.Size(173, 22)
@@ -170,12 +170,12 @@ Partial Class ComponentManager
         Me.graHeader.Body = "Body text."
         Me.graHeader.BorderHighlight = System.Drawing.SystemColors.ControlDark
         Me.graHeader.BorderLowlight = System.Drawing.SystemColors.ControlLightLight
-        Me.graHeader.Borders = VellaZa.Suite.Controls.GradientPanel.BordersFlag.Bottom
+        Me.graHeader.Borders = FW.Forms.Common.Structures.Sides.Bottom
         Me.graHeader.Dock = System.Windows.Forms.DockStyle.Top
         Me.graHeader.EndColor = System.Drawing.Color.FromArgb(CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer), CType(CType(230, Byte), Integer))
         Me.graHeader.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.graHeader.HighlightBottom = 9
-        Me.graHeader.Image = Global.VellaZa.Suite.Core.My.Resources.Resources.components
+        Me.graHeader.Image = Global.FW.My.Resources.Resources.components
         Me.graHeader.ImageOffset = New System.Drawing.Point(14, 10)
         Me.graHeader.Location = New System.Drawing.Point(0, 0)
         Me.graHeader.MiddleColor = System.Drawing.SystemColors.ScrollBar
@@ -211,10 +211,10 @@ Partial Class ComponentManager
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents graHeader As VellaZa.Suite.Controls.GradientPanel
-    Friend WithEvents graFooter As VellaZa.Suite.Controls.GradientPanel
-    Friend WithEvents graBackground As VellaZa.Suite.Controls.GradientPanel
-    Friend WithEvents lvwComponents As VellaZa.Suite.Controls.ListView
+    Friend WithEvents graHeader As FW.Forms.Controls.GradientPanel
+    Friend WithEvents graFooter As FW.Forms.Controls.GradientPanel
+    Friend WithEvents graBackground As FW.Forms.Controls.GradientPanel
+    Friend WithEvents lvwComponents As FW.Forms.Controls.ListView
     Friend WithEvents lvwComponents_Name As System.Windows.Forms.ColumnHeader
     Friend WithEvents lvwComponents_Version As System.Windows.Forms.ColumnHeader
     Friend WithEvents lvwComponents_Description As System.Windows.Forms.ColumnHeader

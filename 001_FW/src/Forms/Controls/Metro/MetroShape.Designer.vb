@@ -1,7 +1,7 @@
-Namespace Controls
+Namespace Forms.Controls.Metro
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class MetroListView
-    Inherits System.Windows.Forms.UserControl
+Partial Class MetroShape
+    Inherits MetroBaseControl
 
     'UserControl overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
@@ -23,16 +23,11 @@ Partial Class MetroListView
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.SuspendLayout()
+        Me.components = New System.ComponentModel.Container()
         '
-        'MetroListView
+        'MetroShape
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.AutoScroll = True
-        Me.DoubleBuffered = True
-        Me.Name = "MetroListView"
-        Me.ResumeLayout(False)
 
     End Sub
 

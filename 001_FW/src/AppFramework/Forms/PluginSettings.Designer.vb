@@ -23,8 +23,8 @@ Partial Class PluginSettings
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()>
     Private Sub InitializeComponent()
-        Me.graHeader = New VellaZa.Suite.Controls.GradientPanel()
-        Me.graFooter = New VellaZa.Suite.Controls.GradientPanel()
+        Me.graHeader = New FW.Forms.Controls.GradientPanel()
+        Me.graFooter = New FW.Forms.Controls.GradientPanel()
         Me.panelEditor = New System.Windows.Forms.Panel()
         Me.SuspendLayout()
         '
@@ -33,7 +33,7 @@ Partial Class PluginSettings
         Me.graHeader.Body = "Body text."
         Me.graHeader.BorderHighlight = System.Drawing.SystemColors.ControlDark
         Me.graHeader.BorderLowlight = System.Drawing.SystemColors.ControlLightLight
-        Me.graHeader.Borders = VellaZa.Suite.Controls.GradientPanel.BordersFlag.Bottom
+        Me.graHeader.Borders = FW.Forms.Common.Structures.Sides.Bottom
         Me.graHeader.Dock = System.Windows.Forms.DockStyle.Top
         Me.graHeader.EndColor = System.Drawing.Color.White
         Me.graHeader.Font = New System.Drawing.Font("Tahoma", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -54,7 +54,7 @@ Partial Class PluginSettings
         '
         Me.graFooter.BorderHighlight = System.Drawing.SystemColors.ControlDark
         Me.graFooter.BorderLowlight = System.Drawing.SystemColors.ControlLightLight
-        Me.graFooter.Borders = VellaZa.Suite.Controls.GradientPanel.BordersFlag.Top
+        Me.graFooter.Borders = FW.Forms.Common.Structures.Sides.Top
         Me.graFooter.Button1Text = "Close"
         Me.graFooter.Dock = System.Windows.Forms.DockStyle.Bottom
         Me.graFooter.EndColor = System.Drawing.Color.White
@@ -96,8 +96,8 @@ Partial Class PluginSettings
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents graHeader As Controls.GradientPanel
-    Friend WithEvents graFooter As Controls.GradientPanel
+    Friend WithEvents graHeader As FW.Forms.Controls.GradientPanel
+    Friend WithEvents graFooter As FW.Forms.Controls.GradientPanel
     Friend WithEvents panelEditor As Panel
 End Class
 End Namespace

@@ -23,10 +23,10 @@ Partial Class UpdateManager
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.GradientPanel1 = New VellaZa.Suite.Controls.GradientPanel()
-        Me.SimpleGradientPanel1 = New VellaZa.Suite.Controls.SimpleGradientPanel()
-        Me.graBackground = New VellaZa.Suite.Controls.GradientPanel()
-        Me.lvwItems = New VellaZa.Suite.Controls.ListView()
+        Me.GradientPanel1 = New FW.Forms.Controls.GradientPanel()
+        Me.SimpleGradientPanel1 = New FW.Forms.Controls.SimpleGradientPanel()
+        Me.graBackground = New FW.Forms.Controls.GradientPanel()
+        Me.lvwItems = New FW.Forms.Controls.ListView()
         Me.lvwItems_Item = New System.Windows.Forms.ColumnHeader()
         Me.graBackground.SuspendLayout()
         Me.SuspendLayout()
@@ -36,7 +36,7 @@ Partial Class UpdateManager
         Me.GradientPanel1.BorderColor = System.Drawing.Color.Gray
         Me.GradientPanel1.BorderHighlight = System.Drawing.SystemColors.ControlDark
         Me.GradientPanel1.BorderLowlight = System.Drawing.SystemColors.ControlLightLight
-        Me.GradientPanel1.Borders = VellaZa.Suite.Controls.GradientPanel.BordersFlag.Bottom
+        Me.GradientPanel1.Borders = FW.Forms.Common.Structures.Sides.Bottom
         Me.GradientPanel1.BordersStyle = System.Windows.Forms.Border3DStyle.Flat
         Me.GradientPanel1.Dock = System.Windows.Forms.DockStyle.Top
         Me.GradientPanel1.EndColor = System.Drawing.SystemColors.Control
@@ -45,7 +45,7 @@ Partial Class UpdateManager
         Me.GradientPanel1.Location = New System.Drawing.Point(0, 0)
         Me.GradientPanel1.MiddleColor = System.Drawing.SystemColors.Info
         Me.GradientPanel1.Name = "GradientPanel1"
-        Me.GradientPanel1.PanelStyle = VellaZa.Suite.Controls.GradientPanel.GradientStyle.Gradient
+        Me.GradientPanel1.PanelStyle = FW.Forms.Controls.GradientPanel.GradientStyleFlag.Normal
         Me.GradientPanel1.Size = New System.Drawing.Size(584, 44)
         Me.GradientPanel1.StartColor = System.Drawing.SystemColors.Control
         Me.GradientPanel1.TabIndex = 0
@@ -123,10 +123,10 @@ Partial Class UpdateManager
 
     End Sub
 
-    Friend WithEvents GradientPanel1 As Controls.GradientPanel
-    Friend WithEvents SimpleGradientPanel1 As Controls.SimpleGradientPanel
-    Friend WithEvents graBackground As Controls.GradientPanel
-    Friend WithEvents lvwItems As Controls.ListView
+    Friend WithEvents GradientPanel1 As FW.Forms.Controls.GradientPanel
+    Friend WithEvents SimpleGradientPanel1 As FW.Forms.Controls.SimpleGradientPanel
+    Friend WithEvents graBackground As FW.Forms.Controls.GradientPanel
+    Friend WithEvents lvwItems As FW.Forms.Controls.ListView
     Friend WithEvents lvwItems_Item As System.Windows.Forms.ColumnHeader
 End Class
 End Namespace

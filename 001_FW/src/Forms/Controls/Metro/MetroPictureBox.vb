@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 
-Namespace Controls
+Namespace Forms.Controls.Metro
 <DefaultProperty("ImageContrast")>
 <DefaultEvent(NameOf(MetroPictureBox.Click))>
 Public Class MetroPictureBox
@@ -25,8 +25,8 @@ Public Class MetroPictureBox
                 ControlStyles.ResizeRedraw Or ControlStyles.UserPaint Or ControlStyles.SupportsTransparentBackColor,
                True)
 
-        BackTheme = Themes.AccentedColors.BackColor
-        ForeTheme = Themes.AccentedColors.ForeColor
+        BackTheme = Themes.AccentedColor.BackColor
+        ForeTheme = Themes.AccentedColor.ForeColor
 
     End Sub
 
@@ -108,7 +108,7 @@ Public Class MetroPictureBox
     ''' </summary>
     Private Sub ProcessImage()
         If (_image IsNot Nothing) Then
-            _imageProcessed = VellaZa.Suite.Metro.Utility.Image.SetOpacitySaturationBrightness(_image, _imageOpacity, _imageSaturation, _imageBrightness)
+            _imageProcessed = Utility.Image.SetOpacitySaturationBrightness(_image, _imageOpacity, _imageSaturation, _imageBrightness)
             _imageProcessedWidth = _imageProcessed.Width
             _imageProcessedHeight = _imageProcessed.Height
         End If

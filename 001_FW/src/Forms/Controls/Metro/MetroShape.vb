@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 
-Namespace Controls
+Namespace Forms.Controls.Metro
 ''' <summary>
 ''' Draws its shape once into a cached bitmap and stretches that bitmap over the control.
 ''' </summary>

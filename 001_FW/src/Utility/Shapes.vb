@@ -6,7 +6,7 @@ Namespace Utility
 ''' Provides utility functions to draw shapes easily.
 ''' </summary>
 <XmlType("Utility.Shapes")> NotInheritable Public Class Shapes
-    Public Shared Sub DrawCircle(graphics As Graphics, color As Color, x As Integer, y As Integer, radius As Integer)
+    Public Shared Sub DrawCircle(graphics As Graphics, color As System.Drawing.Color, x As Integer, y As Integer, radius As Integer)
         If graphics Is Nothing Then Throw New ArgumentNullException("graphics", "graphics is null (Nothing in Visual Basic).")
 
         ' The x and y values set the top-left corner of the bounding box, not the centre; radius 5

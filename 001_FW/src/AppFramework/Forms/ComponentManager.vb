@@ -40,7 +40,7 @@ Friend Class ComponentManager
 
         ' Copy the file to the directory where updates are stored.
         ' If an update already exists, simply overwrite it with the new version that the user has selected.
-        Dim fileName As String = IO.Path.Combine(hostApp.Locations.Path.Updates, IO.Path.GetFileName(dlgOpen.FileName))
+        Dim fileName As String = System.IO.Path.Combine(hostApp.Locations.Path.Updates, System.IO.Path.GetFileName(dlgOpen.FileName))
         ' This check has to run before the copy, because afterwards the file always exists. Its
         ' result decides both the prompt and whether a pending row is added, so an overwrite never
         ' lists the same update twice.
@@ -59,7 +59,7 @@ Friend Class ComponentManager
         End If
 
         ' A failed copy leaves the list and the restart link unchanged.
-        If Utility.File.Copy(dlgOpen.FileName, fileName) Then
+        If FW.IO.File.CopySimple(dlgOpen.FileName, fileName, True).Successful Then
 
             ' Because this process can be done any number of times before the next restart,
             ' make sure the user knows that they must restart before ANY change takes effect.
@@ -105,26 +105,26 @@ Friend Class ComponentManager
         ' Group counts and row state are applied after EndUpdate. AddPendingUpdate repeats both
         ' because it may create a new group.
         lvwComponents.ShowGroupItemCounts()
-        lvwComponents.SetGroupState(ListView.ListViewGroupState.Rows)
+        lvwComponents.SetGroupState(Win32.Constants.ListViewGroupState.Normal)
 
     End Sub
 
     Private Sub AddPendingUpdate(fileName As String)
         ' Unlike plugin rows, a pending row has no Tag, so code reading Tag as a plugin must skip
         ' this group.
-        Dim item As New ListViewItem(IO.Path.GetFileNameWithoutExtension(fileName)) With {.Group = lvwComponents.GetOrCreateGroup("Pending Updates")}
+        Dim item As New ListViewItem(System.IO.Path.GetFileNameWithoutExtension(fileName)) With {.Group = lvwComponents.GetOrCreateGroup("Pending Updates")}
         item.Checked = True
         item.SubItems.Add("-")
         item.SubItems.Add("This component will be installed at the next restart.")
         lvwComponents.Items.Add(item)
         lvwComponents.ShowGroupItemCounts()
-        lvwComponents.SetGroupState(ListView.ListViewGroupState.Rows)
+        lvwComponents.SetGroupState(Win32.Constants.ListViewGroupState.Normal)
     End Sub
 
     Public Function DoesUpdateExist(fileName As String) As Boolean
         ' Only the file name is compared, so a same-named package from any other folder counts as
         ' already pending.
-        Return FileSystem.IO.File.Exists(IO.Path.Combine(hostApp.Locations.Path.Updates, IO.Path.GetFileName(fileName)))
+        Return System.IO.File.Exists(System.IO.Path.Combine(hostApp.Locations.Path.Updates, System.IO.Path.GetFileName(fileName)))
     End Function
 
 End Class
