@@ -261,7 +261,7 @@ Namespace Forms
             Me.lvwSources.AlternateLineColor = System.Drawing.Color.Empty
             Me.lvwSources.CheckBoxes = True
             Me.lvwSources.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.lvwSources_Path})
-            Me.lvwSources.DoubleClickAction = FW.Forms.Controls.ListView.DoubleClickActionFlag.LabelEdit
+            Me.lvwSources.DoubleClickAction = FW.Forms.Controls.ListView.DoubleClickActionFlag.None
             Me.lvwSources.FullRowSelect = True
             Me.lvwSources.HeaderStyle = System.Windows.Forms.ColumnHeaderStyle.Nonclickable
             Me.lvwSources.HideSelection = False

@@ -1,0 +1,42 @@
+Imports FW.AppFramework
+Imports Xunit
+
+''' <summary>
+''' App's start: the state its constructor decides, and the plugins it scans, loads and initialises
+''' from the Plugins folder.
+''' </summary>
+Public Class AppTests
+
+  <Fact>
+  Public Sub LoadsAndInitialisesThePluginsFromThePluginsFolder()
+    Dim plugin As Plugins.Plugin = TestApp.Plugin("Method.Extension")
+
+    Assert.Equal(PluginInitializationResultOK, plugin.InitializationResult)
+    Dim iplugin = DirectCast(plugin.IPlugin, FS.Plugins.Interfaces.IPlugin)
+    Assert.Equal(FS.Plugins.PluginType.Method, iplugin.Information.Type)
+    Assert.NotNull(iplugin.Settings)
+  End Sub
+
+  <Fact>
+  Public Sub StateIsExpiredOnlyForAPassedDateThatHasGone()
+    Using expired As New App("FileSieve.Tests.Expired", Nothing, New String() {}, Nothing, App.PortableMode.Portable, #1/1/2000#, Nothing, Nothing)
+      Assert.True(expired.State.HasFlag(App.AppState.Expired))
+    End Using
+    Using current As New App("FileSieve.Tests.Current", Nothing, New String() {}, Nothing, App.PortableMode.Portable, Nothing, Nothing, Nothing)
+      Assert.False(current.State.HasFlag(App.AppState.Expired))
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub ASecondInstanceOnTheSameMutexIsAlreadyRunning()
+    Using first As New App("FileSieve.Tests.First", "FILESIEVE_TESTS_MUTEX", New String() {}, Nothing, App.PortableMode.Portable, Nothing, Nothing, Nothing)
+      Using second As New App("FileSieve.Tests.Second", "FILESIEVE_TESTS_MUTEX", New String() {}, Nothing, App.PortableMode.Portable, Nothing, Nothing, Nothing)
+        Assert.Equal(App.AppState.AlreadyRunning, second.State)
+        Assert.NotEqual(App.AppState.AlreadyRunning, first.State)
+      End Using
+    End Using
+  End Sub
+
+  Private Const PluginInitializationResultOK As Plugins.PluginInitializationResult = Plugins.PluginInitializationResult.OK
+
+End Class
