@@ -407,7 +407,7 @@ Public Class Plugin
                 newFilename = classificationItem.NewFilename
 
                 'support for $last
-                If folderName.Contains("$last") Then
+                If folderName.Contains("$last") OrElse (newFilename.IsNotEmpty AndAlso newFilename.Contains("$last")) Then
                   '  gets the last populated Group of the regex result (or Nothing)
                   Dim groupLast = otherm.GetLastPopulatedRegexGroup
                   ' If no group captured anything, "$last" is left in the names as literal text.

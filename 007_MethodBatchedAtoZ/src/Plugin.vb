@@ -176,7 +176,7 @@ Public Class Plugin
             ' list created above, so it has to be recreated here.
             If existingPaths Is Nothing Then existingPaths = New List(Of String)
             Dim result As (UniqueName As String, DirName As String, Number As Integer?) = FW.IO.Directory.GetNextUniqueName(existingPaths, item.NewFile.DestinationPath,
-                                                                                                                          fileLimitMask, " %index%")
+                                                                                                                          fileLimitMask, "%index%")
             maskedPath = InjectFileLimitCodes(result.DirName, result.DirName, result.Number)
             ' Nothing is written to disk in simulate mode, so recording the handed-out name
             ' keeps the next simulated batch from getting the same number.
@@ -203,7 +203,7 @@ Public Class Plugin
             ' if the mapped path is reset back to the root (in simulate mode) then don't apply the file limit
             item.NewFile.Path = If(lastMappedItem Is mapped AndAlso maskedPath.IsNotEmpty, maskedPath, mapped.MappedPath)
           Else
-            item.NewFile.Path = If(maskedPath.IsNotEmpty, maskedPath, mapped.MappedPath)
+            item.NewFile.Path = If(lastMappedItem Is mapped AndAlso maskedPath.IsNotEmpty, maskedPath, mapped.MappedPath)
           End If
           mapped.FileCount += 1
         End If

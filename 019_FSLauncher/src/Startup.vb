@@ -23,6 +23,8 @@ Public Class Startup
 	<STAThread>
 	Public Shared Sub Main(ByVal args As String())
 		Startup._App = New App("FileSieve", "GARVIRIO_FILESIEVE4LAUNCHER", args, Nothing, Nothing, Startup.AppExpiryDate, Nothing, Nothing)
+		' The same data folder as FileSieve4.exe (its NameAppPath), so FS.Main's profiles are found.
+		Startup.App.Settings.Application.NameAppPath = "FileSieve4"
 		' Return before settings, locations or any form are created.
 		If Startup.App.State.ShouldExit = True Then
 			Exit Sub

@@ -155,7 +155,7 @@ Public NotInheritable Class Startup
       Return
     End If
 
-    _app.Settings.Application.EnablePlugins = FW.AppFramework.Settings.ApplicationSettings.PluginMode.FullAccess
+    _app.Settings.Application.EnablePlugins = FW.AppFramework.Settings.ApplicationSettings.PluginMode.ScanInstantiate
     _app.Settings.Application.EnableLanguages = True
     _app.Settings.About.ReleaseDate = AppReleaseDate
 
@@ -192,7 +192,7 @@ Public NotInheritable Class Startup
     Common.Languages.Setup()
 
     ' The cleanup below runs once Run returns.
-    _app.Run(Common.Forms.Main, RegisterFormOptions.Default)
+    _app.Run(Common.Forms.Main, RegisterFormOptions.Auto)
 
     ' Shutdown errors are swallowed so the resolver is still removed afterwards.
     Try

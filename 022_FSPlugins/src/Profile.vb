@@ -206,7 +206,7 @@ Public Class Profile
         Set(value As String)
             _destination = value
             ' Any "%" at all, even one not part of a known code, routes the value through Encode.
-            Me.DestinationRequiresEncoding = _destination.Contains("%")
+            Me.DestinationRequiresEncoding = If(_destination, "").Contains("%")
 
             If Me.DestinationRequiresEncoding Then
 

@@ -25,7 +25,7 @@ Public Class ProfileTriggerData
   ''' </summary>
   <JsonIgnore>
   <XmlIgnore>
-  Friend _profile As Profile
+  Public _profile As Profile
 
   ''' <summary>
   ''' Assigning through the property also records the trigger's guid.

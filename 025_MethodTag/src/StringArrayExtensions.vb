@@ -6,12 +6,13 @@ Imports System.Runtime.CompilerServices
 Friend Module StringArrayExtensions
 
     ''' <summary>
-    ''' Example: {"Rock", "Pop"} with ", " gives "Rock, Pop". Nothing or an empty array gives "".
+    ''' Example: {"Rock", "Pop"} with "; " gives "Rock; Pop"; an empty delimiter gives the usual
+    ''' list form "Rock, Pop" (as the editor's example shows). Nothing or an empty array gives "".
     ''' </summary>
     <Extension()>
     Friend Function AsString(ByVal values As String(), ByVal delimiter As String) As String
         If values Is Nothing Then Return ""
-        Return String.Join(delimiter, values)
+        Return String.Join(If(String.IsNullOrEmpty(delimiter), ", ", delimiter), values)
     End Function
 
 End Module

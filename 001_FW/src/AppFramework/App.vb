@@ -307,6 +307,9 @@ Namespace AppFramework
 
       SetupPaths(False)
       CreatePaths()
+      RestoreBackup()
+      ' The Backup/Restore window backs up the settings folder unless the program named its own locations.
+      If _settings.BackupRestore.Locations.Count = 0 Then _settings.BackupRestore.Locations.Add(New BackupRestoreSettings.LocationPath("", Nothing, "Settings", $"The settings of {_settings.Application.NameReadable}", _locations.Path.ApplicationData))
 
       AddLogEntryIfEnabled($"{_settings.Application.NameReadable} is starting.", Logging.LogLevel.Information, Logging.Categories.SYSTEM)
       AddLogEntryIfEnabled($"Application data: {_locations.Path.ApplicationData}{If(_isPortable, " (portable)", "")}", Logging.LogLevel.Debug, Logging.Categories.SYSTEM)
@@ -425,6 +428,8 @@ Namespace AppFramework
       file._license = Global.System.IO.Path.Combine(path._applicationData, $"{prefix}License.{extension}")
       file._restarting = Global.System.IO.Path.Combine(path._applicationData, $"{prefix}Restarting")
       file._archiver = Global.System.IO.Path.Combine(path._tools, "7z.exe")
+      ' Without Tools\7z.exe, the 7-Zip program on the PATH (7z) is used.
+      If Not Global.System.IO.File.Exists(file._archiver) Then file._archiver = If((Environment.GetEnvironmentVariable("PATH") & "").Split(Global.System.IO.Path.PathSeparator).SelectMany(Function(folder) {Global.System.IO.Path.Combine(folder, "7z"), Global.System.IO.Path.Combine(folder, "7z.exe")}).FirstOrDefault(AddressOf Global.System.IO.File.Exists), file._archiver)
       file.SetupFontLocations(path._applicationFonts)
 
     End Sub
@@ -442,6 +447,23 @@ Namespace AppFramework
           _logging._hasStartupErrors = True
         End Try
       Next
+    End Sub
+
+    ''' <summary>
+    ''' Completes a restore that the Backup/Restore window staged as Updates\Restore.afb: the
+    ''' backed-up folders are extracted beside the settings folder (over it), then the file is removed.
+    ''' </summary>
+    Friend Sub RestoreBackup()
+      Dim restoreFile As String = Global.System.IO.Path.Combine(_locations.Path.Updates, "Restore.afb")
+      If _neverSaveAnything OrElse Not Global.System.IO.File.Exists(restoreFile) Then Exit Sub
+      Dim archive As New FW.IO.File.Archive(_locations.File.Archiver) With {.Filename = restoreFile, .DecompressionDestination = Global.System.IO.Path.GetDirectoryName(_locations.Path.ApplicationData)}
+      If archive.Decompress() Then
+        Global.System.IO.File.Delete(restoreFile)
+        AddLogEntryIfEnabled("The backup has been restored.", Logging.LogLevel.Information, Logging.Categories.SYSTEM)
+      Else
+        _logging.Add($"Error restoring the backup: {archive.OutputError}{archive.OutputStandard}", Logging.LogLevel.Warning, Logging.Categories.SYSTEM)
+        _logging._hasStartupErrors = True
+      End If
     End Sub
 
     ''' <summary>

@@ -22,12 +22,12 @@ Namespace AppFramework
 		End Property
 
 		''' <summary>
-		''' The URL and token set here are placeholders, and a host app is expected to replace them
-		''' before any report is sent.
+		''' The token set here is a placeholder, and a host app is expected to replace it. The tracker
+		''' can't be had: the URL is the stand-in under stubs/AccountServer on this machine.
 		''' </summary>
 		Public Sub New(app As App)
 			Handler = HandlingMode.MantisBT
-			SubmissionUrl = "https://tracker.example/"
+			SubmissionUrl = "http://127.0.0.1:8731/"
 			SubmissionApiToken = "YOUR_API_TOKEN"
 			' The parent must be set before the data container is built, because the container is
 			' given the parent.

@@ -70,6 +70,14 @@ Namespace ExtensionMethods
         End Function
 
         ''' <summary>
+        ''' Alters the opacity of a <see cref="Bitmap"/>, in percent.
+        ''' </summary>
+        <Extension()>
+        Public Function Opacity(ByVal bitmap As Bitmap, ByVal alpha As Single) As Image
+            Return Global.FW.Utility.Image.SetAlpha(bitmap, alpha)
+        End Function
+
+        ''' <summary>
         ''' Converts an <see cref="Image"/> to a grayscale, "Disabled"-looking <see cref="Image"/> and returns a new <see cref="Image"/>.<para></para>
         ''' In contrast to <see cref="ToGrayscale"/> the <see cref="ToDisabled"/> also adds Alpha channel transparency.
         ''' </summary>

@@ -381,15 +381,12 @@ Partial Public Class MetroForm
   Private formBorderPen As Pen
 
   Protected Overrides Sub OnPaint(e As PaintEventArgs)
-    ' SourceCopy with NearestNeighbor copies the back buffer pixel for pixel over whatever was
-    ' there. Compositing is switched back to SourceOver below so the particles alpha-blend over
-    ' it.
+    ' NearestNeighbor copies the opaque back buffer pixel for pixel, so the default SourceOver
+    ' gives the same pixels as SourceCopy would; SourceCopy leaves children with transparent
+    ' backgrounds undrawn under Mono. The particles then alpha-blend over it.
     e.Graphics.InterpolationMode = Drawing2D.InterpolationMode.NearestNeighbor
-    e.Graphics.CompositingMode = Drawing2D.CompositingMode.SourceCopy
 
     e.Graphics.DrawImage(backBuffer, 0, 0, bitmapWidth, bitmapHeight)
-
-    e.Graphics.CompositingMode = Drawing2D.CompositingMode.SourceOver
 
     Dim bufferHeight As Integer = backBuffer.Height
 

@@ -637,7 +637,8 @@ Namespace Forms
         Private Async Sub LaunchFileSieve(ByVal profile As FS.Plugins.Profile)
 
             Dim params As String = Me.GetCommandlineParameters(profile)
-            profile.Save(Startup.App.Locations.Path.Custom("AppData-Profiles"), Nothing)
+            ' Saved to the file it was loaded from (FS.Main names new profiles' files by Guid).
+            profile.Save()
 
             ' We do this intentionally to allow for the user to see the display change to the created commandline parameters...
             Await Task.Delay(Startup.AppSettings.Gui.FileSieveLaunchDelayInterval)

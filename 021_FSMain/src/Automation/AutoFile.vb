@@ -27,7 +27,7 @@ Namespace Automation
             ' The depth grows by one per call, so the fiftieth nested call aborts before reading
             ' its file.
             If AutoFileDepth = 50 Then
-                App.Logging.Add($"AutoFile has hit the recursion limit of {AutoFileDepth}; aborting.", Logging.LogLevel.Normal, "Automation")
+                App.Logging.Add($"AutoFile has hit the recursion limit of {AutoFileDepth}; aborting.", Logging.LogLevel.Information, "Automation")
                 Return AutomationResults.HardFail
             End If
 
@@ -63,7 +63,7 @@ Namespace Automation
                 App.Logging.Add($"AutoFile file ({Path.GetFileName(value)}) is empty.", Logging.LogLevel.Error, "Automation")
                 Return AutomationResults.SoftFail
             Else
-                App.Logging.Add($"AutoFile {Path.GetFileName(value)} read; now processing.", Logging.LogLevel.Normal, "Automation")
+                App.Logging.Add($"AutoFile {Path.GetFileName(value)} read; now processing.", Logging.LogLevel.Information, "Automation")
             End If
 
             Dim args As String()

@@ -54,16 +54,16 @@ Namespace Automation
           Handler.ExitCode = 203
           Return AutomationResults.HardFail
         Else
-          App.Logging.Add(String.Format("Active Profile found by GUID '{0}'.", foundProfile.Guid), Logging.LogLevel.Success, "Automation")
+          App.Logging.Add(String.Format("Active Profile found by GUID '{0}'.", foundProfile.Guid), Logging.LogLevel.Information, "Automation")
         End If
       Else
-        App.Logging.Add(String.Format("Active Profile found by name '{0}'.", name), Logging.LogLevel.Success, "Automation")
+        App.Logging.Add(String.Format("Active Profile found by name '{0}'.", name), Logging.LogLevel.Information, "Automation")
       End If
 
       ' Choosing the combo box item is what switches the profile, so a profile that is found but
       ' missing from the list still fails here.
       If Forms.Main.cboSourceItems_Profile.SelectItemByData(foundProfile, -1) Then
-        App.Logging.Add(String.Format("Active Profile set to '{0}'.", name), Logging.LogLevel.Success, "Automation")
+        App.Logging.Add(String.Format("Active Profile set to '{0}'.", name), Logging.LogLevel.Information, "Automation")
       Else
         App.Logging.Add(String.Format("Profile '{0}' was found but wasn't able to be set.", name), Logging.LogLevel.Error, "Automation")
         Handler.ExitCode = 204
@@ -110,7 +110,7 @@ Namespace Automation
           Return AutomationResults.HardFail
       End Select
 
-      App.Logging.Add(String.Format("Copy mode set to: {0}", mode.ToUpper), Logging.LogLevel.Success, "Automation")
+      App.Logging.Add(String.Format("Copy mode set to: {0}", mode.ToUpper), Logging.LogLevel.Information, "Automation")
       Return AutomationResults.Success
     End Function
 
@@ -123,7 +123,7 @@ Namespace Automation
       Forms.Main.lvwSourceItems_List.Items.Clear()
       SetupSourceItemsGuiState()
       Gui.UpdateSourceItemsAddHint()
-      App.Logging.Add(String.Format("Cleared {0:N0} source(s).", count), Logging.LogLevel.Success, "Automation")
+      App.Logging.Add(String.Format("Cleared {0:N0} source(s).", count), Logging.LogLevel.Information, "Automation")
 
       Return AutomationResults.Success
     End Function
@@ -207,7 +207,7 @@ Namespace Automation
           ' Items whose path is already in the profile are skipped, so loading the same file twice
           ' adds nothing new.
           If ContainsSourceItem(item.Path) Then
-            App.Logging.Add(String.Format("Source Item already present in Profile. Source path: {0}", item.Path), Logging.LogLevel.Success, "Automation")
+            App.Logging.Add(String.Format("Source Item already present in Profile. Source path: {0}", item.Path), Logging.LogLevel.Information, "Automation")
           Else
             Active.SourceItems.Add(item)
             DisplaySourceItemInListView(item, True)
@@ -221,7 +221,7 @@ Namespace Automation
       Forms.Main.lvwSourceItems_List.EndUpdate()
       ' The GUI state is refreshed only when something was added.
       If addCount > 0 Then SetupSourceItemsGuiState()
-      App.Logging.Add(String.Format("Added {0:N0} items from specified source files.", addCount), Logging.LogLevel.Success, "Automation")
+      App.Logging.Add(String.Format("Added {0:N0} items from specified source files.", addCount), Logging.LogLevel.Information, "Automation")
 
       Return If(addCount > 0, AutomationResults.Success, AutomationResults.SoftFail)
     End Function
@@ -248,7 +248,7 @@ Namespace Automation
       End If
 
       Forms.Main.txtDestination_Destination.Text = path
-      App.Logging.Add(String.Format("Destination path set to: {0}", path), Logging.LogLevel.Success, "Automation")
+      App.Logging.Add(String.Format("Destination path set to: {0}", path), Logging.LogLevel.Information, "Automation")
 
       Return AutomationResults.Success
     End Function
@@ -279,7 +279,7 @@ Namespace Automation
         methodplug.Settings = Activator.CreateInstance(methodplug.IPluginFS.Settings.GetType)
         methodData = New ProfileMethodData With {.Method = methodplug, .MethodSettings = methodplug.Settings}
         Active.Methods.Add(methodData)
-        App.Logging.Add(String.Format("No configured settings found for the '{0}' Method; created defaults.", methodName), Logging.LogLevel.Success, "Automation")
+        App.Logging.Add(String.Format("No configured settings found for the '{0}' Method; created defaults.", methodName), Logging.LogLevel.Information, "Automation")
       End If
 
       Active.ActiveMethod = methodData
@@ -322,7 +322,7 @@ Namespace Automation
           modifierplug.Settings = Activator.CreateInstance(modifierplug.IPluginFS.Settings.GetType)
           modifierData = New ProfileModifierData With {.Modifier = modifierplug, .ModifierSettings = modifierplug.Settings}
           Active.Modifiers.Add(modifierData)
-          App.Logging.Add(String.Format("No configured settings found for the '{0}' Modifier; created defaults.", name), Logging.LogLevel.Success, "Automation")
+          App.Logging.Add(String.Format("No configured settings found for the '{0}' Modifier; created defaults.", name), Logging.LogLevel.Information, "Automation")
         End If
 
         ' Modifiers are added to those already active, and none are removed here. Use
@@ -342,7 +342,7 @@ Namespace Automation
       count = Active.RemoveModifiers()
 
       Forms.Main.labOptions_Modifiers.Text = If(Active.ActiveModifiers.Count > 0, GetModifiersAsString(), "- none -")
-      App.Logging.Add(String.Format("Cleared {0:N0} Modifier(s).", count), Logging.LogLevel.Success, "Automation")
+      App.Logging.Add(String.Format("Cleared {0:N0} Modifier(s).", count), Logging.LogLevel.Information, "Automation")
 
       Return AutomationResults.Success
     End Function
@@ -367,7 +367,7 @@ Namespace Automation
           Return AutomationResults.SoftFail
       End Select
 
-      App.Logging.Add(String.Format("Window state set to: {0}", state.ToUpper), Logging.LogLevel.Success, "Automation")
+      App.Logging.Add(String.Format("Window state set to: {0}", state.ToUpper), Logging.LogLevel.Information, "Automation")
 
       Return AutomationResults.Success
     End Function
@@ -421,7 +421,7 @@ Namespace Automation
       End If
 
       If AddSourceItem(path, True) Then
-        App.Logging.Add(String.Format("Added source: {0}", path), Logging.LogLevel.Success, "Automation")
+        App.Logging.Add(String.Format("Added source: {0}", path), Logging.LogLevel.Information, "Automation")
         Return AutomationResults.Success
       Else
         Handler.ExitCode = 704
@@ -435,7 +435,7 @@ Namespace Automation
     ''' Starts processing through the Start button and returns only once processing has ended.
     ''' </summary>
     Friend Shared Async Function Start() As Task(Of AutomationResults)
-      App.Logging.Add("Starting processing.", Logging.LogLevel.Success, "Automation")
+      App.Logging.Add("Starting processing.", Logging.LogLevel.Information, "Automation")
       Gui.ShowPanel(Plugins.Enumerations.Panels.Processing)
       Forms.Main.cmdReviewSettings_Start.PerformClick()
 
@@ -466,7 +466,7 @@ Namespace Automation
         Return AutomationResults.SoftFail
       End If
 
-      App.Logging.Add(String.Format("Halting automation for {0:N0} milliseconds.", interval), Logging.LogLevel.Success, "Automation")
+      App.Logging.Add(String.Format("Halting automation for {0:N0} milliseconds.", interval), Logging.LogLevel.Information, "Automation")
       Await Task.Delay(interval)
       Return AutomationResults.Success
     End Function

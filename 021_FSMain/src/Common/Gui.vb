@@ -153,7 +153,7 @@ Public NotInheritable Class Gui
         ' previous button to reset.
         If Not Forms.Main.PreviousSectionButton Is section Then
             If Not Forms.Main.PreviousSectionButton Is Nothing Then
-                Forms.Main.PreviousSectionButton.ImageMode = FW.Forms.Controls.Button.ImageModeFlag.Center
+                Forms.Main.PreviousSectionButton.ImageMode = FW.Forms.Controls.Button.ImageModeFlag.Normal
                 Forms.Main.PreviousSectionButton.Checked = False
             End If
             Forms.Main.PreviousSectionButton = section

@@ -53,7 +53,7 @@ Namespace Core
         Catch ex As Exception
           App.Logging.Add(String.Format("The {0} Modifier crashed on item '{1}' with error: {2}",
                                         pmd.Modifier.Name, item.OldFile.Name, ex.Message),
-                          FW.AppFramework.Logging.LogLevel.Exception_Crash, "Core.Modifiers.Process")
+                          FW.AppFramework.Logging.LogLevel.Fatal, "Core.Modifiers.Process")
           ' Stops at the first failure, so later modifiers never run on this item.
           Return False
         End Try

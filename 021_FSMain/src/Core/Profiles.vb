@@ -423,6 +423,12 @@ Namespace Core
                 main.picOptions_CopyMode_Delete.Visible = (_active.CopyMode = Profile.CopyModes.Delete)
 
                 Dim hasMethod As Boolean = _active.ActiveMethod IsNot Nothing AndAlso _active.ActiveMethod.Method IsNot Nothing
+                ' The plugins work on the active profile's settings, as when picked in the Methods and
+                ' Modifiers windows.
+                If hasMethod Then _active.ActiveMethod.Method.IPluginFS.Initialize(Startup.App, Common.Plugins.Host, _active.ActiveMethod.Method, _active.ActiveMethod.MethodSettings, Nothing)
+                For Each modifierData As ProfileModifierData In _active.ActiveModifiers
+                    If modifierData.Modifier IsNot Nothing Then modifierData.Modifier.IPluginFS.Initialize(Startup.App, Common.Plugins.Host, modifierData.Modifier, modifierData.ModifierSettings, Nothing)
+                Next
                 main.labOptions_Method.Text = If(hasMethod, _active.ActiveMethod.Method.IPluginFS().Information.NameExtended, " - none -")
                 main.labOptions_Method.ForeColor = If(hasMethod, Color.Green, Color.Red)
                 main.labOptions_Modifiers.Text = If(_active.ActiveModifiers.Count > 0, GetModifiersAsString(), "- none -")

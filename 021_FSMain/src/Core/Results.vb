@@ -23,7 +23,6 @@ Namespace Core
         ''' </summary>
         Friend Shared Sub Initialize()
             Dim main As FS.Main.Forms.Main = Common.Forms.Main
-            ResultsControls.Taskbar = New FW.Forms.Common.TaskBar(main)
             ResultsControls.Taskbar.EnableTaskProgress = Startup.AppSettings.Advanced.EnableTaskbarProgress
 
             With main.lvwProcessing_Status
@@ -55,7 +54,18 @@ Namespace Core
         ''' </summary>
         Friend Class ResultsControls
 
-            Friend Shared Property Taskbar As FW.Forms.Common.TaskBar
+            Private Shared _taskbar As FW.Forms.Common.TaskBar
+
+            ''' <summary>
+            ''' The main window's taskbar progress, created on first use (Gui.SetupGui reads it before
+            ''' Initialize runs).
+            ''' </summary>
+            Friend Shared ReadOnly Property Taskbar As FW.Forms.Common.TaskBar
+                Get
+                    If _taskbar Is Nothing AndAlso Common.Forms.Main IsNot Nothing Then _taskbar = New FW.Forms.Common.TaskBar(Common.Forms.Main)
+                    Return _taskbar
+                End Get
+            End Property
 
             Private Delegate Sub UpdateDelegate()
             Private Delegate Sub SetItemStatusDelegate(status As String)

@@ -91,7 +91,7 @@ Namespace Core
             Next
             ' RemoveRight(2) strips the trailing ", ". For example "Available Triggers: A, B, "
             ' becomes "Available Triggers: A, B".
-            Startup.App.Logging.Add(String.Format("{0}", msg).RemoveRight(2), Logging.LogLevel.Info, "Plugins")
+            Startup.App.Logging.Add(String.Format("{0}", msg).RemoveRight(2), Logging.LogLevel.Information, "Plugins")
         End Sub
 
         Friend Shared Function GetITriggerByGuid(ByVal guid As String) As Plugins.Interfaces.ITrigger
@@ -122,7 +122,7 @@ Namespace Core
             If profileTriggerData.Profile Is Nothing Then
                 Startup.App.Logging.Add(String.Format("{0}'s .Profile property is null!",
                                                       profileTriggerData.Trigger.Information.Name),
-                                        Logging.LogLevel.Severe, "Triggers")
+                                        Logging.LogLevel.[Error], "Triggers")
                 Return TriggerFiredResults.Error
             End If
             ' A skipped run leaves the trigger running and enabled, so it can fire again.
@@ -132,7 +132,7 @@ Namespace Core
                         "The {0} trigger for {1} fired but a(nother) profile is already processing. Skipped.",
                         profileTriggerData.Trigger.Information.Name,
                         profileTriggerData.Profile.Name),
-                    Logging.LogLevel.Important, "Triggers")
+                    Logging.LogLevel.Warning, "Triggers")
                 Return TriggerFiredResults.Error_AlreadySieving
             End If
             ' Selecting the profile in the combo also confirms it still exists there.
@@ -177,7 +177,7 @@ Namespace Core
             Startup.App.Logging.Add(String.Format("Trigger {0} has fired and is running profile {1}",
                                                           profileTriggerData.Trigger.Information.Name,
                                                           profileTriggerData.Profile.Name),
-                                            Logging.LogLevel.Important, "Triggers")
+                                            Logging.LogLevel.Warning, "Triggers")
             ' This is set before the click so the run records that a trigger started it.
             Process.SievingStartedSource = Plugins.Enumerations.SievingStartedSources.Trigger
             Common.Gui.ShowPanel(Plugins.Enumerations.Panels.Processing)
@@ -202,7 +202,7 @@ Namespace Core
                 Startup.App.Logging.Add(
                     String.Format("Error initialising the {0} trigger for the {1} Profile.",
                                   ptd.Trigger.Information.Name,
-                                  ptd.Profile.Name), Logging.LogLevel.Severe, "Triggers")
+                                  ptd.Profile.Name), Logging.LogLevel.[Error], "Triggers")
             End Try
             Try
                 ' IsRunning takes whatever SetState returns. If SetState throws, IsRunning keeps
@@ -214,7 +214,7 @@ Namespace Core
                 Startup.App.Logging.Add(
                     String.Format("Error starting the {0} trigger for the {1} Profile.",
                                   ptd.Trigger.Information.Name,
-                                  ptd.Profile.Name), Logging.LogLevel.Severe, "Triggers")
+                                  ptd.Profile.Name), Logging.LogLevel.[Error], "Triggers")
             End Try
         End Sub
 
@@ -234,7 +234,7 @@ Namespace Core
                     Startup.App.Logging.Add(
                         String.Format(
                             "Triggers haven't been started for {0} as it's set to {1} mode. Change the Mode and re-open/close the Triggers window to re-enable Triggers.",
-                            ptd.Profile.Name, ptd.Profile.CopyMode), Logging.LogLevel.Important, "Triggers")
+                            ptd.Profile.Name, ptd.Profile.CopyMode), Logging.LogLevel.Warning, "Triggers")
                     Continue For
                 End If
                 Try
@@ -243,7 +243,7 @@ Namespace Core
                     Startup.App.Logging.Add(
                         String.Format("Error initialising the {0} trigger for the {1} Profile.",
                                       ptd.Trigger.Information.Name,
-                                      ptd.Profile.Name), Logging.LogLevel.Severe, "Triggers")
+                                      ptd.Profile.Name), Logging.LogLevel.[Error], "Triggers")
                 End Try
                 Try
                     ptd.IsRunning =
@@ -253,7 +253,7 @@ Namespace Core
                     Startup.App.Logging.Add(
                         String.Format("Error starting the {0} trigger for the {1} Profile.",
                                       ptd.Trigger.Information.Name,
-                                      ptd.Profile.Name), Logging.LogLevel.Severe, "Triggers")
+                                      ptd.Profile.Name), Logging.LogLevel.[Error], "Triggers")
                 End Try
             Next
         End Sub
@@ -274,7 +274,7 @@ Namespace Core
                 Startup.App.Logging.Add(
                     String.Format("Error stopping the {0} trigger for the {1} Profile.",
                                   ptd.Trigger.Information.Name,
-                                  ptd.Profile.Name), Logging.LogLevel.Severe, "Triggers")
+                                  ptd.Profile.Name), Logging.LogLevel.[Error], "Triggers")
             End Try
         End Sub
 
@@ -296,7 +296,7 @@ Namespace Core
                     Startup.App.Logging.Add(
                         String.Format("Error stopping the {0} trigger for the {1} Profile.",
                                       ptd.Trigger.Information.Name,
-                                      ptd.Profile.Name), Logging.LogLevel.Severe, "Triggers")
+                                      ptd.Profile.Name), Logging.LogLevel.[Error], "Triggers")
                 End Try
             Next
         End Sub

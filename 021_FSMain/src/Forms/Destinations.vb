@@ -42,7 +42,7 @@ Friend Class Destinations
         Me.AcceptButton = graFooter.Button1
         tbrMain.RenderMode = System.Windows.Forms.ToolStripRenderMode.Professional
 
-        Startup.App.Forms.Register(Me, FW.AppFramework.AppForms.RegisterFormOptions.AutoPosition)
+        Startup.App.Forms.Register(Me, FW.AppFramework.AppForms.RegisterFormOptions.Auto)
 
         Theming.Theme.Apply(Me)
 
@@ -145,7 +145,7 @@ Friend Class Destinations
         Me.UpdateStates()
     End Sub
     Private Sub tbrDestinations_Remove_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tbrDestinations_Remove.Click
-        Me.lvwDestinations.RemoveSelected(FW.Forms.Controls.ListView.ItemDirection.None)
+        Me.lvwDestinations.RemoveSelected(FW.Forms.Controls.ListView.ItemDirection.Back)
         Me.UpdateStates()
     End Sub
     Private Sub tbrDestinations_Purge_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tbrDestinations_Purge.Click

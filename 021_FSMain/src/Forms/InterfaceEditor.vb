@@ -19,7 +19,7 @@ Partial Friend Class InterfaceEditor
 #Region "Private Events"
 
   Private Sub InterfaceEditor_Load(sender As Object, e As EventArgs) Handles Me.Load
-    App.Forms.Register(Me, AppFramework.Settings.AppForms.RegisterFormOptions.PersistPosition)
+    App.Forms.Register(Me, AppFramework.Settings.AppForms.RegisterFormOptions.Auto)
     colorPicker = New ColorPicker()
     With cboWindowBanners_GradientDirection
       .BeginUpdate()

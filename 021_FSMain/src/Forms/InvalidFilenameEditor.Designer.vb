@@ -169,7 +169,7 @@ Partial Class InvalidFilenameEditor
         Me.txtProperties_Replace.CustomCharacters = CType(resources.GetObject("txtProperties_Replace.CustomCharacters"), System.Collections.Generic.List(Of Char))
         Me.txtProperties_Replace.Location = New System.Drawing.Point(250, 9)
         Me.txtProperties_Replace.Name = "txtProperties_Replace"
-        Me.txtProperties_Replace.Options = FW.Forms.Controls.TextBoxEx.InputOptions.FilenameAllowed
+        Me.txtProperties_Replace.Options = FW.Forms.Controls.TextBoxEx.InputOptions.FileSystemSafe
         Me.txtProperties_Replace.Size = New System.Drawing.Size(120, 23)
         Me.txtProperties_Replace.TabIndex = 3
         Me.ToolTipEx.SetToolTip(Me.txtProperties_Replace, "&Replace|The character, string, or blank value that should replace the Find value." &

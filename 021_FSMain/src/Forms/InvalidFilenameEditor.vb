@@ -38,7 +38,7 @@ Friend Class InvalidFilenameEditor
 
     Private Sub InvalidFilenames_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        App.Forms.Register(Me, FW.AppFramework.AppForms.RegisterFormOptions.Shadow)
+        App.Forms.Register(Me, FW.AppFramework.AppForms.RegisterFormOptions.Auto)
 
         tbrItems.RenderMode = ToolStripRenderMode.Professional 'For gradient rendering
 

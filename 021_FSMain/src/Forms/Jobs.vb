@@ -28,7 +28,7 @@ Public Class Jobs
 #Region " Form and Control Events "
 	Private Sub Jobs_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 		' Register form.
-		Startup.App.Forms.Register(Me, FW.AppFramework.AppForms.RegisterFormOptions.StartHidden Or FW.AppFramework.AppForms.RegisterFormOptions.LoadPosition)
+		Startup.App.Forms.Register(Me, FW.AppFramework.AppForms.RegisterFormOptions.MetricsLocation)
 
 		' Apply columns.
 		Startup.App.Settings.System.Columns.Apply(Me.lvwJobs)

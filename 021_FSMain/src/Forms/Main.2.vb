@@ -86,7 +86,7 @@ Partial Public Class Main
 
         ' Fades between the menu colour and the error label colour in 32 steps, for the log error
         ' indicator.
-        LogHasErrorColorRamp = New FW.Forms.Components.ColorRamp(graMenu.StartColor, labLogContainsErrors.BackColor, 32) With {.AnimationMode = FW.Forms.Components.ColorRamp.AnimationModes.ColorFading, .AnimationInterval = 90}
+        LogHasErrorColorRamp = New FW.Forms.Components.ColorRamp(graMenu.StartColor, labLogContainsErrors.BackColor, 32) With {.AnimationMode = FW.Forms.Components.ColorRamp.AnimationModes.PingPongForwards, .AnimationInterval = 90}
 
         Theming.Theme.Apply(Me)
         Theming.Theme.Apply(graMenu)

@@ -12,11 +12,11 @@ Imports FS.Main.Core
 Imports FS.Main.Common
 
 Imports FW
-Imports FWD = VellaZa.Framework.DataTypes
+Imports FWD = FW.DataTypes
 
-Imports FB = VellaZa.Framework.Forms.Base
+Imports FB = FW.Forms.Base
 Imports FC = FW.Forms.Controls
-Imports FM = VellaZa.Framework.Forms.Messages
+Imports FM = FW.Forms.Messages
 
 Imports System.IO
 Imports System.Runtime
@@ -171,7 +171,7 @@ Namespace Forms
       ' nothing is logged or redrawn.
       Dim cnt As Integer = Profiles.PurgeSourceItems()
       If cnt <= 0 Then Exit Sub
-      Startup.App.Logging.Add(String.Format("User purged {0} source item(s) from the {1} profile.", cnt, Profiles.Active.Name), FW.AppFramework.Logging.LogLevel.Notice, "Main.tbrSourceItems_Purge_Click")
+      Startup.App.Logging.Add(String.Format("User purged {0} source item(s) from the {1} profile.", cnt, Profiles.Active.Name), FW.AppFramework.Logging.LogLevel.Information, "Main.tbrSourceItems_Purge_Click")
       Profiles.DisplaySourceItems(lvwSourceItems_List)
       Profiles.SetupSourceItemsGuiState()
       Gui.UpdateSourceItemsAddHint()
@@ -210,7 +210,7 @@ Namespace Forms
         ' ignored.
         objData = DirectCast(e.Data.GetData(DataFormats.FileDrop), String())
       Catch ex As Exception
-        Startup.App.Logging.Add(String.Format("Error getting drag and drop file data: {0}", ex.Message), FW.AppFramework.Logging.LogLevel.Severe, "Main.txtDestination_Destination_DragDrop")
+        Startup.App.Logging.Add(String.Format("Error getting drag and drop file data: {0}", ex.Message), FW.AppFramework.Logging.LogLevel.[Error], "Main.txtDestination_Destination_DragDrop")
         Exit Sub
       End Try
       ' Bail if we have a null or no data (end-data).

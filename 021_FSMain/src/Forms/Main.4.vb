@@ -1,6 +1,6 @@
 Imports System.IO
 Imports System.Threading
-Imports FileSieve4.Plugins.GenericConverter
+Imports FS.Plugins.GenericConverter
 Imports System.ComponentModel
 Imports System.Windows.Forms
 Imports System.Drawing

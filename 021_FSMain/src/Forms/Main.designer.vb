@@ -360,7 +360,7 @@ Namespace Forms
             '
             Me.lnkIntroduction_Tracker.BackColor = Color.Transparent
             Me.lnkIntroduction_Tracker.Image = My.Resources.Resources.bug_yellow
-            Me.lnkIntroduction_Tracker.ImageAlign = ContentAlignment.TopLeft
+            Me.lnkIntroduction_Tracker.ImageAlign = Drawing.ContentAlignment.TopLeft
             Me.lnkIntroduction_Tracker.LinkBehavior = LinkBehavior.HoverUnderline
             Me.lnkIntroduction_Tracker.Location = New Point(209, 175)
             Me.lnkIntroduction_Tracker.Name = "lnkIntroduction_Tracker"
@@ -368,7 +368,7 @@ Namespace Forms
             Me.lnkIntroduction_Tracker.TabIndex = 12
             Me.lnkIntroduction_Tracker.TabStop = True
             Me.lnkIntroduction_Tracker.Text = "&Tracker"
-            Me.lnkIntroduction_Tracker.TextAlign = ContentAlignment.MiddleRight
+            Me.lnkIntroduction_Tracker.TextAlign = Drawing.ContentAlignment.MiddleRight
             Me.ToolTip.SetToolTip(Me.lnkIntroduction_Tracker, "&Tracker|View the FileSieve Github website to see bug reports, issues, and more...||Alt+T")
             '
             'lnkIntroduction_BackupRestore
@@ -376,7 +376,7 @@ Namespace Forms
             Me.lnkIntroduction_BackupRestore.BackColor = Color.Transparent
             Me.lnkIntroduction_BackupRestore.Enabled = False
             Me.lnkIntroduction_BackupRestore.Image = My.Resources.Resources.data_up
-            Me.lnkIntroduction_BackupRestore.ImageAlign = ContentAlignment.TopLeft
+            Me.lnkIntroduction_BackupRestore.ImageAlign = Drawing.ContentAlignment.TopLeft
             Me.lnkIntroduction_BackupRestore.LinkBehavior = LinkBehavior.HoverUnderline
             Me.lnkIntroduction_BackupRestore.Location = New Point(92, 175)
             Me.lnkIntroduction_BackupRestore.Name = "lnkIntroduction_BackupRestore"
@@ -384,14 +384,14 @@ Namespace Forms
             Me.lnkIntroduction_BackupRestore.TabIndex = 3
             Me.lnkIntroduction_BackupRestore.TabStop = True
             Me.lnkIntroduction_BackupRestore.Text = "&Backup && Restore"
-            Me.lnkIntroduction_BackupRestore.TextAlign = ContentAlignment.MiddleRight
+            Me.lnkIntroduction_BackupRestore.TextAlign = Drawing.ContentAlignment.MiddleRight
             Me.ToolTip.SetToolTip(Me.lnkIntroduction_BackupRestore, "&Backup and Restore|Backup and restore the FileSieve configuration data...||Alt+B")
             '
             'lnkIntroduction_Feedback
             '
             Me.lnkIntroduction_Feedback.BackColor = Color.Transparent
             Me.lnkIntroduction_Feedback.Image = My.Resources.Resources.messages
-            Me.lnkIntroduction_Feedback.ImageAlign = ContentAlignment.TopLeft
+            Me.lnkIntroduction_Feedback.ImageAlign = Drawing.ContentAlignment.TopLeft
             Me.lnkIntroduction_Feedback.LinkBehavior = LinkBehavior.HoverUnderline
             Me.lnkIntroduction_Feedback.Location = New Point(498, 56)
             Me.lnkIntroduction_Feedback.Name = "lnkIntroduction_Feedback"
@@ -399,14 +399,14 @@ Namespace Forms
             Me.lnkIntroduction_Feedback.TabIndex = 11
             Me.lnkIntroduction_Feedback.TabStop = True
             Me.lnkIntroduction_Feedback.Text = "F&eedback"
-            Me.lnkIntroduction_Feedback.TextAlign = ContentAlignment.MiddleRight
+            Me.lnkIntroduction_Feedback.TextAlign = Drawing.ContentAlignment.MiddleRight
             Me.ToolTip.SetToolTip(Me.lnkIntroduction_Feedback, "F&eedback|Send feedback directly to the author from within FileSieve...||Alt+E")
             Me.lnkIntroduction_Feedback.Visible = False
             '
             'labIntroduction_Register2
             '
             Me.labIntroduction_Register2.BackColor = Color.Transparent
-            Me.labIntroduction_Register2.ImageAlign = ContentAlignment.TopLeft
+            Me.labIntroduction_Register2.ImageAlign = Drawing.ContentAlignment.TopLeft
             Me.labIntroduction_Register2.LinkBehavior = LinkBehavior.HoverUnderline
             Me.labIntroduction_Register2.Location = New Point(440, 142)
             Me.labIntroduction_Register2.Name = "labIntroduction_Register2"
@@ -414,14 +414,14 @@ Namespace Forms
             Me.labIntroduction_Register2.TabIndex = 10
             Me.labIntroduction_Register2.TabStop = True
             Me.labIntroduction_Register2.Text = "&Purchase Information"
-            Me.labIntroduction_Register2.TextAlign = ContentAlignment.MiddleRight
+            Me.labIntroduction_Register2.TextAlign = Drawing.ContentAlignment.MiddleRight
             Me.ToolTip.SetToolTip(Me.labIntroduction_Register2, resources.GetString("labIntroduction_Register2.ToolTip"))
             '
             'lnkIntroduction_Reddit
             '
             Me.lnkIntroduction_Reddit.BackColor = Color.Transparent
             Me.lnkIntroduction_Reddit.Image = My.Resources.Resources.users
-            Me.lnkIntroduction_Reddit.ImageAlign = ContentAlignment.TopLeft
+            Me.lnkIntroduction_Reddit.ImageAlign = Drawing.ContentAlignment.TopLeft
             Me.lnkIntroduction_Reddit.LinkBehavior = LinkBehavior.HoverUnderline
             Me.lnkIntroduction_Reddit.Location = New Point(436, 56)
             Me.lnkIntroduction_Reddit.Name = "lnkIntroduction_Reddit"
@@ -429,7 +429,7 @@ Namespace Forms
             Me.lnkIntroduction_Reddit.TabIndex = 1
             Me.lnkIntroduction_Reddit.TabStop = True
             Me.lnkIntroduction_Reddit.Text = "&Reddit"
-            Me.lnkIntroduction_Reddit.TextAlign = ContentAlignment.MiddleRight
+            Me.lnkIntroduction_Reddit.TextAlign = Drawing.ContentAlignment.MiddleRight
             Me.ToolTip.SetToolTip(Me.lnkIntroduction_Reddit, "&Reddit|Visit the FileSieve Sub-Reddit where you can report issues, make suggestio" &
         "ns, or just generally talk about FileSieve...||Alt+R")
             Me.lnkIntroduction_Reddit.Visible = False
@@ -438,7 +438,7 @@ Namespace Forms
             '
             Me.lnkIntroduction_Website.BackColor = Color.Transparent
             Me.lnkIntroduction_Website.Image = My.Resources.Resources.earth2
-            Me.lnkIntroduction_Website.ImageAlign = ContentAlignment.TopLeft
+            Me.lnkIntroduction_Website.ImageAlign = Drawing.ContentAlignment.TopLeft
             Me.lnkIntroduction_Website.LinkBehavior = LinkBehavior.HoverUnderline
             Me.lnkIntroduction_Website.Location = New Point(16, 175)
             Me.lnkIntroduction_Website.Name = "lnkIntroduction_Website"
@@ -446,7 +446,7 @@ Namespace Forms
             Me.lnkIntroduction_Website.TabIndex = 0
             Me.lnkIntroduction_Website.TabStop = True
             Me.lnkIntroduction_Website.Text = "File&Sieve"
-            Me.lnkIntroduction_Website.TextAlign = ContentAlignment.MiddleRight
+            Me.lnkIntroduction_Website.TextAlign = Drawing.ContentAlignment.MiddleRight
             Me.ToolTip.SetToolTip(Me.lnkIntroduction_Website, "File&Sieve Website|Visit the FileSieve website for the latest news and informatio" &
         "n...||Alt+S")
             '
@@ -454,7 +454,7 @@ Namespace Forms
             '
             Me.lnkIntroduction_CheckForUpdate.BackColor = Color.Transparent
             Me.lnkIntroduction_CheckForUpdate.Image = My.Resources.Resources.refresh
-            Me.lnkIntroduction_CheckForUpdate.ImageAlign = ContentAlignment.TopLeft
+            Me.lnkIntroduction_CheckForUpdate.ImageAlign = Drawing.ContentAlignment.TopLeft
             Me.lnkIntroduction_CheckForUpdate.LinkBehavior = LinkBehavior.HoverUnderline
             Me.lnkIntroduction_CheckForUpdate.Location = New Point(453, 175)
             Me.lnkIntroduction_CheckForUpdate.Name = "lnkIntroduction_CheckForUpdate"
@@ -462,7 +462,7 @@ Namespace Forms
             Me.lnkIntroduction_CheckForUpdate.TabIndex = 4
             Me.lnkIntroduction_CheckForUpdate.TabStop = True
             Me.lnkIntroduction_CheckForUpdate.Text = "Check for &Updates"
-            Me.lnkIntroduction_CheckForUpdate.TextAlign = ContentAlignment.MiddleRight
+            Me.lnkIntroduction_CheckForUpdate.TextAlign = Drawing.ContentAlignment.MiddleRight
             Me.ToolTip.SetToolTip(Me.lnkIntroduction_CheckForUpdate, "|Check for any updates to FileSieve and display the changelog if any are found." &
         vbCrLf & vbCrLf & "Please note that other than standard HTTP information (your IP a" &
         "ddress), no information is sent to the server.||F8")
@@ -478,7 +478,7 @@ Namespace Forms
             Me.labIntroduction_BuildRelease.Size = New Size(278, 15)
             Me.labIntroduction_BuildRelease.TabIndex = 8
             Me.labIntroduction_BuildRelease.Text = "{cpu} : {build} : {date}"
-            Me.labIntroduction_BuildRelease.TextAlign = ContentAlignment.TopRight
+            Me.labIntroduction_BuildRelease.TextAlign = Drawing.ContentAlignment.TopRight
             Me.ToolTip.SetToolTip(Me.labIntroduction_BuildRelease, resources.GetString("labIntroduction_BuildRelease.ToolTip"))
             '
             'BorderPanel1
@@ -806,7 +806,7 @@ Namespace Forms
             Me.lvwSourceItems_List.CheckBoxes = True
             Me.lvwSourceItems_List.Columns.AddRange(New ColumnHeader() {Me.lvwSourceItems_List_Name, Me.lvwSourceItems_List_SearchPattern, Me.lvwSourceItems_List_IgnorePattern})
             Me.lvwSourceItems_List.ContextMenuStrip = Me.ctxSourceItems_List
-            Me.lvwSourceItems_List.DoubleClickAction = FW.Forms.Controls.ListView.DoubleClickActionFlag.Edit
+            Me.lvwSourceItems_List.DoubleClickAction = FW.Forms.Controls.ListView.DoubleClickActionFlag.None
             Me.lvwSourceItems_List.FullRowSelect = True
             Me.lvwSourceItems_List.HeaderStyle = ColumnHeaderStyle.Nonclickable
             Me.lvwSourceItems_List.HideSelection = False
@@ -984,7 +984,7 @@ Namespace Forms
             Me.cboSourceItems_Profile.HighlightEndColor = SystemColors.ActiveCaption
             Me.cboSourceItems_Profile.HighlightOverrideColor = Color.Empty
             Me.cboSourceItems_Profile.HighlightStartColor = SystemColors.ActiveCaption
-            Me.cboSourceItems_Profile.HighlightStyle = ComboBoxEx.HighlightStyleFlag.Both
+            Me.cboSourceItems_Profile.HighlightStyle = ComboBoxEx.HighlightStyleFlag.Normal
             Me.cboSourceItems_Profile.IntegralHeight = False
             Me.cboSourceItems_Profile.Location = New Point(0, 0)
             Me.cboSourceItems_Profile.Name = "cboSourceItems_Profile"
@@ -1100,7 +1100,7 @@ Namespace Forms
             'cboDestination_OverwriteRules_NoMatch
             '
             Me.cboDestination_OverwriteRules_NoMatch.BackColor = Color.White
-            Me.cboDestination_OverwriteRules_NoMatch.ComboBoxStyle = ComboBoxEx.ComboBoxStyleFlag.Classic
+            Me.cboDestination_OverwriteRules_NoMatch.ComboBoxStyle = ComboBoxEx.ComboBoxStyleFlag.Normal
             Me.cboDestination_OverwriteRules_NoMatch.DrawMode = DrawMode.OwnerDrawVariable
             Me.cboDestination_OverwriteRules_NoMatch.DropDownBackEndColor = SystemColors.Window
             Me.cboDestination_OverwriteRules_NoMatch.DropDownBackStartColor = SystemColors.Window
@@ -1108,7 +1108,7 @@ Namespace Forms
             Me.cboDestination_OverwriteRules_NoMatch.DropDownStyle = ComboBoxStyle.DropDownList
             Me.cboDestination_OverwriteRules_NoMatch.FormattingEnabled = True
             Me.cboDestination_OverwriteRules_NoMatch.HighlightOverrideColor = Color.Empty
-            Me.cboDestination_OverwriteRules_NoMatch.HighlightStyle = ComboBoxEx.HighlightStyleFlag.Both
+            Me.cboDestination_OverwriteRules_NoMatch.HighlightStyle = ComboBoxEx.HighlightStyleFlag.Normal
             Me.cboDestination_OverwriteRules_NoMatch.IntegralHeight = False
             Me.cboDestination_OverwriteRules_NoMatch.Location = New Point(201, 313)
             Me.cboDestination_OverwriteRules_NoMatch.Name = "cboDestination_OverwriteRules_NoMatch"
@@ -1125,7 +1125,7 @@ Namespace Forms
             Me.labDestination_RootIsSourceItem.Size = New Size(261, 15)
             Me.labDestination_RootIsSourceItem.TabIndex = 32
             Me.labDestination_RootIsSourceItem.Text = "This path already exists as a Source Item"
-            Me.labDestination_RootIsSourceItem.TextAlign = ContentAlignment.TopRight
+            Me.labDestination_RootIsSourceItem.TextAlign = Drawing.ContentAlignment.TopRight
             Me.ToolTip.SetToolTip(Me.labDestination_RootIsSourceItem, "Path Already a Source Item|The specified destination has already been included wi" &
         "thin the Source Items; the location cannot be both a source and a destination." & vbCrLf & vbCrLf &
         "Because that's mental, innit?")
@@ -1300,7 +1300,7 @@ Namespace Forms
             Me.labDestination_MultipleDestinationsRequiresCopyMode.Size = New Size(305, 15)
             Me.labDestination_MultipleDestinationsRequiresCopyMode.TabIndex = 35
             Me.labDestination_MultipleDestinationsRequiresCopyMode.Text = "Multiple Destinations currently only works in Copy mode"
-            Me.labDestination_MultipleDestinationsRequiresCopyMode.TextAlign = ContentAlignment.TopCenter
+            Me.labDestination_MultipleDestinationsRequiresCopyMode.TextAlign = Drawing.ContentAlignment.TopCenter
             Me.ToolTip.SetToolTip(Me.labDestination_MultipleDestinationsRequiresCopyMode, "Currently, multiple destinations only supports the Copy copy mode.")
             Me.labDestination_MultipleDestinationsRequiresCopyMode.Visible = False
             '
@@ -1344,13 +1344,13 @@ Namespace Forms
             Me.labVerificationIsOk.BackColor = Color.Transparent
             Me.labVerificationIsOk.ForeColor = Color.Green
             Me.labVerificationIsOk.Image = My.Resources.Resources.check16
-            Me.labVerificationIsOk.ImageAlign = ContentAlignment.MiddleLeft
+            Me.labVerificationIsOk.ImageAlign = Drawing.ContentAlignment.MiddleLeft
             Me.labVerificationIsOk.Location = New Point(392, 4)
             Me.labVerificationIsOk.Name = "labVerificationIsOk"
             Me.labVerificationIsOk.Size = New Size(88, 17)
             Me.labVerificationIsOk.TabIndex = 6
             Me.labVerificationIsOk.Text = "Profile is OK!"
-            Me.labVerificationIsOk.TextAlign = ContentAlignment.MiddleRight
+            Me.labVerificationIsOk.TextAlign = Drawing.ContentAlignment.MiddleRight
             Me.labVerificationIsOk.Visible = False
             '
             'lnkReviewSettings_CopyModeModeState
@@ -1427,7 +1427,7 @@ Namespace Forms
             Me.lnkReviewSettings_Verify.TabIndex = 0
             Me.lnkReviewSettings_Verify.TabStop = True
             Me.lnkReviewSettings_Verify.Text = "&Verify Settings"
-            Me.lnkReviewSettings_Verify.TextAlign = ContentAlignment.TopRight
+            Me.lnkReviewSettings_Verify.TextAlign = Drawing.ContentAlignment.TopRight
             Me.ToolTip.SetToolTip(Me.lnkReviewSettings_Verify, "|Checks to ensure the profile and its settings are valid.||Ctrl+Shift+V")
             '
             'BorderPanel2
@@ -1458,14 +1458,14 @@ Namespace Forms
             '
             'chkReviewSettings_EnsureItemsExist
             '
-            Me.chkReviewSettings_EnsureItemsExist.CheckAlign = ContentAlignment.MiddleRight
+            Me.chkReviewSettings_EnsureItemsExist.CheckAlign = Drawing.ContentAlignment.MiddleRight
             Me.chkReviewSettings_EnsureItemsExist.FlatStyle = FlatStyle.System
             Me.chkReviewSettings_EnsureItemsExist.Location = New Point(144, 294)
             Me.chkReviewSettings_EnsureItemsExist.Name = "chkReviewSettings_EnsureItemsExist"
             Me.chkReviewSettings_EnsureItemsExist.Size = New Size(303, 17)
             Me.chkReviewSettings_EnsureItemsExist.TabIndex = 0
             Me.chkReviewSettings_EnsureItemsExist.Text = "Ensure all source items &exist before processing "
-            Me.chkReviewSettings_EnsureItemsExist.TextAlign = ContentAlignment.MiddleRight
+            Me.chkReviewSettings_EnsureItemsExist.TextAlign = Drawing.ContentAlignment.MiddleRight
             Me.ToolTip.SetToolTip(Me.chkReviewSettings_EnsureItemsExist, "If enabled, processing will only start if all of the source items exist.")
             Me.chkReviewSettings_EnsureItemsExist.UseVisualStyleBackColor = True
             '
@@ -1755,7 +1755,7 @@ Namespace Forms
             '
             Me.Label6.BackColor = Color.Transparent
             Me.Label6.ForeColor = SystemColors.ControlDarkDark
-            Me.Label6.ImageAlign = ContentAlignment.TopLeft
+            Me.Label6.ImageAlign = Drawing.ContentAlignment.TopLeft
             Me.Label6.Location = New Point(56, 37)
             Me.Label6.Name = "Label6"
             Me.Label6.Size = New Size(479, 38)
@@ -1798,7 +1798,7 @@ Namespace Forms
             'cboProcessing_WhenComplete
             '
             Me.cboProcessing_WhenComplete.BackColor = Color.White
-            Me.cboProcessing_WhenComplete.ComboBoxStyle = ComboBoxEx.ComboBoxStyleFlag.Classic
+            Me.cboProcessing_WhenComplete.ComboBoxStyle = ComboBoxEx.ComboBoxStyleFlag.Normal
             Me.cboProcessing_WhenComplete.DrawMode = DrawMode.OwnerDrawVariable
             Me.cboProcessing_WhenComplete.DropDownBackEndColor = SystemColors.Window
             Me.cboProcessing_WhenComplete.DropDownBackStartColor = SystemColors.Window
@@ -1807,7 +1807,7 @@ Namespace Forms
             Me.cboProcessing_WhenComplete.Enabled = False
             Me.cboProcessing_WhenComplete.FormattingEnabled = True
             Me.cboProcessing_WhenComplete.HighlightOverrideColor = Color.Empty
-            Me.cboProcessing_WhenComplete.HighlightStyle = ComboBoxEx.HighlightStyleFlag.Both
+            Me.cboProcessing_WhenComplete.HighlightStyle = ComboBoxEx.HighlightStyleFlag.Normal
             Me.cboProcessing_WhenComplete.IndentWidth = 16
             Me.cboProcessing_WhenComplete.IntegralHeight = False
             Me.cboProcessing_WhenComplete.Location = New Point(94, 322)
@@ -1836,7 +1836,7 @@ Namespace Forms
             Me.cmdProcessing_Stop.Size = New Size(79, 26)
             Me.cmdProcessing_Stop.TabIndex = 1
             Me.cmdProcessing_Stop.Text = " &Stop"
-            Me.cmdProcessing_Stop.TextAlign = ContentAlignment.MiddleRight
+            Me.cmdProcessing_Stop.TextAlign = Drawing.ContentAlignment.MiddleRight
             Me.cmdProcessing_Stop.TextImageRelation = TextImageRelation.ImageBeforeText
             Me.ToolTip.SetToolTip(Me.cmdProcessing_Stop, "Stop|Stop the sieving process.||Alt+S")
             Me.cmdProcessing_Stop.UseVisualStyleBackColor = True
@@ -1891,7 +1891,7 @@ Namespace Forms
             Me.cmdProcessing_PauseResume.Size = New Size(79, 26)
             Me.cmdProcessing_PauseResume.TabIndex = 0
             Me.cmdProcessing_PauseResume.Text = " &Pause"
-            Me.cmdProcessing_PauseResume.TextAlign = ContentAlignment.MiddleRight
+            Me.cmdProcessing_PauseResume.TextAlign = Drawing.ContentAlignment.MiddleRight
             Me.cmdProcessing_PauseResume.TextImageRelation = TextImageRelation.ImageBeforeText
             Me.ToolTip.SetToolTip(Me.cmdProcessing_PauseResume, resources.GetString("cmdProcessing_PauseResume.ToolTip"))
             Me.cmdProcessing_PauseResume.UseVisualStyleBackColor = True
@@ -2695,7 +2695,7 @@ Namespace Forms
             '
             Me.lnkMenu_Extras.BackColor = Color.Transparent
             Me.lnkMenu_Extras.Image = My.Resources.Resources._16_Popup
-            Me.lnkMenu_Extras.ImageAlign = ContentAlignment.MiddleRight
+            Me.lnkMenu_Extras.ImageAlign = Drawing.ContentAlignment.MiddleRight
             Me.lnkMenu_Extras.LinkBehavior = LinkBehavior.HoverUnderline
             Me.lnkMenu_Extras.Location = New Point(87, 359)
             Me.lnkMenu_Extras.Name = "lnkMenu_Extras"
@@ -2787,7 +2787,7 @@ Namespace Forms
             Me.cmdMenu_Results.HighlightStartColor = Color.FromArgb(CType(CType(245, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(60, Byte), Integer))
             Me.cmdMenu_Results.Image = My.Resources.Resources.signal_flag_checkered
             Me.cmdMenu_Results.ImageColdAlpha = 0.32!
-            Me.cmdMenu_Results.ImageMode = FW.Forms.Controls.Button.ImageModeFlag.Internal
+            Me.cmdMenu_Results.ImageMode = FW.Forms.Controls.Button.ImageModeFlag.Normal
             Me.cmdMenu_Results.Location = New Point(7, 253)
             Me.cmdMenu_Results.Name = "cmdMenu_Results"
             Me.cmdMenu_Results.NormalEndColor = Color.Transparent
@@ -2818,7 +2818,7 @@ Namespace Forms
             Me.cmdMenu_Processing.HighlightStartColor = Color.FromArgb(CType(CType(245, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(60, Byte), Integer))
             Me.cmdMenu_Processing.Image = My.Resources.Resources.hourglass
             Me.cmdMenu_Processing.ImageColdAlpha = 0.32!
-            Me.cmdMenu_Processing.ImageMode = FW.Forms.Controls.Button.ImageModeFlag.Internal
+            Me.cmdMenu_Processing.ImageMode = FW.Forms.Controls.Button.ImageModeFlag.Normal
             Me.cmdMenu_Processing.Location = New Point(7, 212)
             Me.cmdMenu_Processing.Name = "cmdMenu_Processing"
             Me.cmdMenu_Processing.NormalEndColor = Color.Transparent
@@ -2849,7 +2849,7 @@ Namespace Forms
             Me.cmdMenu_ReviewSettings.HighlightStartColor = Color.FromArgb(CType(CType(245, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(60, Byte), Integer))
             Me.cmdMenu_ReviewSettings.Image = My.Resources.Resources.magnifying_glass
             Me.cmdMenu_ReviewSettings.ImageColdAlpha = 0.32!
-            Me.cmdMenu_ReviewSettings.ImageMode = FW.Forms.Controls.Button.ImageModeFlag.Internal
+            Me.cmdMenu_ReviewSettings.ImageMode = FW.Forms.Controls.Button.ImageModeFlag.Normal
             Me.cmdMenu_ReviewSettings.Location = New Point(7, 171)
             Me.cmdMenu_ReviewSettings.Name = "cmdMenu_ReviewSettings"
             Me.cmdMenu_ReviewSettings.NormalEndColor = Color.Transparent
@@ -2879,7 +2879,7 @@ Namespace Forms
             Me.cmdMenu_Options.HighlightStartColor = Color.FromArgb(CType(CType(245, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(60, Byte), Integer))
             Me.cmdMenu_Options.Image = My.Resources.Resources.preferences_edit
             Me.cmdMenu_Options.ImageColdAlpha = 0.32!
-            Me.cmdMenu_Options.ImageMode = FW.Forms.Controls.Button.ImageModeFlag.Internal
+            Me.cmdMenu_Options.ImageMode = FW.Forms.Controls.Button.ImageModeFlag.Normal
             Me.cmdMenu_Options.Location = New Point(7, 130)
             Me.cmdMenu_Options.Name = "cmdMenu_Options"
             Me.cmdMenu_Options.NormalEndColor = Color.Transparent
@@ -2910,7 +2910,7 @@ Namespace Forms
             Me.cmdMenu_Destination.HighlightStartColor = Color.FromArgb(CType(CType(245, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(60, Byte), Integer))
             Me.cmdMenu_Destination.Image = My.Resources.Resources.folder_into
             Me.cmdMenu_Destination.ImageColdAlpha = 0.32!
-            Me.cmdMenu_Destination.ImageMode = FW.Forms.Controls.Button.ImageModeFlag.Internal
+            Me.cmdMenu_Destination.ImageMode = FW.Forms.Controls.Button.ImageModeFlag.Normal
             Me.cmdMenu_Destination.Location = New Point(7, 89)
             Me.cmdMenu_Destination.Name = "cmdMenu_Destination"
             Me.cmdMenu_Destination.NormalEndColor = Color.Transparent
@@ -2932,8 +2932,8 @@ Namespace Forms
             Me.Seperator1.ForeColor = SystemColors.ControlText
             Me.Seperator1.Location = New Point(9, 382)
             Me.Seperator1.Name = "Seperator1"
-            Me.Seperator1.SeparatorAlignment = Separator.AlignmentFlag.Right
-            Me.Seperator1.SeparatorStyle = Separator.StyleFlag.Bevel
+            Me.Seperator1.SeparatorAlignment = Separator.AlignmentFlag.Horizontal
+            Me.Seperator1.SeparatorStyle = Separator.StyleFlag.Etched
             Me.Seperator1.Size = New Size(128, 4)
             Me.Seperator1.TabIndex = 28
             '
@@ -2955,7 +2955,7 @@ Namespace Forms
             Me.cmdMenu_Introduction.HighlightStartColor = Color.FromArgb(CType(CType(245, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(60, Byte), Integer))
             Me.cmdMenu_Introduction.Image = My.Resources.Resources.about
             Me.cmdMenu_Introduction.ImageColdAlpha = 0.32!
-            Me.cmdMenu_Introduction.ImageMode = FW.Forms.Controls.Button.ImageModeFlag.Internal
+            Me.cmdMenu_Introduction.ImageMode = FW.Forms.Controls.Button.ImageModeFlag.Normal
             Me.cmdMenu_Introduction.Location = New Point(7, 7)
             Me.cmdMenu_Introduction.Name = "cmdMenu_Introduction"
             Me.cmdMenu_Introduction.NormalEndColor = Color.Transparent
@@ -2986,7 +2986,7 @@ Namespace Forms
             Me.cmdMenu_SourceItems.HighlightStartColor = Color.FromArgb(CType(CType(245, Byte), Integer), CType(CType(185, Byte), Integer), CType(CType(60, Byte), Integer))
             Me.cmdMenu_SourceItems.Image = My.Resources.Resources.folder_out
             Me.cmdMenu_SourceItems.ImageColdAlpha = 0.32!
-            Me.cmdMenu_SourceItems.ImageMode = FW.Forms.Controls.Button.ImageModeFlag.Internal
+            Me.cmdMenu_SourceItems.ImageMode = FW.Forms.Controls.Button.ImageModeFlag.Normal
             Me.cmdMenu_SourceItems.Location = New Point(7, 48)
             Me.cmdMenu_SourceItems.Name = "cmdMenu_SourceItems"
             Me.cmdMenu_SourceItems.NormalEndColor = Color.Transparent

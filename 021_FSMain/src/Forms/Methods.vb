@@ -123,7 +123,7 @@ Friend Class Methods
     Private Sub Methods_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
         ' Set the Form and Theme them
-        Startup.App.Forms.Register(Me, FW.AppFramework.AppForms.RegisterFormOptions.PluginForms)
+        Startup.App.Forms.Register(Me, FW.AppFramework.AppForms.RegisterFormOptions.Auto)
         Theming.Theme.Apply(Me)
 
         ' Go through the list of plugins and load the Methods...

@@ -68,7 +68,7 @@ Friend Class Modifiers
     End Property
 
     Private Sub Modifiers_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
-        App.Forms.Register(Me, RegisterFormOptions.OptionsWindow)
+        App.Forms.Register(Me, RegisterFormOptions.Auto)
         FS.Main.Theming.Theme.Apply(Me)
         PopulateModifierPlugins()
         userFired = True

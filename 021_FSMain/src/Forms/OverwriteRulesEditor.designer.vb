@@ -761,7 +761,7 @@ Partial Class OverwriteRulesEditor
         'cboField
         '
         Me.cboField.BackColor = System.Drawing.Color.White
-        Me.cboField.ComboBoxStyle = FW.Forms.Controls.ComboBoxEx.ComboBoxStyleFlag.ComboBox
+        Me.cboField.ComboBoxStyle = FW.Forms.Controls.ComboBoxEx.ComboBoxStyleFlag.Normal
         Me.cboField.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawVariable
         Me.cboField.DropDownBackEndColor = System.Drawing.SystemColors.Window
         Me.cboField.DropDownBackStartColor = System.Drawing.SystemColors.Window
@@ -769,7 +769,7 @@ Partial Class OverwriteRulesEditor
         Me.cboField.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboField.FormattingEnabled = True
         Me.cboField.HighlightOverrideColor = System.Drawing.Color.Empty
-        Me.cboField.HighlightStyle = FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag.Both
+        Me.cboField.HighlightStyle = FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag.Normal
         Me.cboField.IntegralHeight = False
         Me.cboField.Location = New System.Drawing.Point(48, 4)
         Me.cboField.Name = "cboField"
@@ -792,7 +792,7 @@ Partial Class OverwriteRulesEditor
         'cboAction
         '
         Me.cboAction.BackColor = System.Drawing.Color.White
-        Me.cboAction.ComboBoxStyle = FW.Forms.Controls.ComboBoxEx.ComboBoxStyleFlag.ComboBox
+        Me.cboAction.ComboBoxStyle = FW.Forms.Controls.ComboBoxEx.ComboBoxStyleFlag.Normal
         Me.cboAction.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawVariable
         Me.cboAction.DropDownBackEndColor = System.Drawing.SystemColors.Window
         Me.cboAction.DropDownBackStartColor = System.Drawing.SystemColors.Window
@@ -800,7 +800,7 @@ Partial Class OverwriteRulesEditor
         Me.cboAction.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboAction.FormattingEnabled = True
         Me.cboAction.HighlightOverrideColor = System.Drawing.Color.Empty
-        Me.cboAction.HighlightStyle = FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag.Both
+        Me.cboAction.HighlightStyle = FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag.Normal
         Me.cboAction.IntegralHeight = False
         Me.cboAction.Location = New System.Drawing.Point(48, 32)
         Me.cboAction.Name = "cboAction"

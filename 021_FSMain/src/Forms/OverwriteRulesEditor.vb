@@ -51,7 +51,7 @@ Friend Class OverwriteRulesEditor
         graFooter.SetupDefaultButtons()
 
         'App Framework
-        Startup.App.Forms.Register(Me, FW.AppFramework.AppForms.RegisterFormOptions.AutoSave)
+        Startup.App.Forms.Register(Me, FW.AppFramework.AppForms.RegisterFormOptions.Auto)
 
         'Column settings
         Startup.App.Settings.System.Columns.Apply(lvwRules)
@@ -144,7 +144,7 @@ Friend Class OverwriteRulesEditor
     End Sub
 
     Private Sub tbrRules_Remove_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tbrRules_Remove.Click
-        lvwRules.RemoveSelected(FW.Forms.Controls.ListView.ItemDirection.Up)
+        lvwRules.RemoveSelected(FW.Forms.Controls.ListView.ItemDirection.Back)
     End Sub
 
     Private Sub tbrRules_Clear_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tbrRules_Clear.Click

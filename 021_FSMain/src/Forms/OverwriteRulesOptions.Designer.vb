@@ -170,7 +170,7 @@ Partial Class OverwriteRulesOptions
         'cboCompareHashes_Hash
         '
         Me.cboCompareHashes_Hash.BackColor = System.Drawing.Color.White
-        Me.cboCompareHashes_Hash.ComboBoxStyle = FW.Forms.Controls.ComboBoxEx.ComboBoxStyleFlag.OwnerDrawVariable
+        Me.cboCompareHashes_Hash.ComboBoxStyle = FW.Forms.Controls.ComboBoxEx.ComboBoxStyleFlag.Normal
         Me.cboCompareHashes_Hash.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawVariable
         Me.cboCompareHashes_Hash.DropDownBackEndColor = System.Drawing.SystemColors.Window
         Me.cboCompareHashes_Hash.DropDownBackStartColor = System.Drawing.SystemColors.Window
@@ -178,7 +178,7 @@ Partial Class OverwriteRulesOptions
         Me.cboCompareHashes_Hash.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboCompareHashes_Hash.FormattingEnabled = True
         Me.cboCompareHashes_Hash.HighlightOverrideColor = System.Drawing.Color.Empty
-        Me.cboCompareHashes_Hash.HighlightStyle = FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag.SmoothFadeIn
+        Me.cboCompareHashes_Hash.HighlightStyle = FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag.Translucent
         Me.cboCompareHashes_Hash.IntegralHeight = False
         Me.cboCompareHashes_Hash.Location = New System.Drawing.Point(139, 73)
         Me.cboCompareHashes_Hash.Name = "cboCompareHashes_Hash"
@@ -205,7 +205,7 @@ Partial Class OverwriteRulesOptions
         Me.Separator2.SeparatorStyle = FW.Forms.Controls.Separator.StyleFlag.Etched
         Me.Separator2.Size = New System.Drawing.Size(432, 5)
         Me.Separator2.TabIndex = 29
-        Me.Separator2.TextAlign = FW.Forms.Controls.Separator.TextAlignmentFlag.Trailing
+        Me.Separator2.TextAlign = FW.Forms.Controls.Separator.TextAlignmentFlag.Right
         '
         'Separator1
         '

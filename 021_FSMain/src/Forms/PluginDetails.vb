@@ -33,7 +33,7 @@ Friend Class PluginDetails
 
     Private Sub PluginDetails_Load(sender As Object, e As EventArgs) Handles Me.Load
         ' Mark form as open
-        Startup.App.Forms.Register(Me, AppForms.RegisterFormOptions.HideInSwitch)
+        Startup.App.Forms.Register(Me, AppForms.RegisterFormOptions.Auto)
 
         ' Only the display routine for the field that was set runs. If neither is set, the labels
         ' keep their "<no plugin>" text.

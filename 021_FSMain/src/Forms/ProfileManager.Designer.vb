@@ -362,7 +362,7 @@ Partial Class ProfileManager
         Me.cboConditions_NetworkConnectionPresent_Modifier.Enabled = False
         Me.cboConditions_NetworkConnectionPresent_Modifier.FormattingEnabled = True
         Me.cboConditions_NetworkConnectionPresent_Modifier.HighlightOverrideColor = System.Drawing.Color.Empty
-        Me.cboConditions_NetworkConnectionPresent_Modifier.HighlightStyle = FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag.Gradient
+        Me.cboConditions_NetworkConnectionPresent_Modifier.HighlightStyle = FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag.Vista
         Me.cboConditions_NetworkConnectionPresent_Modifier.IntegralHeight = False
         Me.cboConditions_NetworkConnectionPresent_Modifier.Location = New System.Drawing.Point(163, 90)
         Me.cboConditions_NetworkConnectionPresent_Modifier.Name = "cboConditions_NetworkConnectionPresent_Modifier"
@@ -407,7 +407,7 @@ Partial Class ProfileManager
         Me.lvwProfiles.Anchor = System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left Or System.Windows.Forms.AnchorStyles.Right
         Me.lvwProfiles.CheckBoxes = True
         Me.lvwProfiles.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.lvwProfiles_Name, Me.lvwProfiles_AllowedModes})
-        Me.lvwProfiles.DoubleClickAction = FW.Forms.Controls.ListView.DoubleClickActionFlag.EditLabel
+        Me.lvwProfiles.DoubleClickAction = FW.Forms.Controls.ListView.DoubleClickActionFlag.LabelEdit
         Me.lvwProfiles.FullRowSelect = True
         Me.lvwProfiles.HideSelection = False
         Me.lvwProfiles.InsertionMarkColor = System.Drawing.SystemColors.HotTrack

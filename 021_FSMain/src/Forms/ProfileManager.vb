@@ -44,7 +44,7 @@ Partial Friend Class ProfileManager
             .SetupDefaultButtons()
         End With
 
-        App.Forms.Register(Me, FW.AppFramework.AppForms.RegisterFormOptions.Default)
+        App.Forms.Register(Me, FW.AppFramework.AppForms.RegisterFormOptions.Auto)
 
         ' Register and set up listview columns.
         App.Settings.System.Columns.Apply(Me.lvwProfiles)
@@ -644,7 +644,7 @@ Partial Friend Class ProfileManager
     Handles lvwProfiles.ItemDragged
 
         ' Drag notifications arrive for several stages; only the drop reorders the profile list.
-        If Not e.When = FW.Forms.Controls.TreeView.ItemMoving.Dropped Then Exit Sub
+        If Not e.When = FW.Forms.Controls.TreeView.ItemMoving.After Then Exit Sub
 
         Dim moveItem As Plugins.Profile = CType(e.SourceItem.Tag, Plugins.Profile)
         If Not moveItem Is Nothing Then

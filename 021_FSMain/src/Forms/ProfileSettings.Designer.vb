@@ -99,7 +99,7 @@ Partial Class ProfileSettings
         'cboPreScanThreads
         '
         Me.cboPreScanThreads.BackColor = System.Drawing.Color.White
-        Me.cboPreScanThreads.ComboBoxStyle = FW.Forms.Controls.ComboBoxEx.ComboBoxStyleFlag.Bounded
+        Me.cboPreScanThreads.ComboBoxStyle = FW.Forms.Controls.ComboBoxEx.ComboBoxStyleFlag.Metro
         Me.cboPreScanThreads.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawVariable
         Me.cboPreScanThreads.DropDownBackEndColor = System.Drawing.SystemColors.Window
         Me.cboPreScanThreads.DropDownBackStartColor = System.Drawing.SystemColors.Window
@@ -107,7 +107,7 @@ Partial Class ProfileSettings
         Me.cboPreScanThreads.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboPreScanThreads.FormattingEnabled = True
         Me.cboPreScanThreads.HighlightOverrideColor = System.Drawing.Color.Empty
-        Me.cboPreScanThreads.HighlightStyle = FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag.Underline
+        Me.cboPreScanThreads.HighlightStyle = FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag.Metro
         Me.cboPreScanThreads.IntegralHeight = False
         Me.cboPreScanThreads.Location = New System.Drawing.Point(112, 74)
         Me.cboPreScanThreads.Name = "cboPreScanThreads"

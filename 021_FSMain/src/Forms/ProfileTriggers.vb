@@ -96,7 +96,7 @@ Friend Class ProfileTriggers
     Private Sub ProfileTriggers_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Reapplies the setter so the list is filled after the available triggers have been
         ' loaded.
-        Startup.App.Forms.Register(Me, RegisterFormOptions.PreventMovingOffscreen)
+        Startup.App.Forms.Register(Me, RegisterFormOptions.Auto)
 
         Me.tbrTriggers.RenderMode = ToolStripRenderMode.Professional
 

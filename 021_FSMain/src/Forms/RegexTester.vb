@@ -24,7 +24,7 @@ Friend Class RegexTester
 
 	Private Sub RegexTester_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
 		Icon = Icon.FromHandle(My.Resources._16_RegularExpression.GetHicon)
-		App.Forms.Register(Me, RegisterFormOptions.KeyPreview Or RegisterFormOptions.MinimumSize)
+		App.Forms.Register(Me, RegisterFormOptions.Auto)
 		tbrMain.RenderMode = ToolStripRenderMode.Professional
 		CancelButton = graFooter.Button1
 

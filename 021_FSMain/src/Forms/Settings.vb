@@ -19,7 +19,7 @@ Friend Class Settings
         Me.graFooter.SetupDefaultButtons()
 
         ' Register the form and apply theme:
-        App.Forms.Register(Me, RegisterFormOptions.DoNotSaveState)
+        App.Forms.Register(Me, RegisterFormOptions.Theming Or RegisterFormOptions.PositionToParentOnFirstOpen)
         Theming.Theme.Apply(Me)
 
         ' Move our data into the gui:
@@ -212,12 +212,12 @@ Friend Class Settings
 
         Me.UpdateStartup_CheckInterval()
 
-        Select Case FW.Shell.IsIntegratedWithExplorerShell("FileSieve", FW.Shell.ExplorerClass.AllFiles, FW.Shell.ExplorerShellOptions.Default)
-            Case FW.Shell.IntegrationType.Normal
+        Select Case FW.Shell.IsIntegratedWithExplorerShell("FileSieve", FW.Shell.ExplorerClass.AllFiles, FW.Shell.ExplorerShellOptions.None)
+            Case FW.Shell.IntegrationType.Integrated
                 Me.isIntegratedWithExplorerShell = True
                 Me.chkInterface_IntegrateWithWindowsExplorer.Checked = True
 
-            Case FW.Shell.IntegrationType.RequiresShift
+            Case FW.Shell.IntegrationType.IntegratedWithExtended
                 Me.isIntegratedWithExplorerShell = True
                 Me.chkInterface_IntegrateWithWindowsExplorer.Checked = True
                 Me.chkInterface_IntegrateWithWindowsExplorer_ShiftKeyRequired.Checked = True
@@ -338,7 +338,7 @@ Friend Class Settings
         If Me.chkInterface_IntegrateWithWindowsExplorer_ShiftKeyRequired.Checked Then
             ' The Shift requirement is added on top of the shell options from the Advanced
             ' settings, so those options are kept.
-            options = options Or FW.Shell.ExplorerShellOptions.RequireShift
+            options = options Or FW.Shell.ExplorerShellOptions.ShiftKeyRequired
         End If
 
         Try
@@ -370,7 +370,7 @@ Friend Class Settings
     Private Sub RemoveFromExplorerShell()
 
         Try
-            FW.Shell.RemoveFromExplorerShell("FileSieve", FW.Shell.ExplorerClass.AllFiles, FW.Shell.ExplorerShellOptions.Default)
+            FW.Shell.RemoveFromExplorerShell("FileSieve", FW.Shell.ExplorerClass.AllFiles, FW.Shell.ExplorerShellOptions.None)
 
         Catch ex As MissingMethodException
             If App.Message("FileSieve requires version 4.8 or higher of the Microsoft .NET Framework.||" &

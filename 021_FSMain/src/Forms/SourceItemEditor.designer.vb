@@ -662,7 +662,7 @@ Partial Class SourceItemEditor
         'cboAdvancedSettings_Advanced_GetFilesMode
         '
         Me.cboAdvancedSettings_Advanced_GetFilesMode.BackColor = System.Drawing.Color.White
-        Me.cboAdvancedSettings_Advanced_GetFilesMode.ComboBoxStyle = FW.Forms.Controls.ComboBoxEx.ComboBoxStyleFlag.DropDownList
+        Me.cboAdvancedSettings_Advanced_GetFilesMode.ComboBoxStyle = FW.Forms.Controls.ComboBoxEx.ComboBoxStyleFlag.Normal
         Me.cboAdvancedSettings_Advanced_GetFilesMode.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawVariable
         Me.cboAdvancedSettings_Advanced_GetFilesMode.DropDownBackEndColor = System.Drawing.SystemColors.Window
         Me.cboAdvancedSettings_Advanced_GetFilesMode.DropDownBackStartColor = System.Drawing.SystemColors.Window
@@ -670,7 +670,7 @@ Partial Class SourceItemEditor
         Me.cboAdvancedSettings_Advanced_GetFilesMode.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboAdvancedSettings_Advanced_GetFilesMode.FormattingEnabled = True
         Me.cboAdvancedSettings_Advanced_GetFilesMode.HighlightOverrideColor = System.Drawing.Color.Empty
-        Me.cboAdvancedSettings_Advanced_GetFilesMode.HighlightStyle = FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag.SingleBorderRounded
+        Me.cboAdvancedSettings_Advanced_GetFilesMode.HighlightStyle = FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag.PaintDotNet
         Me.cboAdvancedSettings_Advanced_GetFilesMode.IntegralHeight = False
         Me.cboAdvancedSettings_Advanced_GetFilesMode.Location = New System.Drawing.Point(117, 197)
         Me.cboAdvancedSettings_Advanced_GetFilesMode.Name = "cboAdvancedSettings_Advanced_GetFilesMode"

@@ -94,7 +94,7 @@ Public Class SourceItemEditor
 
     Private Sub SourceItemEditor_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
-        Startup.App.Forms.Register(Me, AppFramework.AppForms.RegisterFormOptions.SaveSizeAndPosition)
+        Startup.App.Forms.Register(Me, AppFramework.AppForms.RegisterFormOptions.MetricsLocation Or AppFramework.AppForms.RegisterFormOptions.MetricsSize)
 
         Startup.App.Settings.System.Columns.Apply(lvwSearch_List)
         rulesColumnSorter = New FW.Forms.Controls.ListView.ListViewItemComparer(lvwSearch_List, True)
@@ -810,7 +810,7 @@ Public Class SourceItemEditor
     ' Updates the object for the specified GUI
     Private Sub GuiToSettings()
 
-        _sourceItem.EnsureExists = chkPathMustExist.ToInheritableBoolean
+        _sourceItem.EnsureExists = CType(chkPathMustExist.ToInheritableBoolean, AutoBoolean)
 
         ' Each option is added or removed on its own, so RegexOptions flags with no checkbox here
         ' keep their stored value.

@@ -803,7 +803,7 @@ Partial Class SourceItemEditor2
     'cboAdvancedSettings_Advanced_GetFilesMode
     '
     Me.cboAdvancedSettings_Advanced_GetFilesMode.BackColor = System.Drawing.Color.White
-    Me.cboAdvancedSettings_Advanced_GetFilesMode.ComboBoxStyle = FW.Forms.Controls.ComboBoxEx.ComboBoxStyleFlag.NoXPButton
+    Me.cboAdvancedSettings_Advanced_GetFilesMode.ComboBoxStyle = FW.Forms.Controls.ComboBoxEx.ComboBoxStyleFlag.Metro
     Me.cboAdvancedSettings_Advanced_GetFilesMode.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawVariable
     Me.cboAdvancedSettings_Advanced_GetFilesMode.DropDownBackEndColor = System.Drawing.SystemColors.Window
     Me.cboAdvancedSettings_Advanced_GetFilesMode.DropDownBackStartColor = System.Drawing.SystemColors.Window
@@ -811,7 +811,7 @@ Partial Class SourceItemEditor2
     Me.cboAdvancedSettings_Advanced_GetFilesMode.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
     Me.cboAdvancedSettings_Advanced_GetFilesMode.FormattingEnabled = True
     Me.cboAdvancedSettings_Advanced_GetFilesMode.HighlightOverrideColor = System.Drawing.Color.Empty
-    Me.cboAdvancedSettings_Advanced_GetFilesMode.HighlightStyle = CType((FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag.Dotted_Border Or FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag.ToolbarButton_Background), FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag)
+    Me.cboAdvancedSettings_Advanced_GetFilesMode.HighlightStyle = CType((FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag.PaintDotNet), FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag)
     Me.cboAdvancedSettings_Advanced_GetFilesMode.IntegralHeight = False
     Me.cboAdvancedSettings_Advanced_GetFilesMode.Location = New System.Drawing.Point(151, 350)
     Me.cboAdvancedSettings_Advanced_GetFilesMode.Name = "cboAdvancedSettings_Advanced_GetFilesMode"

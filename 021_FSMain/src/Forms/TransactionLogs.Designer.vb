@@ -33,7 +33,7 @@ Namespace Forms
             'cboProfiles
             '
             Me.cboProfiles.BackColor = System.Drawing.Color.White
-            Me.cboProfiles.ComboBoxStyle = FW.Forms.Controls.ComboBoxEx.ComboBoxStyleFlag.FlatExtended
+            Me.cboProfiles.ComboBoxStyle = FW.Forms.Controls.ComboBoxEx.ComboBoxStyleFlag.Metro
             Me.cboProfiles.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawVariable
             Me.cboProfiles.DropDownBackEndColor = System.Drawing.SystemColors.Window
             Me.cboProfiles.DropDownBackStartColor = System.Drawing.SystemColors.Window
@@ -41,7 +41,7 @@ Namespace Forms
             Me.cboProfiles.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
             Me.cboProfiles.FormattingEnabled = True
             Me.cboProfiles.HighlightOverrideColor = System.Drawing.Color.Empty
-            Me.cboProfiles.HighlightStyle = FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag.HighlightItem
+            Me.cboProfiles.HighlightStyle = FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag.Normal
             Me.cboProfiles.IntegralHeight = False
             Me.cboProfiles.Location = New System.Drawing.Point(295, 61)
             Me.cboProfiles.Name = "cboProfiles"

@@ -13,7 +13,7 @@ Namespace Forms
         End Sub
 
         Private Sub TransactionLogs_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
-            Startup.App.Forms.Register(Me, FW.AppFramework.AppForms.RegisterFormOptions.DoNotUseSize)
+            Startup.App.Forms.Register(Me, FW.AppFramework.AppForms.RegisterFormOptions.MetricsLocation Or FW.AppFramework.AppForms.RegisterFormOptions.MetricsState Or FW.AppFramework.AppForms.RegisterFormOptions.Theming)
             PopulateProfiles()
         End Sub
 

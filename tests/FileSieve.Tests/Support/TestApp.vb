@@ -1,31 +1,59 @@
 Imports System.IO
+Imports System.Threading
+Imports FS.Main
 Imports FW.AppFramework
-Imports FW.AppFramework.Settings
 
 <Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' The one App the tests share, set up as the program sets up its own: portable settings beside
-''' the test assembly, plugins scanned from the build's Plugins folder and initialised.
+''' The program itself, started once for all tests through its own Startup.Main on a UI thread of
+''' its own, as a user starts FileSieve4.exe: portable settings beside the test assembly
+''' (FileSieve4.portable), profiles scanned, plugins loaded from the Plugins folder beside it, and
+''' the main window open. Tests read its state and act on its windows through <see cref="OnUi"/>.
 ''' </summary>
 Friend Module TestApp
 
-  Private _app As App
+  Private _thread As Thread
+  Private _failure As Exception
 
-  ''' <summary>The Plugins folder the build fills (bin/FileSieve4/Plugins at the repository's root).</summary>
-  Friend ReadOnly Property PluginsFolder As String =
-    Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "bin", "FileSieve4", "Plugins"))
+  ''' <summary>The program's Plugins folder, which the test build fills from bin/FileSieve4/Plugins.</summary>
+  Friend ReadOnly Property PluginsFolder As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Plugins")
 
   Friend Function Instance() As App
-    If _app Is Nothing Then
-      _app = New App("FileSieve.Tests", Nothing, New String() {}, Nothing, App.PortableMode.Portable, Nothing, Nothing, Nothing)
-      _app.Locations.Path.Plugins = PluginsFolder
-      _app.Settings.Application.EnablePlugins = ApplicationSettings.PluginMode.ScanInstantiate
-      FS.Plugins.Settings.ActiveSettings = _app.Initialize(Of FS.Plugins.Settings)()
-      _app.Plugins.Initialize()
+    If _thread Is Nothing Then
+      _thread = New Thread(Sub()
+                             Try
+                               Startup.Main(New String() {})
+                             Catch ex As Exception
+                               _failure = ex
+                             End Try
+                           End Sub) With {.IsBackground = True}
+      _thread.SetApartmentState(ApartmentState.STA)
+      _thread.Start()
+      AddHandler AppDomain.CurrentDomain.DomainUnload, AddressOf Close
+      Dim waited As Stopwatch = Stopwatch.StartNew()
+      Do While Startup.IsStarting OrElse Common.Forms.Main Is Nothing OrElse Not Common.Forms.Main.IsHandleCreated
+        If _failure IsNot Nothing Then Throw New InvalidOperationException("FileSieve4 failed to start.", _failure)
+        If Not _thread.IsAlive Then Throw New InvalidOperationException("FileSieve4 ended before its main window opened.")
+        If waited.Elapsed.TotalSeconds > 120 Then Throw New TimeoutException("FileSieve4 did not reach its main window.")
+        Thread.Sleep(50)
+      Loop
     End If
-    Return _app
+    Return Startup.App
   End Function
+
+  ''' <summary>Closes the main window as the user does when the tests are done, so the program ends and saves.</summary>
+  Private Sub Close(sender As Object, e As EventArgs)
+    Dim main As Form = Common.Forms.Main
+    If main IsNot Nothing AndAlso Not main.IsDisposed Then main.BeginInvoke(New Action(AddressOf main.Close))
+    _thread.Join(TimeSpan.FromSeconds(30))
+  End Sub
+
+  ''' <summary>Runs an action on the program's UI thread and returns when it has run.</summary>
+  Friend Sub OnUi(action As Action)
+    Instance()
+    Common.Forms.Main.Invoke(action)
+  End Sub
 
   ''' <summary>The loaded plugin whose assembly is Method.X.dll / Modifier.X.dll.</summary>
   Friend Function Plugin(assemblyName As String) As Plugins.Plugin

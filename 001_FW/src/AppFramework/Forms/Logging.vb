@@ -230,6 +230,7 @@ Public Class Logging
             .Items.Add(New ListViewItem("Verbose") With {.Group = levelGroup, .Checked = True, .Tag = FW.AppFramework.Logging.LogLevel.Verbose})
             .Items.Add(New ListViewItem("Information") With {.Group = levelGroup, .Checked = True, .Tag = FW.AppFramework.Logging.LogLevel.Information})
             .Items.Add(New ListViewItem("Warning") With {.Group = levelGroup, .Checked = True, .Tag = FW.AppFramework.Logging.LogLevel.Warning})
+            .Items.Add(New ListViewItem("Error") With {.Group = levelGroup, .Checked = True, .Tag = FW.AppFramework.Logging.LogLevel.Error})
             .Items.Add(New ListViewItem("Fatal") With {.Group = levelGroup, .Checked = True, .Tag = FW.AppFramework.Logging.LogLevel.Fatal})
 
             ' Make groups collapsible

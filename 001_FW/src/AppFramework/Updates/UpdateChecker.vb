@@ -125,7 +125,7 @@ Namespace AppFramework.Updates
         End If
       End If
 
-      Return CheckResult.UpdateAvailable
+      Return CheckResult.NewVersionAvailable
 
     End Function
 
@@ -195,7 +195,7 @@ Namespace AppFramework.Updates
     <XmlType("VellaZa.Framework.AppFramework.Updates.UpdateChecker.CheckResult")>
     Public Enum CheckResult As Integer
       NoUpdateAvailable = 0
-      UpdateAvailable = 1
+      NewVersionAvailable = 1
       [Error] = 2
     End Enum
 

@@ -82,8 +82,8 @@ Namespace Forms.Common
 
             If form Is Nothing Then Throw New ArgumentNullException("form", "The parent form parameter cannot be null (Nothing in Visual Basic).")
             _form = form
-            ' Version 6.1 is Windows 7, the first version with taskbar progress.
-            _isTaskProgressSupported = (Environment.OSVersion.Version >= New Version(6, 1))
+            ' Version 6.1 of Windows NT is Windows 7, the first version with taskbar progress.
+            _isTaskProgressSupported = (Environment.OSVersion.Platform = PlatformID.Win32NT AndAlso Environment.OSVersion.Version >= New Version(6, 1))
 
             ' Double-checked lock: the outer test skips the lock once the object exists, and the
             ' inner test ensures HrInit runs only once.

@@ -60,7 +60,7 @@ Public Class Feedback
 		' Dictionary.Add throws if the prepared post data already holds any of these keys.
 		postData.Add("text", feedbackText)
 
-		Dim result As Network.Http.SendRequestResponse = Network.Http.SendRequest("https://account.example/services/app/feedback", postData, Nothing,
+		Dim result As Network.Http.SendRequestResponse = Network.Http.SendRequest(Urls.ACCOUNT_FEEDBACK, postData, Nothing,
 																				  String.Format("{0} via VellaZa.Suite.Account", _service.DiagnosticInformation.ApplicationName),
 																				  Network.Http.SendRequestType.POST, Nothing, Nothing, "")
 		' A transport failure is returned as an error result instead of being thrown.

@@ -45,7 +45,7 @@ Namespace Forms.Editors
 				txtProperties_Test.Text = If(_selectedEntry IsNot Nothing, Me.pluginSettings.TestData, "")
 				'[b] ... entry values
 				txtProperties_Find.Text = If(_selectedEntry IsNot Nothing, _selectedEntry.Find, "")
-				cboProperties_Field.SelectItemByData(If(_selectedEntry IsNot Nothing, _selectedEntry.Field, 0), -1)
+				cboProperties_Field.SelectItemByData(If(_selectedEntry IsNot Nothing, CObj(_selectedEntry.Field), 0), -1)
 				txtProperties_Replace.Text = If(_selectedEntry IsNot Nothing, _selectedEntry.Replace, "")
 				' The box is ticked only when the IgnoreCase bit is set in the entry's options.
 				' Any other flags in the value are ignored here.

@@ -87,11 +87,6 @@ Public Class SettingsEditor
     End Sub
 
     ''' <summary>
-    ''' The list view has already moved the item. The settings list is brought into the same order
-    ''' so that Verify, which walks the list items, and ProcessRegEx, which walks the settings,
-    ''' agree.
-    ''' </summary>
-    ''' <summary>
     ''' The rule's checkbox enables or disables it.
     ''' </summary>
     Private Sub lvwEntries_ItemChecked(ByVal sender As Object, ByVal e As ItemCheckedEventArgs) Handles lvwEntries.ItemChecked
@@ -100,6 +95,11 @@ Public Class SettingsEditor
         MyBase.IsModified = True
     End Sub
 
+    ''' <summary>
+    ''' The list view has already moved the item. The settings list is brought into the same order
+    ''' so that Verify, which walks the list items, and ProcessRegEx, which walks the settings,
+    ''' agree.
+    ''' </summary>
     Private Sub lvwEntries_ItemDragged(ByVal sender As Object, ByVal e As FW.Forms.Controls.ListView.ListViewItemDraggedEventArgs) Handles lvwEntries.ItemDragged
 
         If e.When = FW.Forms.Controls.TreeView.ItemMoving.After Then

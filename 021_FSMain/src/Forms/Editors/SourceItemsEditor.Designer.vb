@@ -37,7 +37,7 @@ Partial Class SourceItemsEditor
         Me.ComboBoxEx1.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.ComboBoxEx1.FormattingEnabled = True
         Me.ComboBoxEx1.HighlightOverrideColor = System.Drawing.Color.Empty
-        Me.ComboBoxEx1.HighlightStyle = FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag.None
+        Me.ComboBoxEx1.HighlightStyle = FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag.Normal
         Me.ComboBoxEx1.IntegralHeight = False
         Me.ComboBoxEx1.Location = New System.Drawing.Point(44, 32)
         Me.ComboBoxEx1.Name = "ComboBoxEx1"

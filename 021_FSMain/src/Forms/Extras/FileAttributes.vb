@@ -7,7 +7,7 @@ Friend Class FileAttributes
     Inherits Form
 
     Private Sub DeveloperTools_Load(sender As Object, e As EventArgs) Handles Me.Load
-        Startup.App.Forms.Register(Me, FW.AppFramework.AppForms.RegisterFormOptions.DontIncludeInShowAllActiveForms)
+        Startup.App.Forms.Register(Me, FW.AppFramework.AppForms.RegisterFormOptions.Auto)
 
         'Update the states of buttons, menu items, etc.
         UpdateStates()

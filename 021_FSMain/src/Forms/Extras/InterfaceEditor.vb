@@ -38,7 +38,7 @@ Friend Class InterfaceEditor
 
     Private Sub InterfaceEditor_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        App.Forms.Register(Me, FW.AppFramework.AppForms.RegisterFormOptions.Default)
+        App.Forms.Register(Me, FW.AppFramework.AppForms.RegisterFormOptions.Auto)
 
         tbrMain.RenderMode = ToolStripRenderMode.Professional
 

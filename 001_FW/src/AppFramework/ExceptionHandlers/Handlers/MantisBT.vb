@@ -606,8 +606,8 @@ Namespace AppFramework.ExceptionHandlers.Handlers
       ' A call that returns without an issue is treated as a failed submission.
       If m_Issue Is Nothing Then Return (False, Nothing, String.Format("Couldn't seem to submit the report."))
 
-      ' On success the issue link is built from the returned issue Id and ErrorMessage is Nothing.
-      Return (True, String.Format("https://tracker.example/view.php?id={0}", m_Issue.Id), Nothing)
+      ' On success the issue link is built from the tracker's address and the returned issue Id and ErrorMessage is Nothing.
+      Return (True, String.Format("{0}/view.php?id={1}", Core.Parent.Exceptions.SubmissionUrl.TrimEnd("/"c), m_Issue.Id), Nothing)
     End Function
 
     ''' <summary>

@@ -106,7 +106,7 @@ Partial Public Class CheckError
         Me.Cursor = Cursors.Default
 
         ' Any other result leaves the dialog open for another retry.
-        If results = UpdateChecker.CheckResult.UpdateAvailable Then
+        If results = UpdateChecker.CheckResult.NewVersionAvailable Then
             Me.Close()
         End If
 

@@ -128,6 +128,8 @@ Partial Public Class MetroHeader : Inherits MetroBaseLabelControl
         End Get
         Set(value As ContentAlignment)
             MyBase.TextAlign = value
+            ' Mono's Label constructor sets TextAlign before this class's constructor has made the format.
+            If stringFormat Is Nothing Then Exit Property
 
             ' Alignment is horizontal and LineAlignment is vertical. For example, MiddleRight
             ' gives Far and Center. Any other value leaves the previous format in place.

@@ -76,7 +76,7 @@ Partial Class DateTimeTriggerSettingsEditor
         Me.cboDateTimeTypes.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboDateTimeTypes.FormattingEnabled = True
         Me.cboDateTimeTypes.HighlightOverrideColor = System.Drawing.Color.Empty
-        Me.cboDateTimeTypes.HighlightStyle = Global.FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag.All
+        Me.cboDateTimeTypes.HighlightStyle = Global.FW.Forms.Controls.ComboBoxEx.HighlightStyleFlag.Normal
         Me.cboDateTimeTypes.IntegralHeight = False
         Me.cboDateTimeTypes.Location = New System.Drawing.Point(12, 13)
         Me.cboDateTimeTypes.Name = "cboDateTimeTypes"

@@ -118,7 +118,7 @@ Friend Class DateTimeTriggerSettingsEditor
   End Sub
 
   Private Sub tbrModeTarget_Times_Remove_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbrModeTarget_Times_Remove.Click
-    lvwModeTarget_Times.RemoveSelected(FW.Forms.Controls.ListView.ItemDirection.Up)
+    lvwModeTarget_Times.RemoveSelected(FW.Forms.Controls.ListView.ItemDirection.Back)
   End Sub
 
   Private Sub tbrModeTarget_Times_MoveUp_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tbrModeTarget_Times_MoveUp.Click

@@ -255,7 +255,7 @@ Partial Class DirectoryWatcherTriggerSettingsEditor
         Me.txtPath.Enabled = False
         Me.txtPath.Location = New System.Drawing.Point(40, 3)
         Me.txtPath.Name = "txtPath"
-        Me.txtPath.Options = FW.Forms.Controls.TextBoxEx.InputOptions.OnlyFileSystemCharacters
+        Me.txtPath.Options = FW.Forms.Controls.TextBoxEx.InputOptions.FileSystemSafeWithPaths
         Me.txtPath.Size = New System.Drawing.Size(379, 21)
         Me.txtPath.TabIndex = 0
         '

@@ -156,7 +156,7 @@ Namespace Core.TriggerPool.DirectoryWatcher
         End Sub
 
         Private Sub tbrWatchers_Remove_Click(sender As Object, e As EventArgs) Handles tbrWatchers_Remove.Click
-            Me.lvwWatchers.RemoveSelected(FW.Forms.Controls.ListView.ItemDirection.Up)
+            Me.lvwWatchers.RemoveSelected(FW.Forms.Controls.ListView.ItemDirection.Back)
         End Sub
 
         Private Sub tbrWatchers_Delay_TextChanged(sender As Object, e As EventArgs) Handles tbrWatchers_Delay.TextChanged

@@ -1,0 +1,114 @@
+Imports System.IO
+Imports FS.Plugins
+Imports Xunit
+
+Namespace MethodPlugins
+
+  ''' <summary>
+  ''' Method.Attributes: the folder is named after the file's attribute set; an enabled override
+  ''' names the folder of a file whose sole attribute it is; attributeless files stay at the root or
+  ''' are ignored.
+  ''' </summary>
+  Public Class AttributesTests
+    Implements IDisposable
+
+    Private ReadOnly _source As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "fs_att_" & Guid.NewGuid.ToString("N"))).FullName
+
+    ''' <summary>The plugin with new settings, as the Methods window gives a profile that has none.</summary>
+    Private Function Fresh() As Interfaces.IPlugin
+      Dim container = TestApp.Plugin("Method.Attributes")
+      Dim plugin As Interfaces.IPlugin = PluginRun.Loaded("Method.Attributes")
+      container.Settings = Activator.CreateInstance(plugin.Settings.GetType)
+      plugin.Initialize(TestApp.Instance, TestApp.Instance.PluginHost, container, container.Settings, Nothing)
+      Return plugin
+    End Function
+
+    ''' <summary>A file with the given attributes (a hidden file's name starts with a dot here).</summary>
+    Private Function MakeFile(name As String, attributes As FileAttributes) As String
+      Dim file As String = Path.Combine(_source, name)
+      System.IO.File.WriteAllText(file, name)
+      If attributes <> FileAttributes.Normal Then System.IO.File.SetAttributes(file, attributes)
+      Return file
+    End Function
+
+    Private Function Run(plugin As Interfaces.IPlugin, ParamArray files As String()) As List(Of Item)
+      Return PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, files)
+    End Function
+
+    <Fact>
+    Public Sub FolderIsNamedAfterTheAttributeSet()
+      Dim plugin = Fresh()
+      Dim items = Run(plugin, MakeFile("locked.txt", FileAttributes.ReadOnly), MakeFile(".both", FileAttributes.ReadOnly Or FileAttributes.Hidden), MakeFile("plain.txt", FileAttributes.Normal))
+
+      Assert.Equal("ReadOnly", items(0).NewFile.Path)
+      Assert.Equal("ReadOnly, Hidden", items(1).NewFile.Path)
+      Assert.Equal("", items(2).NewFile.Path)
+      Assert.All(items, Sub(i) Assert.True(i.IsProcessed))
+    End Sub
+
+    <Fact>
+    Public Sub AnOverrideNamesTheFolderOnlyWhenItsAttributeIsTheSoleOne()
+      Dim plugin = Fresh()
+      plugin.Settings.ReadOnlyEnabled = True
+      plugin.Settings.ReadOnly = "Locked"
+      plugin.Settings.NormalEnabled = True
+      plugin.Settings.Normal = "Plain"
+      Dim items = Run(plugin, MakeFile("locked.txt", FileAttributes.ReadOnly), MakeFile(".both", FileAttributes.ReadOnly Or FileAttributes.Hidden), MakeFile("plain.txt", FileAttributes.Normal))
+
+      Assert.Equal({"Locked", "ReadOnly, Hidden", "Plain"}, items.Select(Function(i) i.NewFile.Path))
+    End Sub
+
+    <Fact>
+    Public Sub AttributelessFilesAreIgnoredWhenSet()
+      Dim plugin = Fresh()
+      plugin.Settings.IgnoreAttributelessItems = True
+
+      Assert.False(Run(plugin, MakeFile("plain.txt", FileAttributes.Normal)).Single.IsProcessed)
+    End Sub
+
+    <Fact>
+    Public Sub AnEnabledOverrideWithAnEmptyNameIsAnError()
+      Dim plugin = Fresh()
+      Assert.Equal(ValidateResult.ValidateStatuses.OK, plugin.Validate(Nothing).Status)
+
+      plugin.Settings.HiddenEnabled = True
+      Dim result = plugin.Validate(Nothing)
+      Assert.Equal(ValidateResult.ValidateStatuses.Error, result.Status)
+      Assert.Equal("Hidden is enabled but its directory name is empty.", result.Message)
+    End Sub
+
+    <Fact>
+    Public Sub TheEditorEnablesTheNamesOfTheOverridesAndItsEditsAreUsedByTheNextRun()
+      Dim plugin = Fresh()
+      plugin.Settings.NormalEnabled = True
+      plugin.Settings.Normal = "Plain"
+      ' The editor lives on the program's UI thread, in its Methods window.
+      TestApp.OnUi(Sub()
+                     Dim editor = ShowEditor(plugin)
+                     Dim normal = EditorControl(Of CheckBox)(editor, "chkNormal")
+                     Assert.True(normal.Checked)
+                     Assert.True(normal.Enabled)
+                     Assert.True(EditorControl(Of TextBox)(editor, "txtNormal").Enabled)
+                     Assert.False(EditorControl(Of TextBox)(editor, "txtReadOnly").Enabled)
+
+                     normal.Checked = False
+                     Assert.False(EditorControl(Of TextBox)(editor, "txtNormal").Enabled)
+                     EditorControl(Of CheckBox)(editor, "chkReadOnly").Checked = True
+                     EditorControl(Of TextBox)(editor, "txtReadOnly").Text = "Locked"
+                     ReleaseEditor(editor)
+                   End Sub)
+
+      Dim items = Run(plugin, MakeFile("locked.txt", FileAttributes.ReadOnly), MakeFile("plain.txt", FileAttributes.Normal))
+      Assert.Equal({"Locked", ""}, items.Select(Function(i) i.NewFile.Path))
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+      For Each file As String In Directory.GetFiles(_source)
+        System.IO.File.SetAttributes(file, FileAttributes.Normal)
+      Next
+      Directory.Delete(_source, True)
+    End Sub
+
+  End Class
+
+End Namespace

@@ -1,0 +1,172 @@
+Imports System.IO
+Imports FS.Plugins
+Imports Xunit
+
+Namespace MethodPlugins
+
+  ''' <summary>
+  ''' Method.BatchedAtoZ: the first character of the name picks a mapping (exact, then the "?"
+  ''' letter, ":" digit and "*" catch-all wildcards) whose path is the folder; an optional file
+  ''' limit rolls over into numbered folders.
+  ''' </summary>
+  Public Class BatchedAtoZTests
+    Implements IDisposable
+
+    Private ReadOnly _source As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "fs_baz_" & Guid.NewGuid.ToString("N"))).FullName
+
+    ''' <summary>The plugin with new settings, as the Methods window gives a profile that has none.</summary>
+    Private Function Fresh() As Interfaces.IPlugin
+      Dim container = TestApp.Plugin("Method.BatchedAtoZ")
+      Dim plugin As Interfaces.IPlugin = PluginRun.Loaded("Method.BatchedAtoZ")
+      container.Settings = Activator.CreateInstance(plugin.Settings.GetType)
+      plugin.Initialize(TestApp.Instance, TestApp.Instance.PluginHost, container, container.Settings, Nothing)
+      Return plugin
+    End Function
+
+    Private Function MakeFiles(ParamArray names As String()) As String()
+      Return names.Select(Function(n)
+                            Dim file As String = Path.Combine(_source, n)
+                            System.IO.File.WriteAllText(file, n)
+                            Return file
+                          End Function).ToArray
+    End Function
+
+    ''' <summary>Adds a mapping as the editor's Add button and property boxes do.</summary>
+    Private Sub AddMapping(plugin As Interfaces.IPlugin, firstCharacter As String, mappedPath As String)
+      Dim mapping As Object = Activator.CreateInstance(plugin.GetType.Assembly.GetType("Method.BatchedAtoZ.MappedItem"))
+      mapping.FirstCharacter = firstCharacter
+      mapping.MappedPath = mappedPath
+      plugin.Settings.Mappings.Add(mapping)
+    End Sub
+
+    <Fact>
+    Public Sub TheDefaultMappingsBatchByFirstCharacter()
+      Dim plugin = Fresh()
+      Dim items = PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, MakeFiles("Apple.txt", "kiwi.txt", "7up.txt", "_notes.txt"))
+
+      Assert.Equal({"a-e", "k-o", "0-9", "_other"}, items.Select(Function(i) i.NewFile.Path))
+      Assert.All(items, Sub(i) Assert.True(i.IsProcessed))
+    End Sub
+
+    <Fact>
+    Public Sub ExactCharactersComeBeforeTheLetterAndDigitWildcardsAndDisabledOrUnmatchedAreLeft()
+      Dim plugin = Fresh()
+      AddMapping(plugin, "?", "letters")
+      AddMapping(plugin, ":", "digits")
+      AddMapping(plugin, "z", "zed")
+      AddMapping(plugin, "b", "bee")
+      plugin.Settings.Mappings(3).IsEnabled = False
+      Dim items = PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, MakeFiles("zoo.txt", "apple.txt", "2024.txt", "bee.txt", "#tag.txt"))
+
+      Assert.Equal({"zed", "letters", "digits", "letters"}, items.Take(4).Select(Function(i) i.NewFile.Path))
+      Assert.False(items(4).IsProcessed)
+    End Sub
+
+    <Fact>
+    Public Sub TheFileLimitRollsOverIntoNumberedFoldersWhenSimulating()
+      Dim plugin = Fresh()
+      plugin.Settings.FileLimitCount = 2
+      Dim items = PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, MakeFiles("a1", "a2", "a3", "a4", "a5", "f1"))
+
+      Assert.Equal({"a-e", "a-e", "a-e 1", "a-e 1", "a-e 2", "f-j"}, items.Select(Function(i) i.NewFile.Path))
+    End Sub
+
+    <Fact>
+    Public Sub TheFileLimitRollsOverPastTheFoldersOnDiskWhenCopying()
+      Dim plugin = Fresh()
+      plugin.Settings.FileLimitCount = 1
+      plugin.Settings.FileLimitNamingMask = "{name} ({index})"
+      Dim destination As String = Path.Combine(_source, "out")
+      Dim profile As New Profile("Test", Path.Combine(destination, "test.fsp")) With {.Destination = destination, .CopyMode = Profile.CopyModes.Copy}
+      Dim source As New SourceItem(_source)
+      Dim paths As New List(Of String)
+
+      ' As Core's stream processing, each file is written (its folder made) before the next.
+      plugin.Starting(profile)
+      For Each file As String In MakeFiles("b1", "b2", "b3", "g1")
+        Dim item As New Item(profile, source, New FW.IO.Directory.FileItems.FileItem(file))
+        plugin.Process(source, item)
+        Directory.CreateDirectory(item.NewFile.DestinationPath)
+        paths.Add(item.NewFile.Path)
+      Next
+      plugin.Finishing(profile)
+
+      Assert.Equal({"a-e", "a-e (1)", "a-e (2)", "f-j"}, paths)
+    End Sub
+
+    <Fact>
+    Public Sub AnEmptyFirstCharacterAReservedPathOrAMergeLimitBelowTwoIsAnError()
+      Dim plugin = Fresh()
+      Assert.Equal(ValidateResult.ValidateStatuses.OK, plugin.Validate(Nothing).Status)
+
+      AddMapping(plugin, "", "blank")
+      Assert.Equal(ValidateResult.ValidateStatuses.Error, plugin.Validate(Nothing).Status)
+
+      plugin = Fresh()
+      AddMapping(plugin, "c", "CON")
+      Assert.Equal(ValidateResult.ValidateStatuses.Error, plugin.Validate(Nothing).Status)
+
+      plugin = Fresh()
+      plugin.Settings.FolderMergeLimit = 1
+      Assert.Equal(ValidateResult.ValidateStatuses.Error, plugin.Validate(Nothing).Status)
+    End Sub
+
+    <Fact>
+    Public Sub TheEditorShowsTheMappingsAndItsSavedEditsAreUsedByTheNextRun()
+      Dim plugin = Fresh()
+      ' The editor lives on the program's UI thread, in its Methods window.
+      TestApp.OnUi(Sub()
+                     Dim editor = ShowEditor(plugin)
+                     Dim list = EditorControl(Of ListView)(editor, "lvwMappings")
+                     Assert.Equal(37, list.Items.Count)
+                     list.Items(0).Checked = False
+                     EditorItem(editor, "tbrMappings_Add").PerformClick()
+                     EditorControl(Of TextBox)(editor, "txtProperties_FirstCharacter").Text = "#"
+                     EditorControl(Of TextBox)(editor, "txtProperties_MappedPath").Text = "hash"
+                     Assert.Equal("hash", list.Items(37).SubItems(1).Text)
+                     Assert.True(editor.IsModified)
+                     ReleaseEditor(editor)
+                   End Sub)
+
+      ' The profile is saved and read back as the program does before the next run.
+      Dim profile As New Profile("Saved", _source)
+      profile.Methods.Add(New ProfileMethodData With {.Method = TestApp.Plugin("Method.BatchedAtoZ"), .MethodSettings = plugin.Settings})
+      Assert.True(profile.Save(_source).Item1)
+      Dim loaded = DirectCast(Profile.Load(profile.FileName).Methods.Single.MethodSettings, Newtonsoft.Json.Linq.JObject).ToObject(plugin.Settings.GetType)
+      plugin.Initialize(TestApp.Instance, TestApp.Instance.PluginHost, TestApp.Plugin("Method.BatchedAtoZ"), loaded, Nothing)
+
+      Dim items = PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, MakeFiles("#tag.txt", "0day.txt", "1up.txt"))
+      Assert.Equal({"hash", "_other", "0-9"}, items.Select(Function(i) i.NewFile.Path))
+    End Sub
+
+    <Fact>
+    Public Sub TheEditorSavesTheMappingsToABamFileAndLoadsThemBack()
+      Dim plugin = Fresh()
+      Dim bam As String = Path.Combine(_source, "mine.bam")
+      ' The editor lives on the program's UI thread, in its Methods window.
+      TestApp.OnUi(Sub()
+                     Dim editor = ShowEditor(plugin)
+                     Dim list = EditorControl(Of ListView)(editor, "lvwMappings")
+                     list.Items(10).Selected = True
+                     EditorControl(Of TextBox)(editor, "txtProperties_MappedPath").Text = "Apples"
+
+                     ClickAnsweringDialogs(EditorItem(editor, "tbrMappings_Save"), bam)
+                     Assert.Contains("""MappedPath"":""Apples""", System.IO.File.ReadAllText(bam))
+
+                     EditorItem(editor, "tbrMappings_Clear").PerformClick()
+                     Assert.Empty(plugin.Settings.Mappings)
+                     ClickAnsweringDialogs(EditorItem(editor, "tbrMappings_Load"), bam)
+                     Assert.Equal(37, list.Items.Count)
+                     ReleaseEditor(editor)
+                   End Sub)
+
+      Assert.Equal("Apples", PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, MakeFiles("apple.txt")).Single.NewFile.Path)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+      Directory.Delete(_source, True)
+    End Sub
+
+  End Class
+
+End Namespace

@@ -1,0 +1,94 @@
+Imports System.IO
+Imports FS.Plugins
+Imports Xunit
+
+Namespace MethodPlugins
+
+  ''' <summary>
+  ''' Method.Delimiter: the target folder is the file name up to or from the first match of the
+  ''' delimiter, or the regular expression's match.
+  ''' </summary>
+  Public Class DelimiterTests
+    Implements IDisposable
+
+    Private ReadOnly _source As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "fs_del_" & Guid.NewGuid.ToString("N"))).FullName
+
+    ''' <summary>The plugin with new settings, as the Methods window gives a profile that has none.</summary>
+    Private Function Fresh() As Interfaces.IPlugin
+      Dim container = TestApp.Plugin("Method.Delimiter")
+      Dim plugin As Interfaces.IPlugin = PluginRun.Loaded("Method.Delimiter")
+      container.Settings = Activator.CreateInstance(plugin.Settings.GetType)
+      plugin.Initialize(TestApp.Instance, TestApp.Instance.PluginHost, container, container.Settings, Nothing)
+      Return plugin
+    End Function
+
+    Private Function Run(plugin As Interfaces.IPlugin, name As String) As Item
+      Dim file As String = Path.Combine(_source, name)
+      System.IO.File.WriteAllText(file, name)
+      Return PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, file).Single
+    End Function
+
+    <Fact>
+    Public Sub FolderIsTheNameUpToTheFirstDelimiter()
+      Dim plugin = Fresh()
+      plugin.Settings.Delimiter = " - "
+      Dim item = Run(plugin, "Artist - Album - Song.mp3")
+
+      Assert.True(item.IsProcessed)
+      Assert.Equal("Artist", item.NewFile.Path)
+      Assert.Equal("Song.mp3", Path.GetFileName(item.NewFile.PathAndFileName).Split({" - "}, StringSplitOptions.None).Last)
+    End Sub
+
+    <Theory>
+    <InlineData(0, True, "Artist_")>
+    <InlineData(1, False, "_Album.mp3")>
+    <InlineData(1, True, "Album.mp3")>
+    Public Sub MatchTypeAndStartAfterMatchChooseTheSideAndTheDelimiter(matchType As Integer, startAfterMatch As Boolean, expected As String)
+      Dim plugin = Fresh()
+      plugin.Settings.Delimiter = "_"
+      plugin.Settings.MatchType = matchType
+      plugin.Settings.StartAfterMatch = startAfterMatch
+
+      Assert.Equal(expected, Run(plugin, "Artist_Album.mp3").NewFile.Path)
+    End Sub
+
+    <Fact>
+    Public Sub AFileWithoutTheDelimiterIsLeftUnprocessed()
+      Dim plugin = Fresh()
+      plugin.Settings.Delimiter = "#"
+      Dim item = Run(plugin, "plain.txt")
+
+      Assert.False(item.IsProcessed)
+      Assert.Equal("", item.NewFile.Path)
+    End Sub
+
+    <Fact>
+    Public Sub ARegularExpressionDelimiterGivesItsMatch()
+      Dim plugin = Fresh()
+      plugin.Settings.DelimiterIsRegex = True
+      plugin.Settings.Delimiter = "\d{4}"
+
+      Assert.Equal(ValidateResult.ValidateStatuses.OK, plugin.Validate(Nothing).Status)
+      Assert.Equal("2019", Run(plugin, "Holiday 2019 beach.jpg").NewFile.Path)
+      Assert.False(Run(plugin, "no year.jpg").IsProcessed)
+    End Sub
+
+    <Fact>
+    Public Sub AnEmptyDelimiterOrABadPatternIsAnError()
+      Dim plugin = Fresh()
+      Assert.Equal(ValidateResult.ValidateStatuses.Error, plugin.Validate(Nothing).Status)
+
+      plugin.Settings.DelimiterIsRegex = True
+      plugin.Settings.Delimiter = "(unclosed"
+      Dim result = plugin.Validate(Nothing)
+      Assert.Equal(ValidateResult.ValidateStatuses.Error, result.Status)
+      Assert.StartsWith("Delimiter regular expression is invalid", result.Message)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+      Directory.Delete(_source, True)
+    End Sub
+
+  End Class
+
+End Namespace

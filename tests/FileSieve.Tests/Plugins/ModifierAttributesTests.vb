@@ -1,0 +1,69 @@
+Imports System.IO
+Imports System.Windows.Forms
+Imports FS.Plugins
+Imports Xunit
+
+Namespace ModifierPlugins
+
+  ''' <summary>
+  ''' Modifier.Attributes: each of nine attributes is set (Checked), cleared (Unchecked) or kept
+  ''' from the original (Ignore) on the new file.
+  ''' </summary>
+  Public Class ModifierAttributesTests
+
+    Private Const Name As String = "Modifier.Attributes"
+
+    Private Shared Function State(settings As Object, member As String) As Object
+      Return [Enum].Parse(settings.Archive.GetType, member)
+    End Function
+
+    <Theory>
+    <InlineData("Unchecked", False)>
+    <InlineData("Ignore", True)>
+    Public Sub SetsClearsOrKeepsEachAttribute(readOnlyState As String, expectReadOnly As Boolean)
+      Dim source = TempFolder(), dest = TempFolder()
+      Dim file = MakeFile(source, "a.txt")
+      System.IO.File.SetAttributes(file, FileAttributes.ReadOnly)
+      Dim settings = FreshSettings(Name)
+      settings.Hidden = State(settings, "Checked")
+      settings.IsReadOnly = State(settings, readOnlyState)
+
+      Dim items = MethodThenModifier(Name, dest, source, {file, MakeFile(source, "skipped")}, ignoreExtensionless:=True)
+
+      Dim attributes As FileAttributes = items(0).NewFile.Attributes
+      Assert.True(attributes.HasFlag(FileAttributes.Hidden))
+      Assert.True(attributes.HasFlag(FileAttributes.Archive))
+      Assert.Equal(expectReadOnly, attributes.HasFlag(FileAttributes.ReadOnly))
+      Assert.Equal(CType(0, FileAttributes), items(1).NewFile.Attributes)
+    End Sub
+
+    <Fact>
+    Public Sub ValidateWarnsWhenAllAreIgnored()
+      Dim settings = FreshSettings(Name)
+      Assert.Equal(ValidateResult.ValidateStatuses.OK, PluginRun.Loaded(Name).Validate(Nothing).Status)
+      settings.Archive = State(settings, "Ignore")
+      Assert.Equal(ValidateResult.ValidateStatuses.Warning, PluginRun.Loaded(Name).Validate(Nothing).Status)
+    End Sub
+
+    <Fact>
+    Public Sub TheEditorShowsTheStatesAndTheAllIgnoredWarning()
+      Dim settings = FreshSettings(Name)
+      settings.Archive = State(settings, "Ignore")
+      Dim editor = HostEditor(Name, settings)
+      Try
+        Assert.True(Child(Of Label)(editor, "labAttributesSetToIgnore").Visible)
+        Assert.Equal(CheckState.Indeterminate, Child(Of CheckBox)(editor, "chkAttributes_Archive").CheckState)
+
+        Child(Of CheckBox)(editor, "chkAttributes_System").CheckState = CheckState.Unchecked
+
+        Assert.Equal("Unchecked", settings.System.ToString)
+        Assert.False(Child(Of Label)(editor, "labAttributesSetToIgnore").Visible)
+        Assert.True(editor.IsModified)
+      Finally
+        CloseEditor(editor)
+      End Try
+    End Sub
+
+  End Class
+
+End Namespace

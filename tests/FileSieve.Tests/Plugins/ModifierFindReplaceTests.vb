@@ -1,0 +1,122 @@
+Imports System.IO
+Imports System.Text.RegularExpressions
+Imports System.Windows.Forms
+Imports FS.Plugins
+Imports Xunit
+
+Namespace ModifierPlugins
+
+  ''' <summary>
+  ''' Modifier.FindReplace: ordered regex find/replace rules on the new path or file name of the
+  ''' items the Method processed.
+  ''' </summary>
+  Public Class ModifierFindReplaceTests
+
+    Private Const Name As String = "Modifier.FindReplace"
+
+    Private Shared Function Rule(settings As Object, find As String, replace As String, Optional field As String = "FileName", Optional ignoreCase As Boolean = True) As Object
+      Dim entry As Object = settings.GetType().Assembly.CreateInstance("Modifier.FindReplace.Types.FindReplace")
+      entry.Find = find
+      entry.Replace = replace
+      entry.Field = [Enum].Parse(entry.Field.GetType, field)
+      If Not ignoreCase Then entry.FindRegExOptions = RegexOptions.Singleline
+      settings.FindReplaceEntries.Add(entry)
+      Return entry
+    End Function
+
+    <Fact>
+    Public Sub RulesRewriteTheNewNameAndPathInOrder()
+      Dim source = TempFolder(), dest = TempFolder()
+      Dim settings = FreshSettings(Name)
+      Rule(settings, "_", " ")
+      Rule(settings, "draft (\d+)", "final $1")
+      Rule(settings, "^txt$", "Documents", field:="Path")
+
+      Dim items = MethodThenModifier(Name, dest, source, {MakeFile(source, "report_draft_2.txt"), MakeFile(source, "draft_9")}, ignoreExtensionless:=True)
+
+      Assert.Equal("report final 2.txt", items(0).NewFile.FileName)
+      Assert.Equal("Documents", items(0).NewFile.Path)
+      Assert.False(items(1).IsProcessed)
+      Assert.Equal("draft_9", items(1).NewFile.FileName)
+    End Sub
+
+    <Theory>
+    <InlineData(True, "x.txt")>
+    <InlineData(False, "ABC.txt")>
+    Public Sub EachRuleDecidesWhetherCaseIsIgnored(ignoreCase As Boolean, expected As String)
+      Dim source = TempFolder(), dest = TempFolder()
+      Dim settings = FreshSettings(Name)
+      Rule(settings, "abc", "x", ignoreCase:=ignoreCase)
+
+      Dim item = MethodThenModifier(Name, dest, source, {MakeFile(source, "ABC.txt")}).Single()
+
+      Assert.Equal(expected, item.NewFile.FileName)
+    End Sub
+
+    <Theory>
+    <InlineData("", "blank Find value")>
+    <InlineData("([a-", "not valid")>
+    Public Sub ValidateRefusesABlankOrInvalidFind(find As String, message As String)
+      Dim settings = FreshSettings(Name)
+      Rule(settings, find, "x")
+
+      Dim result = PluginRun.Loaded(Name).Validate(Nothing)
+
+      Assert.Equal(ValidateResult.ValidateStatuses.Failed, result.Status)
+      Assert.Contains(message, result.Message)
+    End Sub
+
+    <Fact>
+    Public Sub TheEditorShowsTheRulesAndSavesEdits()
+      Dim settings = FreshSettings(Name)
+      Rule(settings, "a", "b")
+      Rule(settings, "\.TXT$", ".txt", field:="Path", ignoreCase:=False)
+      settings.TestData = "C:\in\Notes.TXT"
+      Dim editor = HostEditor(Name, settings)
+      Try
+        Assert.Equal(2, Child(Of ListView)(editor, "lvwEntries").Items.Count)
+        Assert.Equal("\.TXT$", Child(Of TextBox)(editor, "txtProperties_Find").Text)
+        Assert.Equal("Path", Child(Of ComboBox)(editor, "cboProperties_Field").Text)
+        Assert.False(Child(Of CheckBox)(editor, "chkProperties_CaseInsensitive").Checked)
+
+        Child(Of FW.Forms.Controls.ComboBoxEx)(editor, "cboProperties_Field").SelectItemByData([Enum].Parse(settings.FindReplaceEntries(1).Field.GetType, "FileName"))
+        Child(Of TextBox)(editor, "txtProperties_Replace").Text = ".text"
+        Child(Of CheckBox)(editor, "chkProperties_CaseInsensitive").Checked = True
+
+        Assert.Equal("FileName", settings.FindReplaceEntries(1).Field.ToString)
+        Assert.Equal(".text", settings.FindReplaceEntries(1).Replace)
+        Assert.True(CType(settings.FindReplaceEntries(1).FindRegExOptions, RegexOptions).HasFlag(RegexOptions.IgnoreCase))
+        Assert.EndsWith("Notes.text", Child(Of Label)(editor, "txtProperties_Result").Text)
+        Assert.True(editor.IsModified)
+      Finally
+        CloseEditor(editor)
+      End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheEditorSavesTheRuleListToAnFfrFileAndLoadsItBack()
+      Dim source = TempFolder(), dest = TempFolder()
+      Dim list = Path.Combine(TempFolder(), "rules.ffr")
+      Dim settings = FreshSettings(Name)
+      Rule(settings, "\s+", "-")
+      Dim editor = HostEditor(Name, settings)
+      Try
+        Dim toolbar = Child(Of ToolStrip)(editor, "tbrEntries")
+        ClickThroughFileDialog(editor, "dlgSave", list, toolbar.Items("tbrEntries_Save"))
+        Assert.True(System.IO.File.Exists(list))
+        toolbar.Items("tbrEntries_Clear").PerformClick()
+        Assert.Empty(settings.FindReplaceEntries)
+
+        ClickThroughFileDialog(editor, "dlgOpen", list, toolbar.Items("tbrEntries_Load"))
+
+        Assert.Equal("\s+", Child(Of ListView)(editor, "lvwEntries").Items(0).Text)
+      Finally
+        CloseEditor(editor)
+      End Try
+      Dim item = MethodThenModifier(Name, dest, source, {MakeFile(source, "my  summer photo.jpg")}).Single()
+      Assert.Equal("my-summer-photo.jpg", item.NewFile.FileName)
+    End Sub
+
+  End Class
+
+End Namespace

@@ -1,0 +1,91 @@
+Imports System.IO
+Imports FS.Plugins
+Imports Xunit
+
+Namespace MethodPlugins
+
+  ''' <summary>
+  ''' Method.ParentRename: the new path and name come from a mask of the parent folder's and the
+  ''' file's details; a regular expression filters the files, and one file per folder can be set.
+  ''' </summary>
+  Public Class ParentRenameTests
+    Implements IDisposable
+
+    Private ReadOnly _source As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "fs_par_" & Guid.NewGuid.ToString("N"))).FullName
+
+    ''' <summary>The plugin with new settings, as the Methods window gives a profile that has none.</summary>
+    Private Function Fresh() As Interfaces.IPlugin
+      Dim container = TestApp.Plugin("Method.ParentRename")
+      Dim plugin As Interfaces.IPlugin = PluginRun.Loaded("Method.ParentRename")
+      container.Settings = Activator.CreateInstance(plugin.Settings.GetType)
+      plugin.Initialize(TestApp.Instance, TestApp.Instance.PluginHost, container, container.Settings, Nothing)
+      Return plugin
+    End Function
+
+    ''' <summary>A file in a folder below the source folder.</summary>
+    Private Function MakeFile(folder As String, name As String) As String
+      Dim file As String = Path.Combine(Directory.CreateDirectory(Path.Combine(_source, folder)).FullName, name)
+      System.IO.File.WriteAllText(file, name)
+      System.IO.File.SetLastWriteTime(file, #3/5/2021 10:00:00 AM#)
+      Return file
+    End Function
+
+    Private Function Run(plugin As Interfaces.IPlugin, ParamArray files As String()) As List(Of Item)
+      Return PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, files)
+    End Function
+
+    <Fact>
+    Public Sub TheDefaultMaskRenamesTheFileAfterItsFolder()
+      Dim item = Run(Fresh(), MakeFile("Holiday", "IMG_0001.jpg")).Single
+
+      Assert.True(item.IsProcessed)
+      Assert.Equal("", item.NewFile.Path)
+      Assert.Equal("Holiday.jpg", item.NewFile.FileName)
+    End Sub
+
+    <Fact>
+    Public Sub TheMasksFolderPartAndFileCodesWithTheDateFormatBuildTheNewPath()
+      Dim plugin = Fresh()
+      plugin.Settings.NamingMask = "%PARENT_NAME%\%FILE_NAME%-%FILE_LASTWRITETIME%-%FILE_SIZE%.%FILE_EXT%"
+      plugin.Settings.DateFormatting = "yyyyMMdd"
+      Dim item = Run(plugin, MakeFile("Holiday", "beach.jpg")).Single
+
+      Assert.Equal("Holiday", item.NewFile.Path)
+      Assert.Equal("beach-20210305-9.jpg", item.NewFile.FileName)
+    End Sub
+
+    <Fact>
+    Public Sub TheRegularExpressionAndOneFilePerFolderLeaveTheOtherFiles()
+      Dim plugin = Fresh()
+      plugin.Settings.RegularExpression = "\.jpg$"
+      plugin.Settings.LimitToOneFilePerDirectory = True
+      Dim items = Run(plugin, MakeFile("Holiday", "notes.txt"), MakeFile("Holiday", "a.jpg"), MakeFile("Holiday", "b.jpg"), MakeFile("Party", "c.JPG"))
+
+      Assert.Equal({False, True, False, True}, items.Select(Function(i) i.IsProcessed))
+      Assert.Equal("Party.JPG", items(3).NewFile.FileName)
+    End Sub
+
+    <Fact>
+    Public Sub AnEmptyMaskABadPatternOrABadDateFormatIsAnError()
+      Dim plugin = Fresh()
+      Assert.Equal(ValidateResult.ValidateStatuses.OK, plugin.Validate(Nothing).Status)
+
+      plugin.Settings.NamingMask = " "
+      Assert.StartsWith("A naming mask hasn't been specified", plugin.Validate(Nothing).Message)
+
+      plugin = Fresh()
+      plugin.Settings.RegularExpression = "[unclosed"
+      Assert.StartsWith("Regular Expression error", plugin.Validate(Nothing).Message)
+
+      plugin = Fresh()
+      plugin.Settings.DateFormatting = "%"
+      Assert.StartsWith("Date Formatting error", plugin.Validate(Nothing).Message)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+      Directory.Delete(_source, True)
+    End Sub
+
+  End Class
+
+End Namespace

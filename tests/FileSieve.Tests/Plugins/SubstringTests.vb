@@ -1,0 +1,116 @@
+Imports System.IO
+Imports FS.Plugins
+Imports Xunit
+
+Namespace MethodPlugins
+
+  ''' <summary>
+  ''' Method.Substring: the folder is a part of the name, from a 1-based start for a length, taken
+  ''' from the part the capture mode picks; a start past the end falls back to the whole text or
+  ''' leaves the file unprocessed.
+  ''' </summary>
+  Public Class SubstringTests
+    Implements IDisposable
+
+    Private ReadOnly _source As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "fs_sub_" & Guid.NewGuid.ToString("N"))).FullName
+
+    ''' <summary>The plugin with new settings, as the Methods window gives a profile that has none.</summary>
+    Private Function Fresh() As Interfaces.IPlugin
+      Dim container = TestApp.Plugin("Method.Substring")
+      Dim plugin As Interfaces.IPlugin = PluginRun.Loaded("Method.Substring")
+      container.Settings = Activator.CreateInstance(plugin.Settings.GetType)
+      plugin.Initialize(TestApp.Instance, TestApp.Instance.PluginHost, container, container.Settings, Nothing)
+      Return plugin
+    End Function
+
+    Private Function Run(plugin As Interfaces.IPlugin, name As String) As Item
+      Dim file As String = Path.Combine(_source, name)
+      System.IO.File.WriteAllText(file, name)
+      Return PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, file).Single
+    End Function
+
+    <Fact>
+    Public Sub FolderIsTheSubstringOfTheFileName()
+      Dim plugin = Fresh()
+      plugin.Settings.CaptureMode = 4 ' FileName
+      plugin.Settings.StartIndex = 8
+      plugin.Settings.Length = 4
+      Dim item = Run(plugin, "Invoice 2021-03.pdf")
+
+      Assert.True(item.IsProcessed)
+      Assert.Equal("2021", item.NewFile.Path)
+      Assert.Equal("Invoice 2021-03.pdf", item.NewFile.FileName)
+    End Sub
+
+    <Theory>
+    <InlineData(0, True, 1, 0, "Invoice2021-03.pdf")>
+    <InlineData(0, False, 1, 7, "Invoice")>
+    <InlineData(5, True, 2, 0, "pdf")>
+    <InlineData(4, True, 8, 100, "2021-03")>
+    Public Sub CaptureModeIgnoreSpacesAndLengthShapeTheSubstring(captureMode As Integer, ignoreSpaces As Boolean, start As Integer, length As Integer, expected As String)
+      Dim plugin = Fresh()
+      plugin.Settings.CaptureMode = captureMode
+      plugin.Settings.IgnoreSpaces = ignoreSpaces
+      plugin.Settings.StartIndex = start
+      plugin.Settings.Length = length
+
+      Assert.Equal(expected, Run(plugin, "Invoice 2021-03.pdf").NewFile.Path)
+    End Sub
+
+    <Fact>
+    Public Sub AStartPastTheEndFallsBackToTheWholeTextOrLeavesTheFile()
+      Dim plugin = Fresh()
+      plugin.Settings.CaptureMode = 4 ' FileName
+      plugin.Settings.StartIndex = 20
+      Assert.Equal("short", Run(plugin, "short.txt").NewFile.Path)
+
+      plugin.Settings.Fallback = 1 ' Null
+      Dim item = Run(plugin, "tiny.txt")
+      Assert.False(item.IsProcessed)
+      Assert.Equal("", item.NewFile.Path)
+    End Sub
+
+    <Fact>
+    Public Sub AStartBelowOneOrANegativeLengthIsAnError()
+      Dim plugin = Fresh()
+      Assert.Equal(ValidateResult.ValidateStatuses.OK, plugin.Validate(Nothing).Status)
+
+      plugin.Settings.StartIndex = 0
+      Assert.Equal(ValidateResult.ValidateStatuses.Error, plugin.Validate(Nothing).Status)
+
+      plugin.Settings.StartIndex = 1
+      plugin.Settings.Length = -1
+      Assert.Equal(ValidateResult.ValidateStatuses.Error, plugin.Validate(Nothing).Status)
+    End Sub
+
+    <Fact>
+    Public Sub TheEditorShowsTheSettingsAndItsEditsAreUsedByTheNextRun()
+      Dim plugin = Fresh()
+      plugin.Settings.CaptureMode = 4 ' FileName
+      plugin.Settings.StartIndex = 2
+      plugin.Settings.Length = 3
+      plugin.Settings.IgnoreSpaces = False
+      ' The editor lives on the program's UI thread, in its Methods window.
+      TestApp.OnUi(Sub()
+                     Dim editor = ShowEditor(plugin)
+                     Dim capture = EditorControl(Of ComboBox)(editor, "cboCaptureMode")
+                     Assert.Equal(4, capture.SelectedIndex)
+                     Assert.Equal(2D, EditorControl(Of NumericUpDown)(editor, "numStartIndex").Value)
+                     Assert.Equal(3D, EditorControl(Of NumericUpDown)(editor, "numLength").Value)
+                     Assert.False(EditorControl(Of CheckBox)(editor, "chkIgnoreSpaces").Checked)
+
+                     capture.SelectedIndex = 5 ' Extension
+                     EditorControl(Of NumericUpDown)(editor, "numLength").Value = 0
+                     ReleaseEditor(editor)
+                   End Sub)
+
+      Assert.Equal("txt", Run(plugin, "notes.txt").NewFile.Path)
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+      Directory.Delete(_source, True)
+    End Sub
+
+  End Class
+
+End Namespace
