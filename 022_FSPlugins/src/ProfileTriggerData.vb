@@ -89,6 +89,7 @@ Public Class ProfileTriggerData
   <Category("")>
   <Description("")>
   <Browsable(True)>
+  <JsonProperty(TypeNameHandling:=TypeNameHandling.Auto)>
   Public Property TriggerSettings As TriggerSettings
     Get
       Return Me._TriggerSettings

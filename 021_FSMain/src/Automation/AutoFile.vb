@@ -24,10 +24,10 @@ Namespace Automation
 
             AutoFileDepth += 1
 
-            ' The depth grows by one per call, so the fiftieth nested call aborts before reading
-            ' its file.
-            If AutoFileDepth = 50 Then
-                App.Logging.Add($"AutoFile has hit the recursion limit of {AutoFileDepth}; aborting.", Logging.LogLevel.Information, "Automation")
+            ' The depth grows by one per call, so a nested call past AutoFileDepthLimit (SET:) aborts
+            ' before reading its file.
+            If AutoFileDepth > Properties.AutoFileDepthLimit Then
+                App.Logging.Add($"AutoFile has hit the recursion limit of {Properties.AutoFileDepthLimit}; aborting.", Logging.LogLevel.Information, "Automation")
                 Return AutomationResults.HardFail
             End If
 
@@ -96,8 +96,8 @@ Namespace Automation
                     setting = args(1).Trim(trimmer)
                 End If
 
-                ' Commands run one at a time in file order and may resume off the UI thread.
-                Await Handler.ProcessCommand(command, setting).ConfigureAwait(False)
+                ' Commands run one at a time in file order, on the UI thread like the command line's.
+                Await Handler.ProcessCommand(command, setting).ConfigureAwait(True)
 
                 ' Cleared so a later line without a value does not reuse this one's value.
                 setting = ""

@@ -239,9 +239,9 @@ Namespace Automation
         Return AutomationResults.HardFail
       End If
 
-      ' Only a path that already exists is accepted. Item1 of ExistsOnDisk's result is the
-      ' existence flag.
-      If Not path.ExistsOnDisk.Item1 Then
+      ' Only a folder that already exists is accepted. Item1 of DirectoryExistsOnDisk's result is
+      ' the existence flag.
+      If Not path.DirectoryExistsOnDisk.Item1 Then
         App.Logging.Add(String.Format("Path specified for destination does not exist on disk: {0}", path), Logging.LogLevel.Warning, "Automation")
         Handler.ExitCode = 602
         Return AutomationResults.HardFail
@@ -436,7 +436,8 @@ Namespace Automation
     ''' </summary>
     Friend Shared Async Function Start() As Task(Of AutomationResults)
       App.Logging.Add("Starting processing.", Logging.LogLevel.Information, "Automation")
-      Gui.ShowPanel(Plugins.Enumerations.Panels.Processing)
+      ' The Start button clicks only while its panel is shown; its handler then shows Processing.
+      Gui.ShowPanel(Plugins.Enumerations.Panels.ReviewSettings)
       Forms.Main.cmdReviewSettings_Start.PerformClick()
 
       ' Polls every 1.5 seconds, so the command can finish up to that long after processing ends.

@@ -155,6 +155,9 @@ Namespace Automation
                         ' The exit code logged is whatever a command set earlier. This method does
                         ' not assign it.
                         AddLog(FW.AppFramework.Logging.LogLevel.Error, String.Format("Automation aborted. Exit code: {0}", ExitCode))
+                        ' An exit command later in the list still ends the program, with this exit code.
+                        If Startup.App.Parameters.List.Keys.Skip(index).Any(Function(key) {"CLOSE", "EXIT", "QUIT"}.Contains(key.Trim.ToUpper)) Then ExitWhenComplete = True
+                        EndAutomation()
                         Exit Sub
 
                 End Select
@@ -163,7 +166,17 @@ Namespace Automation
 
             _automationMode = AutomationStates.Completed
             AddLog(FW.AppFramework.Logging.LogLevel.Information, "Automation completed.")
+            EndAutomation()
 
+        End Sub
+
+        ''' <summary>
+        ''' Gives the process the exit code of the automation and, after an exit command, closes the
+        ''' main window so the program ends.
+        ''' </summary>
+        Private Shared Sub EndAutomation()
+            Environment.ExitCode = ExitCode
+            If ExitWhenComplete Then Main.Common.Forms.Main.Close()
         End Sub
 
 #End Region

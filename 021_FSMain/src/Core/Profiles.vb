@@ -116,6 +116,20 @@ Namespace Core
                     Next
                 End If
             End If
+
+            ' Each trigger gets its profile and a trigger of its own (by Guid) that works on its settings.
+            If profile.Triggers IsNot Nothing Then
+                For Each triggerData As ProfileTriggerData In profile.Triggers
+                    triggerData._profile = profile
+                    If triggerData.Trigger IsNot Nothing OrElse triggerData.TriggerGuid.IsEmpty(True) Then Continue For
+                    Dim template As FS.Plugins.Interfaces.ITrigger = Triggers.GetITriggerByGuid(triggerData.TriggerGuid)
+                    If template Is Nothing Then Continue For
+                    triggerData.Trigger = CType(Activator.CreateInstance(template.GetType()), FS.Plugins.Interfaces.ITrigger)
+                    If triggerData.TriggerSettings Is Nothing OrElse Not template.Settings.GetType().IsInstanceOfType(triggerData.TriggerSettings) Then
+                        triggerData.TriggerSettings = CType(Activator.CreateInstance(template.Settings.GetType()), TriggerSettings)
+                    End If
+                Next
+            End If
         End Sub
 
         ''' <summary>

@@ -182,6 +182,22 @@ Friend Class Destinations
         End If
     End Sub
     Private Sub tbrDestinations_Import_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tbrDestinations_Import.Click
+        Me.dlgOpen.Title = "Load destinations from file..."
+        Me.dlgOpen.Filter = String.Format("FileSieve 4 Destination Lists (*.{0})|*.{1}|All Files (*.*)|*.*", "fsd", "fsd")
+
+        If Me.dlgOpen.ShowDialog(Me) <> System.Windows.Forms.DialogResult.OK Then Return
+
+        Dim destinations As List(Of FS.Plugins.Destination) = FW.IO.File.Serializer.LoadJson(Of List(Of FS.Plugins.Destination))(Me.dlgOpen.FileName, FW.IO.File.Serializer.SerializerOptions.None)
+        If destinations Is Nothing Then
+            Common.Messages.Msg("There was a problem loading the selected list.|Please ensure that it is a valid destinations list.", "Load Destinations", MessageBoxButtons.OK, MessageBoxIcon.Error, "\t\")
+            Return
+        End If
+
+        ' Destinations whose path is already listed are skipped; the profile takes the list on Save.
+        For Each destination As FS.Plugins.Destination In destinations
+            If Me.GetDestinationByPath(destination.Path) Is Nothing Then Me.PopulateDestination(destination)
+        Next
+
         Me.UpdateStates()
     End Sub
     Private Sub tbrDestinations_Export_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tbrDestinations_Export.Click
@@ -189,6 +205,12 @@ Friend Class Destinations
         Me.dlgSave.Filter = String.Format("FileSieve 4 Destination Lists (*.{0})|*.{1}|All Files (*.*)|*.*", "fsd", "fsd")
 
         If Me.dlgSave.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
+            Dim destinations As New List(Of FS.Plugins.Destination)
+            For Each item As ListViewItem In Me.lvwDestinations.Items
+                destinations.Add(DirectCast(item.Tag, FS.Plugins.Destination))
+            Next
+            Dim result As (Boolean, String) = destinations.SaveAsJson(Me.dlgSave.FileName, FW.IO.File.Serializer.SerializerOptions.Indented)
+            If Not result.Item1 Then Common.Messages.Msg("There was a problem saving the destinations list.||    Error: " & result.Item2, "Save Destinations", MessageBoxButtons.OK, MessageBoxIcon.Error, "\t\")
             Me.UpdateStates()
         End If
     End Sub

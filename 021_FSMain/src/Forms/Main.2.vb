@@ -410,6 +410,10 @@ Partial Public Class Main
         Common.Account.Feedback(Nothing)
     End Sub
 
+    Private Sub lnkIntroduction_BackupRestore_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles lnkIntroduction_BackupRestore.LinkClicked
+        Startup.App.Forms.ShowBackupRestore(Me)
+    End Sub
+
     Private Sub cmdIntroduction_NoPluginsFound_Click(sender As Object, e As EventArgs) Handles cmdIntroduction_NoPluginsFound.Click
         Common.Forms.ShowMissingPluginsWindow()
     End Sub

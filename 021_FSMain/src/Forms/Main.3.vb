@@ -177,6 +177,65 @@ Namespace Forms
       Gui.UpdateSourceItemsAddHint()
     End Sub
 
+    Private Sub tbrSourceItems_IO_LoadList_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tbrSourceItems_IO_LoadList.Click
+      If Not Features.SourceItemsImportExporting Then Messages.Demo_Unavailable() : Exit Sub
+      Using dlg As New OpenFileDialog With {.Title = "Load a list of source items...", .Filter = "FileSieve 4 Source Item Lists (*.fss)|*.fss|All Files (*.*)|*.*"}
+        If dlg.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
+        ' The same loading as the automation's LoadSources command: items already present are skipped.
+        FS.Main.Automation.Commands.LoadSources(dlg.FileName)
+        Profiles.Save()
+      End Using
+    End Sub
+
+    Private Sub tbrSourceItems_IO_SaveList_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tbrSourceItems_IO_SaveList.Click
+      If Not Features.SourceItemsImportExporting Then Messages.Demo_Unavailable() : Exit Sub
+      Using dlg As New SaveFileDialog With {.Title = "Save the list of source items to a file...", .Filter = "FileSieve 4 Source Item Lists (*.fss)|*.fss|All Files (*.*)|*.*"}
+        If dlg.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
+        Dim result As (Boolean, String) = Profiles.Active.SourceItems.SaveAsJson(dlg.FileName, FW.IO.File.Serializer.SerializerOptions.Indented)
+        If Not result.Item1 Then Messages.Msg("There was a problem saving the source items list.||    Error: " & result.Item2, "Save List", MessageBoxButtons.OK, MessageBoxIcon.Error, "\t\")
+      End Using
+    End Sub
+
+    Private Sub cboSourceItems_Profile_SelectedItemChanged(ByVal sender As Object, ByVal e As FC.ComboBoxEx.SelectedItemChangedEventArgs) Handles cboSourceItems_Profile.SelectedItemChanged
+      If Not UserFired OrElse e.NewItem Is Nothing Then Exit Sub
+      Dim profile As FS.Plugins.Profile = TryCast(DirectCast(e.NewItem, FC.ComboBoxEx.ComboBoxExBaseItem).Data, FS.Plugins.Profile)
+      If profile Is Nothing OrElse profile Is Profiles.Active Then Exit Sub
+      If Not Features.MultipleProfiles Then
+        ' The free edition stays on its active profile.
+        Messages.Demo_Unavailable()
+        cboSourceItems_Profile.SelectItemByData(Profiles.Active, 0)
+        Exit Sub
+      End If
+      Profiles.Active = profile
+      Profiles.DisplayActive()
+      Startup.App.Settings.Save()
+    End Sub
+
+    Private Sub cmdSourceItems_ProfilesManager_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdSourceItems_ProfilesManager.Click
+      If Not Features.MultipleProfiles Then Messages.Demo_Unavailable() : Exit Sub
+      If Common.Forms.ProfileManager IsNot Nothing AndAlso Not Common.Forms.ProfileManager.IsDisposed Then
+        Common.Forms.ProfileManager.Activate()
+        Exit Sub
+      End If
+      Common.Forms.ProfileManager = New ProfileManager()
+      ' The profile box lists what the manager left: new, renamed and removed profiles.
+      AddHandler Common.Forms.ProfileManager.FormClosed, Sub() Profiles.Display(cboSourceItems_Profile)
+      Common.Forms.ProfileManager.Show(Me)
+    End Sub
+
+    Private Sub lnkMenu_Jobs_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles lnkMenu_Jobs.LinkClicked
+      If Not Features.Jobs Then Messages.Demo_Unavailable() : Exit Sub
+      ' One Jobs window, as the auto-open timer makes it.
+      If Common.Forms.Jobs IsNot Nothing AndAlso Not Common.Forms.Jobs.IsDisposed Then
+        Common.Forms.Jobs.Activate()
+        Exit Sub
+      End If
+      ' The list is read again: at start it was read only when the feature was on.
+      If Core.Jobs.List.Count = 0 Then Core.Jobs.Load()
+      Common.Forms.Jobs = New Jobs()
+      Common.Forms.Jobs.Show(Me)
+    End Sub
+
 #End Region
 
 #Region "Destination"
@@ -361,6 +420,34 @@ Namespace Forms
 
     Private Sub lnkDestination_OverwriteRules_Unavailable_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles lnkDestination_OverwriteRules_Unavailable.LinkClicked
       Messages.Demo_Unavailable()
+    End Sub
+
+    Private Sub lnkDestination_MultipleDestinations_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles lnkDestination_MultipleDestinations.LinkClicked
+      If Not Features.MultipleDestinations Then Messages.Demo_Unavailable() : Exit Sub
+      Common.Forms.ShowDestinations()
+      Gui.UpdateMirroredDestinations()
+    End Sub
+
+    Private Sub cmdDestination_OverwriteRules_RuleEditor_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdDestination_OverwriteRules_RuleEditor.Click
+      If Not Features.OverwriteRules Then Messages.Demo_Unavailable() : Exit Sub
+      Common.Forms.OverwriteRulesEditor = New OverwriteRulesEditor()
+      Try
+        If Common.Forms.OverwriteRulesEditor.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
+        labDestination_OverwriteRules_RuleEditor.Text = Profiles.Active.GetOverwriteRulesSummary()
+        Profiles.Save()
+      Finally
+        Common.Forms.OverwriteRulesEditor.Dispose()
+        Common.Forms.OverwriteRulesEditor = Nothing
+      End Try
+    End Sub
+
+    Private Sub cmdDestination_OverwriteRules_Options_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdDestination_OverwriteRules_Options.Click
+      If Not Features.OverwriteRules Then Messages.Demo_Unavailable() : Exit Sub
+      Using o As New OverwriteRulesOptions()
+        If o.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
+        labDestination_OverwriteRules_Options.Text = Profiles.Active.GetOverwriteOptionsSummary()
+        Profiles.Save()
+      End Using
     End Sub
 
 #End Region

@@ -105,6 +105,18 @@ Partial Public Class Main
 
     End Sub
 
+    Private Sub ctxMenu_Extras_InterfaceEditor_Click(sender As Object, e As EventArgs) Handles ctxMenu_Extras_InterfaceEditor.Click
+
+        ' One modeless editor at a time; it clears Common.Forms.InterfaceEditor when it closes.
+        If Common.Forms.InterfaceEditor Is Nothing Then
+            Common.Forms.InterfaceEditor = New FS.Main.Forms.Extras.InterfaceEditor
+            Common.Forms.InterfaceEditor.Show(Common.Forms.Main)
+        Else
+            Common.Forms.InterfaceEditor.BringToFront()
+        End If
+
+    End Sub
+
 
     Private Sub SystemMenu_AboutClick(sender As Object, e As EventArgs) Handles SystemMenu.AboutClick
 

@@ -374,7 +374,7 @@ Namespace Forms
             'lnkIntroduction_BackupRestore
             '
             Me.lnkIntroduction_BackupRestore.BackColor = Color.Transparent
-            Me.lnkIntroduction_BackupRestore.Enabled = False
+            Me.lnkIntroduction_BackupRestore.Enabled = True
             Me.lnkIntroduction_BackupRestore.Image = My.Resources.Resources.data_up
             Me.lnkIntroduction_BackupRestore.ImageAlign = Drawing.ContentAlignment.TopLeft
             Me.lnkIntroduction_BackupRestore.LinkBehavior = LinkBehavior.HoverUnderline
@@ -2013,7 +2013,7 @@ Namespace Forms
             Me.ctxMenu_Extras_InterfaceEditor.Name = "ctxMenu_Extras_InterfaceEditor"
             Me.ctxMenu_Extras_InterfaceEditor.Size = New Size(163, 22)
             Me.ctxMenu_Extras_InterfaceEditor.Text = "Interface Editor"
-            Me.ctxMenu_Extras_InterfaceEditor.Visible = False
+            Me.ctxMenu_Extras_InterfaceEditor.Visible = True
             '
             'tmrStartupEnableTriggers
             '

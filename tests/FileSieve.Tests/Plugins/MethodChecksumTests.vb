@@ -16,23 +16,25 @@ Namespace MethodPlugins
     ''' <summary>Builds a database of <paramref name="folder"/> with the editor's Create button.</summary>
     Private Shared Function CreateWithEditor(settings As Object, folder As String, hashType As String, Optional includeTimes As Boolean = False) As String
       Dim database = Path.Combine(TempFolder(), "known.fcd")
-      Dim editor = HostEditor(Name, settings)
-      Try
-        Child(Of TextBox)(editor, "txtCreateDatabase_Database").Text = database
-        Child(Of TextBox)(editor, "txtCreateDatabase_SourceFolder").Text = folder
-        Dim combo = Child(Of FW.Forms.Controls.ComboBoxEx)(editor, "cboCreateDatabase_HashType")
-        Assert.True(combo.SelectItemByData([Enum].Parse(settings.CreateDatabaseHashType.GetType, hashType)))
-        If includeTimes Then settings.CreateDatabaseIncludeTimeStamps = True
-        Child(Of Button)(editor, "cmdCreateDatabase_Create").PerformClick()
-        Dim until = Date.Now.AddSeconds(20)
-        Do
-          Application.DoEvents()
-        Loop Until editor.Enabled OrElse Date.Now > until
-        Assert.Equal("Created!", Child(Of Label)(editor, "labCreateDatabase_Status").Text)
-        Assert.True(editor.IsModified)
-      Finally
-        CloseEditor(editor)
-      End Try
+      TestApp.OnUi(Sub()
+                     Dim editor = HostEditor(Name, settings)
+                     Try
+                       Child(Of TextBox)(editor, "txtCreateDatabase_Database").Text = database
+                       Child(Of TextBox)(editor, "txtCreateDatabase_SourceFolder").Text = folder
+                       Dim combo = Child(Of FW.Forms.Controls.ComboBoxEx)(editor, "cboCreateDatabase_HashType")
+                       Assert.True(combo.SelectItemByData([Enum].Parse(settings.CreateDatabaseHashType.GetType, hashType)))
+                       If includeTimes Then settings.CreateDatabaseIncludeTimeStamps = True
+                       Child(Of Button)(editor, "cmdCreateDatabase_Create").PerformClick()
+                       Dim until = Date.Now.AddSeconds(20)
+                       Do
+                         Application.DoEvents()
+                       Loop Until editor.Enabled OrElse Date.Now > until
+                       Assert.Equal("Created!", Child(Of Label)(editor, "labCreateDatabase_Status").Text)
+                       Assert.True(editor.IsModified)
+                     Finally
+                       CloseEditor(editor)
+                     End Try
+                   End Sub)
       Return database
     End Function
 

@@ -90,24 +90,24 @@ Namespace MethodPlugins
       Dim settings = FreshSettings(Name)
       settings.DateFormat = "dd.MM.yyyy"
       settings.RemoveUnusedTags = True
-      Dim editor = HostEditor(Name, settings)
-      Try
-        editor.PluginSelected(Nothing, New FS.Plugins.Forms.Editors.SettingsEditor.PluginSelectedEventArgs)
-        Assert.Equal("dd.MM.yyyy", Child(Of TextBox)(editor, "txtDateTimeFormat").Text)
-        Assert.True(Child(Of CheckBox)(editor, "chkRemoveUnusedTags").Checked)
-        Child(Of TextBox)(editor, "txtTestImage").Text = MakePhoto(TempFolder(), "test.jpg")
+      TestApp.OnUi(Sub()
+                     Dim editor = HostEditor(Name, settings)
+                     Try
+                       Assert.Equal("dd.MM.yyyy", Child(Of TextBox)(editor, "txtDateTimeFormat").Text)
+                       Assert.True(Child(Of CheckBox)(editor, "chkRemoveUnusedTags").Checked)
+                       Child(Of TextBox)(editor, "txtTestImage").Text = MakePhoto(TempFolder(), "test.jpg")
 
-        Child(Of TextBox)(editor, "txtNameMask").Text = "%MODEL% %DATETIMEDIGITIZED%"
-        Child(Of CheckBox)(editor, "chkLimitToFormats").Checked = False
+                       Child(Of TextBox)(editor, "txtNameMask").Text = "%MODEL% %DATETIMEDIGITIZED%"
+                       Child(Of CheckBox)(editor, "chkLimitToFormats").Checked = False
 
-        Assert.Equal("Cam X 04.07.2021", Child(Of Label)(editor, "labExample").Text)
-        Assert.Equal("%MODEL% %DATETIMEDIGITIZED%", settings.NameMask)
-        Assert.False(settings.LimitExifToFormats)
-        Assert.True(editor.IsModified)
-      Finally
-        editor.PluginDeselected(Nothing, New FS.Plugins.Forms.Editors.SettingsEditor.PluginDeselectedEventArgs)
-        CloseEditor(editor)
-      End Try
+                       Assert.Equal("Cam X 04.07.2021", Child(Of Label)(editor, "labExample").Text)
+                       Assert.Equal("%MODEL% %DATETIMEDIGITIZED%", settings.NameMask)
+                       Assert.False(settings.LimitExifToFormats)
+                       Assert.True(editor.IsModified)
+                     Finally
+                       CloseEditor(editor)
+                     End Try
+                   End Sub)
     End Sub
 
   End Class

@@ -72,24 +72,26 @@ Namespace MethodPlugins
       Dim settings = FreshSettings(Name)
       Rule(settings, "a(\d)", "x", "y")
       Rule(settings, "b", "p", "q")
-      Dim editor = HostEditor(Name, settings)
-      Try
-        Dim list = Child(Of ListView)(editor, "lvwEntries")
-        Assert.Equal(2, list.Items.Count)
-        Assert.Equal("b", Child(Of TextBox)(editor, "txtFile_Find").Text)
-        Assert.Equal("p", Child(Of TextBox)(editor, "txtPath_Replace").Text)
+      TestApp.OnUi(Sub()
+                     Dim editor = HostEditor(Name, settings)
+                     Try
+                       Dim list = Child(Of ListView)(editor, "lvwEntries")
+                       Assert.Equal(2, list.Items.Count)
+                       Assert.Equal("b", Child(Of TextBox)(editor, "txtFile_Find").Text)
+                       Assert.Equal("p", Child(Of TextBox)(editor, "txtPath_Replace").Text)
 
-        Child(Of TextBox)(editor, "txtFile_Replace").Text = "|0.txt"
-        list.Items(0).Checked = False
-        Child(Of TextBox)(editor, "txtTestData").Text = "bob"
+                       Child(Of TextBox)(editor, "txtFile_Replace").Text = "|0.txt"
+                       list.Items(0).Checked = False
+                       Child(Of TextBox)(editor, "txtTestData").Text = "bob"
 
-        Assert.Equal("|0.txt", settings.FindReplaceEntries(1).FileReplaceText)
-        Assert.False(settings.FindReplaceEntries(0).IsEnabled)
-        Assert.Equal("bob", settings.TestData)
-        Assert.True(editor.IsModified)
-      Finally
-        CloseEditor(editor)
-      End Try
+                       Assert.Equal("|0.txt", settings.FindReplaceEntries(1).FileReplaceText)
+                       Assert.False(settings.FindReplaceEntries(0).IsEnabled)
+                       Assert.Equal("bob", settings.TestData)
+                       Assert.True(editor.IsModified)
+                     Finally
+                       CloseEditor(editor)
+                     End Try
+                   End Sub)
     End Sub
 
     <Fact>
@@ -98,20 +100,22 @@ Namespace MethodPlugins
       Dim list = Path.Combine(TempFolder(), "rules.ffr")
       Dim settings = FreshSettings(Name)
       Rule(settings, "(\d+)\.log$", "Logs\|1", "")
-      Dim editor = HostEditor(Name, settings)
-      Try
-        ClickThroughFileDialog(editor, "dlgSave", list, Child(Of ToolStrip)(editor, "tbrEntries").Items("tbrEntries_Save"))
-        Assert.True(System.IO.File.Exists(list))
-        Child(Of ToolStrip)(editor, "tbrEntries").Items("tbrEntries_Clear").PerformClick()
-        Assert.Empty(settings.FindReplaceEntries)
+      TestApp.OnUi(Sub()
+                     Dim editor = HostEditor(Name, settings)
+                     Try
+                       ClickThroughFileDialog(editor, "dlgSave", list, Child(Of ToolStrip)(editor, "tbrEntries").Items("tbrEntries_Save"))
+                       Assert.True(System.IO.File.Exists(list))
+                       Child(Of ToolStrip)(editor, "tbrEntries").Items("tbrEntries_Clear").PerformClick()
+                       Assert.Empty(settings.FindReplaceEntries)
 
-        ClickThroughFileDialog(editor, "dlgOpen", list, Child(Of ToolStrip)(editor, "tbrEntries").Items("tbrEntries_Load"))
+                       ClickThroughFileDialog(editor, "dlgOpen", list, Child(Of ToolStrip)(editor, "tbrEntries").Items("tbrEntries_Load"))
 
-        Assert.Equal(1, Child(Of ListView)(editor, "lvwEntries").Items.Count)
-        Assert.Equal("Logs\|1", settings.FindReplaceEntries(0).PathReplaceText)
-      Finally
-        CloseEditor(editor)
-      End Try
+                       Assert.Equal(1, Child(Of ListView)(editor, "lvwEntries").Items.Count)
+                       Assert.Equal("Logs\|1", settings.FindReplaceEntries(0).PathReplaceText)
+                     Finally
+                       CloseEditor(editor)
+                     End Try
+                   End Sub)
       Dim item = PluginRun.Process(PluginRun.Loaded(Name), dest, source, MakeFile(source, "app42.log")).Single()
       Assert.Equal("Logs\42", item.NewFile.Path)
     End Sub

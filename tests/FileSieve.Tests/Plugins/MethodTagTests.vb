@@ -88,26 +88,26 @@ Namespace MethodPlugins
       Dim settings = FreshSettings(Name)
       settings.ReplaceTagFieldDelimiter = False
       settings.TagFieldDelimiter = " + "
-      Dim editor = HostEditor(Name, settings)
-      Try
-        editor.PluginSelected(Nothing, New FS.Plugins.Forms.Editors.SettingsEditor.PluginSelectedEventArgs)
-        Assert.False(Child(Of CheckBox)(editor, "chkReplaceGenreSlash").Checked)
-        Assert.False(Child(Of TextBox)(editor, "txtReplaceGenreSlash").Enabled)
-        Assert.Equal(" + ", Child(Of TextBox)(editor, "txtReplaceGenreSlash").Text)
+      TestApp.OnUi(Sub()
+                     Dim editor = HostEditor(Name, settings)
+                     Try
+                       Assert.False(Child(Of CheckBox)(editor, "chkReplaceGenreSlash").Checked)
+                       Assert.False(Child(Of TextBox)(editor, "txtReplaceGenreSlash").Enabled)
+                       Assert.Equal(" + ", Child(Of TextBox)(editor, "txtReplaceGenreSlash").Text)
 
-        Child(Of TextBox)(editor, "txtNameMask").Text = "%ALBUM_ARTISTS% - %YEAR%"
-        Child(Of CheckBox)(editor, "chkReplaceGenreSlash").Checked = True
-        Child(Of CheckBox)(editor, "chkLimitToFormats").Checked = False
+                       Child(Of TextBox)(editor, "txtNameMask").Text = "%ALBUM_ARTISTS% - %YEAR%"
+                       Child(Of CheckBox)(editor, "chkReplaceGenreSlash").Checked = True
+                       Child(Of CheckBox)(editor, "chkLimitToFormats").Checked = False
 
-        Assert.Equal("Father Ted, Dougal McGuire - 1996", Child(Of Label)(editor, "labExample").Text)
-        Assert.Equal("%ALBUM_ARTISTS% - %YEAR%", settings.NameMask)
-        Assert.True(settings.ReplaceTagFieldDelimiter)
-        Assert.False(settings.LimitExifToFormats)
-        Assert.True(editor.IsModified)
-      Finally
-        editor.PluginDeselected(Nothing, New FS.Plugins.Forms.Editors.SettingsEditor.PluginDeselectedEventArgs)
-        CloseEditor(editor)
-      End Try
+                       Assert.Equal("Father Ted, Dougal McGuire - 1996", Child(Of Label)(editor, "labExample").Text)
+                       Assert.Equal("%ALBUM_ARTISTS% - %YEAR%", settings.NameMask)
+                       Assert.True(settings.ReplaceTagFieldDelimiter)
+                       Assert.False(settings.LimitExifToFormats)
+                       Assert.True(editor.IsModified)
+                     Finally
+                       CloseEditor(editor)
+                     End Try
+                   End Sub)
     End Sub
 
   End Class

@@ -49,19 +49,21 @@ Namespace ModifierPlugins
     Public Sub TheEditorShowsTheStatesAndTheAllIgnoredWarning()
       Dim settings = FreshSettings(Name)
       settings.Archive = State(settings, "Ignore")
-      Dim editor = HostEditor(Name, settings)
-      Try
-        Assert.True(Child(Of Label)(editor, "labAttributesSetToIgnore").Visible)
-        Assert.Equal(CheckState.Indeterminate, Child(Of CheckBox)(editor, "chkAttributes_Archive").CheckState)
+      TestApp.OnUi(Sub()
+                     Dim editor = HostEditor(Name, settings)
+                     Try
+                       Assert.True(Child(Of Label)(editor, "labAttributesSetToIgnore").Visible)
+                       Assert.Equal(CheckState.Indeterminate, Child(Of CheckBox)(editor, "chkAttributes_Archive").CheckState)
 
-        Child(Of CheckBox)(editor, "chkAttributes_System").CheckState = CheckState.Unchecked
+                       Child(Of CheckBox)(editor, "chkAttributes_System").CheckState = CheckState.Unchecked
 
-        Assert.Equal("Unchecked", settings.System.ToString)
-        Assert.False(Child(Of Label)(editor, "labAttributesSetToIgnore").Visible)
-        Assert.True(editor.IsModified)
-      Finally
-        CloseEditor(editor)
-      End Try
+                       Assert.Equal("Unchecked", settings.System.ToString)
+                       Assert.False(Child(Of Label)(editor, "labAttributesSetToIgnore").Visible)
+                       Assert.True(editor.IsModified)
+                     Finally
+                       CloseEditor(editor)
+                     End Try
+                   End Sub)
     End Sub
 
   End Class

@@ -54,22 +54,24 @@ Namespace ModifierPlugins
       Dim settings = FreshSettings(Name)
       settings.FilenameCase = Casing(settings, "UpperCase")
       settings.ForceLowerCase = "mp3"
-      Dim editor = HostEditor(Name, settings)
-      Try
-        Assert.Equal("UPPER CASE", Child(Of ComboBox)(editor, "cboFilename").Text)
-        Assert.Equal("- no change -", Child(Of ComboBox)(editor, "cboPath").Text)
-        Assert.Equal("mp3", Child(Of TextBox)(editor, "txtForceLower").Text)
+      TestApp.OnUi(Sub()
+                     Dim editor = HostEditor(Name, settings)
+                     Try
+                       Assert.Equal("UPPER CASE", Child(Of ComboBox)(editor, "cboFilename").Text)
+                       Assert.Equal("- no change -", Child(Of ComboBox)(editor, "cboPath").Text)
+                       Assert.Equal("WRONG", Child(Of TextBox)(editor, "txtForceLower").Text)
 
-        Child(Of ComboBox)(editor, "cboExtension").SelectedIndex = 3
-        Child(Of TextBox)(editor, "txtForceUpper").Text = "Song"
+                       Child(Of ComboBox)(editor, "cboExtension").SelectedIndex = 3
+                       Child(Of TextBox)(editor, "txtForceUpper").Text = "Song"
 
-        Assert.Equal("UpperCase", settings.ExtensionCase.ToString)
-        Assert.Equal("Song", settings.ForceUpperCase)
-        Assert.EndsWith("SONG NAME.mp3", Child(Of Label)(editor, "labExample2").Text)
-        Assert.True(editor.IsModified)
-      Finally
-        CloseEditor(editor)
-      End Try
+                       Assert.Equal("UpperCase", settings.ExtensionCase.ToString)
+                       Assert.Equal("Song", settings.ForceUpperCase)
+                       Assert.EndsWith("SONG NAME.mp3", Child(Of Label)(editor, "labExample2").Text)
+                       Assert.True(editor.IsModified)
+                     Finally
+                       CloseEditor(editor)
+                     End Try
+                   End Sub)
     End Sub
 
   End Class

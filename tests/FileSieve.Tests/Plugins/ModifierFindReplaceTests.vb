@@ -72,25 +72,27 @@ Namespace ModifierPlugins
       Rule(settings, "a", "b")
       Rule(settings, "\.TXT$", ".txt", field:="Path", ignoreCase:=False)
       settings.TestData = "C:\in\Notes.TXT"
-      Dim editor = HostEditor(Name, settings)
-      Try
-        Assert.Equal(2, Child(Of ListView)(editor, "lvwEntries").Items.Count)
-        Assert.Equal("\.TXT$", Child(Of TextBox)(editor, "txtProperties_Find").Text)
-        Assert.Equal("Path", Child(Of ComboBox)(editor, "cboProperties_Field").Text)
-        Assert.False(Child(Of CheckBox)(editor, "chkProperties_CaseInsensitive").Checked)
+      TestApp.OnUi(Sub()
+                     Dim editor = HostEditor(Name, settings)
+                     Try
+                       Assert.Equal(2, Child(Of ListView)(editor, "lvwEntries").Items.Count)
+                       Assert.Equal("\.TXT$", Child(Of TextBox)(editor, "txtProperties_Find").Text)
+                       Assert.Equal("Path", Child(Of ComboBox)(editor, "cboProperties_Field").Text)
+                       Assert.False(Child(Of CheckBox)(editor, "chkProperties_CaseInsensitive").Checked)
 
-        Child(Of FW.Forms.Controls.ComboBoxEx)(editor, "cboProperties_Field").SelectItemByData([Enum].Parse(settings.FindReplaceEntries(1).Field.GetType, "FileName"))
-        Child(Of TextBox)(editor, "txtProperties_Replace").Text = ".text"
-        Child(Of CheckBox)(editor, "chkProperties_CaseInsensitive").Checked = True
+                       Child(Of FW.Forms.Controls.ComboBoxEx)(editor, "cboProperties_Field").SelectItemByData([Enum].Parse(settings.FindReplaceEntries(1).Field.GetType, "FileName"))
+                       Child(Of TextBox)(editor, "txtProperties_Replace").Text = ".text"
+                       Child(Of CheckBox)(editor, "chkProperties_CaseInsensitive").Checked = True
 
-        Assert.Equal("FileName", settings.FindReplaceEntries(1).Field.ToString)
-        Assert.Equal(".text", settings.FindReplaceEntries(1).Replace)
-        Assert.True(CType(settings.FindReplaceEntries(1).FindRegExOptions, RegexOptions).HasFlag(RegexOptions.IgnoreCase))
-        Assert.EndsWith("Notes.text", Child(Of Label)(editor, "txtProperties_Result").Text)
-        Assert.True(editor.IsModified)
-      Finally
-        CloseEditor(editor)
-      End Try
+                       Assert.Equal("FileName", settings.FindReplaceEntries(1).Field.ToString)
+                       Assert.Equal(".text", settings.FindReplaceEntries(1).Replace)
+                       Assert.True(CType(settings.FindReplaceEntries(1).FindRegExOptions, RegexOptions).HasFlag(RegexOptions.IgnoreCase))
+                       Assert.EndsWith("Notes.text", Child(Of Label)(editor, "txtProperties_Result").Text)
+                       Assert.True(editor.IsModified)
+                     Finally
+                       CloseEditor(editor)
+                     End Try
+                   End Sub)
     End Sub
 
     <Fact>
@@ -99,20 +101,22 @@ Namespace ModifierPlugins
       Dim list = Path.Combine(TempFolder(), "rules.ffr")
       Dim settings = FreshSettings(Name)
       Rule(settings, "\s+", "-")
-      Dim editor = HostEditor(Name, settings)
-      Try
-        Dim toolbar = Child(Of ToolStrip)(editor, "tbrEntries")
-        ClickThroughFileDialog(editor, "dlgSave", list, toolbar.Items("tbrEntries_Save"))
-        Assert.True(System.IO.File.Exists(list))
-        toolbar.Items("tbrEntries_Clear").PerformClick()
-        Assert.Empty(settings.FindReplaceEntries)
+      TestApp.OnUi(Sub()
+                     Dim editor = HostEditor(Name, settings)
+                     Try
+                       Dim toolbar = Child(Of ToolStrip)(editor, "tbrEntries")
+                       ClickThroughFileDialog(editor, "dlgSave", list, toolbar.Items("tbrEntries_Save"))
+                       Assert.True(System.IO.File.Exists(list))
+                       toolbar.Items("tbrEntries_Clear").PerformClick()
+                       Assert.Empty(settings.FindReplaceEntries)
 
-        ClickThroughFileDialog(editor, "dlgOpen", list, toolbar.Items("tbrEntries_Load"))
+                       ClickThroughFileDialog(editor, "dlgOpen", list, toolbar.Items("tbrEntries_Load"))
 
-        Assert.Equal("\s+", Child(Of ListView)(editor, "lvwEntries").Items(0).Text)
-      Finally
-        CloseEditor(editor)
-      End Try
+                       Assert.Equal("\s+", Child(Of ListView)(editor, "lvwEntries").Items(0).Text)
+                     Finally
+                       CloseEditor(editor)
+                     End Try
+                   End Sub)
       Dim item = MethodThenModifier(Name, dest, source, {MakeFile(source, "my  summer photo.jpg")}).Single()
       Assert.Equal("my-summer-photo.jpg", item.NewFile.FileName)
     End Sub

@@ -4,7 +4,8 @@ Imports System.Windows.Forms
 
 ''' <summary>
 ''' What the Plugins B tests share: fresh settings bound to a loaded plugin as the Methods and
-''' Modifiers windows bind them, an editor hosted as those windows host it, and temp folders.
+''' Modifiers windows bind them, an editor hosted in those windows, and temp folders. Editors,
+''' their controls and dialogs are used only on the program's UI thread (TestApp.OnUi).
 ''' </summary>
 Friend Module PluginsB
 
@@ -18,29 +19,61 @@ Friend Module PluginsB
   End Function
 
   ''' <summary>
-  ''' The plugin's editor in a shown form's panel, loaded, then re-initialised with
-  ''' <paramref name="settings"/> and loaded again, as the Methods/Modifiers windows do.
+  ''' The plugin's editor hosted by the program with <paramref name="settings"/> (which FreshSettings
+  ''' gave the plugin): a Method's in the Methods window (PluginsA.ShowEditor), a Modifier's in the
+  ''' Modifiers window, ticked and selected there as a user does, so the window re-initialises the
+  ''' plugin with the settings and loads the editor. Call on the program's UI thread (TestApp.OnUi).
   ''' </summary>
   Friend Function HostEditor(assemblyName As String, settings As Object) As FS.Plugins.Forms.Editors.SettingsEditor
-    Dim container = TestApp.Plugin(assemblyName)
     Dim plugin = PluginRun.Loaded(assemblyName)
-    Dim form As New Form With {.Width = 800, .Height = 600, .Text = assemblyName}
-    Dim panel As New Panel With {.Dock = DockStyle.Fill}
-    form.Controls.Add(panel)
-    form.Show()
-    panel.Controls.Add(plugin.SettingsEditor)
-    plugin.SettingsEditor.SettingsLoaded()
-    plugin.SettingsEditor.BringToFront()
-    plugin.Initialize(TestApp.Instance, TestApp.Instance.PluginHost, container, settings, Nothing)
-    plugin.SettingsEditor.SettingsLoaded()
+    If plugin.Information.Type <> FS.Plugins.PluginType.Modifier Then Return ShowEditor(plugin)
+    Dim container = TestApp.Plugin(assemblyName)
+    Dim profile = FS.Main.Core.Profiles.Active
+    _previousModifiers = profile.Modifiers.ToList
+    _previousActiveModifiers = profile.ActiveModifiers.ToList
+    _previousModifierGuids = profile.ActiveModifierGuids.ToList
+    profile.Modifiers.RemoveAll(Function(m) String.Equals(m.ModifierGuid, container.Guid, StringComparison.OrdinalIgnoreCase))
+    profile.ActiveModifiers.RemoveAll(Function(m) String.Equals(m.ModifierGuid, container.Guid, StringComparison.OrdinalIgnoreCase))
+    profile.Modifiers.Add(New FS.Plugins.ProfileModifierData With {.Modifier = container, .ModifierSettings = settings})
+    Dim window As New FS.Main.Forms.Modifiers(profile)
+    window.Show()
+    Dim item = window.lvwModifiers.Items.Cast(Of ListViewItem).First(Function(i) i.Tag Is container)
+    item.Checked = True
+    window.lvwModifiers.SelectedItems.Clear()
+    item.Selected = True
     Application.DoEvents()
     Return plugin.SettingsEditor
   End Function
 
-  Friend Sub CloseEditor(editor As Control)
-    Dim form = editor.FindForm()
-    editor.Parent.Controls.Remove(editor)
-    form.Close()
+  Private _previousModifiers As List(Of FS.Plugins.ProfileModifierData)
+  Private _previousActiveModifiers As List(Of FS.Plugins.ProfileModifierData)
+  Private _previousModifierGuids As List(Of String)
+
+  ''' <summary>
+  ''' Closes the window holding the editor (PluginsA.ReleaseEditor for the Methods window; the
+  ''' Modifiers window with its Okay button when the settings validate, else as its close box does),
+  ''' then leaves the active profile's modifiers as they were found. Call on the UI thread.
+  ''' </summary>
+  Friend Sub CloseEditor(editor As FS.Plugins.Forms.Editors.SettingsEditor)
+    Dim window = TryCast(editor.FindForm, FS.Main.Forms.Modifiers)
+    If window Is Nothing Then
+      ReleaseEditor(editor)
+      Return
+    End If
+    Dim profile = FS.Main.Core.Profiles.Active
+    If editor.ParentPlugin.Validate(profile).Status = FS.Plugins.ValidateResult.ValidateStatuses.OK Then
+      window.graFooter.Button1.PerformClick()
+    Else
+      window.Close()
+    End If
+    window.Dispose()
+    profile.Modifiers.Clear()
+    profile.Modifiers.AddRange(_previousModifiers)
+    profile.ActiveModifiers.Clear()
+    profile.ActiveModifiers.AddRange(_previousActiveModifiers)
+    Dim guids = DirectCast(GetType(FS.Plugins.Profile).GetField("_activeModifierGuids", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(profile), List(Of String))
+    guids.Clear()
+    guids.AddRange(_previousModifierGuids)
   End Sub
 
   ''' <summary>An editor's control by its designer name.</summary>
@@ -70,7 +103,8 @@ Friend Module PluginsB
   ''' <summary>
   ''' Answers the editor's file dialog <paramref name="dialogName"/> with <paramref name="fileName"/> once it
   ''' is shown (Mono's managed FileDialog: its file name box and Open/Save button), then clicks
-  ''' <paramref name="button"/>, which shows it.
+  ''' <paramref name="button"/>, which shows it. Call on the UI thread, where the timer ticks inside
+  ''' the dialog's modal loop.
   ''' </summary>
   Friend Sub ClickThroughFileDialog(editor As Control, dialogName As String, fileName As String, button As ToolStripItem)
     Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance

@@ -15,6 +15,7 @@ Friend Module TestApp
 
   Private _thread As Thread
   Private _failure As Exception
+  Private _uiFailure As Exception
 
   ''' <summary>The program's Plugins folder, which the test build fills from bin/FileSieve4/Plugins.</summary>
   Friend ReadOnly Property PluginsFolder As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Plugins")
@@ -38,6 +39,12 @@ Friend Module TestApp
         If waited.Elapsed.TotalSeconds > 120 Then Throw New TimeoutException("FileSieve4 did not reach its main window.")
         Thread.Sleep(50)
       Loop
+      ' An exception on the program's UI thread fails the test that caused it, instead of opening the
+      ' program's modal error report, which nobody would answer.
+      Common.Forms.Main.Invoke(Sub()
+                                 RemoveHandler Application.ThreadException, AddressOf FW.AppFramework.ExceptionHandlers.Handlers.MantisBT.CatchException
+                                 AddHandler Application.ThreadException, Sub(sender, e) _uiFailure = e.Exception
+                               End Sub)
     End If
     Return Startup.App
   End Function
@@ -52,7 +59,13 @@ Friend Module TestApp
   ''' <summary>Runs an action on the program's UI thread and returns when it has run.</summary>
   Friend Sub OnUi(action As Action)
     Instance()
+    _uiFailure = Nothing
     Common.Forms.Main.Invoke(action)
+    Dim failure As Exception = _uiFailure
+    If failure IsNot Nothing Then
+      _uiFailure = Nothing
+      Throw New InvalidOperationException("The program's UI thread threw.", failure)
+    End If
   End Sub
 
   ''' <summary>The loaded plugin whose assembly is Method.X.dll / Modifier.X.dll.</summary>

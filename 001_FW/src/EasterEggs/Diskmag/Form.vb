@@ -117,6 +117,9 @@ Partial Public Class Form
             .UseMnemonic = False,
             .Tag = article
         }
+        ' Mono's AutoSize ignores MaximumSize and never wraps, so the wrapped size is measured here.
+        label.AutoSize = False
+        label.Size = TextRenderer.MeasureText(label.Text, font, New Size(label.MaximumSize.Width, 0), TextFormatFlags.WordBreak)
         If article IsNot Nothing Then
             label.Cursor = Cursors.Hand
             AddHandler label.Click, AddressOf ArticleLabel_Click

@@ -200,7 +200,7 @@ Namespace Forms.Common
 
         Private Sub SetProgressValueUiSafe()
 
-            If _enableTaskProgress Then
+            If _enableTaskProgress AndAlso taskbarList IsNot Nothing Then
                 ' Off the UI thread, the call is posted to the form's thread and returns at once.
                 ' The current _value and _maximum are read when the posted call runs, not when it
                 ' was queued.
@@ -217,7 +217,7 @@ Namespace Forms.Common
 
         Private Sub SetProgressStateUiSafe()
 
-            If _enableTaskProgress Then
+            If _enableTaskProgress AndAlso taskbarList IsNot Nothing Then
                 ' Off the UI thread, the call is posted to the form's thread, and _state is read
                 ' when it runs.
                 If _form.InvokeRequired AndAlso _form.IsHandleCreated Then

@@ -2548,6 +2548,15 @@ Namespace Forms.Controls
         End Sub
 
         ''' <summary>
+        ''' Where a double-click arrives as OnMouseDoubleClick instead of message 515 (Mono's
+        ''' ListView delivers it so), the configured action runs and DoubleClick is raised from here.
+        ''' </summary>
+        Protected Overrides Sub OnMouseDoubleClick(e As MouseEventArgs)
+            MyBase.OnMouseDoubleClick(e)
+            If e.Button = MouseButtons.Left Then HandleDoubleClickAction(New Message())
+        End Sub
+
+        ''' <summary>
         ''' This runs the configured double-click action only when something is selected. It raises
         ''' DoubleClick every time, even over empty space. The event arguments carry screen
         ''' coordinates from Control.MousePosition and a click count of 2.

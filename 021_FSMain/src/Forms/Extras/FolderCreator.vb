@@ -574,7 +574,6 @@ Friend Class FolderCreator
                     If isPreview = False Then
                         createProcess = taskPath.CreateDirectory()
                         If createProcess.Success = False Then
-                            erroredFolders += 1
                             createProcess.Message = "The directory already exists"
                             .Add("  Error: ", FontStyle.Regular, Color.Red)
                             .Add(createProcess.Message, FontStyle.Italic, Color.Red)
@@ -584,7 +583,7 @@ Friend Class FolderCreator
 
                         If createProcess.Success = False Then
                             skippedFolders += 1
-                        ElseIf createProcess.Created = True Then
+                        ElseIf createProcess.Created = False Then
                             erroredFolders += 1
                         Else
                             createdFolders += 1
@@ -756,7 +755,7 @@ Friend Class FolderCreator
 
                         If createProcess.Success = False Then
                             skippedFolders += 1
-                        ElseIf createProcess.Created = True Then
+                        ElseIf createProcess.Created = False Then
                             erroredFolders += 1
                         Else
                             createdFolders += 1

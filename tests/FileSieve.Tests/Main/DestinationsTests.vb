@@ -1,0 +1,40 @@
+Imports System.IO
+Imports FS.Main
+Imports Xunit
+
+''' <summary>
+''' Mirrored destinations (Destination panel - Multiple destinations): a mirror added in the
+''' Destinations window is saved with the profile and receives a copy of what a Copy run copies.
+''' </summary>
+Public Class DestinationsTests
+
+  <Fact>
+  Public Sub AMirrorAddedInTheDestinationsWindowReceivesTheRunsCopies()
+    Using scratch As New ScratchProfile("Mirror Test")
+      Dim mirror As String = Directory.CreateDirectory(Path.Combine(scratch.Folder, "mirror")).FullName
+      Common.Features._multipleDestinations = True
+      Try
+        Dim window As FS.Main.Forms.Destinations = Screens.Opened(Of FS.Main.Forms.Destinations)(Sub() Screens.ClickLink(Common.Forms.Main.lnkDestination_MultipleDestinations))
+        TestApp.OnUi(Sub()
+                       window.tbrDestinations_Add.PerformClick()
+                       window.txtProperties_Path.Text = mirror
+                     End Sub)
+        ScratchProfile.Shot("destinations")
+        TestApp.OnUi(Sub() window.graFooter.Button1.PerformClick())
+        Screens.Settle()
+
+        Assert.Equal(mirror, scratch.Profile.Destinations.Single().Path)
+        Assert.Equal("One mirror", Common.Forms.Main.labDestination_Mirrored.Text)
+        Assert.Contains(mirror.Replace("\", "\\"), File.ReadAllText(scratch.Profile.FileName))
+
+        ScratchProfile.Run()
+
+        Assert.Single(ScratchProfile.Copies(scratch.Destination))
+        Assert.Equal("first", File.ReadAllText(ScratchProfile.Copies(mirror).Single()))
+      Finally
+        Common.Features._multipleDestinations = False
+      End Try
+    End Using
+  End Sub
+
+End Class

@@ -1,0 +1,163 @@
+Imports System.IO
+Imports FS.Main
+Imports Xunit
+
+''' <summary>
+''' The Extras menu of the main window (ctxMenu_Extras_*): Folder creator, File attributes, RegEx
+''' editor, DateTime editor, Interface editor and Language editor.
+''' </summary>
+Public Class ExtrasTests
+
+  Private Shared Function NewFolder() As String
+    Dim folder As String = Path.Combine(Path.GetTempPath(), "fs-extras-" & Guid.NewGuid().ToString("N"))
+    Directory.CreateDirectory(folder)
+    Return folder
+  End Function
+
+  <Fact>
+  Public Sub TheFolderCreatorCreatesNumberedFoldersFromTheMask()
+    TestApp.Instance()
+    Dim root As String = NewFolder()
+    Dim settings = Startup.AppSettings.FolderCreator
+    Dim before = (settings.RootPath, settings.ActivePanel, settings.Numbered_NamingMask, settings.Numbered_StartFrom, settings.Numbered_Until, settings.Numbered_Step)
+    Try
+      ' An existing folder is skipped, not created again.
+      Directory.CreateDirectory(Path.Combine(root, "Disc 3"))
+      Dim creator As FS.Main.Forms.Extras.FolderCreator = Screens.Opened(Of FS.Main.Forms.Extras.FolderCreator)(Sub() Common.Forms.Main.ctxMenu_Extras_FolderCreator.PerformClick())
+      Dim report As String = Nothing
+      TestApp.OnUi(Sub()
+                     creator.tabMain.ActiveVerticalTabPage = creator.tabMain_Numbered
+                     creator.txtRootPath.Text = root
+                     creator.txtNameMask.Text = "Disc {index}"
+                     creator.radNumbered_Sequences.Checked = True
+                     creator.numNumbered_Sequences_StartFrom.Value = 1
+                     creator.numNumbered_Sequences_Until.Value = 5
+                     creator.numNumbered_Sequences_Step.Value = 2
+                     creator.cmdStart.PerformClick()
+                     report = creator.rtbPreview.Text
+                     creator.Close()
+                   End Sub)
+
+      Assert.Equal({"Disc 1", "Disc 3", "Disc 5"}, Directory.GetDirectories(root).Select(Function(d) Path.GetFileName(d)).OrderBy(Function(n) n).ToArray())
+      Assert.Matches("Created Folders: 2\b", report)
+      Assert.Matches("Skipped Folders: 1\b", report)
+      Assert.Matches("Errored Folders: 0\b", report)
+      Assert.Equal("Disc {index}", settings.Numbered_NamingMask)
+      Assert.Null(Common.Forms.FolderCreator)
+    Finally
+      settings.RootPath = before.RootPath
+      settings.ActivePanel = before.ActivePanel
+      settings.Numbered_NamingMask = before.Numbered_NamingMask
+      settings.Numbered_StartFrom = before.Numbered_StartFrom
+      settings.Numbered_Until = before.Numbered_Until
+      settings.Numbered_Step = before.Numbered_Step
+      Directory.Delete(root, True)
+    End Try
+  End Sub
+
+  <Fact>
+  Public Sub FileAttributesAreSetOnThePickedFiles()
+    TestApp.Instance()
+    Dim folder As String = NewFolder()
+    Dim picked As String = Path.Combine(folder, "picked.txt")
+    Dim other As String = Path.Combine(folder, "other.txt")
+    File.WriteAllText(picked, "a")
+    File.WriteAllText(other, "b")
+    Dim files As List(Of String) = Startup.AppSettings.Extras.FileAttributes.Files
+    Dim stamp As New DateTime(2001, 2, 3, 4, 5, 6)
+    Try
+      Startup.AppSettings.Extras.FileAttributes.Files = New List(Of String) From {picked}
+      Dim form As FS.Main.Forms.Extras.FileAttributes = Screens.Opened(Of FS.Main.Forms.Extras.FileAttributes)(Sub() Common.Forms.Main.ctxMenu_Extras_FileAttributes.PerformClick())
+      Dim count As String = Nothing
+      TestApp.OnUi(Sub()
+                     count = form.tbrMain_FileCount.Text
+                     form.chkReadOnly.Checked = True
+                     form.chkDateTime_LastWritten.Checked = True
+                     form.dtpDateTime_LastWritten.Value = stamp
+                     form.tbrMain_Start.PerformClick()
+                     form.Close()
+                   End Sub)
+      Screens.Settle()
+
+      Assert.Equal("Files: 1", count)
+      Assert.True(File.GetAttributes(picked).HasFlag(FileAttributes.ReadOnly))
+      Assert.Equal(stamp, File.GetLastWriteTime(picked))
+      Assert.False(File.GetAttributes(other).HasFlag(FileAttributes.ReadOnly))
+    Finally
+      Startup.AppSettings.Extras.FileAttributes.Files = files
+      File.SetAttributes(picked, FileAttributes.Normal)
+      Directory.Delete(folder, True)
+    End Try
+  End Sub
+
+  <Fact>
+  Public Sub TheRegexEditorOpensFromTheMenuAndTestsAPattern()
+    TestApp.Instance()
+    Dim editor As Form = Screens.OpenedNamed("RegExEditor", Sub() Common.Forms.Main.ctxMenu_Extras_RegexEditor.PerformClick())
+    Dim result As String = Nothing
+    TestApp.OnUi(Sub()
+                   editor.Controls.Find("rtbMatch_Regex", True).First().Text = "\.mp3$"
+                   editor.Controls.Find("rtbMatch_TestData", True).First().Text = "D:\Music\Song.mp3" & vbLf & "D:\Video\Film.mp4"
+                   DirectCast(editor.Controls.Find("cmdResult_Test", True).First(), Button).PerformClick()
+                   result = editor.Controls.Find("rtbResult", True).First().Text
+                   Screens.PressFooter(editor, "Button1")
+                 End Sub)
+    Screens.Settle()
+
+    Assert.Contains("Song.mp3", result)
+    Assert.DoesNotContain("Film.mp4", result)
+  End Sub
+
+  <Fact>
+  Public Sub TheDateTimeEditorOpensFromTheMenuAndShowsAnExampleOfTheFormat()
+    TestApp.Instance()
+    Dim editor As Form = Screens.OpenedNamed("DateTimeEditor", Sub() Common.Forms.Main.ctxMenu_Extras_DateTimeEditor.PerformClick())
+    Dim texts As String = Nothing
+    TestApp.OnUi(Sub()
+                   editor.Controls.Find("txtFormat", True).First().Text = "yyyy"
+                   texts = String.Join("|", editor.Controls.Find("labExample", True).Select(Function(c) c.Text))
+                   If texts.Length = 0 Then texts = String.Join("|", AllTexts(editor))
+                   Screens.PressFooter(editor, "Button1")
+                 End Sub)
+    Screens.Settle()
+
+    Assert.Contains(Date.Now.Year.ToString(), texts)
+  End Sub
+
+  Private Shared Function AllTexts(parent As Control) As IEnumerable(Of String)
+    Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c.Text}.Concat(AllTexts(c)))
+  End Function
+
+  <Fact>
+  Public Sub TheInterfaceEditorOpensFromTheMenuAndResetsTheTheme()
+    TestApp.Instance()
+    Dim editor As FS.Main.Forms.Extras.InterfaceEditor = Screens.Opened(Of FS.Main.Forms.Extras.InterfaceEditor)(Sub() Common.Forms.Main.ctxMenu_Extras_InterfaceEditor.PerformClick())
+    Dim angle As Integer = Startup.AppSettings.Theme.Banner_GradientAngle
+    Try
+      Dim shownAngle As Integer
+      TestApp.OnUi(Sub()
+                     editor.numWindowBanners_GradientAngle.Value = 33
+                     shownAngle = Common.Forms.Main.graHeader.GradientAngle
+                     editor.tbrMain_Reset.PerformClick()
+                   End Sub)
+
+      Assert.Equal(33, shownAngle)
+      Assert.NotEqual(33, Startup.AppSettings.Theme.Banner_GradientAngle)
+    Finally
+      TestApp.OnUi(Sub() editor.Close())
+      Assert.Null(Common.Forms.InterfaceEditor)
+    End Try
+  End Sub
+
+  <Fact>
+  Public Sub TheLanguageEditorOpensFromTheMenuOverTheMainWindow()
+    Dim app As FW.AppFramework.App = TestApp.Instance()
+    Dim editor As FW.AppFramework.Forms.Editors.LanguageEditor = Screens.Opened(Of FW.AppFramework.Forms.Editors.LanguageEditor)(Sub() Common.Forms.Main.ctxMenu_Extras_LanguageEditor.PerformClick())
+    Try
+      Assert.Same(editor, app.LanguageEditorForm)
+    Finally
+      TestApp.OnUi(Sub() editor.Close())
+    End Try
+  End Sub
+
+End Class

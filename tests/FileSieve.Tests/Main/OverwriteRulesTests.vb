@@ -1,0 +1,69 @@
+Imports System.IO
+Imports FS.Main
+Imports FS.Plugins
+Imports Xunit
+
+''' <summary>
+''' Overwrite rules (Destination panel - Rule editor / Options): the rules made in the editor are
+''' applied by the run when a file is already at its target; the options choose the duplicate check.
+''' </summary>
+Public Class OverwriteRulesTests
+
+  <Fact>
+  Public Sub ARenameRuleMadeInTheEditorRenamesTheCopyWhenTheTargetExists()
+    Using scratch As New ScratchProfile("Rules Test")
+      Common.Features._overwriteRules = True
+      Try
+        ScratchProfile.Run()
+        File.WriteAllText(Path.Combine(scratch.Source, "a.txt"), "second, longer")
+
+        TestApp.OnUi(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_RuleEditor.Enabled = True)
+        Dim editor As FS.Main.Forms.OverwriteRulesEditor = Screens.Opened(Of FS.Main.Forms.OverwriteRulesEditor)(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_RuleEditor.PerformClick())
+        TestApp.OnUi(Sub()
+                       editor.tbrRules_Clear.PerformClick()
+                       editor.tbrRules_Presets_Rename.PerformClick()
+                     End Sub)
+        ScratchProfile.Shot("overwriterules")
+        TestApp.OnUi(Sub() editor.graFooter.Button2.PerformClick())
+        Screens.Settle()
+
+        Assert.Equal(Rule.Actions.RenameUsingMask, scratch.Profile.OverwriteRules.Single().Action)
+
+        ScratchProfile.Run()
+
+        Dim copies As String() = ScratchProfile.Copies(scratch.Destination)
+        Assert.Equal({"first", "second, longer"}, copies.Select(Function(f) File.ReadAllText(f)).OrderBy(Function(t) t).ToArray())
+        Assert.Contains(copies, Function(f) Path.GetFileName(f) = "a.txt")
+      Finally
+        TestApp.OnUi(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_RuleEditor.Enabled = False)
+        Common.Features._overwriteRules = False
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub TheOptionsWindowSetsTheDuplicateCheckToAHashOfTheContent()
+    Using scratch As New ScratchProfile("Options Test")
+      Common.Features._overwriteRules = True
+      Try
+        TestApp.OnUi(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_Options.Enabled = True)
+        Dim options As FS.Main.Forms.OverwriteRulesOptions = Screens.Opened(Of FS.Main.Forms.OverwriteRulesOptions)(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_Options.PerformClick())
+        TestApp.OnUi(Sub()
+                       options.radCompareContent.Checked = True
+                       options.cboCompareHashes_Hash.SelectItemByData(ProfileClasses.OverwriteOptionsClass.ComparisonHashes.sha256, -1)
+                     End Sub)
+        ScratchProfile.Shot("overwriteoptions")
+        TestApp.OnUi(Sub() options.graFooter.Button2.PerformClick())
+        Screens.Settle()
+
+        Assert.Equal(ProfileClasses.OverwriteOptionsClass.ComparisonMethods.Content, scratch.Profile.OverwriteOptions.ComparisonMethod)
+        Assert.Equal(ProfileClasses.OverwriteOptionsClass.ComparisonHashes.sha256, scratch.Profile.OverwriteOptions.ComparisonContentHashAlgorithm)
+        Assert.Equal(scratch.Profile.GetOverwriteOptionsSummary(), Common.Forms.Main.labDestination_OverwriteRules_Options.Text)
+      Finally
+        TestApp.OnUi(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_Options.Enabled = False)
+        Common.Features._overwriteRules = False
+      End Try
+    End Using
+  End Sub
+
+End Class

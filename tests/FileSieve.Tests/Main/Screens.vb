@@ -1,0 +1,81 @@
+Imports System.Reflection
+Imports System.Threading
+Imports FS.Main
+
+''' <summary>
+''' Opens the program's windows as the user does (a click, a key or a menu item on the main
+''' window) without blocking on the modal ones, and finds them once they are on screen.
+''' </summary>
+Friend Module Screens
+
+  ''' <summary>Runs <paramref name="open"/> on the UI thread without waiting (a modal dialog keeps it busy) and returns the window of type T it opened.</summary>
+  Friend Function Opened(Of T As Form)(open As Action) As T
+    TestApp.Instance()
+    Common.Forms.Main.BeginInvoke(open)
+    Return WaitFor(Of T)()
+  End Function
+
+  ''' <summary>The visible window of type T, once it is shown.</summary>
+  Friend Function WaitFor(Of T As Form)() As T
+    Dim waited As Stopwatch = Stopwatch.StartNew()
+    Do
+      Dim found As T = Nothing
+      TestApp.OnUi(Sub() found = Application.OpenForms.OfType(Of T)().LastOrDefault(Function(f) f.Visible AndAlso f.IsHandleCreated))
+      If found IsNot Nothing Then
+        ' Let its Load/Shown work finish before the test acts on it.
+        TestApp.OnUi(Sub() Application.DoEvents())
+        Return found
+      End If
+      If waited.Elapsed.TotalSeconds > 30 Then Throw New TimeoutException(GetType(T).Name & " did not open.")
+      Thread.Sleep(50)
+    Loop
+  End Function
+
+  ''' <summary>Like <see cref="Opened"/>, for a window whose class the tests can't name (FS.Plugins' Friend dialogs).</summary>
+  Friend Function OpenedNamed(typeName As String, open As Action) As Form
+    TestApp.Instance()
+    Common.Forms.Main.BeginInvoke(open)
+    Dim waited As Stopwatch = Stopwatch.StartNew()
+    Do
+      Dim found As Form = Nothing
+      TestApp.OnUi(Sub() found = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.GetType().Name = typeName AndAlso f.Visible))
+      If found IsNot Nothing Then
+        TestApp.OnUi(Sub() Application.DoEvents())
+        Return found
+      End If
+      If waited.Elapsed.TotalSeconds > 30 Then Throw New TimeoutException(typeName & " did not open.")
+      Thread.Sleep(50)
+    Loop
+  End Function
+
+  ''' <summary>Presses a footer button (GradientPanel Button1/Button2) of a window the tests can't name.</summary>
+  Friend Sub PressFooter(form As Form, button As String)
+    Dim footer As Object = form.Controls.Find("graFooter", True).First()
+    DirectCast(CallByName(footer, button, CallType.Get), Button).PerformClick()
+  End Sub
+
+  ''' <summary>Waits until what the opening call does after its dialog closed has run.</summary>
+  Friend Sub Settle()
+    Thread.Sleep(100)
+    TestApp.OnUi(Sub() Application.DoEvents())
+    TestApp.OnUi(Sub()
+                 End Sub)
+  End Sub
+
+  ''' <summary>Presses a key on the main window, as the user does.</summary>
+  Friend Sub PressKey(key As Keys)
+    Dim main As Form = Common.Forms.Main
+    GetType(Control).GetMethod("OnKeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, {New KeyEventArgs(key)})
+  End Sub
+
+  ''' <summary>Clicks a link label, as the user does.</summary>
+  Friend Sub ClickLink(link As LinkLabel)
+    GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(link, {New LinkLabelLinkClickedEventArgs(If(link.Links.Count > 0, link.Links(0), Nothing))})
+  End Sub
+
+  ''' <summary>The control of a window (or of a plugin editor hosted in it) by its name.</summary>
+  Friend Function Find(Of T As Control)(parent As Control, name As String) As T
+    Return parent.Controls.Find(name, True).OfType(Of T)().First()
+  End Function
+
+End Module
