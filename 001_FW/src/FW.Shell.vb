@@ -413,7 +413,7 @@ Public NotInheritable Class Shell
 
       ' Registry permission failures on HKEY_CLASSES_ROOT propagate as exceptions. They are not
       ' turned into False.
-      Using key As RegistryKey = Registry.ClassesRoot.OpenSubKey(subKey, RegistryKeyPermissionCheck.ReadWriteSubTree, RegistryRights.WriteKey)
+      Using key As RegistryKey = Registry.ClassesRoot.CreateSubKey(subKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
 
         Using sub_key As RegistryKey = key.CreateSubKey(name, RegistryKeyPermissionCheck.ReadWriteSubTree)
 
@@ -456,7 +456,7 @@ Public NotInheritable Class Shell
 
       End Select
 
-      Using key As RegistryKey = Registry.ClassesRoot.OpenSubKey(subKey, RegistryKeyPermissionCheck.ReadWriteSubTree, RegistryRights.WriteKey)
+      Using key As RegistryKey = Registry.ClassesRoot.CreateSubKey(subKey, RegistryKeyPermissionCheck.ReadWriteSubTree)
 
         ' True opens the new keys writable, the same as the ReadWriteSubTree calls above.
         Using sub_key As RegistryKey = key.CreateSubKey(name, True)

@@ -62,7 +62,7 @@ Namespace Automation
 
       ' Choosing the combo box item is what switches the profile, so a profile that is found but
       ' missing from the list still fails here.
-      If Forms.Main.cboSourceItems_Profile.SelectItemByData(foundProfile, -1) Then
+      If Common.Forms.Main.cboSourceItems_Profile.SelectItemByData(foundProfile, -1) Then
         App.Logging.Add(String.Format("Active Profile set to '{0}'.", name), Logging.LogLevel.Information, "Automation")
       Else
         App.Logging.Add(String.Format("Profile '{0}' was found but wasn't able to be set.", name), Logging.LogLevel.Error, "Automation")
@@ -95,14 +95,14 @@ Namespace Automation
       ' would for a manual click.
       Select Case mode.ToUpper
         Case "SIMULATE"
-          Forms.Main.radOptions_CopyMode_Simulate.PerformClick()
+          Common.Forms.Main.radOptions_CopyMode_Simulate.PerformClick()
         Case "COPY"
-          Forms.Main.radOptions_CopyMode_Copy.PerformClick()
+          Common.Forms.Main.radOptions_CopyMode_Copy.PerformClick()
         Case "MOVE"
-          Forms.Main.radOptions_CopyMode_Move.PerformClick()
+          Common.Forms.Main.radOptions_CopyMode_Move.PerformClick()
         Case "DELETE"
           If Features.DeleteCopyMode Then
-            Forms.Main.radOptions_CopyMode_Delete.PerformClick()
+            Common.Forms.Main.radOptions_CopyMode_Delete.PerformClick()
           End If
         Case Else
           App.Logging.Add(String.Format("Unknown copy mode specified: {0}", mode), Logging.LogLevel.Error, "Automation")
@@ -120,7 +120,7 @@ Namespace Automation
 
       ' The profile's list and the list view are both cleared, which keeps the two in step.
       Active.SourceItems.Clear()
-      Forms.Main.lvwSourceItems_List.Items.Clear()
+      Common.Forms.Main.lvwSourceItems_List.Items.Clear()
       SetupSourceItemsGuiState()
       Gui.UpdateSourceItemsAddHint()
       App.Logging.Add(String.Format("Cleared {0:N0} source(s).", count), Logging.LogLevel.Information, "Automation")
@@ -188,7 +188,7 @@ Namespace Automation
 
       Dim addCount As Integer = 0
       ' Redraw is suspended while many items may be added. EndUpdate follows the loop.
-      Forms.Main.lvwSourceItems_List.BeginUpdate()
+      Common.Forms.Main.lvwSourceItems_List.BeginUpdate()
 
       For loop1 As Integer = 0 To files.Count - 1
         Dim file As String = files(loop1).Trim
@@ -218,7 +218,7 @@ Namespace Automation
         items.Clear()
       Next
 
-      Forms.Main.lvwSourceItems_List.EndUpdate()
+      Common.Forms.Main.lvwSourceItems_List.EndUpdate()
       ' The GUI state is refreshed only when something was added.
       If addCount > 0 Then SetupSourceItemsGuiState()
       App.Logging.Add(String.Format("Added {0:N0} items from specified source files.", addCount), Logging.LogLevel.Information, "Automation")
@@ -227,7 +227,7 @@ Namespace Automation
     End Function
 
     Friend Shared Function PurgeSources() As AutomationResults
-      Forms.Main.tbrSourceItems_Purge.PerformClick()
+      Common.Forms.Main.tbrSourceItems_Purge.PerformClick()
       Return AutomationResults.Success
     End Function
 
@@ -247,7 +247,7 @@ Namespace Automation
         Return AutomationResults.HardFail
       End If
 
-      Forms.Main.txtDestination_Destination.Text = path
+      Common.Forms.Main.txtDestination_Destination.Text = path
       App.Logging.Add(String.Format("Destination path set to: {0}", path), Logging.LogLevel.Information, "Automation")
 
       Return AutomationResults.Success
@@ -284,7 +284,7 @@ Namespace Automation
 
       Active.ActiveMethod = methodData
 
-      With Forms.Main.labOptions_Method
+      With Common.Forms.Main.labOptions_Method
         .Text = methodData.Method.IPluginFS.Information.NameExtended
         .ForeColor = If(methodData IsNot Nothing, Drawing.Color.Green, Drawing.Color.Red)
       End With
@@ -332,7 +332,7 @@ Namespace Automation
         End If
       Next
 
-      Forms.Main.labOptions_Modifiers.Text = If(Active.ActiveModifiers.Count > 0, GetModifiersAsString(), "- none -")
+      Common.Forms.Main.labOptions_Modifiers.Text = If(Active.ActiveModifiers.Count > 0, GetModifiersAsString(), "- none -")
 
       Return If(Active.ActiveModifiers.Count > 0, AutomationResults.Success, AutomationResults.HardFail)
     End Function
@@ -341,7 +341,7 @@ Namespace Automation
       Dim count As Integer
       count = Active.RemoveModifiers()
 
-      Forms.Main.labOptions_Modifiers.Text = If(Active.ActiveModifiers.Count > 0, GetModifiersAsString(), "- none -")
+      Common.Forms.Main.labOptions_Modifiers.Text = If(Active.ActiveModifiers.Count > 0, GetModifiersAsString(), "- none -")
       App.Logging.Add(String.Format("Cleared {0:N0} Modifier(s).", count), Logging.LogLevel.Information, "Automation")
 
       Return AutomationResults.Success
@@ -358,9 +358,9 @@ Namespace Automation
       Select Case state.ToUpper
         ' Both spellings are accepted. RESTORE and NORMAL both mean FormWindowState.Normal.
         Case "MINIMISE", "MINIMIZE"
-          Forms.Main.WindowState = FormWindowState.Minimized
+          Common.Forms.Main.WindowState = FormWindowState.Minimized
         Case "RESTORE", "NORMAL"
-          Forms.Main.WindowState = FormWindowState.Normal
+          Common.Forms.Main.WindowState = FormWindowState.Normal
         Case Else
           App.Logging.Add(String.Format("Unable to determine SetWindow parameter: {0} ", state), Logging.LogLevel.Warning, "Automation")
           Handler.ExitCode = 109
@@ -392,7 +392,7 @@ Namespace Automation
         Return AutomationResults.SoftFail
       End Try
 
-      Forms.Main.Location = locationPoint
+      Common.Forms.Main.Location = locationPoint
       App.Logging.Add(String.Format("SetWindowLocation moved the main window to: {0}", locationPoint), Logging.LogLevel.Warning, "Automation")
 
       Return AutomationResults.Success
@@ -421,6 +421,9 @@ Namespace Automation
       End If
 
       If AddSourceItem(path, True) Then
+        ' A source given on the command line takes every file: the rule Start would otherwise ask
+        ' the user about, which would stop an unattended run.
+        Active.SourceItems.Last.RegexPatterns.Add(New RegexPattern)
         App.Logging.Add(String.Format("Added source: {0}", path), Logging.LogLevel.Information, "Automation")
         Return AutomationResults.Success
       Else
@@ -438,7 +441,7 @@ Namespace Automation
       App.Logging.Add("Starting processing.", Logging.LogLevel.Information, "Automation")
       ' The Start button clicks only while its panel is shown; its handler then shows Processing.
       Gui.ShowPanel(Plugins.Enumerations.Panels.ReviewSettings)
-      Forms.Main.cmdReviewSettings_Start.PerformClick()
+      Common.Forms.Main.cmdReviewSettings_Start.PerformClick()
 
       ' Polls every 1.5 seconds, so the command can finish up to that long after processing ends.
       ' Awaiting keeps the UI thread free to run the work. The result is Ok whatever the

@@ -113,21 +113,21 @@ Partial Friend Class Process
             ' Off the UI thread the whole setter does nothing, not even storing the value.
             ' Assignments made from the processing thread therefore leave _isPaused and the
             ' buttons unchanged.
-            If Not Forms.Main.InvokeRequired Then
+            If Not Common.Forms.Main.InvokeRequired Then
 
                 _isPaused = value
 
                 If _isPaused Then
                     If pauseEvent IsNot Nothing Then pauseEvent.Reset()
-                    SetProgressState(Forms.Main.prgProcessing_Progress, ProgressBarExtensions.ProgressState.Paused)
+                    SetProgressState(Common.Forms.Main.prgProcessing_Progress, ProgressBarExtensions.ProgressState.Paused)
                 Else
                     If pauseEvent IsNot Nothing Then pauseEvent.Set()
-                    SetProgressState(Forms.Main.prgProcessing_Progress, ProgressBarExtensions.ProgressState.Running)
+                    SetProgressState(Common.Forms.Main.prgProcessing_Progress, ProgressBarExtensions.ProgressState.Running)
                 End If
 
-                If Forms.Main IsNot Nothing AndAlso Not Forms.Main.IsDisposed Then
-                    Forms.Main.cmdProcessing_PauseResume.Text = If(_isPaused, "Resume", "Pause")
-                    Forms.Main.cmdProcessing_PauseResume.Image = If(_isPaused, My.Resources.media_play_green, My.Resources.media_pause)
+                If Common.Forms.Main IsNot Nothing AndAlso Not Common.Forms.Main.IsDisposed Then
+                    Common.Forms.Main.cmdProcessing_PauseResume.Text = If(_isPaused, "Resume", "Pause")
+                    Common.Forms.Main.cmdProcessing_PauseResume.Image = If(_isPaused, My.Resources.media_play_green, My.Resources.media_pause)
                 End If
 
                 Results.ResultsControls.Taskbar.State = If(_isPaused, _
@@ -232,7 +232,7 @@ Partial Friend Class Process
 
             If Not Profiles.Active.DestinationEncoded.ExistsOnDisk.Item1 Then
 
-                Dim dir As (Successful As Boolean, ExistedAlready As Boolean, ErrorMessage As String) = _
+                Dim dir As (Successful As Boolean, Created As Boolean, ErrorMessage As String) = _
                         Profiles.Active.DestinationEncoded.CreateDirectory
 
                 If Not dir.Successful Then
@@ -257,7 +257,7 @@ Partial Friend Class Process
                 Else
                     ' Recorded only when this run created the folder, so RemoveEmptyDestination
                     ' never deletes a folder that already existed.
-                    weCreatedDestinationDirectory = Not dir.ExistedAlready
+                    weCreatedDestinationDirectory = dir.Created
                 End If
 
             End If
@@ -329,8 +329,8 @@ Partial Friend Class Process
         App.Logging.Add(String.Format("  Overwrite Rules: {0}", Profiles.Active.GetOverwriteRulesSummary()), 2, "Process.Start")
         App.Logging.Add(String.Format("  Overwrite Fallback: {0}", Profiles.Active.OverwriteNoMatchAction), 2, "Process.Start")
 
-        Forms.Main.cmdProcessing_PauseResume.Enabled = True
-        Forms.Main.cmdProcessing_Stop.Enabled = True
+        Common.Forms.Main.cmdProcessing_PauseResume.Enabled = True
+        Common.Forms.Main.cmdProcessing_Stop.Enabled = True
 
         App.Logging.Add("Preparing to process items.", 2, "Process.Start")
         ' Both events are set before the thread starts, so a stop or pause left over from an
@@ -367,7 +367,7 @@ Partial Friend Class Process
     Private Shared Sub DoStart(ByVal value As Object)
 
         If AppSettings.Advanced.SetShutdownPreventationReason Then
-            Computer.Session.CreateShutdownReason(Forms.Main, String.Format("Actively processing Profile: {0}", Profiles.Active.Name))
+            Computer.Session.CreateShutdownReason(Common.Forms.Main, String.Format("Actively processing Profile: {0}", Profiles.Active.Name))
             App.Logging.Add("Told Windows that it shouldn't shutdown while we're actively processing a Profile.", 0, Nothing)
         End If
 
@@ -516,7 +516,7 @@ Partial Friend Class Process
                 App.Logging.Add("Told Windows that it can now shutdown as we've only gone and finished " & _
                                 "processing a Profile, innit! Ain't we lovely?", 0, Nothing)
             ' Called whether or not a shutdown reason was created at the start.
-            Computer.Session.DestroyShutdownReason(Forms.Main)
+            Computer.Session.DestroyShutdownReason(Common.Forms.Main)
 
             Return
 
@@ -556,7 +556,7 @@ Partial Friend Class Process
 
         If AppSettings.Advanced.SetShutdownPreventationReason Then _
             App.Logging.Add("Told Windows that it can now shutdown as we've finished processing a Profile.", 0, Nothing)
-        Computer.Session.DestroyShutdownReason(Forms.Main)
+        Computer.Session.DestroyShutdownReason(Common.Forms.Main)
 
         RaiseEvent ProcessingFinished(Nothing, New ProcessingFinishedEventArgs(Profiles.Active))
         Events.ProcessingFinished(Profiles.Active)
@@ -692,7 +692,7 @@ Partial Friend Class Process
                     End Try
 
                     ' Stop the enumeration if we're in trial mode to save the poor little CPU - no point; they've hit their 'limit'
-                    If CDec(Threading.Interlocked.Read(Statistics.FileProgressTotal)) >= Features.MaximumItems Then _
+                    If CDec(sourceItem.Items.Count) >= Features.MaximumItems Then _
                         App.Logging.Add($"Reached the Free version Item limit of {Features.MaximumItems}. " &
                                         $"Skipping ahead.", 3, "Process_GetSourceItems") : GoTo skip
 
@@ -747,17 +747,20 @@ skip:
         ' Initialise the method
         If Profiles.Active.ActiveMethod IsNot Nothing Then
             App.Logging.Add($"{Profiles.Active.ActiveMethod.Method.Name}.Starting() called.", 0, Nothing)
+            Profiles.Active.ActiveMethod.Method.IPluginFS.Initialize(App, Common.Plugins.Host, Profiles.Active.ActiveMethod.Method, Profiles.Active.ActiveMethod.MethodSettings, Nothing)
             Profiles.Active.ActiveMethod.Method.IPluginFS.Starting(Profiles.Active)
         Else
             App.Logging.Add("Profiles.Active.ActiveMethod appears to be null!", 3, Nothing)
         End If
 
         ' Initialize the modifiers
-        If Profiles.Active.Modifiers IsNot Nothing Then
-            For index As Integer = 0 To Profiles.Active.Modifiers.Count - 1
-                Dim modifier As ProfileModifierData = Profiles.Active.Modifiers(index)
+        If Profiles.Active.ActiveModifiers IsNot Nothing Then
+            For index As Integer = 0 To Profiles.Active.ActiveModifiers.Count - 1
+                Dim modifier As ProfileModifierData = Profiles.Active.ActiveModifiers(index)
+                If modifier.Modifier?.IPlugin Is Nothing Then Continue For
                 App.Logging.Add(String.Format("Running modifier {0}...", modifier.Modifier.Name),
                                 Logging.LogLevel.Information, "Process.ProcessSourceItems")
+                modifier.Modifier.IPluginFS.Initialize(App, Common.Plugins.Host, modifier.Modifier, modifier.ModifierSettings, Nothing)
                 modifier.Modifier.IPluginFS.Starting(Profiles.Active)
             Next
         Else
@@ -781,11 +784,21 @@ skip:
 
         End Select
 
+        ' Tell the method and the modifiers that processing is finishing
+        Profiles.Active.ActiveMethod.Method.IPluginFS.Finishing(Profiles.Active)
+        For Each modifier As ProfileModifierData In Profiles.Active.ActiveModifiers
+            If modifier.Modifier?.IPlugin IsNot Nothing Then modifier.Modifier.IPluginFS.Finishing(Profiles.Active)
+        Next
+
         ' Tidy Up
         If AppSettings.Advanced.DeleteEmptySourceItemSubFoldersWhenProcessingComplete Then ProcessSourceItem_DeleteEmptySubFolders()
 
         ' Processing is now complete
         processingStopwatch.Stop()
+        Profiles.Active.ActiveMethod.Method.IPluginFS.Finished(Profiles.Active)
+        For Each modifier As ProfileModifierData In Profiles.Active.ActiveModifiers
+            If modifier.Modifier?.IPlugin IsNot Nothing Then modifier.Modifier.IPluginFS.Finished(Profiles.Active)
+        Next
 
         ' Log it!
         App.Logging.Add(String.Format("Processing Time: {0}",
@@ -1518,11 +1531,11 @@ skip:
         ElseIf Profiles.Active.CopyMode = Profile.CopyModes.CreateFolders Then
 
             ' Structure: check the folder structure for the item and create it if it doesn't exist
-            Dim folderResult As (Successful As Boolean, Existed As Boolean, ErrorMessage As String) =
+            Dim folderResult As (Successful As Boolean, Created As Boolean, ErrorMessage As String) =
                     item.NewFile.DestinationPath.CreateDirectory
             ' Structure mode creates only the folder. An existing folder counts as skipped and a
             ' new one as created. A failure marks the item NonMatch and counts it as an error.
-            If Not folderResult.Existed Then
+            If folderResult.Created OrElse Not folderResult.Successful Then
                 If folderResult.Successful Then
                     Statistics.CreatedFolders += 1
                 Else
@@ -1570,10 +1583,10 @@ skip:
     Private Shared Function ProcessItem_CreateFolder(ByVal item As Item) As Boolean
 
         ' Check the folder structure for the item and create it if it doesn't exist
-        Dim folderResult As (Successful As Boolean, Existed As Boolean, ErrorMessage As String) =
+        Dim folderResult As (Successful As Boolean, Created As Boolean, ErrorMessage As String) =
                 item.NewFile.DestinationPath.CreateDirectory
         If folderResult.Successful Then
-            If Not folderResult.Existed Then
+            If folderResult.Created Then
                 item.CreatedDirectory = DirectoryCreation.Created
                 App.Logging.Add($"Created directory '{item.NewFile.DestinationPath}'", 0, "Process.ProcessItem")
                 Statistics.CreatedFolders += 1

@@ -64,8 +64,15 @@ Namespace Core
 			List.Add(New SimulationEntry(item))
 		End Sub
 
+		''' <summary>
+		''' Keeps the entries whose FilterField holds the filter as a substring, ignoring case.
+		''' </summary>
 		Private Shared Sub FilterList(filter As String)
 			FilteredList.Clear()
+			For Each entry As SimulationEntry In List
+				Dim text As String = If(_filterField = FilterFields.NewPathAndFilename, entry.Item.NewFile.PathAndFileName, entry.Item.OldFile.PathAndFilename)
+				If text IsNot Nothing AndAlso text.IndexOf(filter, StringComparison.CurrentCultureIgnoreCase) >= 0 Then FilteredList.Add(entry)
+			Next
 		End Sub
 
 		Friend Shared Function GetAppropriateList() As List(Of SimulationEntry)

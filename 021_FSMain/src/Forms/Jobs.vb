@@ -402,6 +402,9 @@ Public Class Jobs
 			' Update listview.
 			Me.lvwJobs.Items.Add(job.ListViewItem)
 			job.ListViewItem.Select(False, True)
+
+			' Verify run.
+			Me.tbrJobs_Run.Enabled = Me.lvwJobs.CheckedItems.Count > 0
 		End If
 	End Sub
 #End Region

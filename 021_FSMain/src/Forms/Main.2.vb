@@ -62,6 +62,9 @@ Partial Public Class Main
 
         Core.Results.Initialize()
         Core.Process.Initialize()
+        ' The Delete copy mode is offered only with its feature.
+        radOptions_CopyMode_Delete.Enabled = Features.DeleteCopyMode
+        ctxReviewSettings_CopyModeState_Delete.Enabled = Features.DeleteCopyMode
         Core.RegEx.LoadExamples()
 
         Gui.UpdateWindowTitle()

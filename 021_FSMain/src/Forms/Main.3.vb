@@ -491,18 +491,30 @@ Namespace Forms
       ctxReviewSettings_CopyModeState_Copy.Checked = radOptions_CopyMode_Copy.Checked
       ctxReviewSettings_CopyModeState_Move.Checked = radOptions_CopyMode_Move.Checked
       ctxReviewSettings_CopyModeState_Delete.Checked = radOptions_CopyMode_Delete.Checked
+      ctxReviewSettings_CopyModeState_CreateFolders.Checked = radOptions_CopyMode_CreateFolders.Checked
       If radOptions_CopyMode_Copy.Checked Then
         Profiles.Active.CopyMode = CopyModes.Copy
       ElseIf radOptions_CopyMode_Move.Checked Then
         Profiles.Active.CopyMode = CopyModes.Move
       ElseIf radOptions_CopyMode_Simulate.Checked Then
         Profiles.Active.CopyMode = CopyModes.Simulate
+      ElseIf radOptions_CopyMode_Delete.Checked Then
+        Profiles.Active.CopyMode = CopyModes.Delete
+      ElseIf radOptions_CopyMode_CreateFolders.Checked Then
+        Profiles.Active.CopyMode = CopyModes.CreateFolders
       End If
-      If chkOptions_CopyMode_Delete_ToRecycleBin.Enabled Then chkOptions_CopyMode_Delete_ToRecycleBin.Enabled = False
+      ' The recycle-bin option belongs to the Delete copy mode.
+      chkOptions_CopyMode_Delete_ToRecycleBin.Enabled = radOptions_CopyMode_Delete.Checked
       ' The warning picture is visible only while the copy mode is Delete.
       picOptions_CopyMode_Delete.Visible = (Profiles.Active.CopyMode = CopyModes.Delete)
       Profiles.UpdateMultipleDestinationsNotice()
       Gui.UpdateWindowTitle()
+      Profiles.Save()
+    End Sub
+
+    Private Sub chkOptions_CopyMode_Delete_ToRecycleBin_CheckedChanged(ByVal sender As Object, ByVal e As EventArgs) Handles chkOptions_CopyMode_Delete_ToRecycleBin.CheckedChanged
+      If Not UserFired Then Exit Sub
+      Profiles.Active.DeleteCopyModeToRecycleBin = chkOptions_CopyMode_Delete_ToRecycleBin.Checked
       Profiles.Save()
     End Sub
 
@@ -666,11 +678,13 @@ Namespace Forms
       lvwSourceItems_List.CheckmarkItems(FC.ListView.ItemSelectionModeFlag.None, True)
     End Sub
 
-    Private Sub ctxReviewSettings_CopyModeState_Simulation_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ctxReviewSettings_CopyModeState_Simulation.Click, ctxReviewSettings_CopyModeState_Copy.Click, ctxReviewSettings_CopyModeState_Move.Click
+    Private Sub ctxReviewSettings_CopyModeState_Simulation_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ctxReviewSettings_CopyModeState_Simulation.Click, ctxReviewSettings_CopyModeState_Copy.Click, ctxReviewSettings_CopyModeState_Move.Click, ctxReviewSettings_CopyModeState_Delete.Click, ctxReviewSettings_CopyModeState_CreateFolders.Click
       ' Exactly one menu entry ends up checked, the one that was clicked.
       ctxReviewSettings_CopyModeState_Simulation.Checked = (sender Is ctxReviewSettings_CopyModeState_Simulation)
       ctxReviewSettings_CopyModeState_Copy.Checked = (sender Is ctxReviewSettings_CopyModeState_Copy)
       ctxReviewSettings_CopyModeState_Move.Checked = (sender Is ctxReviewSettings_CopyModeState_Move)
+      ctxReviewSettings_CopyModeState_Delete.Checked = (sender Is ctxReviewSettings_CopyModeState_Delete)
+      ctxReviewSettings_CopyModeState_CreateFolders.Checked = (sender Is ctxReviewSettings_CopyModeState_CreateFolders)
       ' Fire the appropriate radio button click on the options page (they do a bit of extra work we don't need to worry about here)..
       If sender Is ctxReviewSettings_CopyModeState_Simulation Then
         radOptions_CopyMode_Simulate.PerformClick()
@@ -678,6 +692,10 @@ Namespace Forms
         radOptions_CopyMode_Copy.PerformClick()
       ElseIf sender Is ctxReviewSettings_CopyModeState_Move Then
         radOptions_CopyMode_Move.PerformClick()
+      ElseIf sender Is ctxReviewSettings_CopyModeState_Delete Then
+        radOptions_CopyMode_Delete.PerformClick()
+      ElseIf sender Is ctxReviewSettings_CopyModeState_CreateFolders Then
+        radOptions_CopyMode_CreateFolders.PerformClick()
       End If
       ' The review text is regenerated so it shows the new copy mode.
       ReviewSettings.Generate()

@@ -370,7 +370,7 @@ Friend Class Settings
     Private Sub RemoveFromExplorerShell()
 
         Try
-            FW.Shell.RemoveFromExplorerShell("FileSieve", FW.Shell.ExplorerClass.AllFiles, FW.Shell.ExplorerShellOptions.None)
+            FW.Shell.RemoveFromExplorerShell("FileSieve", FW.Shell.ExplorerClass.AllFiles, AppSettings.Advanced.WindowShellFolderOptions)
 
         Catch ex As MissingMethodException
             If App.Message("FileSieve requires version 4.8 or higher of the Microsoft .NET Framework.||" &

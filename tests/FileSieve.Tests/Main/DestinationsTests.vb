@@ -37,4 +37,31 @@ Public Class DestinationsTests
     End Using
   End Sub
 
+  <Fact>
+  Public Sub TheDestinationsListIsExportedToAFileAndImportedBack()
+    Using scratch As New ScratchProfile("Mirror List Test")
+      Dim mirror As String = Directory.CreateDirectory(Path.Combine(scratch.Folder, "mirror")).FullName
+      Dim list As String = Path.Combine(scratch.Folder, "mirrors.fsd")
+      Common.Features._multipleDestinations = True
+      Try
+        Dim window As FS.Main.Forms.Destinations = Screens.Opened(Of FS.Main.Forms.Destinations)(Sub() Screens.ClickLink(Common.Forms.Main.lnkDestination_MultipleDestinations))
+        TestApp.OnUi(Sub()
+                       window.tbrDestinations_Add.PerformClick()
+                       window.txtProperties_Path.Text = mirror
+                     End Sub)
+        ScratchProfile.AnswerFileDialog(list, Sub() window.tbrDestinations_Export.PerformClick())
+        Assert.Contains(mirror.Replace("\", "\\"), File.ReadAllText(list))
+
+        TestApp.OnUi(Sub() window.tbrDestinations_Remove.PerformClick())
+        ScratchProfile.AnswerFileDialog(list, Sub() window.tbrDestinations_Import.PerformClick())
+        TestApp.OnUi(Sub() window.graFooter.Button1.PerformClick())
+        Screens.Settle()
+
+        Assert.Equal(mirror, scratch.Profile.Destinations.Single().Path)
+      Finally
+        Common.Features._multipleDestinations = False
+      End Try
+    End Using
+  End Sub
+
 End Class

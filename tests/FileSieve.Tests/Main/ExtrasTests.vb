@@ -145,8 +145,9 @@ Public Class ExtrasTests
       Assert.NotEqual(33, Startup.AppSettings.Theme.Banner_GradientAngle)
     Finally
       TestApp.OnUi(Sub() editor.Close())
-      Assert.Null(Common.Forms.InterfaceEditor)
+      Startup.AppSettings.Theme.Banner_GradientAngle = angle
     End Try
+    Assert.Null(Common.Forms.InterfaceEditor)
   End Sub
 
   <Fact>

@@ -17,6 +17,16 @@ Public Class OverwriteRulesTests
         ScratchProfile.Run()
         File.WriteAllText(Path.Combine(scratch.Source, "a.txt"), "second, longer")
 
+        ' Same name and a different size: not a duplicate, so the rules decide.
+        TestApp.OnUi(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_Options.Enabled = True)
+        Dim options As FS.Main.Forms.OverwriteRulesOptions = Screens.Opened(Of FS.Main.Forms.OverwriteRulesOptions)(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_Options.PerformClick())
+        TestApp.OnUi(Sub()
+                       options.radCompareMetadata.Checked = True
+                       options.chkCompareMetadata_FileName.Checked = True
+                       options.chkCompareMetadata_FileSize.Checked = True
+                       options.graFooter.Button2.PerformClick()
+                     End Sub)
+        Screens.Settle()
         TestApp.OnUi(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_RuleEditor.Enabled = True)
         Dim editor As FS.Main.Forms.OverwriteRulesEditor = Screens.Opened(Of FS.Main.Forms.OverwriteRulesEditor)(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_RuleEditor.PerformClick())
         TestApp.OnUi(Sub()
@@ -35,7 +45,10 @@ Public Class OverwriteRulesTests
         Assert.Equal({"first", "second, longer"}, copies.Select(Function(f) File.ReadAllText(f)).OrderBy(Function(t) t).ToArray())
         Assert.Contains(copies, Function(f) Path.GetFileName(f) = "a.txt")
       Finally
-        TestApp.OnUi(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_RuleEditor.Enabled = False)
+        TestApp.OnUi(Sub()
+                       Common.Forms.Main.cmdDestination_OverwriteRules_RuleEditor.Enabled = False
+                       Common.Forms.Main.cmdDestination_OverwriteRules_Options.Enabled = False
+                     End Sub)
         Common.Features._overwriteRules = False
       End Try
     End Using

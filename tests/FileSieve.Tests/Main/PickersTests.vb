@@ -21,7 +21,7 @@ Public Class PickersTests
     Dim before As ProfileMethodData = Core.Profiles.Active.ActiveMethod
     Dim folder As String = "_noext_" & Guid.NewGuid().ToString("N").Substring(0, 6)
     Try
-      Dim picker As FS.Main.Forms.Methods = Screens.Opened(Of FS.Main.Forms.Methods)(Sub() Common.Forms.Main.cmdOptions_Method.PerformClick())
+      Dim picker As FS.Main.Forms.Methods = Screens.Opened(Of FS.Main.Forms.Methods)(Sub() Screens.ClickOnPanel(FS.Plugins.Enumerations.Panels.Options, Common.Forms.Main.cmdOptions_Method))
       TestApp.OnUi(Sub()
                      For Each li As ListViewItem In picker.lvwMethods.Items
                        li.Selected = li.Tag Is extension
@@ -49,7 +49,7 @@ Public Class PickersTests
     Dim extension As FW.AppFramework.Plugins.Plugin = TestApp.Plugin("Method.Extension")
     Dim before As ProfileMethodData = Core.Profiles.Active.ActiveMethod
     Try
-      Dim picker As FS.Main.Forms.Methods = Screens.Opened(Of FS.Main.Forms.Methods)(Sub() Common.Forms.Main.cmdOptions_Method.PerformClick())
+      Dim picker As FS.Main.Forms.Methods = Screens.Opened(Of FS.Main.Forms.Methods)(Sub() Screens.ClickOnPanel(FS.Plugins.Enumerations.Panels.Options, Common.Forms.Main.cmdOptions_Method))
       TestApp.OnUi(Sub()
                      For Each li As ListViewItem In picker.lvwMethods.Items
                        li.Selected = li.Tag Is extension
@@ -62,7 +62,7 @@ Public Class PickersTests
                      details.Close()
                    End Sub)
       Screens.Settle()
-      TestApp.OnUi(Sub() picker.graFooter.Button2.PerformClick())
+      TestApp.OnUi(Sub() picker.Close())
       Screens.Settle()
 
       Assert.Contains(extension.Name, shown)
@@ -80,7 +80,7 @@ Public Class PickersTests
     Dim casing As FW.AppFramework.Plugins.Plugin = TestApp.Plugin("Modifier.Casing")
     Dim word As String = "lowerme" & Guid.NewGuid().ToString("N").Substring(0, 6)
     Try
-      Dim picker As FS.Main.Forms.Modifiers = Screens.Opened(Of FS.Main.Forms.Modifiers)(Sub() Common.Forms.Main.cmdOptions_Modifiers.PerformClick())
+      Dim picker As FS.Main.Forms.Modifiers = Screens.Opened(Of FS.Main.Forms.Modifiers)(Sub() Screens.ClickOnPanel(FS.Plugins.Enumerations.Panels.Options, Common.Forms.Main.cmdOptions_Modifiers))
       TestApp.OnUi(Sub()
                      For Each li As ListViewItem In picker.lvwModifiers.Items
                        If li.Tag Is casing Then
@@ -153,13 +153,19 @@ Public Class PickersTests
   End Sub
 
   <Fact>
-  Public Sub TheMissingPluginsWindowOpensFromTheNoPluginsButtonAndCloses()
+  Public Sub TheMissingPluginsWindowCountsThePluginDllsInThePluginsFolder()
     TestApp.Instance()
-    Dim form As FS.Main.Forms.MissingPlugins = Screens.Opened(Of FS.Main.Forms.MissingPlugins)(Sub() Common.Forms.Main.cmdIntroduction_NoPluginsFound.PerformClick())
-    Dim closed As Boolean
-    TestApp.OnUi(Sub() form.graFooter.Button1.PerformClick())
+    Dim dlls As Integer = IO.Directory.GetFiles(TestApp.PluginsFolder, "*.dll", SearchOption.AllDirectories).Count(Function(f) Text.RegularExpressions.Regex.IsMatch(Path.GetFileName(f), "^(Pack|Plugin|Method|Modifier)\..+\.dll$"))
+    Dim form As FS.Main.Forms.MissingPlugins = Screens.Opened(Of FS.Main.Forms.MissingPlugins)(Sub() Common.Forms.ShowMissingPluginsWindow())
+    Dim shown As String = Nothing, closed As Boolean
+    TestApp.OnUi(Sub()
+                   shown = form.labDoesAppDataPluginsLocationHasPlugins.Text
+                   form.graFooter.Button1.PerformClick()
+                 End Sub)
     Screens.Settle()
     TestApp.OnUi(Sub() closed = Not form.Visible)
+
+    Assert.Contains($"There appears to be {dlls} plugin DLLs found.", shown)
     Assert.True(closed)
   End Sub
 

@@ -37,6 +37,8 @@ Friend NotInheritable Class ScratchProfile
     Switch(made)
     TestApp.OnUi(Sub()
                    Core.Profiles.AddSourceItem(Source, True)
+                   ' A pattern that matches every file, as Review settings offers for an item without one.
+                   Core.Profiles.Active.SourceItems(0).RegexPatterns.Add(New RegexPattern)
                    FS.Main.Automation.Commands.SetMethod(TestApp.Plugin("Method.Extension").Guid)
                    Core.Profiles.Save()
                    Core.Profiles.DisplayActive()
@@ -93,10 +95,35 @@ Friend NotInheritable Class ScratchProfile
     End Using
   End Sub
 
+  ''' <summary>Answers the file dialog that <paramref name="open"/> shows with a file name, as the user types it and clicks Open/Save.</summary>
+  Friend Shared Sub AnswerFileDialog(fileName As String, open As Action)
+    Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+    Common.Forms.Main.BeginInvoke(open)
+    Dim waited As Stopwatch = Stopwatch.StartNew()
+    Dim dialog As FileDialog = Nothing
+    Do
+      TestApp.OnUi(Sub()
+                     Dim shown As Form = Application.OpenForms.OfType(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso f.GetType().Name = "DialogForm")
+                     If shown IsNot Nothing Then dialog = TryCast(shown.GetType().GetField("owner", flags).GetValue(shown), FileDialog)
+                   End Sub)
+      If dialog IsNot Nothing Then Exit Do
+      If waited.Elapsed.TotalSeconds > 30 Then Throw New TimeoutException("The file dialog did not open.")
+      Thread.Sleep(50)
+    Loop
+    TestApp.OnUi(Sub()
+                   DirectCast(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dialog), ComboBox).Text = fileName
+                   DirectCast(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dialog), Button).PerformClick()
+                 End Sub)
+    Screens.Settle()
+  End Sub
+
   Public Sub Dispose() Implements IDisposable.Dispose
+    ' What the run does after it has finished (the window's last update) is let through first.
+    Threading.Thread.Sleep(500)
+    Screens.Settle()
     Switch(Original)
     TestApp.OnUi(Sub()
-                   Profile.Delete(False)
+                   File.Delete(Profile.FileName)
                    Core.Profiles.List.Remove(Profile)
                    Core.Profiles.Display(Common.Forms.Main.cboSourceItems_Profile)
                  End Sub)

@@ -87,6 +87,7 @@ Namespace MainProgram
       Assert.Equal(4, Tree(_source).Length)
       Assert.Equal(4L, Core.Process.Statistics.FileProgressCurrent)
       Assert.Equal(4L, Core.Process.Statistics.AddedItems)
+      Assert.Equal(3, Core.Process.Statistics.CreatedFolders)
       Assert.Equal(0L, Core.Process.Statistics.ErroredItems)
     End Sub
 
@@ -114,23 +115,39 @@ Namespace MainProgram
       Assert.Equal({"a.txt", "b.png"}, Tree(_source))
       Assert.Equal(2, Core.Simulation.List.Count)
       Assert.True(SpinWait.SpinUntil(Function() Common.Forms.Simulation IsNot Nothing AndAlso Common.Forms.Simulation.Visible, 10000))
-      Dim rows As Integer
+      Dim folders As String() = Nothing
       TestApp.OnUi(Sub()
-                     rows = Common.Forms.Simulation.Controls.Find("lvwFiles", True).OfType(Of ListView).Sum(Function(l) l.Items.Count)
+                     Dim tree As TreeView = Common.Forms.Simulation.Controls.Find("tvwFolders", True).OfType(Of TreeView).Single()
+                     folders = tree.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Name).OrderBy(Function(n) n).ToArray()
                      Common.Forms.Simulation.Close()
                    End Sub)
-      Assert.Equal(2, rows)
+      Assert.Equal({"png", "txt"}, folders)
     End Sub
 
     <Fact>
-    Public Sub AnExistingTargetIsRenamedByTheOverwriteRule()
+    Public Sub AnExistingTargetWithTheSameNameIsADuplicateAndIsSkipped()
       MakeFiles("report.txt")
       Directory.CreateDirectory(Path.Combine(_destination, "txt"))
       System.IO.File.WriteAllText(Path.Combine(_destination, "txt", "report.txt"), "older")
       Run(NewProfile(Profile.CopyModes.Copy))
 
-      Assert.Equal({"txt/report (1).txt", "txt/report.txt"}, Tree(_destination))
+      Assert.Equal({"txt/report.txt"}, Tree(_destination))
       Assert.Equal("older", System.IO.File.ReadAllText(Path.Combine(_destination, "txt", "report.txt")))
+      Assert.Equal(1L, Core.Process.Statistics.SkippedItems)
+    End Sub
+
+    <Fact>
+    Public Sub AnExistingTargetOfAnotherSizeIsReplacedByTheOverwriteRule()
+      MakeFiles("report.txt")
+      Directory.CreateDirectory(Path.Combine(_destination, "txt"))
+      System.IO.File.WriteAllText(Path.Combine(_destination, "txt", "report.txt"), "older")
+      Dim profile As Profile = NewProfile(Profile.CopyModes.Copy)
+      profile.OverwriteOptions.ComparisonMetadataFields = ProfileClasses.OverwriteOptionsClass.ComparisonFields.FileName Or ProfileClasses.OverwriteOptionsClass.ComparisonFields.FileSize
+      profile.OverwriteRules(0).Action = Rule.Actions.Overwrite
+      Run(profile)
+
+      Assert.Equal("report.txt", System.IO.File.ReadAllText(Path.Combine(_destination, "txt", "report.txt")))
+      Assert.Equal(0L, Core.Process.Statistics.SkippedItems)
     End Sub
 
     <Fact>
@@ -141,6 +158,55 @@ Namespace MainProgram
       Run(NewProfile(Profile.CopyModes.Copy), whileRunning:=Sub() AnswerFreeEditionMessage())
 
       Assert.Equal(200, Tree(_destination).Length)
+    End Sub
+
+    <Fact>
+    Public Sub DeleteModeChosenOnTheOptionsPanelDeletesTheMatchedSourcesWithTheFeature()
+      MakeFiles("report.txt", "photo.jpg")
+      Dim profile As Profile = NewProfile(Profile.CopyModes.Copy)
+      profile.DeleteCopyModeToRecycleBin = False
+      Common.Features._deleteCopyMode = True
+      Try
+        TestApp.OnUi(Sub()
+                       Dim previous As Profile = Core.Profiles.Active
+                       Core.Profiles.Active = profile
+                       Common.Forms.Main.radOptions_CopyMode_Delete.Enabled = Common.Features.DeleteCopyMode
+                       Common.Forms.Main.radOptions_CopyMode_Delete.Checked = True
+                       Core.Profiles.Active = previous
+                     End Sub)
+        Assert.Equal(Profile.CopyModes.Delete, profile.CopyMode)
+        Run(profile)
+      Finally
+        Common.Features._deleteCopyMode = False
+        TestApp.OnUi(Sub() Common.Forms.Main.radOptions_CopyMode_Delete.Enabled = Common.Features.DeleteCopyMode)
+      End Try
+
+      Assert.Empty(Tree(_source))
+      Assert.False(Directory.Exists(_destination))
+      Assert.Equal(2L, Core.Process.Statistics.DeletedItems)
+    End Sub
+
+    <Fact>
+    Public Sub StopPressedRightAfterStartEndsTheRunBeforeAnyFileIsTouched()
+      MakeFiles("report.txt", "photo.jpg")
+      TestApp.Instance()
+      Dim previous As Profile = Core.Profiles.Active
+      Try
+        TestApp.OnUi(Sub()
+                       Core.Profiles.Active = NewProfile(Profile.CopyModes.Move)
+                       Common.Gui.ShowPanel(Enumerations.Panels.ReviewSettings)
+                       Common.Forms.Main.cmdReviewSettings_Start.PerformClick()
+                       Common.Forms.Main.cmdProcessing_Stop.PerformClick()
+                     End Sub)
+        ' The stop empties the pre-scan, so the run ends as "No items found for processing. Aborted.".
+        Assert.True(SpinWait.SpinUntil(Function() If(Core.Process.Statistics.Status, "").EndsWith("Aborted."), 30000), Core.Process.Statistics.Status)
+        Assert.True(SpinWait.SpinUntil(Function() Not Core.Process.IsSieving, 5000))
+      Finally
+        TestApp.OnUi(Sub() Core.Profiles.Active = previous)
+      End Try
+
+      Assert.Equal({"photo.jpg", "report.txt"}, Tree(_source))
+      Assert.False(Directory.Exists(_destination))
     End Sub
 
     ''' <summary>The run tells the user once that the Free edition stops at 200 items; answers No.</summary>

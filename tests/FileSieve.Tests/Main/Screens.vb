@@ -10,10 +10,36 @@ Friend Module Screens
 
   ''' <summary>Runs <paramref name="open"/> on the UI thread without waiting (a modal dialog keeps it busy) and returns the window of type T it opened.</summary>
   Friend Function Opened(Of T As Form)(open As Action) As T
-    TestApp.Instance()
-    Common.Forms.Main.BeginInvoke(open)
+    Ready()
+    _failed = Nothing
+    Common.Forms.Main.BeginInvoke(Guarded(open))
     Return WaitFor(Of T)()
   End Function
+
+  Private _failed As Exception
+
+  ''' <summary>What the opening call threw, kept for the test instead of the program's error window.</summary>
+  Private Function Guarded(open As Action) As Action
+    Return Sub()
+             Try
+               open()
+             Catch ex As Exception
+               _failed = ex
+             End Try
+           End Sub
+  End Function
+
+  ''' <summary>
+  ''' Waits until the main window's start-up timers have run (the account service is made 350 ms
+  ''' after the window shows), as they have by the time a user reaches a menu.
+  ''' </summary>
+  Private Sub Ready()
+    TestApp.Instance()
+    Dim waited As Stopwatch = Stopwatch.StartNew()
+    Do While Common.Account.Service Is Nothing AndAlso waited.Elapsed.TotalSeconds < 30
+      Thread.Sleep(50)
+    Loop
+  End Sub
 
   ''' <summary>The visible window of type T, once it is shown.</summary>
   Friend Function WaitFor(Of T As Form)() As T
@@ -26,6 +52,7 @@ Friend Module Screens
         TestApp.OnUi(Sub() Application.DoEvents())
         Return found
       End If
+      If _failed IsNot Nothing Then Throw New InvalidOperationException(GetType(T).Name & " failed to open.", _failed)
       If waited.Elapsed.TotalSeconds > 30 Then Throw New TimeoutException(GetType(T).Name & " did not open.")
       Thread.Sleep(50)
     Loop
@@ -33,8 +60,9 @@ Friend Module Screens
 
   ''' <summary>Like <see cref="Opened"/>, for a window whose class the tests can't name (FS.Plugins' Friend dialogs).</summary>
   Friend Function OpenedNamed(typeName As String, open As Action) As Form
-    TestApp.Instance()
-    Common.Forms.Main.BeginInvoke(open)
+    Ready()
+    _failed = Nothing
+    Common.Forms.Main.BeginInvoke(Guarded(open))
     Dim waited As Stopwatch = Stopwatch.StartNew()
     Do
       Dim found As Form = Nothing
@@ -43,6 +71,7 @@ Friend Module Screens
         TestApp.OnUi(Sub() Application.DoEvents())
         Return found
       End If
+      If _failed IsNot Nothing Then Throw New InvalidOperationException(typeName & " failed to open.", _failed)
       If waited.Elapsed.TotalSeconds > 30 Then Throw New TimeoutException(typeName & " did not open.")
       Thread.Sleep(50)
     Loop
@@ -66,6 +95,12 @@ Friend Module Screens
   Friend Sub PressKey(key As Keys)
     Dim main As Form = Common.Forms.Main
     GetType(Control).GetMethod("OnKeyUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(main, {New KeyEventArgs(key)})
+  End Sub
+
+  ''' <summary>Shows a panel of the main window (Step 1..5) and clicks a button on it, as the user does.</summary>
+  Friend Sub ClickOnPanel(panel As FS.Plugins.Enumerations.Panels, button As Button)
+    Common.Gui.ShowPanel(panel)
+    button.PerformClick()
   End Sub
 
   ''' <summary>Clicks a link label, as the user does.</summary>

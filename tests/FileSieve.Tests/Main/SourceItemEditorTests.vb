@@ -93,6 +93,11 @@ Public Class SourceItemEditorTests
                      editor.tbrSearch_List_Add.PerformClick()
                      editor.radSearchRules_Type_Ignore.Checked = True
                      editor.txtSearchRules_Regex.Text = "\.txt$"
+                     ' Immediate rules: the first rule that matches a file decides, so an ignore
+                     ' rule is followed by a rule that lets the rest through.
+                     editor.tbrSearch_List_Add.PerformClick()
+                     editor.radSearchRules_Type_Search.Checked = True
+                     editor.txtSearchRules_Regex.Text = ".*"
                      Screens.ClickLink(editor.lnkPreview_Refresh)
                      preview = String.Join("|", editor.tvwPreview_Files.Nodes.Cast(Of TreeNode).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode).Concat(n.Nodes.Cast(Of TreeNode).SelectMany(Function(c) c.Nodes.Cast(Of TreeNode)))).Select(Function(n) n.Text))
                      editor.graFooter.Button1.PerformClick()
@@ -101,7 +106,7 @@ Public Class SourceItemEditorTests
 
       Assert.Contains("drop.log", preview)
       Assert.DoesNotContain("keep.txt", preview)
-      Assert.Equal(RegexPattern.RegexPatternTypes.Ignore, Assert.Single(item.RegexPatterns).PatternType)
+      Assert.Equal({RegexPattern.RegexPatternTypes.Ignore, RegexPattern.RegexPatternTypes.Allow}, item.RegexPatterns.Select(Function(r) r.PatternType).ToArray())
     Finally
       If item IsNot Nothing Then RemoveSourceItem(item, folder)
     End Try

@@ -32,6 +32,8 @@ Public Class TriggersTests
 
         Assert.True(scratch.Profile.Triggers.Single().IsRunning)
         Assert.Contains(watched.Replace("\", "\\"), File.ReadAllText(scratch.Profile.FileName))
+        ' Read back from the file (as at the next start), the trigger keeps its own settings.
+        Assert.Equal(watched, DirectCast(FS.Plugins.Profile.Load(scratch.Profile.FileName).Triggers.Single().TriggerSettings, DirectoryWatcherTriggerSettings).Watchers.Single().Path)
 
         ScratchProfile.WaitForRuns(Sub() File.WriteAllText(Path.Combine(watched, "landed.txt"), "x"))
 

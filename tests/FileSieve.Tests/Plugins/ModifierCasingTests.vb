@@ -59,7 +59,7 @@ Namespace ModifierPlugins
                      Try
                        Assert.Equal("UPPER CASE", Child(Of ComboBox)(editor, "cboFilename").Text)
                        Assert.Equal("- no change -", Child(Of ComboBox)(editor, "cboPath").Text)
-                       Assert.Equal("WRONG", Child(Of TextBox)(editor, "txtForceLower").Text)
+                       Assert.Equal("mp3", Child(Of TextBox)(editor, "txtForceLower").Text)
 
                        Child(Of ComboBox)(editor, "cboExtension").SelectedIndex = 3
                        Child(Of TextBox)(editor, "txtForceUpper").Text = "Song"

@@ -1,0 +1,32 @@
+Imports FS.Main
+Imports Xunit
+
+''' <summary>
+''' The main window's links and keys that open the framework's windows.
+''' </summary>
+Public Class MenuLinksTests
+
+  <Fact>
+  Public Sub TheBackupAndRestoreLinkOpensTheBackupRestoreWindow()
+    TestApp.Instance()
+    Dim enabled As Boolean
+    TestApp.OnUi(Sub() enabled = Common.Forms.Main.lnkIntroduction_BackupRestore.Enabled)
+    Dim form As FW.AppFramework.Forms.BackupRestore = Screens.Opened(Of FW.AppFramework.Forms.BackupRestore)(Sub() Screens.ClickLink(Common.Forms.Main.lnkIntroduction_BackupRestore))
+    TestApp.OnUi(Sub() form.Close())
+    Screens.Settle()
+
+    Assert.True(enabled)
+  End Sub
+
+  <Fact>
+  Public Sub F12OpensTheLog()
+    Dim app As FW.AppFramework.App = TestApp.Instance()
+    Dim log As FW.AppFramework.Forms.Logging = Screens.Opened(Of FW.AppFramework.Forms.Logging)(Sub() Screens.PressKey(Keys.F12))
+    Try
+      Assert.Same(log, app.LoggingForm)
+    Finally
+      TestApp.OnUi(Sub() log.Close())
+    End Try
+  End Sub
+
+End Class

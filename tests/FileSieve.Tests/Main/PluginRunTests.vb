@@ -1,0 +1,291 @@
+Imports System.IO
+Imports System.Threading
+Imports System.Windows.Forms
+Imports FS.Main
+Imports FS.Plugins
+Imports SixLabors.ImageSharp
+Imports SixLabors.ImageSharp.Metadata.Profiles.Exif
+Imports SixLabors.ImageSharp.PixelFormats
+Imports Xunit
+
+Namespace MainProgram
+
+  ''' <summary>
+  ''' Each plugin loaded by the running program does its job in a real run: a profile with the plugin
+  ''' (Modifiers after Method.Extension), Copy through Review Settings -> Start Processing (Core.Process),
+  ''' and the destination tree the plugin promises.
+  ''' </summary>
+  Public Class PluginRunTests
+    Implements IDisposable
+
+    Private ReadOnly _root As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "fs_plugrun_" & Guid.NewGuid.ToString("N"))).FullName
+    Private ReadOnly _source As String = Directory.CreateDirectory(Path.Combine(_root, "source")).FullName
+    Private ReadOnly _destination As String = Path.Combine(_root, "dest")
+
+    Private Function MakeFile(name As String, Optional content As String = Nothing) As String
+      Dim file As String = Path.Combine(_source, name)
+      Directory.CreateDirectory(Path.GetDirectoryName(file))
+      System.IO.File.WriteAllText(file, If(content, name))
+      Return file
+    End Function
+
+    ''' <summary>A small JPEG taken "2021:07:04 13:05:22" by a "Cam X" (as MethodExifTests makes it).</summary>
+    Private Function MakePhoto(fileName As String) As String
+      Dim file = Path.Combine(_source, fileName)
+      Using image As New Image(Of Rgba32)(8, 6)
+        image.Metadata.ExifProfile = New ExifProfile()
+        image.Metadata.ExifProfile.SetValue(ExifTag.DateTimeDigitized, "2021:07:04 13:05:22")
+        image.Metadata.ExifProfile.SetValue(ExifTag.Model, "Cam X")
+        image.SaveAsJpeg(file)
+      End Using
+      Return file
+    End Function
+
+    ''' <summary>A short silent MP3 tagged with TagLib (as MethodTagTests makes it).</summary>
+    Private Function MakeSong(fileName As String, ParamArray genres As String()) As String
+      Dim file = Path.Combine(_source, fileName)
+      Dim frame(416) As Byte
+      frame(0) = &HFF : frame(1) = &HFB : frame(2) = &H90 : frame(3) = &H0
+      Using stream = System.IO.File.Create(file)
+        For i = 1 To 20
+          stream.Write(frame, 0, frame.Length)
+        Next
+      End Using
+      Using song = TagLib.File.Create(file)
+        song.Tag.Album = "Gold"
+        song.Tag.Performers = {"Ann", "Bob"}
+        song.Tag.Genres = genres
+        song.Tag.Year = 1999
+        song.Tag.Track = 3
+        song.Save()
+      End Using
+      Return file
+    End Function
+
+    ''' <summary>Builds a checksum database of <paramref name="folder"/> with Method.Checksum's editor (as MethodChecksumTests does).</summary>
+    Private Function CreateChecksumDatabase(settings As Object, folder As String) As String
+      Dim database = Path.Combine(_root, "known.fcd")
+      TestApp.OnUi(Sub()
+                     Dim editor = HostEditor("Method.Checksum", settings)
+                     Try
+                       Child(Of TextBox)(editor, "txtCreateDatabase_Database").Text = database
+                       Child(Of TextBox)(editor, "txtCreateDatabase_SourceFolder").Text = folder
+                       Assert.True(Child(Of FW.Forms.Controls.ComboBoxEx)(editor, "cboCreateDatabase_HashType").SelectItemByData([Enum].Parse(settings.CreateDatabaseHashType.GetType, "Sha1")))
+                       Child(Of Button)(editor, "cmdCreateDatabase_Create").PerformClick()
+                       Dim until = Date.Now.AddSeconds(20)
+                       Do
+                         Application.DoEvents()
+                       Loop Until editor.Enabled OrElse Date.Now > until
+                       Assert.Equal("Created!", Child(Of Label)(editor, "labCreateDatabase_Status").Text)
+                     Finally
+                       CloseEditor(editor)
+                     End Try
+                   End Sub)
+      Return database
+    End Function
+
+    ''' <summary>A profile over the source folder with the Method and optional Modifier, as the Options panel's windows set it up.</summary>
+    Private Function NewProfile(method As String, methodSettings As Object, Optional modifier As String = Nothing, Optional modifierSettings As Object = Nothing) As Profile
+      Dim profile As Profile = Profile.CreateDefault(Path.Combine(_root, "profiles"), "Plugin run test")
+      Dim source As New SourceItem(_source)
+      source.RegexPatterns.Add(New RegexPattern())
+      profile.SourceItems.Add(source)
+      profile.Destination = _destination
+      profile.CopyMode = Profile.CopyModes.Copy
+
+      Dim methodData As New ProfileMethodData With {.Method = TestApp.Plugin(method), .MethodSettings = methodSettings}
+      profile.Methods.Add(methodData)
+      profile.ActiveMethod = methodData
+
+      If modifier IsNot Nothing Then
+        Dim modifierData As New ProfileModifierData With {.Modifier = TestApp.Plugin(modifier), .ModifierSettings = modifierSettings}
+        profile.Modifiers.Add(modifierData)
+        profile.ActiveModifiers.Add(modifierData)
+      End If
+      Return profile
+    End Function
+
+    Private Shared Function NewSettings(assemblyName As String) As Object
+      Return Activator.CreateInstance(TestApp.Plugin(assemblyName).IPluginFS.Settings.GetType)
+    End Function
+
+    ''' <summary>Makes the profile active, presses Start Processing on the Review Settings panel and waits for the run to end; the previous profile is active again afterwards.</summary>
+    Private Sub Run(profile As Profile)
+      TestApp.Instance()
+      Dim finished As New ManualResetEventSlim(False)
+      Dim handler As New Core.Process.ProcessingFinishedEventHandler(Sub(s, e) finished.Set())
+      AddHandler Core.Process.ProcessingFinished, handler
+      Dim previous As Profile = Core.Profiles.Active
+      Try
+        TestApp.OnUi(Sub()
+                       Core.Profiles.Active = profile
+                       Common.Gui.ShowPanel(Enumerations.Panels.ReviewSettings)
+                       Common.Forms.Main.cmdReviewSettings_Start.PerformClick()
+                     End Sub)
+        Assert.True(finished.Wait(TimeSpan.FromSeconds(60)), "The run did not finish.")
+        SpinWait.SpinUntil(Function() Not Core.Process.IsSieving, 5000)
+      Finally
+        RemoveHandler Core.Process.ProcessingFinished, handler
+        TestApp.OnUi(Sub() Core.Profiles.Active = previous)
+      End Try
+    End Sub
+
+    Private Function Tree(folder As String) As String()
+      If Not Directory.Exists(folder) Then Return {}
+      Return Directory.GetFiles(folder, "*", SearchOption.AllDirectories).Select(Function(f) f.Substring(folder.Length + 1).Replace("\", "/")).OrderBy(Function(f) f, StringComparer.Ordinal).ToArray()
+    End Function
+
+    <Theory>
+    <InlineData("Method.Attributes")>
+    <InlineData("Method.BatchedAtoZ")>
+    <InlineData("Method.Checksum")>
+    <InlineData("Method.Classification")>
+    <InlineData("Method.DateStamp")>
+    <InlineData("Method.Delimiter")>
+    <InlineData("Method.Exif")>
+    <InlineData("Method.Extension")>
+    <InlineData("Method.FindReplace")>
+    <InlineData("Method.ParentRename")>
+    <InlineData("Method.StandardAtoZ")>
+    <InlineData("Method.Substring")>
+    <InlineData("Method.Tag")>
+    <InlineData("Modifier.Attributes")>
+    <InlineData("Modifier.Casing")>
+    <InlineData("Modifier.DateStamp")>
+    <InlineData("Modifier.FindReplace")>
+    Public Sub ThePluginSortsTheFilesInARunOfTheProgram(name As String)
+      Dim isModifier As Boolean = name.StartsWith("Modifier.")
+      Dim method As String = If(isModifier, "Method.Extension", name)
+      Dim s As Object = NewSettings(name)
+      Dim expected As String()
+      Dim check As Action = Nothing
+
+      Select Case name
+        Case "Method.Attributes"
+          System.IO.File.SetAttributes(MakeFile("locked.txt"), FileAttributes.ReadOnly)
+          MakeFile("plain.txt")
+          expected = {"ReadOnly/locked.txt", "plain.txt"}
+        Case "Method.BatchedAtoZ"
+          MakeFile("Apple.txt") : MakeFile("kiwi.txt") : MakeFile("7up.txt")
+          expected = {"0-9/7up.txt", "a-e/Apple.txt", "k-o/kiwi.txt"}
+        Case "Method.Checksum"
+          Dim known As String = Directory.CreateDirectory(Path.Combine(_root, "known")).FullName
+          Directory.CreateDirectory(Path.Combine(known, "Albums"))
+          System.IO.File.WriteAllText(Path.Combine(known, "Albums", "Intro.mp3"), "first song")
+          System.IO.File.WriteAllText(Path.Combine(known, "Cover.jpg"), "a cover")
+          s.DatabaseFile = CreateChecksumDatabase(s, known)
+          MakeFile("track01.mp3", "first song") : MakeFile("img.jpg", "a cover") : MakeFile("other.txt", "unknown")
+          expected = {"Albums/Intro.mp3", "Cover.jpg"}
+        Case "Method.Classification"
+          Dim assembly = TestApp.Plugin(name).IPluginFS.GetType.Assembly
+          Dim folderType As Type = assembly.GetType("Method.Classification.Folder")
+          Dim ruleType As Type = assembly.GetType("Method.Classification.Item")
+          Dim root As Object = Activator.CreateInstance(folderType, "<Root Destination>")
+          s.Folders.Add(root)
+          Dim images As Object = Activator.CreateInstance(folderType, "Images")
+          root.Folders.Add(images)
+          images.Items.Add(Activator.CreateInstance(ruleType, "Pictures", "\.(jpg|png)$", [Enum].ToObject(ruleType.GetNestedType("Fields"), 4)))
+          MakeFile("photo.jpg") : MakeFile("data.bin")
+          expected = {"Images/photo.jpg"}
+        Case "Method.DateStamp"
+          s.NameMask_NameMask = "%WRITTEN_YEAR%\%WRITTEN_MONTH%-%WRITTEN_DAY%"
+          s.NameMask_UseLeadingZeroes = True
+          System.IO.File.SetLastWriteTime(MakeFile("a.txt"), #3/5/2021 2:07:09 PM#)
+          System.IO.File.SetLastWriteTime(MakeFile("b.txt"), #12/24/2020 6:00:00 PM#)
+          expected = {"2020/12-24/b.txt", "2021/03-05/a.txt"}
+        Case "Method.Delimiter"
+          s.Delimiter = " - "
+          MakeFile("Artist - Song.mp3") : MakeFile("nodelimiter.mp3")
+          expected = {"Artist/Artist - Song.mp3"}
+        Case "Method.Exif"
+          s.NameMask = "%MODEL%\%DATETIMEDIGITIZED%"
+          s.DateFormat = "yyyy-MM-dd"
+          MakePhoto("IMG_1.jpg") : MakePhoto("IMG_2.jpg")
+          expected = {"Cam X/2021-07-04/IMG_1.jpg", "Cam X/2021-07-04/IMG_2.jpg"}
+        Case "Method.Extension"
+          MakeFile("report.txt") : MakeFile("photo.jpg")
+          expected = {"jpg/photo.jpg", "txt/report.txt"}
+        Case "Method.FindReplace"
+          Dim entry As Object = s.GetType().Assembly.CreateInstance("Method.FindReplace.Types.FindReplace")
+          entry.FileFindText = "(\d{4})_(\w+)\.txt$"
+          entry.PathReplaceText = "Reports\|1"
+          entry.FileReplaceText = "|2.txt"
+          entry.IsEnabled = True
+          s.FindReplaceEntries.Add(entry)
+          MakeFile("2024_sales.txt") : MakeFile("notes.txt")
+          expected = {"Reports/2024/sales.txt"}
+        Case "Method.ParentRename"
+          MakeFile(Path.Combine("Holiday", "IMG_0001.jpg"))
+          MakeFile(Path.Combine("Party", "DSC_7.png"))
+          expected = {"Holiday.jpg", "Party.png"}
+        Case "Method.StandardAtoZ"
+          MakeFile("apple.txt") : MakeFile("Zebra.txt") : MakeFile("7up.txt")
+          expected = {"#/7up.txt", "Z/Zebra.txt", "a/apple.txt"}
+        Case "Method.Substring"
+          s.CaptureMode = 4 ' FileName
+          s.StartIndex = 8
+          s.Length = 4
+          MakeFile("Invoice 2021-03.pdf") : MakeFile("Receipt 2019-11.pdf")
+          expected = {"2019/Receipt 2019-11.pdf", "2021/Invoice 2021-03.pdf"}
+        Case "Method.Tag"
+          MakeSong("song.mp3", "Rock", "Pop")
+          expected = {"Rock, Pop/Gold - Ann, Bob (1999)/song.mp3"}
+        Case "Modifier.Attributes"
+          s.IsReadOnly = [Enum].Parse(s.Archive.GetType, "Checked")
+          MakeFile("a.txt") : MakeFile("b.jpg")
+          expected = {"jpg/b.jpg", "txt/a.txt"}
+          check = Sub() Assert.True(System.IO.File.GetAttributes(Path.Combine(_destination, "txt", "a.txt")).HasFlag(FileAttributes.ReadOnly))
+        Case "Modifier.Casing"
+          s.PathCase = [Enum].Parse(s.PathCase.GetType, "UpperCase")
+          s.FilenameCase = [Enum].Parse(s.PathCase.GetType, "WordCase")
+          s.ExtensionCase = [Enum].Parse(s.PathCase.GetType, "LowerCase")
+          MakeFile("my best report.Txt") : MakeFile("old photo.JPG")
+          expected = {"JPG/Old Photo.jpg", "TXT/My Best Report.txt"}
+        Case "Modifier.DateStamp"
+          Dim fixedDate As New Date(2020, 12, 24, 18, 0, 0)
+          s.DateTimeMode = [Enum].Parse(s.DateTimeMode.GetType, "OverrideDateTime")
+          s.ChangeDateTime_LastCreatedValue = fixedDate
+          s.ChangeDateTime_LastWrittenValue = fixedDate
+          s.ChangeDateTime_LastAccessed = False
+          System.IO.File.SetLastWriteTime(MakeFile("photo.jpg"), New Date(2001, 2, 3, 4, 5, 6))
+          expected = {"jpg/photo.jpg"}
+          check = Sub() Assert.Equal(fixedDate, System.IO.File.GetLastWriteTime(Path.Combine(_destination, "jpg", "photo.jpg")))
+        Case "Modifier.FindReplace"
+          For Each rule In {({"_", " ", "FileName"}), ({"draft (\d+)", "final $1", "FileName"}), ({"^txt$", "Documents", "Path"})}
+            Dim entry As Object = s.GetType().Assembly.CreateInstance("Modifier.FindReplace.Types.FindReplace")
+            entry.Find = rule(0)
+            entry.Replace = rule(1)
+            entry.Field = [Enum].Parse(entry.Field.GetType, rule(2))
+            s.FindReplaceEntries.Add(entry)
+          Next
+          MakeFile("report_draft_2.txt") : MakeFile("photo_1.jpg")
+          expected = {"Documents/report final 2.txt", "jpg/photo 1.jpg"}
+        Case Else
+          Throw New ArgumentException(name)
+      End Select
+
+      If isModifier Then
+        Run(NewProfile(method, NewSettings(method), name, s))
+      Else
+        Run(NewProfile(method, s))
+      End If
+
+      Assert.Equal(expected, Tree(_destination))
+      Assert.Equal(0L, Core.Process.Statistics.ErroredItems)
+      If check IsNot Nothing Then check()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+      Try
+        For Each file As String In Directory.GetFiles(_root, "*", SearchOption.AllDirectories)
+          System.IO.File.SetAttributes(file, FileAttributes.Normal)
+        Next
+        Directory.Delete(_root, True)
+      Catch ex As IOException
+      Catch ex As UnauthorizedAccessException
+      End Try
+    End Sub
+
+  End Class
+
+End Namespace
