@@ -331,6 +331,7 @@ Namespace Automation
           Active.ActiveModifiers.Add(modifierData)
         End If
       Next
+      Active.UpdateModifierMetadata()
 
       Common.Forms.Main.labOptions_Modifiers.Text = If(Active.ActiveModifiers.Count > 0, GetModifiersAsString(), "- none -")
 

@@ -173,8 +173,8 @@ Namespace MainProgram
       Assert.Equal({casing}, _profile.ActiveModifiers.Select(Function(m) m.Modifier).ToArray())
 
       Assert.Equal(AutomationResults.Success, Command("clearmodifiers", Nothing))
+      Assert.Empty(_profile.ActiveModifiers)
       ' Only unknown names on a profile without modifiers: nothing active, a hard fail.
-      _profile.ActiveModifiers.Clear()
       Assert.Equal(AutomationResults.HardFail, Command("setmodifiers", "No Such Modifier"))
       AssertFails(AutomationResults.HardFail, 601, "setmodifiers", Nothing)
     End Sub

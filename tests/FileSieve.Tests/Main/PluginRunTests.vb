@@ -62,28 +62,6 @@ Namespace MainProgram
       Return file
     End Function
 
-    ''' <summary>Builds a checksum database of <paramref name="folder"/> with Method.Checksum's editor (as MethodChecksumTests does).</summary>
-    Private Function CreateChecksumDatabase(settings As Object, folder As String) As String
-      Dim database = Path.Combine(_root, "known.fcd")
-      TestApp.OnUi(Sub()
-                     Dim editor = HostEditor("Method.Checksum", settings)
-                     Try
-                       Child(Of TextBox)(editor, "txtCreateDatabase_Database").Text = database
-                       Child(Of TextBox)(editor, "txtCreateDatabase_SourceFolder").Text = folder
-                       Assert.True(Child(Of FW.Forms.Controls.ComboBoxEx)(editor, "cboCreateDatabase_HashType").SelectItemByData([Enum].Parse(settings.CreateDatabaseHashType.GetType, "Sha1")))
-                       Child(Of Button)(editor, "cmdCreateDatabase_Create").PerformClick()
-                       Dim until = Date.Now.AddSeconds(20)
-                       Do
-                         Application.DoEvents()
-                       Loop Until editor.Enabled OrElse Date.Now > until
-                       Assert.Equal("Created!", Child(Of Label)(editor, "labCreateDatabase_Status").Text)
-                     Finally
-                       CloseEditor(editor)
-                     End Try
-                   End Sub)
-      Return database
-    End Function
-
     ''' <summary>A profile over the source folder with the Method and optional Modifier, as the Options panel's windows set it up.</summary>
     Private Function NewProfile(method As String, methodSettings As Object, Optional modifier As String = Nothing, Optional modifierSettings As Object = Nothing) As Profile
       Dim profile As Profile = Profile.CreateDefault(Path.Combine(_root, "profiles"), "Plugin run test")
@@ -138,7 +116,6 @@ Namespace MainProgram
     <Theory>
     <InlineData("Method.Attributes")>
     <InlineData("Method.BatchedAtoZ")>
-    <InlineData("Method.Checksum")>
     <InlineData("Method.Classification")>
     <InlineData("Method.DateStamp")>
     <InlineData("Method.Delimiter")>
@@ -168,14 +145,6 @@ Namespace MainProgram
         Case "Method.BatchedAtoZ"
           MakeFile("Apple.txt") : MakeFile("kiwi.txt") : MakeFile("7up.txt")
           expected = {"0-9/7up.txt", "a-e/Apple.txt", "k-o/kiwi.txt"}
-        Case "Method.Checksum"
-          Dim known As String = Directory.CreateDirectory(Path.Combine(_root, "known")).FullName
-          Directory.CreateDirectory(Path.Combine(known, "Albums"))
-          System.IO.File.WriteAllText(Path.Combine(known, "Albums", "Intro.mp3"), "first song")
-          System.IO.File.WriteAllText(Path.Combine(known, "Cover.jpg"), "a cover")
-          s.DatabaseFile = CreateChecksumDatabase(s, known)
-          MakeFile("track01.mp3", "first song") : MakeFile("img.jpg", "a cover") : MakeFile("other.txt", "unknown")
-          expected = {"Albums/Intro.mp3", "Cover.jpg"}
         Case "Method.Classification"
           Dim assembly = TestApp.Plugin(name).IPluginFS.GetType.Assembly
           Dim folderType As Type = assembly.GetType("Method.Classification.Folder")

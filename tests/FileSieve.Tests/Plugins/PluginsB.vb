@@ -58,7 +58,6 @@ Friend Module PluginsB
     Dim window = TryCast(editor.FindForm, FS.Main.Forms.Modifiers)
     If window Is Nothing Then
       ReleaseEditor(editor)
-      FinaliseNow()
       Return
     End If
     Dim profile = FS.Main.Core.Profiles.Active
@@ -75,17 +74,6 @@ Friend Module PluginsB
     Dim guids = DirectCast(GetType(FS.Plugins.Profile).GetField("_activeModifierGuids", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(profile), List(Of String))
     guids.Clear()
     guids.AddRange(_previousModifierGuids)
-    FinaliseNow()
-  End Sub
-
-  ''' <summary>
-  ''' Finalises the fonts and images the closed window and its dialogs left while the UI thread
-  ''' waits here: libgdiplus/fontconfig are not thread-safe, and the finaliser thread freeing a font
-  ''' while the UI thread draws aborts the test host (double free in GdipDeleteFont).
-  ''' </summary>
-  Private Sub FinaliseNow()
-    GC.Collect()
-    GC.WaitForPendingFinalizers()
   End Sub
 
   ''' <summary>An editor's control by its designer name.</summary>

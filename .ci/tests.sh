@@ -1,0 +1,25 @@
+#!/usr/bin/env bash
+# Runs the test suite one test class at a time, each in a test host of its own (the tests start
+# FileSieve4.exe itself, once per host). Mono's libgdiplus/fontconfig can crash a host that has run
+# many forms; a class whose host aborted (no result) is run once more, a failed test is not.
+set -uo pipefail
+project=tests/FileSieve.Tests
+classes=$(dotnet test "$project" --no-build --list-tests 2>/dev/null | sed -n 's/^    FileSieve\.Tests\.//p' | sed 's/(.*//; s/\.[^.]*$//' | sort -u)
+passed=0; failed=0; broken=0
+for class in $classes; do
+  for try in 1 2; do
+    out=$(timeout 600 dotnet test "$project" --no-build --filter "FullyQualifiedName~FileSieve.Tests.$class." 2>&1)
+    line=$(grep -E '^(Passed|Failed)!' <<<"$out" | tail -1)
+    [ -n "$line" ] && break
+    echo "tests: $class: test host aborted (try $try)"
+  done
+  if [ -z "$line" ]; then
+    echo "$out" | tail -30; broken=$((broken + 1)); echo "tests: $class: no result"; continue
+  fi
+  p=$(sed -E 's/.*Passed: *([0-9]+).*/\1/' <<<"$line"); f=$(sed -E 's/.*Failed: *([0-9]+),.*/\1/' <<<"$line")
+  passed=$((passed + p)); failed=$((failed + f))
+  [ "$f" -gt 0 ] && grep -E '^\s+Failed |Error Message' -A3 <<<"$out"
+  echo "tests: $class: $p passed, $f failed"
+done
+echo "$passed passed, $((failed + broken)) failed"
+[ $failed -eq 0 ] && [ $broken -eq 0 ]
