@@ -14,15 +14,6 @@ Namespace MethodPlugins
 
     Private ReadOnly _source As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "fs_att_" & Guid.NewGuid.ToString("N"))).FullName
 
-    ''' <summary>The plugin with new settings, as the Methods window gives a profile that has none.</summary>
-    Private Function Fresh() As Interfaces.IPlugin
-      Dim container = TestApp.Plugin("Method.Attributes")
-      Dim plugin As Interfaces.IPlugin = PluginRun.Loaded("Method.Attributes")
-      container.Settings = Activator.CreateInstance(plugin.Settings.GetType)
-      plugin.Initialize(TestApp.Instance, TestApp.Instance.PluginHost, container, container.Settings, Nothing)
-      Return plugin
-    End Function
-
     ''' <summary>A file with the given attributes (a hidden file's name starts with a dot here).</summary>
     Private Function MakeFile(name As String, attributes As FileAttributes) As String
       Dim file As String = Path.Combine(_source, name)
@@ -37,7 +28,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub FolderIsNamedAfterTheAttributeSet()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.Attributes")
       Dim items = Run(plugin, MakeFile("locked.txt", FileAttributes.ReadOnly), MakeFile(".both", FileAttributes.ReadOnly Or FileAttributes.Hidden), MakeFile("plain.txt", FileAttributes.Normal))
 
       Assert.Equal("ReadOnly", items(0).NewFile.Path)
@@ -48,7 +39,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub AnOverrideNamesTheFolderOnlyWhenItsAttributeIsTheSoleOne()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.Attributes")
       plugin.Settings.ReadOnlyEnabled = True
       plugin.Settings.ReadOnly = "Locked"
       plugin.Settings.NormalEnabled = True
@@ -60,7 +51,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub AttributelessFilesAreIgnoredWhenSet()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.Attributes")
       plugin.Settings.IgnoreAttributelessItems = True
 
       Assert.False(Run(plugin, MakeFile("plain.txt", FileAttributes.Normal)).Single.IsProcessed)
@@ -68,7 +59,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub AnEnabledOverrideWithAnEmptyNameIsAnError()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.Attributes")
       Assert.Equal(ValidateResult.ValidateStatuses.OK, plugin.Validate(Nothing).Status)
 
       plugin.Settings.HiddenEnabled = True
@@ -79,7 +70,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub TheEditorEnablesTheNamesOfTheOverridesAndItsEditsAreUsedByTheNextRun()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.Attributes")
       plugin.Settings.NormalEnabled = True
       plugin.Settings.Normal = "Plain"
       ' The editor lives on the program's UI thread, in its Methods window.

@@ -14,15 +14,6 @@ Namespace MethodPlugins
 
     Private ReadOnly _source As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "fs_baz_" & Guid.NewGuid.ToString("N"))).FullName
 
-    ''' <summary>The plugin with new settings, as the Methods window gives a profile that has none.</summary>
-    Private Function Fresh() As Interfaces.IPlugin
-      Dim container = TestApp.Plugin("Method.BatchedAtoZ")
-      Dim plugin As Interfaces.IPlugin = PluginRun.Loaded("Method.BatchedAtoZ")
-      container.Settings = Activator.CreateInstance(plugin.Settings.GetType)
-      plugin.Initialize(TestApp.Instance, TestApp.Instance.PluginHost, container, container.Settings, Nothing)
-      Return plugin
-    End Function
-
     Private Function MakeFiles(ParamArray names As String()) As String()
       Return names.Select(Function(n)
                             Dim file As String = Path.Combine(_source, n)
@@ -41,7 +32,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub TheDefaultMappingsBatchByFirstCharacter()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.BatchedAtoZ")
       Dim items = PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, MakeFiles("Apple.txt", "kiwi.txt", "7up.txt", "_notes.txt"))
 
       Assert.Equal({"a-e", "k-o", "0-9", "_other"}, items.Select(Function(i) i.NewFile.Path))
@@ -50,7 +41,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub ExactCharactersComeBeforeTheLetterAndDigitWildcardsAndDisabledOrUnmatchedAreLeft()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.BatchedAtoZ")
       AddMapping(plugin, "?", "letters")
       AddMapping(plugin, ":", "digits")
       AddMapping(plugin, "z", "zed")
@@ -64,7 +55,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub TheFileLimitRollsOverIntoNumberedFoldersWhenSimulating()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.BatchedAtoZ")
       plugin.Settings.FileLimitCount = 2
       Dim items = PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, MakeFiles("a1", "a2", "a3", "a4", "a5", "f1"))
 
@@ -73,7 +64,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub TheFileLimitRollsOverPastTheFoldersOnDiskWhenCopying()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.BatchedAtoZ")
       plugin.Settings.FileLimitCount = 1
       plugin.Settings.FileLimitNamingMask = "{name} ({index})"
       Dim destination As String = Path.Combine(_source, "out")
@@ -96,24 +87,24 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub AnEmptyFirstCharacterAReservedPathOrAMergeLimitBelowTwoIsAnError()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.BatchedAtoZ")
       Assert.Equal(ValidateResult.ValidateStatuses.OK, plugin.Validate(Nothing).Status)
 
       AddMapping(plugin, "", "blank")
       Assert.Equal(ValidateResult.ValidateStatuses.Error, plugin.Validate(Nothing).Status)
 
-      plugin = Fresh()
+      plugin = PluginRun.Fresh("Method.BatchedAtoZ")
       AddMapping(plugin, "c", "CON")
       Assert.Equal(ValidateResult.ValidateStatuses.Error, plugin.Validate(Nothing).Status)
 
-      plugin = Fresh()
+      plugin = PluginRun.Fresh("Method.BatchedAtoZ")
       plugin.Settings.FolderMergeLimit = 1
       Assert.Equal(ValidateResult.ValidateStatuses.Error, plugin.Validate(Nothing).Status)
     End Sub
 
     <Fact>
     Public Sub TheEditorShowsTheMappingsAndItsSavedEditsAreUsedByTheNextRun()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.BatchedAtoZ")
       ' The editor lives on the program's UI thread, in its Methods window.
       TestApp.OnUi(Sub()
                      Dim editor = ShowEditor(plugin)
@@ -141,7 +132,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub TheEditorSavesTheMappingsToABamFileAndLoadsThemBack()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.BatchedAtoZ")
       Dim bam As String = Path.Combine(_source, "mine.bam")
       ' The editor lives on the program's UI thread, in its Methods window.
       TestApp.OnUi(Sub()

@@ -14,15 +14,6 @@ Namespace MethodPlugins
 
     Private ReadOnly _source As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "fs_dst_" & Guid.NewGuid.ToString("N"))).FullName
 
-    ''' <summary>The plugin with new settings, as the Methods window gives a profile that has none.</summary>
-    Private Function Fresh() As Interfaces.IPlugin
-      Dim container = TestApp.Plugin("Method.DateStamp")
-      Dim plugin As Interfaces.IPlugin = PluginRun.Loaded("Method.DateStamp")
-      container.Settings = Activator.CreateInstance(plugin.Settings.GetType)
-      plugin.Initialize(TestApp.Instance, TestApp.Instance.PluginHost, container, container.Settings, Nothing)
-      Return plugin
-    End Function
-
     Private Function MakeFile(name As String, written As Date) As String
       Dim file As String = Path.Combine(_source, name)
       System.IO.File.WriteAllText(file, name)
@@ -38,7 +29,7 @@ Namespace MethodPlugins
     <InlineData(True, "2021\03-05\140709")>
     <InlineData(False, "2021\3-5\1479")>
     Public Sub TheNameMaskBuildsTheFolderFromTheDateCodes(leadingZeroes As Boolean, expected As String)
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.DateStamp")
       plugin.Settings.NameMask_NameMask = "%WRITTEN_YEAR%\%WRITTEN_MONTH%-%WRITTEN_DAY%\%WRITTEN_HOUR%%WRITTEN_MINUTE%%WRITTEN_SECOND%"
       plugin.Settings.NameMask_UseLeadingZeroes = leadingZeroes
       Dim item = Run(plugin, MakeFile("scan.pdf", #3/5/2021 2:07:09 PM#)).Single
@@ -49,7 +40,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub OlderAndNewerModesSendOnlyTheirSideOfTheTargetToTheFolder()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.DateStamp")
       plugin.Settings.Mode = 1 ' FilesOlderThanTargetDate
       plugin.Settings.Older_DateField = 1 ' Written
       plugin.Settings.Older_DateTarget = #1/1/2020#
@@ -70,7 +61,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub AFileWithoutADateGoesToTheCatchAllUnlessProblemItemsAreIgnored()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.DateStamp")
       plugin.Settings.Mode = 2 ' FilesNewerThanTargetDate
       plugin.Settings.Newer_DateTarget = #1/1/2020#
       plugin.Settings.Newer_Folder = "Recent"
@@ -85,7 +76,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub AnEmptyMaskAnUnsetTargetDateOrAnEmptyFolderIsAnError()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.DateStamp")
       Assert.Equal(ValidateResult.ValidateStatuses.OK, plugin.Validate(Nothing).Status)
       plugin.Settings.NameMask_NameMask = ""
       Assert.Equal(ValidateResult.ValidateStatuses.Error, plugin.Validate(Nothing).Status)
@@ -100,7 +91,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub TheEditorShowsTheModeAndItsEditsAreUsedByTheNextRun()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.DateStamp")
       plugin.Settings.Mode = 1 ' FilesOlderThanTargetDate
       plugin.Settings.Older_DateTarget = #1/1/2020#
       plugin.Settings.Older_Folder = "Archive"

@@ -13,15 +13,6 @@ Namespace MethodPlugins
 
     Private ReadOnly _source As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "fs_del_" & Guid.NewGuid.ToString("N"))).FullName
 
-    ''' <summary>The plugin with new settings, as the Methods window gives a profile that has none.</summary>
-    Private Function Fresh() As Interfaces.IPlugin
-      Dim container = TestApp.Plugin("Method.Delimiter")
-      Dim plugin As Interfaces.IPlugin = PluginRun.Loaded("Method.Delimiter")
-      container.Settings = Activator.CreateInstance(plugin.Settings.GetType)
-      plugin.Initialize(TestApp.Instance, TestApp.Instance.PluginHost, container, container.Settings, Nothing)
-      Return plugin
-    End Function
-
     Private Function Run(plugin As Interfaces.IPlugin, name As String) As Item
       Dim file As String = Path.Combine(_source, name)
       System.IO.File.WriteAllText(file, name)
@@ -30,7 +21,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub FolderIsTheNameUpToTheFirstDelimiter()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.Delimiter")
       plugin.Settings.Delimiter = " - "
       Dim item = Run(plugin, "Artist - Album - Song.mp3")
 
@@ -44,7 +35,7 @@ Namespace MethodPlugins
     <InlineData(1, False, "_Album.mp3")>
     <InlineData(1, True, "Album.mp3")>
     Public Sub MatchTypeAndStartAfterMatchChooseTheSideAndTheDelimiter(matchType As Integer, startAfterMatch As Boolean, expected As String)
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.Delimiter")
       plugin.Settings.Delimiter = "_"
       plugin.Settings.MatchType = matchType
       plugin.Settings.StartAfterMatch = startAfterMatch
@@ -54,7 +45,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub AFileWithoutTheDelimiterIsLeftUnprocessed()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.Delimiter")
       plugin.Settings.Delimiter = "#"
       Dim item = Run(plugin, "plain.txt")
 
@@ -64,7 +55,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub ARegularExpressionDelimiterGivesItsMatch()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.Delimiter")
       plugin.Settings.DelimiterIsRegex = True
       plugin.Settings.Delimiter = "\d{4}"
 
@@ -75,7 +66,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub AnEmptyDelimiterOrABadPatternIsAnError()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.Delimiter")
       Assert.Equal(ValidateResult.ValidateStatuses.Error, plugin.Validate(Nothing).Status)
 
       plugin.Settings.DelimiterIsRegex = True

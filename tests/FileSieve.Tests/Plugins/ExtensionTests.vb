@@ -13,15 +13,6 @@ Namespace MethodPlugins
 
     Private ReadOnly _source As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "fs_ext_" & Guid.NewGuid.ToString("N"))).FullName
 
-    ''' <summary>The plugin with new settings, as the Methods window gives a profile that has none.</summary>
-    Private Function Fresh() As Interfaces.IPlugin
-      Dim container = TestApp.Plugin("Method.Extension")
-      Dim plugin As Interfaces.IPlugin = PluginRun.Loaded("Method.Extension")
-      container.Settings = Activator.CreateInstance(plugin.Settings.GetType)
-      plugin.Initialize(TestApp.Instance, TestApp.Instance.PluginHost, container, container.Settings, Nothing)
-      Return plugin
-    End Function
-
     Private Function MakeFile(name As String) As String
       Dim file As String = Path.Combine(_source, name)
       System.IO.File.WriteAllText(file, name)
@@ -30,7 +21,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub SortsEachFileIntoAFolderNamedAfterItsExtension()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.Extension")
       Dim items = PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, MakeFile("report.txt"), MakeFile("photo.JPG"))
 
       Assert.Equal({"txt", "JPG"}, items.Select(Function(i) i.NewFile.Path))
@@ -40,7 +31,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub IncludesTheFullStopAndRemovesTheExtensionWhenSet()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.Extension")
       plugin.Settings.IncludeFullStop = True
       plugin.Settings.RemoveExtensionFromProcessedItems = True
       Dim item = PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, MakeFile("report.txt")).Single
@@ -51,7 +42,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub ExtensionlessFilesGoToTheCatchAllOrAreIgnored()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.Extension")
       Dim item = PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, MakeFile("README")).Single
       Assert.True(item.IsProcessed)
       Assert.Equal("_noext", item.NewFile.Path)
@@ -63,7 +54,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub AnEmptyCatchAllIsInvalidUnlessExtensionlessFilesAreIgnored()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.Extension")
       plugin.Settings.CatchAllDirectory = ""
       Assert.Equal(ValidateResult.ValidateStatuses.Error, plugin.Validate(Nothing).Status)
 
@@ -73,7 +64,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub TheEditorEnablesTheCatchAllOnlyForExtensionlessFilesAndItsEditsAreUsedByTheNextRun()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.Extension")
       plugin.Settings.IgnoreExtensionlessItems = True
       ' The editor lives on the program's UI thread, in its Methods window.
       TestApp.OnUi(Sub()

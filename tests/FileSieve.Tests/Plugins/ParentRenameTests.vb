@@ -13,15 +13,6 @@ Namespace MethodPlugins
 
     Private ReadOnly _source As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "fs_par_" & Guid.NewGuid.ToString("N"))).FullName
 
-    ''' <summary>The plugin with new settings, as the Methods window gives a profile that has none.</summary>
-    Private Function Fresh() As Interfaces.IPlugin
-      Dim container = TestApp.Plugin("Method.ParentRename")
-      Dim plugin As Interfaces.IPlugin = PluginRun.Loaded("Method.ParentRename")
-      container.Settings = Activator.CreateInstance(plugin.Settings.GetType)
-      plugin.Initialize(TestApp.Instance, TestApp.Instance.PluginHost, container, container.Settings, Nothing)
-      Return plugin
-    End Function
-
     ''' <summary>A file in a folder below the source folder.</summary>
     Private Function MakeFile(folder As String, name As String) As String
       Dim file As String = Path.Combine(Directory.CreateDirectory(Path.Combine(_source, folder)).FullName, name)
@@ -36,7 +27,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub TheDefaultMaskRenamesTheFileAfterItsFolder()
-      Dim item = Run(Fresh(), MakeFile("Holiday", "IMG_0001.jpg")).Single
+      Dim item = Run(PluginRun.Fresh("Method.ParentRename"), MakeFile("Holiday", "IMG_0001.jpg")).Single
 
       Assert.True(item.IsProcessed)
       Assert.Equal("", item.NewFile.Path)
@@ -45,7 +36,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub TheMasksFolderPartAndFileCodesWithTheDateFormatBuildTheNewPath()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.ParentRename")
       plugin.Settings.NamingMask = "%PARENT_NAME%\%FILE_NAME%-%FILE_LASTWRITETIME%-%FILE_SIZE%.%FILE_EXT%"
       plugin.Settings.DateFormatting = "yyyyMMdd"
       Dim item = Run(plugin, MakeFile("Holiday", "beach.jpg")).Single
@@ -56,7 +47,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub TheRegularExpressionAndOneFilePerFolderLeaveTheOtherFiles()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.ParentRename")
       plugin.Settings.RegularExpression = "\.jpg$"
       plugin.Settings.LimitToOneFilePerDirectory = True
       Dim items = Run(plugin, MakeFile("Holiday", "notes.txt"), MakeFile("Holiday", "a.jpg"), MakeFile("Holiday", "b.jpg"), MakeFile("Party", "c.JPG"))
@@ -67,17 +58,17 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub AnEmptyMaskABadPatternOrABadDateFormatIsAnError()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.ParentRename")
       Assert.Equal(ValidateResult.ValidateStatuses.OK, plugin.Validate(Nothing).Status)
 
       plugin.Settings.NamingMask = " "
       Assert.StartsWith("A naming mask hasn't been specified", plugin.Validate(Nothing).Message)
 
-      plugin = Fresh()
+      plugin = PluginRun.Fresh("Method.ParentRename")
       plugin.Settings.RegularExpression = "[unclosed"
       Assert.StartsWith("Regular Expression error", plugin.Validate(Nothing).Message)
 
-      plugin = Fresh()
+      plugin = PluginRun.Fresh("Method.ParentRename")
       plugin.Settings.DateFormatting = "%"
       Assert.StartsWith("Date Formatting error", plugin.Validate(Nothing).Message)
     End Sub

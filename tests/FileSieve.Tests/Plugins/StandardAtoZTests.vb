@@ -13,15 +13,6 @@ Namespace MethodPlugins
 
     Private ReadOnly _source As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "fs_saz_" & Guid.NewGuid.ToString("N"))).FullName
 
-    ''' <summary>The plugin with new settings, as the Methods window gives a profile that has none.</summary>
-    Private Function Fresh() As Interfaces.IPlugin
-      Dim container = TestApp.Plugin("Method.StandardAtoZ")
-      Dim plugin As Interfaces.IPlugin = PluginRun.Loaded("Method.StandardAtoZ")
-      container.Settings = Activator.CreateInstance(plugin.Settings.GetType)
-      plugin.Initialize(TestApp.Instance, TestApp.Instance.PluginHost, container, container.Settings, Nothing)
-      Return plugin
-    End Function
-
     Private Function MakeFiles(ParamArray names As String()) As String()
       Return names.Select(Function(n)
                             Dim file As String = Path.Combine(_source, n)
@@ -32,7 +23,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub FolderIsTheFirstCharacterAndDigitsGoToHash()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.StandardAtoZ")
       Dim items = PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, MakeFiles("apple.txt", "Zebra.txt", "7up.txt", "(draft).txt"))
 
       Assert.Equal({"a", "Z", "#", "("}, items.Select(Function(i) i.NewFile.Path))
@@ -41,7 +32,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub ACustomClassNameTakesItsCodes()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.StandardAtoZ")
       plugin.Settings.CustomLowercase = True
       plugin.Settings.CustomLowercaseName = "{1}\{fileext}\{filename}-{filesize}"
       plugin.Settings.CustomUppercase = True
@@ -54,7 +45,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub AnIgnoredClassIsLeftUnprocessedWhateverItsCustomName()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.StandardAtoZ")
       plugin.Settings.CustomNumberIgnore = True
       Dim item = PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, MakeFiles("2024 report.txt")).Single
 
@@ -64,7 +55,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub AnEnabledClassWithAnEmptyNameIsAWarning()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.StandardAtoZ")
       Assert.Equal(ValidateResult.ValidateStatuses.OK, plugin.Validate(Nothing).Status)
 
       plugin.Settings.CustomSymbol = True
@@ -76,7 +67,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub TheEditorEnablesTheNamesOfTheCustomClassesAndItsEditsAreUsedByTheNextRun()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.StandardAtoZ")
       plugin.Settings.CustomSymbol = True
       plugin.Settings.CustomSymbolName = "Sym"
       ' The editor lives on the program's UI thread, in its Methods window.

@@ -14,15 +14,6 @@ Namespace MethodPlugins
 
     Private ReadOnly _source As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "fs_sub_" & Guid.NewGuid.ToString("N"))).FullName
 
-    ''' <summary>The plugin with new settings, as the Methods window gives a profile that has none.</summary>
-    Private Function Fresh() As Interfaces.IPlugin
-      Dim container = TestApp.Plugin("Method.Substring")
-      Dim plugin As Interfaces.IPlugin = PluginRun.Loaded("Method.Substring")
-      container.Settings = Activator.CreateInstance(plugin.Settings.GetType)
-      plugin.Initialize(TestApp.Instance, TestApp.Instance.PluginHost, container, container.Settings, Nothing)
-      Return plugin
-    End Function
-
     Private Function Run(plugin As Interfaces.IPlugin, name As String) As Item
       Dim file As String = Path.Combine(_source, name)
       System.IO.File.WriteAllText(file, name)
@@ -31,7 +22,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub FolderIsTheSubstringOfTheFileName()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.Substring")
       plugin.Settings.CaptureMode = 4 ' FileName
       plugin.Settings.StartIndex = 8
       plugin.Settings.Length = 4
@@ -48,7 +39,7 @@ Namespace MethodPlugins
     <InlineData(5, True, 2, 0, "pdf")>
     <InlineData(4, True, 8, 100, "2021-03")>
     Public Sub CaptureModeIgnoreSpacesAndLengthShapeTheSubstring(captureMode As Integer, ignoreSpaces As Boolean, start As Integer, length As Integer, expected As String)
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.Substring")
       plugin.Settings.CaptureMode = captureMode
       plugin.Settings.IgnoreSpaces = ignoreSpaces
       plugin.Settings.StartIndex = start
@@ -59,7 +50,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub AStartPastTheEndFallsBackToTheWholeTextOrLeavesTheFile()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.Substring")
       plugin.Settings.CaptureMode = 4 ' FileName
       plugin.Settings.StartIndex = 20
       Assert.Equal("short", Run(plugin, "short.txt").NewFile.Path)
@@ -72,7 +63,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub AStartBelowOneOrANegativeLengthIsAnError()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.Substring")
       Assert.Equal(ValidateResult.ValidateStatuses.OK, plugin.Validate(Nothing).Status)
 
       plugin.Settings.StartIndex = 0
@@ -85,7 +76,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub TheEditorShowsTheSettingsAndItsEditsAreUsedByTheNextRun()
-      Dim plugin = Fresh()
+      Dim plugin = PluginRun.Fresh("Method.Substring")
       plugin.Settings.CaptureMode = 4 ' FileName
       plugin.Settings.StartIndex = 2
       plugin.Settings.Length = 3

@@ -13,6 +13,15 @@ Friend Module PluginRun
     Return DirectCast(TestApp.Plugin(assemblyName).IPlugin, Interfaces.IPlugin)
   End Function
 
+  ''' <summary>The plugin with new settings, as the Methods window gives a profile that has none.</summary>
+  Friend Function Fresh(assemblyName As String) As Interfaces.IPlugin
+    Dim container = TestApp.Plugin(assemblyName)
+    Dim plugin As Interfaces.IPlugin = Loaded(assemblyName)
+    container.Settings = Activator.CreateInstance(plugin.Settings.GetType)
+    plugin.Initialize(TestApp.Instance, TestApp.Instance.PluginHost, container, container.Settings, Nothing)
+    Return plugin
+  End Function
+
   Friend Function Process(plugin As Interfaces.IPlugin, destination As String, sourceFolder As String, ParamArray files As String()) As List(Of Item)
     Dim profile As New Profile("Test", Path.Combine(destination, "test.fsp")) With {.Destination = destination}
     Dim source As New SourceItem(sourceFolder)
