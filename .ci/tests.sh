@@ -8,7 +8,7 @@ classes=$(dotnet test "$project" --no-build --list-tests 2>/dev/null | sed -n 's
 passed=0; failed=0; broken=0
 for class in $classes; do
   for try in 1 2; do
-    out=$(timeout 600 dotnet test "$project" --no-build --filter "FullyQualifiedName~FileSieve.Tests.$class." 2>&1)
+    out=$(timeout 240 dotnet test "$project" --no-build --filter "FullyQualifiedName~FileSieve.Tests.$class." 2>&1)
     line=$(grep -E '^(Passed|Failed)!' <<<"$out" | tail -1)
     [ -n "$line" ] && break
     echo "tests: $class: test host aborted (try $try)"
