@@ -1,7 +1,8 @@
 #!/usr/bin/env bash
 # Runs the test suite one test class at a time, each in a test host of its own (the tests start
 # FileSieve4.exe itself, once per host). Mono's libgdiplus/fontconfig can crash a host that has run
-# many forms; a class whose host aborted (no result) is run once more, a failed test is not.
+# many forms; a class whose host aborted (no result) or could not open the X display is run once more;
+# a failed test is not.
 set -uo pipefail
 project=tests/FileSieve.Tests
 classes=$(dotnet test "$project" --no-build --list-tests 2>/dev/null | sed -n 's/^    FileSieve\.Tests\.//p' | sed 's/(.*//; s/\.[^.]*$//' | sort -u)
@@ -10,8 +11,8 @@ for class in $classes; do
   for try in 1 2; do
     out=$(timeout 240 dotnet test "$project" --no-build --filter "FullyQualifiedName~FileSieve.Tests.$class." 2>&1)
     line=$(grep -E '^(Passed|Failed)!' <<<"$out" | tail -1)
-    [ -n "$line" ] && break
-    echo "tests: $class: test host aborted (try $try)"
+    [ -n "$line" ] && ! grep -q 'Could not open display' <<<"$out" && break
+    echo "tests: $class: test host aborted or could not reach the X display (try $try)"
   done
   if [ -z "$line" ]; then
     echo "$out" | tail -30; broken=$((broken + 1)); echo "tests: $class: no result"; continue
