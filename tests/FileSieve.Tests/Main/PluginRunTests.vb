@@ -116,6 +116,7 @@ Namespace MainProgram
     <Theory>
     <InlineData("Method.Attributes")>
     <InlineData("Method.BatchedAtoZ")>
+    <InlineData("Method.Checksum")>
     <InlineData("Method.Classification")>
     <InlineData("Method.DateStamp")>
     <InlineData("Method.Delimiter")>
@@ -145,6 +146,13 @@ Namespace MainProgram
         Case "Method.BatchedAtoZ"
           MakeFile("Apple.txt") : MakeFile("kiwi.txt") : MakeFile("7up.txt")
           expected = {"0-9/7up.txt", "a-e/Apple.txt", "k-o/kiwi.txt"}
+        Case "Method.Checksum"
+          Dim known As String = Path.Combine(_root, "known")
+          PluginsB.MakeFile(known, Path.Combine("Albums", "Intro.mp3"), "first song")
+          s = FreshSettings(name)
+          s.DatabaseFile = MethodPlugins.MethodChecksumTests.CreateWithEditor(s, known, "Sha1")
+          MakeFile("track01.mp3", "first song") : MakeFile("other.txt", "unknown")
+          expected = {"Albums/Intro.mp3"}
         Case "Method.Classification"
           Dim assembly = TestApp.Plugin(name).IPluginFS.GetType.Assembly
           Dim folderType As Type = assembly.GetType("Method.Classification.Folder")

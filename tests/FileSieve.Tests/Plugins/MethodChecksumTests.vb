@@ -14,7 +14,7 @@ Namespace MethodPlugins
     Private Const Name As String = "Method.Checksum"
 
     ''' <summary>Builds a database of <paramref name="folder"/> with the editor's Create button.</summary>
-    Private Shared Function CreateWithEditor(settings As Object, folder As String, hashType As String, Optional includeTimes As Boolean = False) As String
+    Friend Shared Function CreateWithEditor(settings As Object, folder As String, hashType As String, Optional includeTimes As Boolean = False) As String
       Dim database = Path.Combine(TempFolder(), "known.fcd")
       TestApp.OnUi(Sub()
                      Dim editor = HostEditor(Name, settings)
