@@ -19,17 +19,17 @@ Namespace MethodPlugins
       TestApp.OnUi(Sub()
                      Dim editor = HostEditor(Name, settings)
                      Try
-                       Child(Of TextBox)(editor, "txtCreateDatabase_Database").Text = database
-                       Child(Of TextBox)(editor, "txtCreateDatabase_SourceFolder").Text = folder
-                       Dim combo = Child(Of FW.Forms.Controls.ComboBoxEx)(editor, "cboCreateDatabase_HashType")
+                       EditorControl(Of TextBox)(editor, "txtCreateDatabase_Database").Text = database
+                       EditorControl(Of TextBox)(editor, "txtCreateDatabase_SourceFolder").Text = folder
+                       Dim combo = EditorControl(Of FW.Forms.Controls.ComboBoxEx)(editor, "cboCreateDatabase_HashType")
                        Assert.True(combo.SelectItemByData([Enum].Parse(settings.CreateDatabaseHashType.GetType, hashType)))
                        If includeTimes Then settings.CreateDatabaseIncludeTimeStamps = True
-                       Child(Of Button)(editor, "cmdCreateDatabase_Create").PerformClick()
+                       EditorControl(Of Button)(editor, "cmdCreateDatabase_Create").PerformClick()
                        Dim until = Date.Now.AddSeconds(20)
                        Do
                          Application.DoEvents()
                        Loop Until editor.Enabled OrElse Date.Now > until
-                       Assert.Equal("Created!", Child(Of Label)(editor, "labCreateDatabase_Status").Text)
+                       Assert.Equal("Created!", EditorControl(Of Label)(editor, "labCreateDatabase_Status").Text)
                        Assert.True(editor.IsModified)
                      Finally
                        CloseEditor(editor)

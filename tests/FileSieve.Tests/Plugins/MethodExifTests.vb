@@ -93,14 +93,14 @@ Namespace MethodPlugins
       TestApp.OnUi(Sub()
                      Dim editor = HostEditor(Name, settings)
                      Try
-                       Assert.Equal("dd.MM.yyyy", Child(Of TextBox)(editor, "txtDateTimeFormat").Text)
-                       Assert.True(Child(Of CheckBox)(editor, "chkRemoveUnusedTags").Checked)
-                       Child(Of TextBox)(editor, "txtTestImage").Text = MakePhoto(TempFolder(), "test.jpg")
+                       Assert.Equal("dd.MM.yyyy", EditorControl(Of TextBox)(editor, "txtDateTimeFormat").Text)
+                       Assert.True(EditorControl(Of CheckBox)(editor, "chkRemoveUnusedTags").Checked)
+                       EditorControl(Of TextBox)(editor, "txtTestImage").Text = MakePhoto(TempFolder(), "test.jpg")
 
-                       Child(Of TextBox)(editor, "txtNameMask").Text = "%MODEL% %DATETIMEDIGITIZED%"
-                       Child(Of CheckBox)(editor, "chkLimitToFormats").Checked = False
+                       EditorControl(Of TextBox)(editor, "txtNameMask").Text = "%MODEL% %DATETIMEDIGITIZED%"
+                       EditorControl(Of CheckBox)(editor, "chkLimitToFormats").Checked = False
 
-                       Assert.Equal("Cam X 04.07.2021", Child(Of Label)(editor, "labExample").Text)
+                       Assert.Equal("Cam X 04.07.2021", EditorControl(Of Label)(editor, "labExample").Text)
                        Assert.Equal("%MODEL% %DATETIMEDIGITIZED%", settings.NameMask)
                        Assert.False(settings.LimitExifToFormats)
                        Assert.True(editor.IsModified)

@@ -75,14 +75,14 @@ Namespace MethodPlugins
       TestApp.OnUi(Sub()
                      Dim editor = HostEditor(Name, settings)
                      Try
-                       Dim list = Child(Of ListView)(editor, "lvwEntries")
+                       Dim list = EditorControl(Of ListView)(editor, "lvwEntries")
                        Assert.Equal(2, list.Items.Count)
-                       Assert.Equal("b", Child(Of TextBox)(editor, "txtFile_Find").Text)
-                       Assert.Equal("p", Child(Of TextBox)(editor, "txtPath_Replace").Text)
+                       Assert.Equal("b", EditorControl(Of TextBox)(editor, "txtFile_Find").Text)
+                       Assert.Equal("p", EditorControl(Of TextBox)(editor, "txtPath_Replace").Text)
 
-                       Child(Of TextBox)(editor, "txtFile_Replace").Text = "|0.txt"
+                       EditorControl(Of TextBox)(editor, "txtFile_Replace").Text = "|0.txt"
                        list.Items(0).Checked = False
-                       Child(Of TextBox)(editor, "txtTestData").Text = "bob"
+                       EditorControl(Of TextBox)(editor, "txtTestData").Text = "bob"
 
                        Assert.Equal("|0.txt", settings.FindReplaceEntries(1).FileReplaceText)
                        Assert.False(settings.FindReplaceEntries(0).IsEnabled)
@@ -103,14 +103,14 @@ Namespace MethodPlugins
       TestApp.OnUi(Sub()
                      Dim editor = HostEditor(Name, settings)
                      Try
-                       ClickThroughFileDialog(editor, "dlgSave", list, Child(Of ToolStrip)(editor, "tbrEntries").Items("tbrEntries_Save"))
+                       ClickThroughFileDialog(editor, "dlgSave", list, EditorControl(Of ToolStrip)(editor, "tbrEntries").Items("tbrEntries_Save"))
                        Assert.True(System.IO.File.Exists(list))
-                       Child(Of ToolStrip)(editor, "tbrEntries").Items("tbrEntries_Clear").PerformClick()
+                       EditorControl(Of ToolStrip)(editor, "tbrEntries").Items("tbrEntries_Clear").PerformClick()
                        Assert.Empty(settings.FindReplaceEntries)
 
-                       ClickThroughFileDialog(editor, "dlgOpen", list, Child(Of ToolStrip)(editor, "tbrEntries").Items("tbrEntries_Load"))
+                       ClickThroughFileDialog(editor, "dlgOpen", list, EditorControl(Of ToolStrip)(editor, "tbrEntries").Items("tbrEntries_Load"))
 
-                       Assert.Equal(1, Child(Of ListView)(editor, "lvwEntries").Items.Count)
+                       Assert.Equal(1, EditorControl(Of ListView)(editor, "lvwEntries").Items.Count)
                        Assert.Equal("Logs\|1", settings.FindReplaceEntries(0).PathReplaceText)
                      Finally
                        CloseEditor(editor)

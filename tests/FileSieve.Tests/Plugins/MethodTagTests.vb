@@ -91,15 +91,15 @@ Namespace MethodPlugins
       TestApp.OnUi(Sub()
                      Dim editor = HostEditor(Name, settings)
                      Try
-                       Assert.False(Child(Of CheckBox)(editor, "chkReplaceGenreSlash").Checked)
-                       Assert.False(Child(Of TextBox)(editor, "txtReplaceGenreSlash").Enabled)
-                       Assert.Equal(" + ", Child(Of TextBox)(editor, "txtReplaceGenreSlash").Text)
+                       Assert.False(EditorControl(Of CheckBox)(editor, "chkReplaceGenreSlash").Checked)
+                       Assert.False(EditorControl(Of TextBox)(editor, "txtReplaceGenreSlash").Enabled)
+                       Assert.Equal(" + ", EditorControl(Of TextBox)(editor, "txtReplaceGenreSlash").Text)
 
-                       Child(Of TextBox)(editor, "txtNameMask").Text = "%ALBUM_ARTISTS% - %YEAR%"
-                       Child(Of CheckBox)(editor, "chkReplaceGenreSlash").Checked = True
-                       Child(Of CheckBox)(editor, "chkLimitToFormats").Checked = False
+                       EditorControl(Of TextBox)(editor, "txtNameMask").Text = "%ALBUM_ARTISTS% - %YEAR%"
+                       EditorControl(Of CheckBox)(editor, "chkReplaceGenreSlash").Checked = True
+                       EditorControl(Of CheckBox)(editor, "chkLimitToFormats").Checked = False
 
-                       Assert.Equal("Father Ted, Dougal McGuire - 1996", Child(Of Label)(editor, "labExample").Text)
+                       Assert.Equal("Father Ted, Dougal McGuire - 1996", EditorControl(Of Label)(editor, "labExample").Text)
                        Assert.Equal("%ALBUM_ARTISTS% - %YEAR%", settings.NameMask)
                        Assert.True(settings.ReplaceTagFieldDelimiter)
                        Assert.False(settings.LimitExifToFormats)

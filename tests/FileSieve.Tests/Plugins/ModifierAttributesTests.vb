@@ -52,13 +52,13 @@ Namespace ModifierPlugins
       TestApp.OnUi(Sub()
                      Dim editor = HostEditor(Name, settings)
                      Try
-                       Assert.True(Child(Of Label)(editor, "labAttributesSetToIgnore").Visible)
-                       Assert.Equal(CheckState.Indeterminate, Child(Of CheckBox)(editor, "chkAttributes_Archive").CheckState)
+                       Assert.True(EditorControl(Of Label)(editor, "labAttributesSetToIgnore").Visible)
+                       Assert.Equal(CheckState.Indeterminate, EditorControl(Of CheckBox)(editor, "chkAttributes_Archive").CheckState)
 
-                       Child(Of CheckBox)(editor, "chkAttributes_System").CheckState = CheckState.Unchecked
+                       EditorControl(Of CheckBox)(editor, "chkAttributes_System").CheckState = CheckState.Unchecked
 
                        Assert.Equal("Unchecked", settings.System.ToString)
-                       Assert.False(Child(Of Label)(editor, "labAttributesSetToIgnore").Visible)
+                       Assert.False(EditorControl(Of Label)(editor, "labAttributesSetToIgnore").Visible)
                        Assert.True(editor.IsModified)
                      Finally
                        CloseEditor(editor)

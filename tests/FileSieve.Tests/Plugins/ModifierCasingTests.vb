@@ -57,16 +57,16 @@ Namespace ModifierPlugins
       TestApp.OnUi(Sub()
                      Dim editor = HostEditor(Name, settings)
                      Try
-                       Assert.Equal("UPPER CASE", Child(Of ComboBox)(editor, "cboFilename").Text)
-                       Assert.Equal("- no change -", Child(Of ComboBox)(editor, "cboPath").Text)
-                       Assert.Equal("mp3", Child(Of TextBox)(editor, "txtForceLower").Text)
+                       Assert.Equal("UPPER CASE", EditorControl(Of ComboBox)(editor, "cboFilename").Text)
+                       Assert.Equal("- no change -", EditorControl(Of ComboBox)(editor, "cboPath").Text)
+                       Assert.Equal("mp3", EditorControl(Of TextBox)(editor, "txtForceLower").Text)
 
-                       Child(Of ComboBox)(editor, "cboExtension").SelectedIndex = 3
-                       Child(Of TextBox)(editor, "txtForceUpper").Text = "Song"
+                       EditorControl(Of ComboBox)(editor, "cboExtension").SelectedIndex = 3
+                       EditorControl(Of TextBox)(editor, "txtForceUpper").Text = "Song"
 
                        Assert.Equal("UpperCase", settings.ExtensionCase.ToString)
                        Assert.Equal("Song", settings.ForceUpperCase)
-                       Assert.EndsWith("SONG NAME.mp3", Child(Of Label)(editor, "labExample2").Text)
+                       Assert.EndsWith("SONG NAME.mp3", EditorControl(Of Label)(editor, "labExample2").Text)
                        Assert.True(editor.IsModified)
                      Finally
                        CloseEditor(editor)

@@ -75,19 +75,19 @@ Namespace ModifierPlugins
       TestApp.OnUi(Sub()
                      Dim editor = HostEditor(Name, settings)
                      Try
-                       Assert.Equal(2, Child(Of ListView)(editor, "lvwEntries").Items.Count)
-                       Assert.Equal("\.TXT$", Child(Of TextBox)(editor, "txtProperties_Find").Text)
-                       Assert.Equal("Path", Child(Of ComboBox)(editor, "cboProperties_Field").Text)
-                       Assert.False(Child(Of CheckBox)(editor, "chkProperties_CaseInsensitive").Checked)
+                       Assert.Equal(2, EditorControl(Of ListView)(editor, "lvwEntries").Items.Count)
+                       Assert.Equal("\.TXT$", EditorControl(Of TextBox)(editor, "txtProperties_Find").Text)
+                       Assert.Equal("Path", EditorControl(Of ComboBox)(editor, "cboProperties_Field").Text)
+                       Assert.False(EditorControl(Of CheckBox)(editor, "chkProperties_CaseInsensitive").Checked)
 
-                       Child(Of FW.Forms.Controls.ComboBoxEx)(editor, "cboProperties_Field").SelectItemByData([Enum].Parse(settings.FindReplaceEntries(1).Field.GetType, "FileName"))
-                       Child(Of TextBox)(editor, "txtProperties_Replace").Text = ".text"
-                       Child(Of CheckBox)(editor, "chkProperties_CaseInsensitive").Checked = True
+                       EditorControl(Of FW.Forms.Controls.ComboBoxEx)(editor, "cboProperties_Field").SelectItemByData([Enum].Parse(settings.FindReplaceEntries(1).Field.GetType, "FileName"))
+                       EditorControl(Of TextBox)(editor, "txtProperties_Replace").Text = ".text"
+                       EditorControl(Of CheckBox)(editor, "chkProperties_CaseInsensitive").Checked = True
 
                        Assert.Equal("FileName", settings.FindReplaceEntries(1).Field.ToString)
                        Assert.Equal(".text", settings.FindReplaceEntries(1).Replace)
                        Assert.True(CType(settings.FindReplaceEntries(1).FindRegExOptions, RegexOptions).HasFlag(RegexOptions.IgnoreCase))
-                       Assert.EndsWith("Notes.text", Child(Of Label)(editor, "txtProperties_Result").Text)
+                       Assert.EndsWith("Notes.text", EditorControl(Of Label)(editor, "txtProperties_Result").Text)
                        Assert.True(editor.IsModified)
                      Finally
                        CloseEditor(editor)
@@ -104,7 +104,7 @@ Namespace ModifierPlugins
       TestApp.OnUi(Sub()
                      Dim editor = HostEditor(Name, settings)
                      Try
-                       Dim toolbar = Child(Of ToolStrip)(editor, "tbrEntries")
+                       Dim toolbar = EditorControl(Of ToolStrip)(editor, "tbrEntries")
                        ClickThroughFileDialog(editor, "dlgSave", list, toolbar.Items("tbrEntries_Save"))
                        Assert.True(System.IO.File.Exists(list))
                        toolbar.Items("tbrEntries_Clear").PerformClick()
@@ -112,7 +112,7 @@ Namespace ModifierPlugins
 
                        ClickThroughFileDialog(editor, "dlgOpen", list, toolbar.Items("tbrEntries_Load"))
 
-                       Assert.Equal("\s+", Child(Of ListView)(editor, "lvwEntries").Items(0).Text)
+                       Assert.Equal("\s+", EditorControl(Of ListView)(editor, "lvwEntries").Items(0).Text)
                      Finally
                        CloseEditor(editor)
                      End Try

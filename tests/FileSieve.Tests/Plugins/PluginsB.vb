@@ -76,11 +76,6 @@ Friend Module PluginsB
     guids.AddRange(_previousModifierGuids)
   End Sub
 
-  ''' <summary>An editor's control by its designer name.</summary>
-  Friend Function Child(Of T As Control)(editor As Control, name As String) As T
-    Return DirectCast(editor.Controls.Find(name, True).Single(), T)
-  End Function
-
   ''' <summary>
   ''' The files sorted by Method.Extension (fresh settings; <paramref name="ignoreExtensionless"/> leaves
   ''' extensionless files unprocessed), then the modifier run on those items as Core/Modifiers.vb does:
