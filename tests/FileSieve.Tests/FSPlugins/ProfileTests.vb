@@ -7,20 +7,7 @@ Imports Xunit
 ''' again as the program does it (a .fsp JSON file in the profiles folder).
 ''' </summary>
 Public Class ProfileTests
-    Implements IDisposable
-
-    Private ReadOnly _folder As String = Path.Combine(Path.GetTempPath(), "fs-profile-" & Guid.NewGuid().ToString("N"))
-
-    Public Sub New()
-        Directory.CreateDirectory(_folder)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Try
-            Directory.Delete(_folder, True)
-        Catch
-        End Try
-    End Sub
+    Inherits TestWithTempFolder
 
     <Fact>
     Public Sub Encode_ExpandsProfileFolderAndDateCodes()

@@ -6,20 +6,7 @@ Imports Xunit
 ''' file hashes and the buffered copy.
 ''' </summary>
 Public Class IOTests
-    Implements IDisposable
-
-    Private ReadOnly _folder As String = Path.Combine(Path.GetTempPath(), "fs-io-" & Guid.NewGuid().ToString("N"))
-
-    Public Sub New()
-        Directory.CreateDirectory(_folder)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-        Try
-            Directory.Delete(_folder, True)
-        Catch
-        End Try
-    End Sub
+    Inherits TestWithTempFolder
 
     Private Function WriteFile(relativeName As String, text As String) As String
         Dim fileName As String = Path.Combine(_folder, relativeName)

@@ -7,28 +7,26 @@ Imports Xunit
 ''' program's version.
 ''' </summary>
 Public Class UpdatesTests
-  Implements IDisposable
+  Inherits TestWithTempFolder
 
-  Private ReadOnly _server As String = Path.Combine(Path.GetTempPath(), "fs-updates-" & Guid.NewGuid().ToString("N"))
   Private ReadOnly _updates As UpdateChecker = TestApp.Instance().Updates
   Private ReadOnly _serverUrl As String = _updates.ServerUrl
 
   Public Sub New()
-    Directory.CreateDirectory(_server)
     ' The program's own checker, pointed at a folder in the stand-in's format (stubs/UpdateServer).
-    _updates.ServerUrl = New Uri(_server & "/").AbsoluteUri
+    _updates.ServerUrl = New Uri(_folder & "/").AbsoluteUri
   End Sub
 
-  Public Sub Dispose() Implements IDisposable.Dispose
+  Public Overrides Sub Dispose()
     _updates.ServerUrl = _serverUrl
-    Directory.Delete(_server, True)
+    MyBase.Dispose()
   End Sub
 
   <Theory>
   <InlineData("0.0.0.1", UpdateChecker.CheckResult.NoUpdateAvailable)>
   <InlineData("999.0.0.0", UpdateChecker.CheckResult.NewVersionAvailable)>
   Public Async Function Check_ComparesTheServersVersionWithTheRunningOne(version As String, expected As UpdateChecker.CheckResult) As Task
-    IO.File.WriteAllText(Path.Combine(_server, $"{_updates.ApplicationId}.json"), $"{{""ApplicationId"":""{_updates.ApplicationId}"",""Version"":""{version}"",""DownloadUrl"":""FileSieve4.exe"",""Notes"":""Test.""}}")
+    IO.File.WriteAllText(Path.Combine(_folder, $"{_updates.ApplicationId}.json"), $"{{""ApplicationId"":""{_updates.ApplicationId}"",""Version"":""{version}"",""DownloadUrl"":""FileSieve4.exe"",""Notes"":""Test.""}}")
 
     Assert.Equal(expected, Await _updates.Check(UpdateChecker.CheckOptions.Silent))
     Assert.Equal(New Version(version), _updates.Latest.Version)

@@ -17,18 +17,16 @@ Namespace MainProgram
   ''' their own; the exit codes and /close through the program itself started as a process.
   ''' </summary>
   Public Class CommandLineTests
-    Implements IDisposable
+    Inherits ProfileRunTests
 
-    Private ReadOnly _root As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "fs_cli_" & Guid.NewGuid.ToString("N"))).FullName
-    Private ReadOnly _source As String = Directory.CreateDirectory(Path.Combine(_root, "source")).FullName
-    Private ReadOnly _destination As String = Directory.CreateDirectory(Path.Combine(_root, "dest")).FullName
     Private ReadOnly _previous As Profile
     Private ReadOnly _profile As Profile
 
     Public Sub New()
+      Directory.CreateDirectory(_destination)
       TestApp.Instance()
       _previous = Core.Profiles.Active
-      _profile = Profile.CreateDefault(Path.Combine(_root, "profiles"), "Command line test")
+      _profile = Profile.CreateDefault(Path.Combine(_folder, "profiles"), "Command line test")
       TestApp.OnUi(Sub()
                      Core.Profiles.Active = _profile
                      Core.Profiles.DisplayActive()
@@ -48,12 +46,7 @@ Namespace MainProgram
     Private Function CommandAnsweringFreeEdition(name As String, value As String) As AutomationResults
       Dim task As Task(Of AutomationResults) = Nothing
       Common.Forms.Main.BeginInvoke(New Action(Sub() task = Handler.ProcessCommand(name, value)))
-      Dim message As Form = Nothing
-      Assert.True(SpinWait.SpinUntil(Function()
-                                       message = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Text = "Free Edition")
-                                       Return message IsNot Nothing
-                                     End Function, 30000), "No Free edition message.")
-      message.Invoke(Sub() message.DialogResult = DialogResult.No)
+      AnswerFreeEditionMessage(30000)
       Assert.True(SpinWait.SpinUntil(Function() task IsNot Nothing AndAlso task.Wait(10), 30000), name & " did not finish.")
       Return task.Result
     End Function
@@ -65,7 +58,7 @@ Namespace MainProgram
     End Sub
 
     Private Function MakeFolder(name As String) As String
-      Return Directory.CreateDirectory(Path.Combine(_root, name)).FullName
+      Return Directory.CreateDirectory(Path.Combine(_folder, name)).FullName
     End Function
 
     <Fact>
@@ -107,7 +100,7 @@ Namespace MainProgram
 
     <Fact>
     Public Sub LoadSourcesNeedsTheImportFeatureAndAddsTheListedItems()
-      Dim list As String = Path.Combine(_root, "list.fss")
+      Dim list As String = Path.Combine(_folder, "list.fss")
       Dim items As New List(Of SourceItem) From {New SourceItem(_source), New SourceItem(MakeFolder("other"))}
       FW.IO.File.Serializer.SaveJson(items, list)
 
@@ -131,7 +124,7 @@ Namespace MainProgram
       TestApp.OnUi(Sub() shown = Common.Forms.Main.txtDestination_Destination.Text)
       Assert.Equal(_destination, shown)
 
-      AssertFails(AutomationResults.HardFail, 602, "destination", Path.Combine(_root, "missing"))
+      AssertFails(AutomationResults.HardFail, 602, "destination", Path.Combine(_folder, "missing"))
       AssertFails(AutomationResults.HardFail, 601, "destination", Nothing)
     End Sub
 
@@ -181,8 +174,8 @@ Namespace MainProgram
 
     <Fact>
     Public Sub StartRunsTheProfileAndReturnsWhenProcessingHasEnded()
-      File.WriteAllText(Path.Combine(_source, "notes.txt"), "n")
-      File.WriteAllText(Path.Combine(_source, "photo.jpg"), "p")
+      MakeFile("notes.txt", "n")
+      MakeFile("photo.jpg", "p")
       Command("sources", _source)
       Command("destination", _destination)
       Command("setmethod", "Extension")
@@ -289,7 +282,7 @@ Namespace MainProgram
 
     <Fact>
     Public Sub AutoFileNeedsAutomationAndRunsTheCommandsOfAFile()
-      Dim script As String = Path.Combine(_root, "script.txt")
+      Dim script As String = Path.Combine(_folder, "script.txt")
       File.WriteAllLines(script, {"# sort into the destination", "destination=""" & _destination & """", "  copymode = move", "", "setmethod=Extension"})
 
       Handler.ExitCode = 0
@@ -302,7 +295,7 @@ Namespace MainProgram
         Assert.Equal(_destination, _profile.Destination)
         Assert.Equal(Profile.CopyModes.Move, _profile.CopyMode)
         Assert.Equal("Extension", _profile.ActiveMethod.Method.IPluginFS.Information.Name)
-        Assert.Equal(AutomationResults.SoftFail, Command("autofile", Path.Combine(_root, "missing.txt")))
+        Assert.Equal(AutomationResults.SoftFail, Command("autofile", Path.Combine(_folder, "missing.txt")))
       Finally
         Common.Features._automation = False
       End Try
@@ -310,7 +303,7 @@ Namespace MainProgram
 
     <Fact>
     Public Sub AnAutoFileCallingItselfStopsAtTheDepthLimit()
-      Dim script As String = Path.Combine(_root, "self.txt")
+      Dim script As String = Path.Combine(_folder, "self.txt")
       File.WriteAllLines(script, {"autofile=" & script})
       Dim limit As Integer = Properties.AutoFileDepthLimit
       Common.Features._automation = True
@@ -331,7 +324,7 @@ Namespace MainProgram
     ''' </summary>
     <Fact>
     Public Sub TheProgramSortsClosesAndExitsWithTheCommandsExitCode()
-      File.WriteAllText(Path.Combine(_source, "notes.txt"), "n")
+      MakeFile("notes.txt", "n")
       Dim sort As String() = {"/clearsources", "/sources=" & _source, "/destination=" & _destination, "/setmethod=Extension", "/copymode=copy", "/start", "/close"}
 
       Assert.Equal(0, RunProgram(sort))
@@ -339,7 +332,7 @@ Namespace MainProgram
 
       ' The system keeps the low 8 bits of an exit code: 309 is seen as 53, 602 as 90.
       Assert.Equal(309 Mod 256, RunProgram(sort.Select(Function(a) If(a = "/copymode=copy", "/copymode=nonsense", a)).ToArray()))
-      Assert.Equal(602 Mod 256, RunProgram(sort.Select(Function(a) If(a.StartsWith("/destination="), "/destination=" & Path.Combine(_root, "missing"), a)).ToArray()))
+      Assert.Equal(602 Mod 256, RunProgram(sort.Select(Function(a) If(a.StartsWith("/destination="), "/destination=" & Path.Combine(_folder, "missing"), a)).ToArray()))
     End Sub
 
     ''' <summary>Runs FileSieve4.exe beside the tests (portable settings, Plugins) with the arguments; its exit code.</summary>
@@ -356,16 +349,13 @@ Namespace MainProgram
       End Using
     End Function
 
-    Public Sub Dispose() Implements IDisposable.Dispose
+    Public Overrides Sub Dispose()
       TestApp.OnUi(Sub()
                      Core.Profiles.Active = _previous
                      Core.Profiles.DisplayActive()
                    End Sub)
       Handler.ExitCode = 0
-      Try
-        Directory.Delete(_root, True)
-      Catch ex As IOException
-      End Try
+      MyBase.Dispose()
     End Sub
 
   End Class

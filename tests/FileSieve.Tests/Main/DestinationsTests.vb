@@ -8,17 +8,23 @@ Imports Xunit
 ''' </summary>
 Public Class DestinationsTests
 
+  ''' <summary>Opens the Destinations window from the Destination panel and adds the folder as a mirror.</summary>
+  Private Shared Function AddMirror(mirror As String) As FS.Main.Forms.Destinations
+    Dim window As FS.Main.Forms.Destinations = Screens.Opened(Of FS.Main.Forms.Destinations)(Sub() Screens.ClickLink(Common.Forms.Main.lnkDestination_MultipleDestinations))
+    TestApp.OnUi(Sub()
+                   window.tbrDestinations_Add.PerformClick()
+                   window.txtProperties_Path.Text = mirror
+                 End Sub)
+    Return window
+  End Function
+
   <Fact>
   Public Sub AMirrorAddedInTheDestinationsWindowReceivesTheRunsCopies()
     Using scratch As New ScratchProfile("Mirror Test")
-      Dim mirror As String = Directory.CreateDirectory(Path.Combine(scratch.Folder, "mirror")).FullName
+      Dim mirror As String = scratch.NewFolder("mirror")
       Common.Features._multipleDestinations = True
       Try
-        Dim window As FS.Main.Forms.Destinations = Screens.Opened(Of FS.Main.Forms.Destinations)(Sub() Screens.ClickLink(Common.Forms.Main.lnkDestination_MultipleDestinations))
-        TestApp.OnUi(Sub()
-                       window.tbrDestinations_Add.PerformClick()
-                       window.txtProperties_Path.Text = mirror
-                     End Sub)
+        Dim window As FS.Main.Forms.Destinations = AddMirror(mirror)
         ScratchProfile.Shot("destinations")
         TestApp.OnUi(Sub() window.graFooter.Button1.PerformClick())
         Screens.Settle()
@@ -40,15 +46,11 @@ Public Class DestinationsTests
   <Fact>
   Public Sub TheDestinationsListIsExportedToAFileAndImportedBack()
     Using scratch As New ScratchProfile("Mirror List Test")
-      Dim mirror As String = Directory.CreateDirectory(Path.Combine(scratch.Folder, "mirror")).FullName
+      Dim mirror As String = scratch.NewFolder("mirror")
       Dim list As String = Path.Combine(scratch.Folder, "mirrors.fsd")
       Common.Features._multipleDestinations = True
       Try
-        Dim window As FS.Main.Forms.Destinations = Screens.Opened(Of FS.Main.Forms.Destinations)(Sub() Screens.ClickLink(Common.Forms.Main.lnkDestination_MultipleDestinations))
-        TestApp.OnUi(Sub()
-                       window.tbrDestinations_Add.PerformClick()
-                       window.txtProperties_Path.Text = mirror
-                     End Sub)
+        Dim window As FS.Main.Forms.Destinations = AddMirror(mirror)
         ScratchProfile.AnswerFileDialog(list, Sub() window.tbrDestinations_Export.PerformClick())
         Assert.Contains(mirror.Replace("\", "\\"), File.ReadAllText(list))
 

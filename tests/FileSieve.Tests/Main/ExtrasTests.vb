@@ -7,17 +7,12 @@ Imports Xunit
 ''' editor, DateTime editor, Interface editor and Language editor.
 ''' </summary>
 Public Class ExtrasTests
-
-  Private Shared Function NewFolder() As String
-    Dim folder As String = Path.Combine(Path.GetTempPath(), "fs-extras-" & Guid.NewGuid().ToString("N"))
-    Directory.CreateDirectory(folder)
-    Return folder
-  End Function
+  Inherits TestWithTempFolder
 
   <Fact>
   Public Sub TheFolderCreatorCreatesNumberedFoldersFromTheMask()
     TestApp.Instance()
-    Dim root As String = NewFolder()
+    Dim root As String = _folder
     Dim settings = Startup.AppSettings.FolderCreator
     Dim before = (settings.RootPath, settings.ActivePanel, settings.Numbered_NamingMask, settings.Numbered_StartFrom, settings.Numbered_Until, settings.Numbered_Step)
     Try
@@ -51,14 +46,13 @@ Public Class ExtrasTests
       settings.Numbered_StartFrom = before.Numbered_StartFrom
       settings.Numbered_Until = before.Numbered_Until
       settings.Numbered_Step = before.Numbered_Step
-      Directory.Delete(root, True)
     End Try
   End Sub
 
   <Fact>
   Public Sub FileAttributesAreSetOnThePickedFiles()
     TestApp.Instance()
-    Dim folder As String = NewFolder()
+    Dim folder As String = _folder
     Dim picked As String = Path.Combine(folder, "picked.txt")
     Dim other As String = Path.Combine(folder, "other.txt")
     File.WriteAllText(picked, "a")
@@ -86,7 +80,6 @@ Public Class ExtrasTests
     Finally
       Startup.AppSettings.Extras.FileAttributes.Files = files
       File.SetAttributes(picked, FileAttributes.Normal)
-      Directory.Delete(folder, True)
     End Try
   End Sub
 
@@ -98,7 +91,7 @@ Public Class ExtrasTests
     TestApp.OnUi(Sub()
                    editor.Controls.Find("rtbMatch_Regex", True).First().Text = "\.mp3$"
                    editor.Controls.Find("rtbMatch_TestData", True).First().Text = "D:\Music\Song.mp3" & vbLf & "D:\Video\Film.mp4"
-                   DirectCast(editor.Controls.Find("cmdResult_Test", True).First(), Button).PerformClick()
+                   Screens.Find(Of Button)(editor, "cmdResult_Test").PerformClick()
                    result = editor.Controls.Find("rtbResult", True).First().Text
                    Screens.PressFooter(editor, "Button1")
                  End Sub)

@@ -14,6 +14,25 @@ Public Class PickersTests
     Return File.ReadAllText(Core.Profiles.Active.FileName)
   End Function
 
+  ''' <summary>Opens the Method picker from the Options panel and selects the method in its list.</summary>
+  Private Shared Function PickMethod(method As FW.AppFramework.Plugins.Plugin) As FS.Main.Forms.Methods
+    Dim picker As FS.Main.Forms.Methods = Screens.Opened(Of FS.Main.Forms.Methods)(Sub() Screens.ClickOnPanel(FS.Plugins.Enumerations.Panels.Options, Common.Forms.Main.cmdOptions_Method))
+    TestApp.OnUi(Sub()
+                   For Each li As ListViewItem In picker.lvwMethods.Items
+                     li.Selected = li.Tag Is method
+                   Next
+                 End Sub)
+    Return picker
+  End Function
+
+  ''' <summary>Sets the profile's method back and saves the profile.</summary>
+  Private Shared Sub RestoreMethod(before As ProfileMethodData)
+    TestApp.OnUi(Sub()
+                   Core.Profiles.Active.ActiveMethod = before
+                   Core.Profiles.Save()
+                 End Sub)
+  End Sub
+
   <Fact>
   Public Sub AMethodPickedWithItsSettingsEditedIsUsedByTheNextProfileSave()
     TestApp.Instance()
@@ -21,11 +40,8 @@ Public Class PickersTests
     Dim before As ProfileMethodData = Core.Profiles.Active.ActiveMethod
     Dim folder As String = "_noext_" & Guid.NewGuid().ToString("N").Substring(0, 6)
     Try
-      Dim picker As FS.Main.Forms.Methods = Screens.Opened(Of FS.Main.Forms.Methods)(Sub() Screens.ClickOnPanel(FS.Plugins.Enumerations.Panels.Options, Common.Forms.Main.cmdOptions_Method))
+      Dim picker As FS.Main.Forms.Methods = PickMethod(extension)
       TestApp.OnUi(Sub()
-                     For Each li As ListViewItem In picker.lvwMethods.Items
-                       li.Selected = li.Tag Is extension
-                     Next
                      Screens.Find(Of TextBox)(picker.panelEditors, "txtCatchAllDirectory").Text = folder
                      picker.graFooter.Button1.PerformClick()
                    End Sub)
@@ -36,10 +52,7 @@ Public Class PickersTests
       Assert.Contains(folder, SavedProfile())
       Assert.Equal(extension.IPluginFS().Information.NameExtended, Common.Forms.Main.labOptions_Method.Text)
     Finally
-      TestApp.OnUi(Sub()
-                     Core.Profiles.Active.ActiveMethod = before
-                     Core.Profiles.Save()
-                   End Sub)
+      RestoreMethod(before)
     End Try
   End Sub
 
@@ -49,12 +62,7 @@ Public Class PickersTests
     Dim extension As FW.AppFramework.Plugins.Plugin = TestApp.Plugin("Method.Extension")
     Dim before As ProfileMethodData = Core.Profiles.Active.ActiveMethod
     Try
-      Dim picker As FS.Main.Forms.Methods = Screens.Opened(Of FS.Main.Forms.Methods)(Sub() Screens.ClickOnPanel(FS.Plugins.Enumerations.Panels.Options, Common.Forms.Main.cmdOptions_Method))
-      TestApp.OnUi(Sub()
-                     For Each li As ListViewItem In picker.lvwMethods.Items
-                       li.Selected = li.Tag Is extension
-                     Next
-                   End Sub)
+      Dim picker As FS.Main.Forms.Methods = PickMethod(extension)
       Dim details As FS.Main.Forms.PluginDetails = Screens.Opened(Of FS.Main.Forms.PluginDetails)(Sub() Screens.ClickLink(picker.lnkPluginDetails))
       Dim shown As String = Nothing
       TestApp.OnUi(Sub()
@@ -67,10 +75,7 @@ Public Class PickersTests
 
       Assert.Contains(extension.Name, shown)
     Finally
-      TestApp.OnUi(Sub()
-                     Core.Profiles.Active.ActiveMethod = before
-                     Core.Profiles.Save()
-                   End Sub)
+      RestoreMethod(before)
     End Try
   End Sub
 

@@ -1,11 +1,6 @@
 Imports System.IO
-Imports System.Threading
-Imports System.Windows.Forms
 Imports FS.Main
 Imports FS.Plugins
-Imports SixLabors.ImageSharp
-Imports SixLabors.ImageSharp.Metadata.Profiles.Exif
-Imports SixLabors.ImageSharp.PixelFormats
 Imports Xunit
 
 Namespace MainProgram
@@ -16,102 +11,7 @@ Namespace MainProgram
   ''' and the destination tree the plugin promises.
   ''' </summary>
   Public Class PluginRunTests
-    Implements IDisposable
-
-    Private ReadOnly _root As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "fs_plugrun_" & Guid.NewGuid.ToString("N"))).FullName
-    Private ReadOnly _source As String = Directory.CreateDirectory(Path.Combine(_root, "source")).FullName
-    Private ReadOnly _destination As String = Path.Combine(_root, "dest")
-
-    Private Function MakeFile(name As String, Optional content As String = Nothing) As String
-      Dim file As String = Path.Combine(_source, name)
-      Directory.CreateDirectory(Path.GetDirectoryName(file))
-      System.IO.File.WriteAllText(file, If(content, name))
-      Return file
-    End Function
-
-    ''' <summary>A small JPEG taken "2021:07:04 13:05:22" by a "Cam X" (as MethodExifTests makes it).</summary>
-    Private Function MakePhoto(fileName As String) As String
-      Dim file = Path.Combine(_source, fileName)
-      Using image As New Image(Of Rgba32)(8, 6)
-        image.Metadata.ExifProfile = New ExifProfile()
-        image.Metadata.ExifProfile.SetValue(ExifTag.DateTimeDigitized, "2021:07:04 13:05:22")
-        image.Metadata.ExifProfile.SetValue(ExifTag.Model, "Cam X")
-        image.SaveAsJpeg(file)
-      End Using
-      Return file
-    End Function
-
-    ''' <summary>A short silent MP3 tagged with TagLib (as MethodTagTests makes it).</summary>
-    Private Function MakeSong(fileName As String, ParamArray genres As String()) As String
-      Dim file = Path.Combine(_source, fileName)
-      Dim frame(416) As Byte
-      frame(0) = &HFF : frame(1) = &HFB : frame(2) = &H90 : frame(3) = &H0
-      Using stream = System.IO.File.Create(file)
-        For i = 1 To 20
-          stream.Write(frame, 0, frame.Length)
-        Next
-      End Using
-      Using song = TagLib.File.Create(file)
-        song.Tag.Album = "Gold"
-        song.Tag.Performers = {"Ann", "Bob"}
-        song.Tag.Genres = genres
-        song.Tag.Year = 1999
-        song.Tag.Track = 3
-        song.Save()
-      End Using
-      Return file
-    End Function
-
-    ''' <summary>A profile over the source folder with the Method and optional Modifier, as the Options panel's windows set it up.</summary>
-    Private Function NewProfile(method As String, methodSettings As Object, Optional modifier As String = Nothing, Optional modifierSettings As Object = Nothing) As Profile
-      Dim profile As Profile = Profile.CreateDefault(Path.Combine(_root, "profiles"), "Plugin run test")
-      Dim source As New SourceItem(_source)
-      source.RegexPatterns.Add(New RegexPattern())
-      profile.SourceItems.Add(source)
-      profile.Destination = _destination
-      profile.CopyMode = Profile.CopyModes.Copy
-
-      Dim methodData As New ProfileMethodData With {.Method = TestApp.Plugin(method), .MethodSettings = methodSettings}
-      profile.Methods.Add(methodData)
-      profile.ActiveMethod = methodData
-
-      If modifier IsNot Nothing Then
-        Dim modifierData As New ProfileModifierData With {.Modifier = TestApp.Plugin(modifier), .ModifierSettings = modifierSettings}
-        profile.Modifiers.Add(modifierData)
-        profile.ActiveModifiers.Add(modifierData)
-      End If
-      Return profile
-    End Function
-
-    Private Shared Function NewSettings(assemblyName As String) As Object
-      Return Activator.CreateInstance(TestApp.Plugin(assemblyName).IPluginFS.Settings.GetType)
-    End Function
-
-    ''' <summary>Makes the profile active, presses Start Processing on the Review Settings panel and waits for the run to end; the previous profile is active again afterwards.</summary>
-    Private Sub Run(profile As Profile)
-      TestApp.Instance()
-      Dim finished As New ManualResetEventSlim(False)
-      Dim handler As New Core.Process.ProcessingFinishedEventHandler(Sub(s, e) finished.Set())
-      AddHandler Core.Process.ProcessingFinished, handler
-      Dim previous As Profile = Core.Profiles.Active
-      Try
-        TestApp.OnUi(Sub()
-                       Core.Profiles.Active = profile
-                       Common.Gui.ShowPanel(Enumerations.Panels.ReviewSettings)
-                       Common.Forms.Main.cmdReviewSettings_Start.PerformClick()
-                     End Sub)
-        Assert.True(finished.Wait(TimeSpan.FromSeconds(60)), "The run did not finish.")
-        SpinWait.SpinUntil(Function() Not Core.Process.IsSieving, 5000)
-      Finally
-        RemoveHandler Core.Process.ProcessingFinished, handler
-        TestApp.OnUi(Sub() Core.Profiles.Active = previous)
-      End Try
-    End Sub
-
-    Private Function Tree(folder As String) As String()
-      If Not Directory.Exists(folder) Then Return {}
-      Return Directory.GetFiles(folder, "*", SearchOption.AllDirectories).Select(Function(f) f.Substring(folder.Length + 1).Replace("\", "/")).OrderBy(Function(f) f, StringComparer.Ordinal).ToArray()
-    End Function
+    Inherits ProfileRunTests
 
     <Theory>
     <InlineData("Method.Attributes")>
@@ -147,9 +47,9 @@ Namespace MainProgram
           MakeFile("Apple.txt") : MakeFile("kiwi.txt") : MakeFile("7up.txt")
           expected = {"0-9/7up.txt", "a-e/Apple.txt", "k-o/kiwi.txt"}
         Case "Method.Checksum"
-          Dim known As String = Path.Combine(_root, "known")
+          Dim known As String = Path.Combine(_folder, "known")
           PluginsB.MakeFile(known, Path.Combine("Albums", "Intro.mp3"), "first song")
-          s = FreshSettings(name)
+          s = PluginRun.Fresh(name).Settings
           s.DatabaseFile = MethodPlugins.MethodChecksumTests.CreateWithEditor(s, known, "Sha1")
           MakeFile("track01.mp3", "first song") : MakeFile("other.txt", "unknown")
           expected = {"Albums/Intro.mp3"}
@@ -177,7 +77,7 @@ Namespace MainProgram
         Case "Method.Exif"
           s.NameMask = "%MODEL%\%DATETIMEDIGITIZED%"
           s.DateFormat = "yyyy-MM-dd"
-          MakePhoto("IMG_1.jpg") : MakePhoto("IMG_2.jpg")
+          MakePhoto(_source, "IMG_1.jpg") : MakePhoto(_source, "IMG_2.jpg")
           expected = {"Cam X/2021-07-04/IMG_1.jpg", "Cam X/2021-07-04/IMG_2.jpg"}
         Case "Method.Extension"
           MakeFile("report.txt") : MakeFile("photo.jpg")
@@ -205,7 +105,7 @@ Namespace MainProgram
           MakeFile("Invoice 2021-03.pdf") : MakeFile("Receipt 2019-11.pdf")
           expected = {"2019/Receipt 2019-11.pdf", "2021/Invoice 2021-03.pdf"}
         Case "Method.Tag"
-          MakeSong("song.mp3", "Rock", "Pop")
+          MakeSong(_source, "song.mp3", "Rock", "Pop")
           expected = {"Rock, Pop/Gold - Ann, Bob (1999)/song.mp3"}
         Case "Modifier.Attributes"
           s.IsReadOnly = [Enum].Parse(s.Archive.GetType, "Checked")
@@ -242,25 +142,14 @@ Namespace MainProgram
       End Select
 
       If isModifier Then
-        Run(NewProfile(method, NewSettings(method), name, s))
+        Run(NewProfile(method:=method, modifier:=name, modifierSettings:=s))
       Else
-        Run(NewProfile(method, s))
+        Run(NewProfile(method:=method, methodSettings:=s))
       End If
 
       Assert.Equal(expected, Tree(_destination))
       Assert.Equal(0L, Core.Process.Statistics.ErroredItems)
       If check IsNot Nothing Then check()
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-      Try
-        For Each file As String In Directory.GetFiles(_root, "*", SearchOption.AllDirectories)
-          System.IO.File.SetAttributes(file, FileAttributes.Normal)
-        Next
-        Directory.Delete(_root, True)
-      Catch ex As IOException
-      Catch ex As UnauthorizedAccessException
-      End Try
     End Sub
 
   End Class

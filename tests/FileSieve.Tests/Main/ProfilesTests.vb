@@ -19,8 +19,8 @@ Friend NotInheritable Class ScratchProfile
   Friend ReadOnly Profile As Profile
 
   Friend Sub New(name As String)
-    Source = Directory.CreateDirectory(Path.Combine(Folder, "source")).FullName
-    Destination = Directory.CreateDirectory(Path.Combine(Folder, "destination")).FullName
+    Source = NewFolder("source")
+    Destination = NewFolder("destination")
     File.WriteAllText(Path.Combine(Source, "a.txt"), "first")
     TestApp.Instance()
     Original = Core.Profiles.Active
@@ -44,6 +44,11 @@ Friend NotInheritable Class ScratchProfile
                    Core.Profiles.DisplayActive()
                  End Sub)
   End Sub
+
+  ''' <summary>A new folder in the test's temp folder (removed with it).</summary>
+  Friend Function NewFolder(name As String) As String
+    Return Directory.CreateDirectory(Path.Combine(Folder, name)).FullName
+  End Function
 
   ''' <summary>Picks the profile in the main window's profile box (Multiple Profiles on meanwhile).</summary>
   Friend Shared Sub Switch(p As Profile)
@@ -98,19 +103,10 @@ Friend NotInheritable Class ScratchProfile
   ''' <summary>Answers the file dialog that <paramref name="open"/> shows with a file name, as the user types it and clicks Open/Save.</summary>
   Friend Shared Sub AnswerFileDialog(fileName As String, open As Action)
     Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
-    Common.Forms.Main.BeginInvoke(open)
-    Dim waited As Stopwatch = Stopwatch.StartNew()
-    Dim dialog As FileDialog = Nothing
-    Do
-      TestApp.OnUi(Sub()
-                     Dim shown As Form = Application.OpenForms.OfType(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso f.GetType().Name = "DialogForm")
-                     If shown IsNot Nothing Then dialog = TryCast(shown.GetType().GetField("owner", flags).GetValue(shown), FileDialog)
-                   End Sub)
-      If dialog IsNot Nothing Then Exit Do
-      If waited.Elapsed.TotalSeconds > 30 Then Throw New TimeoutException("The file dialog did not open.")
-      Thread.Sleep(50)
-    Loop
+    ' Mono shows the dialog in a DialogForm whose owner is the FileDialog.
+    Dim shown As Form = Screens.OpenedNamed("DialogForm", open)
     TestApp.OnUi(Sub()
+                   Dim dialog As FileDialog = DirectCast(shown.GetType().GetField("owner", flags).GetValue(shown), FileDialog)
                    DirectCast(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dialog), ComboBox).Text = fileName
                    DirectCast(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dialog), Button).PerformClick()
                  End Sub)

@@ -12,71 +12,7 @@ Namespace MainProgram
   ''' through Core.Process (pre-scan, Method, codes, overwrite rules, Modifiers, copy mode).
   ''' </summary>
   Public Class RunTests
-    Implements IDisposable
-
-    Private ReadOnly _root As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "fs_run_" & Guid.NewGuid.ToString("N"))).FullName
-    Private ReadOnly _source As String = Directory.CreateDirectory(Path.Combine(_root, "source")).FullName
-    Private ReadOnly _destination As String = Path.Combine(_root, "dest")
-
-    Private Sub MakeFiles(ParamArray names As String())
-      For Each name As String In names
-        Dim file As String = Path.Combine(_source, name)
-        Directory.CreateDirectory(Path.GetDirectoryName(file))
-        System.IO.File.WriteAllText(file, name)
-      Next
-    End Sub
-
-    ''' <summary>A profile over the source folder with Method.Extension and the given Modifiers, as the Options panel's windows set it up.</summary>
-    Private Function NewProfile(mode As Profile.CopyModes, Optional destination As String = Nothing, Optional configure As Action(Of Object) = Nothing, Optional modifier As String = Nothing, Optional configureModifier As Action(Of Object) = Nothing) As Profile
-      Dim profile As Profile = Profile.CreateDefault(Path.Combine(_root, "profiles"), "Run test")
-      Dim source As New SourceItem(_source)
-      source.RegexPatterns.Add(New RegexPattern())
-      profile.SourceItems.Add(source)
-      profile.Destination = If(destination, _destination)
-      profile.CopyMode = mode
-
-      Dim method = TestApp.Plugin("Method.Extension")
-      Dim methodData As New ProfileMethodData With {.Method = method, .MethodSettings = Activator.CreateInstance(method.IPluginFS.Settings.GetType)}
-      If configure IsNot Nothing Then configure(methodData.MethodSettings)
-      profile.Methods.Add(methodData)
-      profile.ActiveMethod = methodData
-
-      If modifier IsNot Nothing Then
-        Dim plugin = TestApp.Plugin(modifier)
-        Dim modifierData As New ProfileModifierData With {.Modifier = plugin, .ModifierSettings = Activator.CreateInstance(plugin.IPluginFS.Settings.GetType)}
-        If configureModifier IsNot Nothing Then configureModifier(modifierData.ModifierSettings)
-        profile.Modifiers.Add(modifierData)
-        profile.ActiveModifiers.Add(modifierData)
-      End If
-      Return profile
-    End Function
-
-    ''' <summary>Makes the profile active, presses Start Processing on the Review Settings panel and waits for the run to end; the previous profile is active again afterwards.</summary>
-    Private Sub Run(profile As Profile, Optional whileRunning As Action = Nothing)
-      TestApp.Instance()
-      Dim finished As New ManualResetEventSlim(False)
-      Dim handler As New Core.Process.ProcessingFinishedEventHandler(Sub(s, e) finished.Set())
-      AddHandler Core.Process.ProcessingFinished, handler
-      Dim previous As Profile = Core.Profiles.Active
-      Try
-        TestApp.OnUi(Sub()
-                       Core.Profiles.Active = profile
-                       Common.Gui.ShowPanel(Enumerations.Panels.ReviewSettings)
-                       Common.Forms.Main.cmdReviewSettings_Start.PerformClick()
-                     End Sub)
-        If whileRunning IsNot Nothing Then whileRunning()
-        Assert.True(finished.Wait(TimeSpan.FromSeconds(60)), "The run did not finish.")
-        SpinWait.SpinUntil(Function() Not Core.Process.IsSieving, 5000)
-      Finally
-        RemoveHandler Core.Process.ProcessingFinished, handler
-        TestApp.OnUi(Sub() Core.Profiles.Active = previous)
-      End Try
-    End Sub
-
-    Private Function Tree(folder As String) As String()
-      If Not Directory.Exists(folder) Then Return {}
-      Return Directory.GetFiles(folder, "*", SearchOption.AllDirectories).Select(Function(f) f.Substring(folder.Length + 1).Replace("\", "/")).OrderBy(Function(f) f, StringComparer.Ordinal).ToArray()
-    End Function
+    Inherits ProfileRunTests
 
     <Fact>
     Public Sub CopySortsTheSourceFilesIntoExtensionFoldersAndLeavesTheSources()
@@ -94,11 +30,10 @@ Namespace MainProgram
     <Fact>
     Public Sub MoveTakesTheFilesOutOfTheSourceAndTheModifierChangesTheNames()
       MakeFiles("Report.TXT", "photo.jpg", "sub/My Song.mp3")
-      Dim profile As Profile = NewProfile(Profile.CopyModes.Move, modifier:="Modifier.Casing",
-                                          configureModifier:=Sub(s)
-                                                               s.FilenameCase = [Enum].Parse(s.FilenameCase.GetType, "UpperCase")
-                                                               s.ExtensionCase = [Enum].Parse(s.ExtensionCase.GetType, "LowerCase")
-                                                             End Sub)
+      Dim casing As Object = NewSettings("Modifier.Casing")
+      casing.FilenameCase = [Enum].Parse(casing.FilenameCase.GetType, "UpperCase")
+      casing.ExtensionCase = [Enum].Parse(casing.ExtensionCase.GetType, "LowerCase")
+      Dim profile As Profile = NewProfile(Profile.CopyModes.Move, modifier:="Modifier.Casing", modifierSettings:=casing)
       profile.SourceItems(0).DeleteEmptySubFolders = True
       Run(profile)
 
@@ -127,8 +62,7 @@ Namespace MainProgram
     <Fact>
     Public Sub AnExistingTargetWithTheSameNameIsADuplicateAndIsSkipped()
       MakeFiles("report.txt")
-      Directory.CreateDirectory(Path.Combine(_destination, "txt"))
-      System.IO.File.WriteAllText(Path.Combine(_destination, "txt", "report.txt"), "older")
+      PluginsB.MakeFile(_destination, Path.Combine("txt", "report.txt"), "older")
       Run(NewProfile(Profile.CopyModes.Copy))
 
       Assert.Equal({"txt/report.txt"}, Tree(_destination))
@@ -139,8 +73,7 @@ Namespace MainProgram
     <Fact>
     Public Sub AnExistingTargetOfAnotherSizeIsReplacedByTheOverwriteRule()
       MakeFiles("report.txt")
-      Directory.CreateDirectory(Path.Combine(_destination, "txt"))
-      System.IO.File.WriteAllText(Path.Combine(_destination, "txt", "report.txt"), "older")
+      PluginsB.MakeFile(_destination, Path.Combine("txt", "report.txt"), "older")
       Dim profile As Profile = NewProfile(Profile.CopyModes.Copy)
       profile.OverwriteOptions.ComparisonMetadataFields = ProfileClasses.OverwriteOptionsClass.ComparisonFields.FileName Or ProfileClasses.OverwriteOptionsClass.ComparisonFields.FileSize
       profile.OverwriteRules(0).Action = Rule.Actions.Overwrite
@@ -193,9 +126,7 @@ Namespace MainProgram
       Dim previous As Profile = Core.Profiles.Active
       Try
         TestApp.OnUi(Sub()
-                       Core.Profiles.Active = NewProfile(Profile.CopyModes.Move)
-                       Common.Gui.ShowPanel(Enumerations.Panels.ReviewSettings)
-                       Common.Forms.Main.cmdReviewSettings_Start.PerformClick()
+                       PressStart(NewProfile(Profile.CopyModes.Move))
                        Common.Forms.Main.cmdProcessing_Stop.PerformClick()
                      End Sub)
         ' The stop empties the pre-scan, so the run ends as "No items found for processing. Aborted.".
@@ -207,23 +138,6 @@ Namespace MainProgram
 
       Assert.Equal({"photo.jpg", "report.txt"}, Tree(_source))
       Assert.False(Directory.Exists(_destination))
-    End Sub
-
-    ''' <summary>The run tells the user once that the Free edition stops at 200 items; answers No.</summary>
-    Private Sub AnswerFreeEditionMessage()
-      Dim message As Form = Nothing
-      Assert.True(SpinWait.SpinUntil(Function()
-                                       message = Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(f) f.Text = "Free Edition")
-                                       Return message IsNot Nothing
-                                     End Function, 60000), "No Free edition message.")
-      message.Invoke(Sub() message.DialogResult = DialogResult.No)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-      Try
-        Directory.Delete(_root, True)
-      Catch ex As IOException
-      End Try
     End Sub
 
   End Class

@@ -10,10 +10,12 @@ Friend Module Screens
 
   ''' <summary>Runs <paramref name="open"/> on the UI thread without waiting (a modal dialog keeps it busy) and returns the window of type T it opened.</summary>
   Friend Function Opened(Of T As Form)(open As Action) As T
-    Ready()
-    _failed = Nothing
-    Common.Forms.Main.BeginInvoke(Guarded(open))
-    Return WaitFor(Of T)()
+    Return DirectCast(OpenedWhere(GetType(T).Name, Function(f) TypeOf f Is T AndAlso f.IsHandleCreated, open), T)
+  End Function
+
+  ''' <summary>Like <see cref="Opened"/>, for a window whose class the tests can't name (FS.Plugins' Friend dialogs).</summary>
+  Friend Function OpenedNamed(typeName As String, open As Action) As Form
+    Return OpenedWhere(typeName, Function(f) f.GetType().Name = typeName, open)
   End Function
 
   Private _failed As Exception
@@ -41,38 +43,22 @@ Friend Module Screens
     Loop
   End Sub
 
-  ''' <summary>The visible window of type T, once it is shown.</summary>
-  Friend Function WaitFor(Of T As Form)() As T
-    Dim waited As Stopwatch = Stopwatch.StartNew()
-    Do
-      Dim found As T = Nothing
-      TestApp.OnUi(Sub() found = Application.OpenForms.OfType(Of T)().LastOrDefault(Function(f) f.Visible AndAlso f.IsHandleCreated))
-      If found IsNot Nothing Then
-        ' Let its Load/Shown work finish before the test acts on it.
-        TestApp.OnUi(Sub() Application.DoEvents())
-        Return found
-      End If
-      If _failed IsNot Nothing Then Throw New InvalidOperationException(GetType(T).Name & " failed to open.", _failed)
-      If waited.Elapsed.TotalSeconds > 30 Then Throw New TimeoutException(GetType(T).Name & " did not open.")
-      Thread.Sleep(50)
-    Loop
-  End Function
-
-  ''' <summary>Like <see cref="Opened"/>, for a window whose class the tests can't name (FS.Plugins' Friend dialogs).</summary>
-  Friend Function OpenedNamed(typeName As String, open As Action) As Form
+  ''' <summary>Runs <paramref name="open"/> as <see cref="Opened"/> does and returns the last visible window that <paramref name="match"/> picks, once it is shown.</summary>
+  Private Function OpenedWhere(name As String, match As Func(Of Form, Boolean), open As Action) As Form
     Ready()
     _failed = Nothing
     Common.Forms.Main.BeginInvoke(Guarded(open))
     Dim waited As Stopwatch = Stopwatch.StartNew()
     Do
       Dim found As Form = Nothing
-      TestApp.OnUi(Sub() found = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.GetType().Name = typeName AndAlso f.Visible))
+      TestApp.OnUi(Sub() found = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(f) f.Visible AndAlso match(f)))
       If found IsNot Nothing Then
+        ' Let its Load/Shown work finish before the test acts on it.
         TestApp.OnUi(Sub() Application.DoEvents())
         Return found
       End If
-      If _failed IsNot Nothing Then Throw New InvalidOperationException(typeName & " failed to open.", _failed)
-      If waited.Elapsed.TotalSeconds > 30 Then Throw New TimeoutException(typeName & " did not open.")
+      If _failed IsNot Nothing Then Throw New InvalidOperationException(name & " failed to open.", _failed)
+      If waited.Elapsed.TotalSeconds > 30 Then Throw New TimeoutException(name & " did not open.")
       Thread.Sleep(50)
     Loop
   End Function

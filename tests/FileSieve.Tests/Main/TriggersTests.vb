@@ -12,7 +12,7 @@ Public Class TriggersTests
   <Fact>
   Public Sub ADirectoryWatcherTriggerRunsTheProfileWhenAFileLands()
     Using scratch As New ScratchProfile("Trigger Test")
-      Dim watched As String = Directory.CreateDirectory(Path.Combine(scratch.Folder, "watched")).FullName
+      Dim watched As String = scratch.NewFolder("watched")
       Common.Features._profileTriggers = True
       Try
         ' As the start-up timer does when the feature is on.

@@ -10,20 +10,13 @@ Namespace MethodPlugins
   ''' are ignored.
   ''' </summary>
   Public Class AttributesTests
-    Implements IDisposable
-
-    Private ReadOnly _source As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "fs_att_" & Guid.NewGuid.ToString("N"))).FullName
+    Inherits SourceFolderTests
 
     ''' <summary>A file with the given attributes (a hidden file's name starts with a dot here).</summary>
     Private Function MakeFile(name As String, attributes As FileAttributes) As String
-      Dim file As String = Path.Combine(_source, name)
-      System.IO.File.WriteAllText(file, name)
+      Dim file As String = MakeFiles(name).Single
       If attributes <> FileAttributes.Normal Then System.IO.File.SetAttributes(file, attributes)
       Return file
-    End Function
-
-    Private Function Run(plugin As Interfaces.IPlugin, ParamArray files As String()) As List(Of Item)
-      Return PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, files)
     End Function
 
     <Fact>
@@ -73,31 +66,21 @@ Namespace MethodPlugins
       Dim plugin = PluginRun.Fresh("Method.Attributes")
       plugin.Settings.NormalEnabled = True
       plugin.Settings.Normal = "Plain"
-      ' The editor lives on the program's UI thread, in its Methods window.
-      TestApp.OnUi(Sub()
-                     Dim editor = ShowEditor(plugin)
-                     Dim normal = EditorControl(Of CheckBox)(editor, "chkNormal")
-                     Assert.True(normal.Checked)
-                     Assert.True(normal.Enabled)
-                     Assert.True(EditorControl(Of TextBox)(editor, "txtNormal").Enabled)
-                     Assert.False(EditorControl(Of TextBox)(editor, "txtReadOnly").Enabled)
+      EditInMethodsWindow(plugin, Sub(editor)
+                                    Dim normal = EditorControl(Of CheckBox)(editor, "chkNormal")
+                                    Assert.True(normal.Checked)
+                                    Assert.True(normal.Enabled)
+                                    Assert.True(EditorControl(Of TextBox)(editor, "txtNormal").Enabled)
+                                    Assert.False(EditorControl(Of TextBox)(editor, "txtReadOnly").Enabled)
 
-                     normal.Checked = False
-                     Assert.False(EditorControl(Of TextBox)(editor, "txtNormal").Enabled)
-                     EditorControl(Of CheckBox)(editor, "chkReadOnly").Checked = True
-                     EditorControl(Of TextBox)(editor, "txtReadOnly").Text = "Locked"
-                     ReleaseEditor(editor)
-                   End Sub)
+                                    normal.Checked = False
+                                    Assert.False(EditorControl(Of TextBox)(editor, "txtNormal").Enabled)
+                                    EditorControl(Of CheckBox)(editor, "chkReadOnly").Checked = True
+                                    EditorControl(Of TextBox)(editor, "txtReadOnly").Text = "Locked"
+                                  End Sub)
 
       Dim items = Run(plugin, MakeFile("locked.txt", FileAttributes.ReadOnly), MakeFile("plain.txt", FileAttributes.Normal))
       Assert.Equal({"Locked", ""}, items.Select(Function(i) i.NewFile.Path))
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-      For Each file As String In Directory.GetFiles(_source)
-        System.IO.File.SetAttributes(file, FileAttributes.Normal)
-      Next
-      Directory.Delete(_source, True)
     End Sub
 
   End Class

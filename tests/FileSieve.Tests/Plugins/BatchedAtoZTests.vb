@@ -10,17 +10,7 @@ Namespace MethodPlugins
   ''' limit rolls over into numbered folders.
   ''' </summary>
   Public Class BatchedAtoZTests
-    Implements IDisposable
-
-    Private ReadOnly _source As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "fs_baz_" & Guid.NewGuid.ToString("N"))).FullName
-
-    Private Function MakeFiles(ParamArray names As String()) As String()
-      Return names.Select(Function(n)
-                            Dim file As String = Path.Combine(_source, n)
-                            System.IO.File.WriteAllText(file, n)
-                            Return file
-                          End Function).ToArray
-    End Function
+    Inherits SourceFolderTests
 
     ''' <summary>Adds a mapping as the editor's Add button and property boxes do.</summary>
     Private Sub AddMapping(plugin As Interfaces.IPlugin, firstCharacter As String, mappedPath As String)
@@ -33,7 +23,7 @@ Namespace MethodPlugins
     <Fact>
     Public Sub TheDefaultMappingsBatchByFirstCharacter()
       Dim plugin = PluginRun.Fresh("Method.BatchedAtoZ")
-      Dim items = PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, MakeFiles("Apple.txt", "kiwi.txt", "7up.txt", "_notes.txt"))
+      Dim items = Run(plugin, MakeFiles("Apple.txt", "kiwi.txt", "7up.txt", "_notes.txt"))
 
       Assert.Equal({"a-e", "k-o", "0-9", "_other"}, items.Select(Function(i) i.NewFile.Path))
       Assert.All(items, Sub(i) Assert.True(i.IsProcessed))
@@ -47,7 +37,7 @@ Namespace MethodPlugins
       AddMapping(plugin, "z", "zed")
       AddMapping(plugin, "b", "bee")
       plugin.Settings.Mappings(3).IsEnabled = False
-      Dim items = PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, MakeFiles("zoo.txt", "apple.txt", "2024.txt", "bee.txt", "#tag.txt"))
+      Dim items = Run(plugin, MakeFiles("zoo.txt", "apple.txt", "2024.txt", "bee.txt", "#tag.txt"))
 
       Assert.Equal({"zed", "letters", "digits", "letters"}, items.Take(4).Select(Function(i) i.NewFile.Path))
       Assert.False(items(4).IsProcessed)
@@ -57,7 +47,7 @@ Namespace MethodPlugins
     Public Sub TheFileLimitRollsOverIntoNumberedFoldersWhenSimulating()
       Dim plugin = PluginRun.Fresh("Method.BatchedAtoZ")
       plugin.Settings.FileLimitCount = 2
-      Dim items = PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, MakeFiles("a1", "a2", "a3", "a4", "a5", "f1"))
+      Dim items = Run(plugin, MakeFiles("a1", "a2", "a3", "a4", "a5", "f1"))
 
       Assert.Equal({"a-e", "a-e", "a-e 1", "a-e 1", "a-e 2", "f-j"}, items.Select(Function(i) i.NewFile.Path))
     End Sub
@@ -105,19 +95,16 @@ Namespace MethodPlugins
     <Fact>
     Public Sub TheEditorShowsTheMappingsAndItsSavedEditsAreUsedByTheNextRun()
       Dim plugin = PluginRun.Fresh("Method.BatchedAtoZ")
-      ' The editor lives on the program's UI thread, in its Methods window.
-      TestApp.OnUi(Sub()
-                     Dim editor = ShowEditor(plugin)
-                     Dim list = EditorControl(Of ListView)(editor, "lvwMappings")
-                     Assert.Equal(37, list.Items.Count)
-                     list.Items(0).Checked = False
-                     EditorItem(editor, "tbrMappings_Add").PerformClick()
-                     EditorControl(Of TextBox)(editor, "txtProperties_FirstCharacter").Text = "#"
-                     EditorControl(Of TextBox)(editor, "txtProperties_MappedPath").Text = "hash"
-                     Assert.Equal("hash", list.Items(37).SubItems(1).Text)
-                     Assert.True(editor.IsModified)
-                     ReleaseEditor(editor)
-                   End Sub)
+      EditInMethodsWindow(plugin, Sub(editor)
+                                    Dim list = EditorControl(Of ListView)(editor, "lvwMappings")
+                                    Assert.Equal(37, list.Items.Count)
+                                    list.Items(0).Checked = False
+                                    EditorItem(editor, "tbrMappings_Add").PerformClick()
+                                    EditorControl(Of TextBox)(editor, "txtProperties_FirstCharacter").Text = "#"
+                                    EditorControl(Of TextBox)(editor, "txtProperties_MappedPath").Text = "hash"
+                                    Assert.Equal("hash", list.Items(37).SubItems(1).Text)
+                                    Assert.True(editor.IsModified)
+                                  End Sub)
 
       ' The profile is saved and read back as the program does before the next run.
       Dim profile As New Profile("Saved", _source)
@@ -126,7 +113,7 @@ Namespace MethodPlugins
       Dim loaded = DirectCast(Profile.Load(profile.FileName).Methods.Single.MethodSettings, Newtonsoft.Json.Linq.JObject).ToObject(plugin.Settings.GetType)
       plugin.Initialize(TestApp.Instance, TestApp.Instance.PluginHost, TestApp.Plugin("Method.BatchedAtoZ"), loaded, Nothing)
 
-      Dim items = PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, MakeFiles("#tag.txt", "0day.txt", "1up.txt"))
+      Dim items = Run(plugin, MakeFiles("#tag.txt", "0day.txt", "1up.txt"))
       Assert.Equal({"hash", "_other", "0-9"}, items.Select(Function(i) i.NewFile.Path))
     End Sub
 
@@ -134,28 +121,21 @@ Namespace MethodPlugins
     Public Sub TheEditorSavesTheMappingsToABamFileAndLoadsThemBack()
       Dim plugin = PluginRun.Fresh("Method.BatchedAtoZ")
       Dim bam As String = Path.Combine(_source, "mine.bam")
-      ' The editor lives on the program's UI thread, in its Methods window.
-      TestApp.OnUi(Sub()
-                     Dim editor = ShowEditor(plugin)
-                     Dim list = EditorControl(Of ListView)(editor, "lvwMappings")
-                     list.Items(10).Selected = True
-                     EditorControl(Of TextBox)(editor, "txtProperties_MappedPath").Text = "Apples"
+      EditInMethodsWindow(plugin, Sub(editor)
+                                    Dim list = EditorControl(Of ListView)(editor, "lvwMappings")
+                                    list.Items(10).Selected = True
+                                    EditorControl(Of TextBox)(editor, "txtProperties_MappedPath").Text = "Apples"
 
-                     ClickAnsweringDialogs(EditorItem(editor, "tbrMappings_Save"), bam)
-                     Assert.Contains("""MappedPath"":""Apples""", System.IO.File.ReadAllText(bam))
+                                    ClickAnsweringDialogs(EditorItem(editor, "tbrMappings_Save"), bam)
+                                    Assert.Contains("""MappedPath"":""Apples""", System.IO.File.ReadAllText(bam))
 
-                     EditorItem(editor, "tbrMappings_Clear").PerformClick()
-                     Assert.Empty(plugin.Settings.Mappings)
-                     ClickAnsweringDialogs(EditorItem(editor, "tbrMappings_Load"), bam)
-                     Assert.Equal(37, list.Items.Count)
-                     ReleaseEditor(editor)
-                   End Sub)
+                                    EditorItem(editor, "tbrMappings_Clear").PerformClick()
+                                    Assert.Empty(plugin.Settings.Mappings)
+                                    ClickAnsweringDialogs(EditorItem(editor, "tbrMappings_Load"), bam)
+                                    Assert.Equal(37, list.Items.Count)
+                                  End Sub)
 
-      Assert.Equal("Apples", PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, MakeFiles("apple.txt")).Single.NewFile.Path)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-      Directory.Delete(_source, True)
+      Assert.Equal("Apples", RunFile(plugin, "apple.txt").NewFile.Path)
     End Sub
 
   End Class

@@ -10,9 +10,8 @@ Namespace MethodPlugins
   ''' file and its captures ($1, $name, $last) rename the folder and the file.
   ''' </summary>
   Public Class ClassificationTests
-    Implements IDisposable
+    Inherits SourceFolderTests
 
-    Private ReadOnly _source As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "fs_cls_" & Guid.NewGuid.ToString("N"))).FullName
     Private ReadOnly _plugin As Interfaces.IPlugin = PluginRun.Loaded("Method.Classification")
     Private ReadOnly _settings As Object = Activator.CreateInstance(_plugin.Settings.GetType)
     Private ReadOnly _root As Object = NewFolder("<Root Destination>", Nothing)
@@ -45,8 +44,8 @@ Namespace MethodPlugins
       Return file
     End Function
 
-    Private Function Run(ParamArray files As String()) As List(Of Item)
-      Return PluginRun.Process(Initialised(), Path.Combine(_source, "out"), _source, files)
+    Private Overloads Function Run(ParamArray files As String()) As List(Of Item)
+      Return Run(Initialised(), files)
     End Function
 
     <Fact>
@@ -127,7 +126,7 @@ Namespace MethodPlugins
       Dim container = TestApp.Plugin("Method.Classification")
       container.Settings = loaded
       _plugin.Initialize(TestApp.Instance, TestApp.Instance.PluginHost, container, loaded, Nothing)
-      Dim items = PluginRun.Process(_plugin, Path.Combine(_source, "out"), _source, MakeFile("readme.txt", "Ver 7"), MakeFile("manual.pdf"))
+      Dim items = Run(_plugin, MakeFile("readme.txt", "Ver 7"), MakeFile("manual.pdf"))
 
       Assert.Equal("Version 7", items(0).NewFile.Path)
       Assert.Equal(Path.Combine("Software", "Docs"), items(1).NewFile.Path)
@@ -150,10 +149,6 @@ Namespace MethodPlugins
       Dim items = Run(MakeFile("holiday.png"), MakeFile("song.mp3"))
       Assert.Equal(Path.Combine("Media", "Graphics", "Bitmap"), items(0).NewFile.Path)
       Assert.Equal(Path.Combine("Media", "Audio"), items(1).NewFile.Path)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-      Directory.Delete(_source, True)
     End Sub
 
   End Class

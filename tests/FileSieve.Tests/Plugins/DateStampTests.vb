@@ -10,19 +10,12 @@ Namespace MethodPlugins
   ''' or are ignored.
   ''' </summary>
   Public Class DateStampTests
-    Implements IDisposable
-
-    Private ReadOnly _source As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "fs_dst_" & Guid.NewGuid.ToString("N"))).FullName
+    Inherits SourceFolderTests
 
     Private Function MakeFile(name As String, written As Date) As String
-      Dim file As String = Path.Combine(_source, name)
-      System.IO.File.WriteAllText(file, name)
+      Dim file As String = MakeFiles(name).Single
       System.IO.File.SetLastWriteTime(file, written)
       Return file
-    End Function
-
-    Private Function Run(plugin As Interfaces.IPlugin, ParamArray files As String()) As List(Of Item)
-      Return PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, files)
     End Function
 
     <Theory>
@@ -95,28 +88,21 @@ Namespace MethodPlugins
       plugin.Settings.Mode = 1 ' FilesOlderThanTargetDate
       plugin.Settings.Older_DateTarget = #1/1/2020#
       plugin.Settings.Older_Folder = "Archive"
-      ' The editor lives on the program's UI thread, in its Methods window.
-      TestApp.OnUi(Sub()
-                     Dim editor = ShowEditor(plugin)
-                     Dim mode = EditorControl(Of ComboBox)(editor, "cboMode")
-                     Assert.Equal(1, mode.SelectedIndex)
-                     Assert.Equal("Archive", EditorControl(Of TextBox)(editor, "txtFilesOlderThanTarget_Folder").Text)
-                     Assert.Equal(#1/1/2020#, EditorControl(Of DateTimePicker)(editor, "dtpFilesOlderThanTarget_TargetDateTime").Value)
+      EditInMethodsWindow(plugin, Sub(editor)
+                                    Dim mode = EditorControl(Of ComboBox)(editor, "cboMode")
+                                    Assert.Equal(1, mode.SelectedIndex)
+                                    Assert.Equal("Archive", EditorControl(Of TextBox)(editor, "txtFilesOlderThanTarget_Folder").Text)
+                                    Assert.Equal(#1/1/2020#, EditorControl(Of DateTimePicker)(editor, "dtpFilesOlderThanTarget_TargetDateTime").Value)
 
-                     mode.SelectedIndex = 2 ' Files Newer than Target Date
-                     EditorControl(Of DateTimePicker)(editor, "dtpFilesNewerThanTarget_TargetDateTime").Value = #1/1/2021#
-                     EditorControl(Of TextBox)(editor, "txtFilesNewerThanTarget_Folder").Text = "Recent"
-                     ReleaseEditor(editor)
-                   End Sub)
+                                    mode.SelectedIndex = 2 ' Files Newer than Target Date
+                                    EditorControl(Of DateTimePicker)(editor, "dtpFilesNewerThanTarget_TargetDateTime").Value = #1/1/2021#
+                                    EditorControl(Of TextBox)(editor, "txtFilesNewerThanTarget_Folder").Text = "Recent"
+                                  End Sub)
 
       Assert.Equal(ValidateResult.ValidateStatuses.OK, plugin.Validate(Nothing).Status)
       Dim items = Run(plugin, MakeFile("old.txt", #6/1/2020#), MakeFile("new.txt", #6/1/2021#))
       Assert.False(items(0).IsProcessed)
       Assert.Equal("Recent", items(1).NewFile.Path)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-      Directory.Delete(_source, True)
     End Sub
 
   End Class

@@ -9,21 +9,13 @@ Namespace MethodPlugins
   ''' delimiter, or the regular expression's match.
   ''' </summary>
   Public Class DelimiterTests
-    Implements IDisposable
-
-    Private ReadOnly _source As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "fs_del_" & Guid.NewGuid.ToString("N"))).FullName
-
-    Private Function Run(plugin As Interfaces.IPlugin, name As String) As Item
-      Dim file As String = Path.Combine(_source, name)
-      System.IO.File.WriteAllText(file, name)
-      Return PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, file).Single
-    End Function
+    Inherits SourceFolderTests
 
     <Fact>
     Public Sub FolderIsTheNameUpToTheFirstDelimiter()
       Dim plugin = PluginRun.Fresh("Method.Delimiter")
       plugin.Settings.Delimiter = " - "
-      Dim item = Run(plugin, "Artist - Album - Song.mp3")
+      Dim item = RunFile(plugin, "Artist - Album - Song.mp3")
 
       Assert.True(item.IsProcessed)
       Assert.Equal("Artist", item.NewFile.Path)
@@ -40,14 +32,14 @@ Namespace MethodPlugins
       plugin.Settings.MatchType = matchType
       plugin.Settings.StartAfterMatch = startAfterMatch
 
-      Assert.Equal(expected, Run(plugin, "Artist_Album.mp3").NewFile.Path)
+      Assert.Equal(expected, RunFile(plugin, "Artist_Album.mp3").NewFile.Path)
     End Sub
 
     <Fact>
     Public Sub AFileWithoutTheDelimiterIsLeftUnprocessed()
       Dim plugin = PluginRun.Fresh("Method.Delimiter")
       plugin.Settings.Delimiter = "#"
-      Dim item = Run(plugin, "plain.txt")
+      Dim item = RunFile(plugin, "plain.txt")
 
       Assert.False(item.IsProcessed)
       Assert.Equal("", item.NewFile.Path)
@@ -60,8 +52,8 @@ Namespace MethodPlugins
       plugin.Settings.Delimiter = "\d{4}"
 
       Assert.Equal(ValidateResult.ValidateStatuses.OK, plugin.Validate(Nothing).Status)
-      Assert.Equal("2019", Run(plugin, "Holiday 2019 beach.jpg").NewFile.Path)
-      Assert.False(Run(plugin, "no year.jpg").IsProcessed)
+      Assert.Equal("2019", RunFile(plugin, "Holiday 2019 beach.jpg").NewFile.Path)
+      Assert.False(RunFile(plugin, "no year.jpg").IsProcessed)
     End Sub
 
     <Fact>
@@ -74,10 +66,6 @@ Namespace MethodPlugins
       Dim result = plugin.Validate(Nothing)
       Assert.Equal(ValidateResult.ValidateStatuses.Error, result.Status)
       Assert.StartsWith("Delimiter regular expression is invalid", result.Message)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-      Directory.Delete(_source, True)
     End Sub
 
   End Class

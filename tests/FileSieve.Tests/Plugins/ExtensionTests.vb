@@ -9,20 +9,12 @@ Namespace MethodPlugins
   ''' or sent to the catch-all folder.
   ''' </summary>
   Public Class ExtensionTests
-    Implements IDisposable
-
-    Private ReadOnly _source As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "fs_ext_" & Guid.NewGuid.ToString("N"))).FullName
-
-    Private Function MakeFile(name As String) As String
-      Dim file As String = Path.Combine(_source, name)
-      System.IO.File.WriteAllText(file, name)
-      Return file
-    End Function
+    Inherits SourceFolderTests
 
     <Fact>
     Public Sub SortsEachFileIntoAFolderNamedAfterItsExtension()
       Dim plugin = PluginRun.Fresh("Method.Extension")
-      Dim items = PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, MakeFile("report.txt"), MakeFile("photo.JPG"))
+      Dim items = Run(plugin, MakeFiles("report.txt", "photo.JPG"))
 
       Assert.Equal({"txt", "JPG"}, items.Select(Function(i) i.NewFile.Path))
       Assert.Equal({"report.txt", "photo.JPG"}, items.Select(Function(i) i.NewFile.FileName))
@@ -34,7 +26,7 @@ Namespace MethodPlugins
       Dim plugin = PluginRun.Fresh("Method.Extension")
       plugin.Settings.IncludeFullStop = True
       plugin.Settings.RemoveExtensionFromProcessedItems = True
-      Dim item = PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, MakeFile("report.txt")).Single
+      Dim item = RunFile(plugin, "report.txt")
 
       Assert.Equal(".txt", item.NewFile.Path)
       Assert.Equal("report", item.NewFile.FileName)
@@ -43,12 +35,12 @@ Namespace MethodPlugins
     <Fact>
     Public Sub ExtensionlessFilesGoToTheCatchAllOrAreIgnored()
       Dim plugin = PluginRun.Fresh("Method.Extension")
-      Dim item = PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, MakeFile("README")).Single
+      Dim item = RunFile(plugin, "README")
       Assert.True(item.IsProcessed)
       Assert.Equal("_noext", item.NewFile.Path)
 
       plugin.Settings.IgnoreExtensionlessItems = True
-      item = PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, MakeFile("LICENSE")).Single
+      item = RunFile(plugin, "LICENSE")
       Assert.False(item.IsProcessed)
     End Sub
 
@@ -66,25 +58,18 @@ Namespace MethodPlugins
     Public Sub TheEditorEnablesTheCatchAllOnlyForExtensionlessFilesAndItsEditsAreUsedByTheNextRun()
       Dim plugin = PluginRun.Fresh("Method.Extension")
       plugin.Settings.IgnoreExtensionlessItems = True
-      ' The editor lives on the program's UI thread, in its Methods window.
-      TestApp.OnUi(Sub()
-                     Dim editor = ShowEditor(plugin)
-                     Assert.True(EditorControl(Of CheckBox)(editor, "chkIgnoreExtensionless").Checked)
-                     Assert.False(EditorControl(Of TextBox)(editor, "txtCatchAllDirectory").Enabled)
+      EditInMethodsWindow(plugin, Sub(editor)
+                                    Assert.True(EditorControl(Of CheckBox)(editor, "chkIgnoreExtensionless").Checked)
+                                    Assert.False(EditorControl(Of TextBox)(editor, "txtCatchAllDirectory").Enabled)
 
-                     EditorControl(Of CheckBox)(editor, "chkIgnoreExtensionless").Checked = False
-                     Assert.True(EditorControl(Of TextBox)(editor, "txtCatchAllDirectory").Enabled)
-                     EditorControl(Of TextBox)(editor, "txtCatchAllDirectory").Text = "misc"
-                     EditorControl(Of CheckBox)(editor, "chkIncludeFullStop").Checked = True
-                     ReleaseEditor(editor)
-                   End Sub)
+                                    EditorControl(Of CheckBox)(editor, "chkIgnoreExtensionless").Checked = False
+                                    Assert.True(EditorControl(Of TextBox)(editor, "txtCatchAllDirectory").Enabled)
+                                    EditorControl(Of TextBox)(editor, "txtCatchAllDirectory").Text = "misc"
+                                    EditorControl(Of CheckBox)(editor, "chkIncludeFullStop").Checked = True
+                                  End Sub)
 
-      Dim items = PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, MakeFile("README"), MakeFile("a.txt"))
+      Dim items = Run(plugin, MakeFiles("README", "a.txt"))
       Assert.Equal({"misc", ".txt"}, items.Select(Function(i) i.NewFile.Path))
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-      Directory.Delete(_source, True)
     End Sub
 
   End Class

@@ -16,25 +16,20 @@ Namespace MethodPlugins
     ''' <summary>Builds a database of <paramref name="folder"/> with the editor's Create button.</summary>
     Friend Shared Function CreateWithEditor(settings As Object, folder As String, hashType As String, Optional includeTimes As Boolean = False) As String
       Dim database = Path.Combine(TempFolder(), "known.fcd")
-      TestApp.OnUi(Sub()
-                     Dim editor = HostEditor(Name, settings)
-                     Try
-                       EditorControl(Of TextBox)(editor, "txtCreateDatabase_Database").Text = database
-                       EditorControl(Of TextBox)(editor, "txtCreateDatabase_SourceFolder").Text = folder
-                       Dim combo = EditorControl(Of FW.Forms.Controls.ComboBoxEx)(editor, "cboCreateDatabase_HashType")
-                       Assert.True(combo.SelectItemByData([Enum].Parse(settings.CreateDatabaseHashType.GetType, hashType)))
-                       If includeTimes Then settings.CreateDatabaseIncludeTimeStamps = True
-                       EditorControl(Of Button)(editor, "cmdCreateDatabase_Create").PerformClick()
-                       Dim until = Date.Now.AddSeconds(20)
-                       Do
-                         Application.DoEvents()
-                       Loop Until editor.Enabled OrElse Date.Now > until
-                       Assert.Equal("Created!", EditorControl(Of Label)(editor, "labCreateDatabase_Status").Text)
-                       Assert.True(editor.IsModified)
-                     Finally
-                       CloseEditor(editor)
-                     End Try
-                   End Sub)
+      UseHostedEditor(Name, settings, Sub(editor)
+                                        EditorControl(Of TextBox)(editor, "txtCreateDatabase_Database").Text = database
+                                        EditorControl(Of TextBox)(editor, "txtCreateDatabase_SourceFolder").Text = folder
+                                        Dim combo = EditorControl(Of FW.Forms.Controls.ComboBoxEx)(editor, "cboCreateDatabase_HashType")
+                                        Assert.True(combo.SelectItemByData(EnumMember(settings.CreateDatabaseHashType, hashType)))
+                                        If includeTimes Then settings.CreateDatabaseIncludeTimeStamps = True
+                                        EditorControl(Of Button)(editor, "cmdCreateDatabase_Create").PerformClick()
+                                        Dim until = Date.Now.AddSeconds(20)
+                                        Do
+                                          Application.DoEvents()
+                                        Loop Until editor.Enabled OrElse Date.Now > until
+                                        Assert.Equal("Created!", EditorControl(Of Label)(editor, "labCreateDatabase_Status").Text)
+                                        Assert.True(editor.IsModified)
+                                      End Sub)
       Return database
     End Function
 
@@ -43,7 +38,7 @@ Namespace MethodPlugins
       Dim known = TempFolder(), source = TempFolder(), dest = TempFolder()
       MakeFile(known, Path.Combine("Albums", "Intro.mp3"), "first song")
       MakeFile(known, "Cover.jpg", "a cover")
-      Dim settings = FreshSettings(Name)
+      Dim settings = PluginRun.Fresh(Name).Settings
       settings.DatabaseFile = CreateWithEditor(settings, known, "Sha1")
 
       Dim items = PluginRun.Process(PluginRun.Loaded(Name), dest, source,
@@ -60,7 +55,7 @@ Namespace MethodPlugins
       Dim original = MakeFile(known, "a.txt", "contents")
       Dim written = New Date(2001, 2, 3, 4, 5, 6)
       System.IO.File.SetLastWriteTime(original, written)
-      Dim settings = FreshSettings(Name)
+      Dim settings = PluginRun.Fresh(Name).Settings
       settings.DatabaseFile = CreateWithEditor(settings, known, "Md5", includeTimes:=True)
 
       Dim json = System.IO.File.ReadAllText(settings.DatabaseFile)
@@ -75,7 +70,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub ValidateRefusesAMissingOrEmptyDatabase()
-      Dim settings = FreshSettings(Name)
+      Dim settings = PluginRun.Fresh(Name).Settings
       Dim plugin = PluginRun.Loaded(Name)
       Assert.Equal(ValidateResult.ValidateStatuses.Failed, plugin.Validate(Nothing).Status)
 

@@ -1,9 +1,5 @@
-Imports System.IO
 Imports System.Windows.Forms
 Imports FS.Plugins
-Imports SixLabors.ImageSharp
-Imports SixLabors.ImageSharp.Metadata.Profiles.Exif
-Imports SixLabors.ImageSharp.PixelFormats
 Imports Xunit
 
 Namespace MethodPlugins
@@ -16,26 +12,13 @@ Namespace MethodPlugins
 
     Private Const Name As String = "Method.Exif"
 
-    ''' <summary>A small JPEG taken "2021:07:04 13:05:22" by a "Cam X".</summary>
-    Private Shared Function MakePhoto(folder As String, fileName As String) As String
-      Dim file = Path.Combine(folder, fileName)
-      Using image As New Image(Of Rgba32)(8, 6)
-        image.Metadata.ExifProfile = New ExifProfile()
-        image.Metadata.ExifProfile.SetValue(ExifTag.DateTimeDigitized, "2021:07:04 13:05:22")
-        image.Metadata.ExifProfile.SetValue(ExifTag.Model, "Cam X")
-        image.SaveAsJpeg(file)
-      End Using
-      Return file
-    End Function
-
     <Fact>
     Public Sub ThePhotosExifBuildsItsFolder()
-      Dim source = TempFolder(), dest = TempFolder()
-      Dim settings = FreshSettings(Name)
+      Dim settings = PluginRun.Fresh(Name).Settings
       settings.NameMask = "%MODEL%\%DATETIMEDIGITIZED%"
       settings.DateFormat = "yyyy-MM-dd"
 
-      Dim item = PluginRun.Process(PluginRun.Loaded(Name), dest, source, MakePhoto(source, "IMG_1.jpg")).Single()
+      Dim item = ProcessAlone(Name, Function(source) MakePhoto(source, "IMG_1.jpg"))
 
       Assert.True(item.IsProcessed)
       Assert.Equal("Cam X\2021-07-04", item.NewFile.Path)
@@ -46,12 +29,11 @@ Namespace MethodPlugins
     <InlineData(False, "%MAKE% Cam X")>
     <InlineData(True, " Cam X")>
     Public Sub RemoveUnusedTagsDropsTokensThePhotoLacks(remove As Boolean, expected As String)
-      Dim source = TempFolder(), dest = TempFolder()
-      Dim settings = FreshSettings(Name)
+      Dim settings = PluginRun.Fresh(Name).Settings
       settings.NameMask = "%MAKE% %MODEL%"
       settings.RemoveUnusedTags = remove
 
-      Dim item = PluginRun.Process(PluginRun.Loaded(Name), dest, source, MakePhoto(source, "IMG_2.jpg")).Single()
+      Dim item = ProcessAlone(Name, Function(source) MakePhoto(source, "IMG_2.jpg"))
 
       Assert.Equal(expected, item.NewFile.Path)
     End Sub
@@ -59,7 +41,7 @@ Namespace MethodPlugins
     <Fact>
     Public Sub TheLimitSkipsOtherExtensionsAndHeicHasNoExifHere()
       Dim source = TempFolder(), dest = TempFolder()
-      Dim settings = FreshSettings(Name)
+      Dim settings = PluginRun.Fresh(Name).Settings
       settings.NameMask = "%MODEL%"
       Dim heic = MakeFile(source, "IMG_3.heic", "not really heic")
       Dim png = MakePhoto(source, "IMG_4.png")
@@ -76,7 +58,7 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub ValidateRefusesAnEmptyMaskOrDateFormat()
-      Dim settings = FreshSettings(Name)
+      Dim settings = PluginRun.Fresh(Name).Settings
       Dim plugin = PluginRun.Loaded(Name)
       Assert.Equal(ValidateResult.ValidateStatuses.OK, plugin.Validate(Nothing).Status)
       settings.DateFormat = ""
@@ -87,27 +69,15 @@ Namespace MethodPlugins
 
     <Fact>
     Public Sub TheEditorShowsTheSettingsAndPreviewsTheMaskOnATestImage()
-      Dim settings = FreshSettings(Name)
+      Dim settings = PluginRun.Fresh(Name).Settings
       settings.DateFormat = "dd.MM.yyyy"
       settings.RemoveUnusedTags = True
-      TestApp.OnUi(Sub()
-                     Dim editor = HostEditor(Name, settings)
-                     Try
-                       Assert.Equal("dd.MM.yyyy", EditorControl(Of TextBox)(editor, "txtDateTimeFormat").Text)
-                       Assert.True(EditorControl(Of CheckBox)(editor, "chkRemoveUnusedTags").Checked)
-                       EditorControl(Of TextBox)(editor, "txtTestImage").Text = MakePhoto(TempFolder(), "test.jpg")
-
-                       EditorControl(Of TextBox)(editor, "txtNameMask").Text = "%MODEL% %DATETIMEDIGITIZED%"
-                       EditorControl(Of CheckBox)(editor, "chkLimitToFormats").Checked = False
-
-                       Assert.Equal("Cam X 04.07.2021", EditorControl(Of Label)(editor, "labExample").Text)
-                       Assert.Equal("%MODEL% %DATETIMEDIGITIZED%", settings.NameMask)
-                       Assert.False(settings.LimitExifToFormats)
-                       Assert.True(editor.IsModified)
-                     Finally
-                       CloseEditor(editor)
-                     End Try
-                   End Sub)
+      UseHostedEditor(Name, settings, Sub(editor)
+                                        Assert.Equal("dd.MM.yyyy", EditorControl(Of TextBox)(editor, "txtDateTimeFormat").Text)
+                                        Assert.True(EditorControl(Of CheckBox)(editor, "chkRemoveUnusedTags").Checked)
+                                        EditorControl(Of TextBox)(editor, "txtTestImage").Text = MakePhoto(TempFolder(), "test.jpg")
+                                        EditMaskWithoutLimit(editor, settings, "%MODEL% %DATETIMEDIGITIZED%", "Cam X 04.07.2021")
+                                      End Sub)
     End Sub
 
   End Class

@@ -1,7 +1,6 @@
 Imports System.IO
 Imports System.Text.RegularExpressions
 Imports System.Windows.Forms
-Imports FS.Plugins
 Imports Xunit
 
 Namespace MethodPlugins
@@ -27,7 +26,7 @@ Namespace MethodPlugins
     <Fact>
     Public Sub CapturesBuildTheNewFolderAndName()
       Dim source = TempFolder(), dest = TempFolder()
-      Dim settings = FreshSettings(Name)
+      Dim settings = PluginRun.Fresh(Name).Settings
       Rule(settings, "(\d{4})_(\w+)\.txt$", "Reports\|1", "|2.txt")
 
       Dim items = PluginRun.Process(PluginRun.Loaded(Name), dest, source, MakeFile(source, "2024_sales.txt"), MakeFile(source, "notes.txt"))
@@ -40,7 +39,7 @@ Namespace MethodPlugins
     <Fact>
     Public Sub AnEmptyTemplateKeepsThatPartAndADisabledRuleIsSkipped()
       Dim source = TempFolder(), dest = TempFolder()
-      Dim settings = FreshSettings(Name)
+      Dim settings = PluginRun.Fresh(Name).Settings
       Rule(settings, "photo", "", "renamed.jpg", enabled:=False)
       Rule(settings, "(photo)", "|1s", "")
 
@@ -57,65 +56,44 @@ Namespace MethodPlugins
     <InlineData("", "", "", "blank Find and Replace values")>
     <InlineData("(unclosed", "x", "", "not valid")>
     Public Sub ValidateRefusesABadRule(find As String, pathReplace As String, fileReplace As String, message As String)
-      Dim settings = FreshSettings(Name)
+      Dim settings = PluginRun.Fresh(Name).Settings
       settings.TestData = "C:\a\b.txt"
       Rule(settings, find, pathReplace, fileReplace)
 
-      Dim result = PluginRun.Loaded(Name).Validate(Nothing)
-
-      Assert.Equal(ValidateResult.ValidateStatuses.Failed, result.Status)
-      Assert.Contains(message, result.Message)
+      AssertValidateFails(Name, message)
     End Sub
 
     <Fact>
     Public Sub TheEditorShowsTheRulesAndSavesEdits()
-      Dim settings = FreshSettings(Name)
+      Dim settings = PluginRun.Fresh(Name).Settings
       Rule(settings, "a(\d)", "x", "y")
       Rule(settings, "b", "p", "q")
-      TestApp.OnUi(Sub()
-                     Dim editor = HostEditor(Name, settings)
-                     Try
-                       Dim list = EditorControl(Of ListView)(editor, "lvwEntries")
-                       Assert.Equal(2, list.Items.Count)
-                       Assert.Equal("b", EditorControl(Of TextBox)(editor, "txtFile_Find").Text)
-                       Assert.Equal("p", EditorControl(Of TextBox)(editor, "txtPath_Replace").Text)
+      UseHostedEditor(Name, settings, Sub(editor)
+                                        Dim list = EditorControl(Of ListView)(editor, "lvwEntries")
+                                        Assert.Equal(2, list.Items.Count)
+                                        Assert.Equal("b", EditorControl(Of TextBox)(editor, "txtFile_Find").Text)
+                                        Assert.Equal("p", EditorControl(Of TextBox)(editor, "txtPath_Replace").Text)
 
-                       EditorControl(Of TextBox)(editor, "txtFile_Replace").Text = "|0.txt"
-                       list.Items(0).Checked = False
-                       EditorControl(Of TextBox)(editor, "txtTestData").Text = "bob"
+                                        EditorControl(Of TextBox)(editor, "txtFile_Replace").Text = "|0.txt"
+                                        list.Items(0).Checked = False
+                                        EditorControl(Of TextBox)(editor, "txtTestData").Text = "bob"
 
-                       Assert.Equal("|0.txt", settings.FindReplaceEntries(1).FileReplaceText)
-                       Assert.False(settings.FindReplaceEntries(0).IsEnabled)
-                       Assert.Equal("bob", settings.TestData)
-                       Assert.True(editor.IsModified)
-                     Finally
-                       CloseEditor(editor)
-                     End Try
-                   End Sub)
+                                        Assert.Equal("|0.txt", settings.FindReplaceEntries(1).FileReplaceText)
+                                        Assert.False(settings.FindReplaceEntries(0).IsEnabled)
+                                        Assert.Equal("bob", settings.TestData)
+                                        Assert.True(editor.IsModified)
+                                      End Sub)
     End Sub
 
     <Fact>
     Public Sub TheEditorSavesTheRuleListToAnFfrFileAndLoadsItBack()
       Dim source = TempFolder(), dest = TempFolder()
-      Dim list = Path.Combine(TempFolder(), "rules.ffr")
-      Dim settings = FreshSettings(Name)
+      Dim settings = PluginRun.Fresh(Name).Settings
       Rule(settings, "(\d+)\.log$", "Logs\|1", "")
-      TestApp.OnUi(Sub()
-                     Dim editor = HostEditor(Name, settings)
-                     Try
-                       ClickThroughFileDialog(editor, "dlgSave", list, EditorControl(Of ToolStrip)(editor, "tbrEntries").Items("tbrEntries_Save"))
-                       Assert.True(System.IO.File.Exists(list))
-                       EditorControl(Of ToolStrip)(editor, "tbrEntries").Items("tbrEntries_Clear").PerformClick()
-                       Assert.Empty(settings.FindReplaceEntries)
-
-                       ClickThroughFileDialog(editor, "dlgOpen", list, EditorControl(Of ToolStrip)(editor, "tbrEntries").Items("tbrEntries_Load"))
-
-                       Assert.Equal(1, EditorControl(Of ListView)(editor, "lvwEntries").Items.Count)
-                       Assert.Equal("Logs\|1", settings.FindReplaceEntries(0).PathReplaceText)
-                     Finally
-                       CloseEditor(editor)
-                     End Try
-                   End Sub)
+      SaveClearAndLoadRuleList(Name, settings, Sub(editor)
+                                                 Assert.Equal(1, EditorControl(Of ListView)(editor, "lvwEntries").Items.Count)
+                                                 Assert.Equal("Logs\|1", settings.FindReplaceEntries(0).PathReplaceText)
+                                               End Sub)
       Dim item = PluginRun.Process(PluginRun.Loaded(Name), dest, source, MakeFile(source, "app42.log")).Single()
       Assert.Equal("Logs\42", item.NewFile.Path)
     End Sub

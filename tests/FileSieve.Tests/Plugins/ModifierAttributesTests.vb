@@ -13,10 +13,6 @@ Namespace ModifierPlugins
 
     Private Const Name As String = "Modifier.Attributes"
 
-    Private Shared Function State(settings As Object, member As String) As Object
-      Return [Enum].Parse(settings.Archive.GetType, member)
-    End Function
-
     <Theory>
     <InlineData("Unchecked", False)>
     <InlineData("Ignore", True)>
@@ -24,9 +20,9 @@ Namespace ModifierPlugins
       Dim source = TempFolder(), dest = TempFolder()
       Dim file = MakeFile(source, "a.txt")
       System.IO.File.SetAttributes(file, FileAttributes.ReadOnly)
-      Dim settings = FreshSettings(Name)
-      settings.Hidden = State(settings, "Checked")
-      settings.IsReadOnly = State(settings, readOnlyState)
+      Dim settings = PluginRun.Fresh(Name).Settings
+      settings.Hidden = EnumMember(settings.Hidden, "Checked")
+      settings.IsReadOnly = EnumMember(settings.IsReadOnly, readOnlyState)
 
       Dim items = MethodThenModifier(Name, dest, source, {file, MakeFile(source, "skipped")}, ignoreExtensionless:=True)
 
@@ -39,31 +35,26 @@ Namespace ModifierPlugins
 
     <Fact>
     Public Sub ValidateWarnsWhenAllAreIgnored()
-      Dim settings = FreshSettings(Name)
+      Dim settings = PluginRun.Fresh(Name).Settings
       Assert.Equal(ValidateResult.ValidateStatuses.OK, PluginRun.Loaded(Name).Validate(Nothing).Status)
-      settings.Archive = State(settings, "Ignore")
+      settings.Archive = EnumMember(settings.Archive, "Ignore")
       Assert.Equal(ValidateResult.ValidateStatuses.Warning, PluginRun.Loaded(Name).Validate(Nothing).Status)
     End Sub
 
     <Fact>
     Public Sub TheEditorShowsTheStatesAndTheAllIgnoredWarning()
-      Dim settings = FreshSettings(Name)
-      settings.Archive = State(settings, "Ignore")
-      TestApp.OnUi(Sub()
-                     Dim editor = HostEditor(Name, settings)
-                     Try
-                       Assert.True(EditorControl(Of Label)(editor, "labAttributesSetToIgnore").Visible)
-                       Assert.Equal(CheckState.Indeterminate, EditorControl(Of CheckBox)(editor, "chkAttributes_Archive").CheckState)
+      Dim settings = PluginRun.Fresh(Name).Settings
+      settings.Archive = EnumMember(settings.Archive, "Ignore")
+      UseHostedEditor(Name, settings, Sub(editor)
+                                        Assert.True(EditorControl(Of Label)(editor, "labAttributesSetToIgnore").Visible)
+                                        Assert.Equal(CheckState.Indeterminate, EditorControl(Of CheckBox)(editor, "chkAttributes_Archive").CheckState)
 
-                       EditorControl(Of CheckBox)(editor, "chkAttributes_System").CheckState = CheckState.Unchecked
+                                        EditorControl(Of CheckBox)(editor, "chkAttributes_System").CheckState = CheckState.Unchecked
 
-                       Assert.Equal("Unchecked", settings.System.ToString)
-                       Assert.False(EditorControl(Of Label)(editor, "labAttributesSetToIgnore").Visible)
-                       Assert.True(editor.IsModified)
-                     Finally
-                       CloseEditor(editor)
-                     End Try
-                   End Sub)
+                                        Assert.Equal("Unchecked", settings.System.ToString)
+                                        Assert.False(EditorControl(Of Label)(editor, "labAttributesSetToIgnore").Visible)
+                                        Assert.True(editor.IsModified)
+                                      End Sub)
     End Sub
 
   End Class

@@ -13,24 +13,17 @@ Namespace ModifierPlugins
 
     Private Const Name As String = "Modifier.Casing"
 
-    Private Shared Function Casing(settings As Object, member As String) As Object
-      Return [Enum].Parse(settings.PathCase.GetType, member)
-    End Function
-
     <Fact>
     Public Sub RecasesPathNameAndExtensionSeparately()
-      Dim source = TempFolder(), dest = TempFolder()
-      Dim settings = FreshSettings(Name)
-      settings.PathCase = Casing(settings, "UpperCase")
-      settings.FilenameCase = Casing(settings, "WordCase")
-      settings.ExtensionCase = Casing(settings, "LowerCase")
+      Dim settings = PluginRun.Fresh(Name).Settings
+      settings.PathCase = EnumMember(settings.PathCase, "UpperCase")
+      settings.FilenameCase = EnumMember(settings.FilenameCase, "WordCase")
+      settings.ExtensionCase = EnumMember(settings.ExtensionCase, "LowerCase")
 
-      Dim items = MethodThenModifier(Name, dest, source, {MakeFile(source, "my best report.Txt"), MakeFile(source, "no extension")}, ignoreExtensionless:=True)
+      Dim item = ModifiedBesideASkippedFile(Name, "my best report.Txt", "no extension")
 
-      Assert.Equal("TXT", items(0).NewFile.Path)
-      Assert.Equal("My Best Report.txt", items(0).NewFile.FileName)
-      Assert.False(items(1).IsProcessed)
-      Assert.Equal("no extension", items(1).NewFile.FileName)
+      Assert.Equal("TXT", item.NewFile.Path)
+      Assert.Equal("My Best Report.txt", item.NewFile.FileName)
     End Sub
 
     <Theory>
@@ -38,11 +31,11 @@ Namespace ModifierPlugins
     <InlineData("UpperLower", "The Best of abc.PDF")>
     Public Sub ForcedWordsKeepTheirCaseAndTheOrderDecidesWordsInBothLists(order As String, expected As String)
       Dim source = TempFolder(), dest = TempFolder()
-      Dim settings = FreshSettings(Name)
-      settings.FilenameCase = Casing(settings, "WordCase")
+      Dim settings = PluginRun.Fresh(Name).Settings
+      settings.FilenameCase = EnumMember(settings.FilenameCase, "WordCase")
       settings.ForceLowerCase = "of|abc"
       settings.ForceUpperCase = "abc"
-      settings.ForceOrder = [Enum].Parse(settings.ForceOrder.GetType, order)
+      settings.ForceOrder = EnumMember(settings.ForceOrder, order)
 
       Dim item = MethodThenModifier(Name, dest, source, {MakeFile(source, "the best OF abc.PDF")}).Single()
 
@@ -51,27 +44,22 @@ Namespace ModifierPlugins
 
     <Fact>
     Public Sub TheEditorShowsTheCasingsAndSavesTheChosenOnes()
-      Dim settings = FreshSettings(Name)
-      settings.FilenameCase = Casing(settings, "UpperCase")
+      Dim settings = PluginRun.Fresh(Name).Settings
+      settings.FilenameCase = EnumMember(settings.FilenameCase, "UpperCase")
       settings.ForceLowerCase = "mp3"
-      TestApp.OnUi(Sub()
-                     Dim editor = HostEditor(Name, settings)
-                     Try
-                       Assert.Equal("UPPER CASE", EditorControl(Of ComboBox)(editor, "cboFilename").Text)
-                       Assert.Equal("- no change -", EditorControl(Of ComboBox)(editor, "cboPath").Text)
-                       Assert.Equal("mp3", EditorControl(Of TextBox)(editor, "txtForceLower").Text)
+      UseHostedEditor(Name, settings, Sub(editor)
+                                        Assert.Equal("UPPER CASE", EditorControl(Of ComboBox)(editor, "cboFilename").Text)
+                                        Assert.Equal("- no change -", EditorControl(Of ComboBox)(editor, "cboPath").Text)
+                                        Assert.Equal("mp3", EditorControl(Of TextBox)(editor, "txtForceLower").Text)
 
-                       EditorControl(Of ComboBox)(editor, "cboExtension").SelectedIndex = 3
-                       EditorControl(Of TextBox)(editor, "txtForceUpper").Text = "Song"
+                                        EditorControl(Of ComboBox)(editor, "cboExtension").SelectedIndex = 3
+                                        EditorControl(Of TextBox)(editor, "txtForceUpper").Text = "Song"
 
-                       Assert.Equal("UpperCase", settings.ExtensionCase.ToString)
-                       Assert.Equal("Song", settings.ForceUpperCase)
-                       Assert.EndsWith("SONG NAME.mp3", EditorControl(Of Label)(editor, "labExample2").Text)
-                       Assert.True(editor.IsModified)
-                     Finally
-                       CloseEditor(editor)
-                     End Try
-                   End Sub)
+                                        Assert.Equal("UpperCase", settings.ExtensionCase.ToString)
+                                        Assert.Equal("Song", settings.ForceUpperCase)
+                                        Assert.EndsWith("SONG NAME.mp3", EditorControl(Of Label)(editor, "labExample2").Text)
+                                        Assert.True(editor.IsModified)
+                                      End Sub)
     End Sub
 
   End Class

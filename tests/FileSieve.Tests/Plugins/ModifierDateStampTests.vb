@@ -17,8 +17,8 @@ Namespace ModifierPlugins
       Dim source = TempFolder(), dest = TempFolder()
       Dim file = MakeFile(source, "photo.jpg")
       System.IO.File.SetLastWriteTime(file, Original)
-      Dim settings = FreshSettings(Name)
-      settings.DateTimeMode = [Enum].Parse(settings.DateTimeMode.GetType, mode)
+      Dim settings = PluginRun.Fresh(Name).Settings
+      settings.DateTimeMode = EnumMember(settings.DateTimeMode, mode)
       configure(settings)
       Return MethodThenModifier(Name, dest, source, {file, MakeFile(source, "skipped")}, ignoreExtensionless:=True)
     End Function

@@ -1,7 +1,5 @@
-Imports System.IO
 Imports System.Text.RegularExpressions
 Imports System.Windows.Forms
-Imports FS.Plugins
 Imports Xunit
 
 Namespace ModifierPlugins
@@ -18,7 +16,7 @@ Namespace ModifierPlugins
       Dim entry As Object = settings.GetType().Assembly.CreateInstance("Modifier.FindReplace.Types.FindReplace")
       entry.Find = find
       entry.Replace = replace
-      entry.Field = [Enum].Parse(entry.Field.GetType, field)
+      entry.Field = EnumMember(entry.Field, field)
       If Not ignoreCase Then entry.FindRegExOptions = RegexOptions.Singleline
       settings.FindReplaceEntries.Add(entry)
       Return entry
@@ -26,18 +24,15 @@ Namespace ModifierPlugins
 
     <Fact>
     Public Sub RulesRewriteTheNewNameAndPathInOrder()
-      Dim source = TempFolder(), dest = TempFolder()
-      Dim settings = FreshSettings(Name)
+      Dim settings = PluginRun.Fresh(Name).Settings
       Rule(settings, "_", " ")
       Rule(settings, "draft (\d+)", "final $1")
       Rule(settings, "^txt$", "Documents", field:="Path")
 
-      Dim items = MethodThenModifier(Name, dest, source, {MakeFile(source, "report_draft_2.txt"), MakeFile(source, "draft_9")}, ignoreExtensionless:=True)
+      Dim item = ModifiedBesideASkippedFile(Name, "report_draft_2.txt", "draft_9")
 
-      Assert.Equal("report final 2.txt", items(0).NewFile.FileName)
-      Assert.Equal("Documents", items(0).NewFile.Path)
-      Assert.False(items(1).IsProcessed)
-      Assert.Equal("draft_9", items(1).NewFile.FileName)
+      Assert.Equal("report final 2.txt", item.NewFile.FileName)
+      Assert.Equal("Documents", item.NewFile.Path)
     End Sub
 
     <Theory>
@@ -45,7 +40,7 @@ Namespace ModifierPlugins
     <InlineData(False, "ABC.txt")>
     Public Sub EachRuleDecidesWhetherCaseIsIgnored(ignoreCase As Boolean, expected As String)
       Dim source = TempFolder(), dest = TempFolder()
-      Dim settings = FreshSettings(Name)
+      Dim settings = PluginRun.Fresh(Name).Settings
       Rule(settings, "abc", "x", ignoreCase:=ignoreCase)
 
       Dim item = MethodThenModifier(Name, dest, source, {MakeFile(source, "ABC.txt")}).Single()
@@ -57,66 +52,42 @@ Namespace ModifierPlugins
     <InlineData("", "blank Find value")>
     <InlineData("([a-", "not valid")>
     Public Sub ValidateRefusesABlankOrInvalidFind(find As String, message As String)
-      Dim settings = FreshSettings(Name)
+      Dim settings = PluginRun.Fresh(Name).Settings
       Rule(settings, find, "x")
 
-      Dim result = PluginRun.Loaded(Name).Validate(Nothing)
-
-      Assert.Equal(ValidateResult.ValidateStatuses.Failed, result.Status)
-      Assert.Contains(message, result.Message)
+      AssertValidateFails(Name, message)
     End Sub
 
     <Fact>
     Public Sub TheEditorShowsTheRulesAndSavesEdits()
-      Dim settings = FreshSettings(Name)
+      Dim settings = PluginRun.Fresh(Name).Settings
       Rule(settings, "a", "b")
       Rule(settings, "\.TXT$", ".txt", field:="Path", ignoreCase:=False)
       settings.TestData = "C:\in\Notes.TXT"
-      TestApp.OnUi(Sub()
-                     Dim editor = HostEditor(Name, settings)
-                     Try
-                       Assert.Equal(2, EditorControl(Of ListView)(editor, "lvwEntries").Items.Count)
-                       Assert.Equal("\.TXT$", EditorControl(Of TextBox)(editor, "txtProperties_Find").Text)
-                       Assert.Equal("Path", EditorControl(Of ComboBox)(editor, "cboProperties_Field").Text)
-                       Assert.False(EditorControl(Of CheckBox)(editor, "chkProperties_CaseInsensitive").Checked)
+      UseHostedEditor(Name, settings, Sub(editor)
+                                        Assert.Equal(2, EditorControl(Of ListView)(editor, "lvwEntries").Items.Count)
+                                        Assert.Equal("\.TXT$", EditorControl(Of TextBox)(editor, "txtProperties_Find").Text)
+                                        Assert.Equal("Path", EditorControl(Of ComboBox)(editor, "cboProperties_Field").Text)
+                                        Assert.False(EditorControl(Of CheckBox)(editor, "chkProperties_CaseInsensitive").Checked)
 
-                       EditorControl(Of FW.Forms.Controls.ComboBoxEx)(editor, "cboProperties_Field").SelectItemByData([Enum].Parse(settings.FindReplaceEntries(1).Field.GetType, "FileName"))
-                       EditorControl(Of TextBox)(editor, "txtProperties_Replace").Text = ".text"
-                       EditorControl(Of CheckBox)(editor, "chkProperties_CaseInsensitive").Checked = True
+                                        EditorControl(Of FW.Forms.Controls.ComboBoxEx)(editor, "cboProperties_Field").SelectItemByData(EnumMember(settings.FindReplaceEntries(1).Field, "FileName"))
+                                        EditorControl(Of TextBox)(editor, "txtProperties_Replace").Text = ".text"
+                                        EditorControl(Of CheckBox)(editor, "chkProperties_CaseInsensitive").Checked = True
 
-                       Assert.Equal("FileName", settings.FindReplaceEntries(1).Field.ToString)
-                       Assert.Equal(".text", settings.FindReplaceEntries(1).Replace)
-                       Assert.True(CType(settings.FindReplaceEntries(1).FindRegExOptions, RegexOptions).HasFlag(RegexOptions.IgnoreCase))
-                       Assert.EndsWith("Notes.text", EditorControl(Of Label)(editor, "txtProperties_Result").Text)
-                       Assert.True(editor.IsModified)
-                     Finally
-                       CloseEditor(editor)
-                     End Try
-                   End Sub)
+                                        Assert.Equal("FileName", settings.FindReplaceEntries(1).Field.ToString)
+                                        Assert.Equal(".text", settings.FindReplaceEntries(1).Replace)
+                                        Assert.True(CType(settings.FindReplaceEntries(1).FindRegExOptions, RegexOptions).HasFlag(RegexOptions.IgnoreCase))
+                                        Assert.EndsWith("Notes.text", EditorControl(Of Label)(editor, "txtProperties_Result").Text)
+                                        Assert.True(editor.IsModified)
+                                      End Sub)
     End Sub
 
     <Fact>
     Public Sub TheEditorSavesTheRuleListToAnFfrFileAndLoadsItBack()
       Dim source = TempFolder(), dest = TempFolder()
-      Dim list = Path.Combine(TempFolder(), "rules.ffr")
-      Dim settings = FreshSettings(Name)
+      Dim settings = PluginRun.Fresh(Name).Settings
       Rule(settings, "\s+", "-")
-      TestApp.OnUi(Sub()
-                     Dim editor = HostEditor(Name, settings)
-                     Try
-                       Dim toolbar = EditorControl(Of ToolStrip)(editor, "tbrEntries")
-                       ClickThroughFileDialog(editor, "dlgSave", list, toolbar.Items("tbrEntries_Save"))
-                       Assert.True(System.IO.File.Exists(list))
-                       toolbar.Items("tbrEntries_Clear").PerformClick()
-                       Assert.Empty(settings.FindReplaceEntries)
-
-                       ClickThroughFileDialog(editor, "dlgOpen", list, toolbar.Items("tbrEntries_Load"))
-
-                       Assert.Equal("\s+", EditorControl(Of ListView)(editor, "lvwEntries").Items(0).Text)
-                     Finally
-                       CloseEditor(editor)
-                     End Try
-                   End Sub)
+      SaveClearAndLoadRuleList(Name, settings, Sub(editor) Assert.Equal("\s+", EditorControl(Of ListView)(editor, "lvwEntries").Items(0).Text))
       Dim item = MethodThenModifier(Name, dest, source, {MakeFile(source, "my  summer photo.jpg")}).Single()
       Assert.Equal("my-summer-photo.jpg", item.NewFile.FileName)
     End Sub

@@ -9,9 +9,7 @@ Namespace MethodPlugins
   ''' file's details; a regular expression filters the files, and one file per folder can be set.
   ''' </summary>
   Public Class ParentRenameTests
-    Implements IDisposable
-
-    Private ReadOnly _source As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "fs_par_" & Guid.NewGuid.ToString("N"))).FullName
+    Inherits SourceFolderTests
 
     ''' <summary>A file in a folder below the source folder.</summary>
     Private Function MakeFile(folder As String, name As String) As String
@@ -19,10 +17,6 @@ Namespace MethodPlugins
       System.IO.File.WriteAllText(file, name)
       System.IO.File.SetLastWriteTime(file, #3/5/2021 10:00:00 AM#)
       Return file
-    End Function
-
-    Private Function Run(plugin As Interfaces.IPlugin, ParamArray files As String()) As List(Of Item)
-      Return PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, files)
     End Function
 
     <Fact>
@@ -71,10 +65,6 @@ Namespace MethodPlugins
       plugin = PluginRun.Fresh("Method.ParentRename")
       plugin.Settings.DateFormatting = "%"
       Assert.StartsWith("Date Formatting error", plugin.Validate(Nothing).Message)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-      Directory.Delete(_source, True)
     End Sub
 
   End Class

@@ -49,6 +49,18 @@ Friend Module PluginsA
     profile.ActiveMethod = _previousActive
   End Sub
 
+  ''' <summary>
+  ''' On the program's UI thread (called from the test thread): the plugin's editor shown in the
+  ''' Methods window (ShowEditor), used by <paramref name="edit"/> as a user does, then released.
+  ''' </summary>
+  Friend Sub EditInMethodsWindow(plugin As FS.Plugins.Interfaces.IPlugin, edit As Action(Of FS.Plugins.Forms.Editors.SettingsEditor))
+    TestApp.OnUi(Sub()
+                   Dim editor = ShowEditor(plugin)
+                   edit(editor)
+                   ReleaseEditor(editor)
+                 End Sub)
+  End Sub
+
   ''' <summary>An editor's control by its designer name.</summary>
   Friend Function EditorControl(Of T As Control)(editor As Control, name As String) As T
     Return DirectCast(editor.Controls.Find(name, True).Single(), T)

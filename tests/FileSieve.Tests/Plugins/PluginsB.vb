@@ -1,25 +1,17 @@
 Imports System.IO
 Imports System.Reflection
 Imports System.Windows.Forms
+Imports Xunit
 
 ''' <summary>
-''' What the Plugins B tests share: fresh settings bound to a loaded plugin as the Methods and
-''' Modifiers windows bind them, an editor hosted in those windows, and temp folders. Editors,
+''' What the Plugins B tests share: an editor hosted in the program's Methods and Modifiers
+''' windows, and temp folders. Editors,
 ''' their controls and dialogs are used only on the program's UI thread (TestApp.OnUi).
 ''' </summary>
 Friend Module PluginsB
 
-  ''' <summary>New settings of the plugin's own type, given to it through Initialize (Forms/Methods.vb).</summary>
-  Friend Function FreshSettings(assemblyName As String) As Object
-    Dim container = TestApp.Plugin(assemblyName)
-    Dim plugin = PluginRun.Loaded(assemblyName)
-    Dim settings As Object = Activator.CreateInstance(plugin.Settings.GetType)
-    plugin.Initialize(TestApp.Instance, TestApp.Instance.PluginHost, container, settings, Nothing)
-    Return settings
-  End Function
-
   ''' <summary>
-  ''' The plugin's editor hosted by the program with <paramref name="settings"/> (which FreshSettings
+  ''' The plugin's editor hosted by the program with <paramref name="settings"/> (which PluginRun.Fresh
   ''' gave the plugin): a Method's in the Methods window (PluginsA.ShowEditor), a Modifier's in the
   ''' Modifiers window, ticked and selected there as a user does, so the window re-initialises the
   ''' plugin with the settings and loads the editor. Call on the program's UI thread (TestApp.OnUi).
@@ -77,13 +69,48 @@ Friend Module PluginsB
   End Sub
 
   ''' <summary>
+  ''' Runs <paramref name="use"/> on the program's UI thread with the plugin's editor hosted by
+  ''' HostEditor with <paramref name="settings"/>, then closes it with CloseEditor.
+  ''' </summary>
+  Friend Sub UseHostedEditor(assemblyName As String, settings As Object, use As Action(Of FS.Plugins.Forms.Editors.SettingsEditor))
+    TestApp.OnUi(Sub()
+                   Dim editor = HostEditor(assemblyName, settings)
+                   Try
+                     use(editor)
+                   Finally
+                     CloseEditor(editor)
+                   End Try
+                 End Sub)
+  End Sub
+
+  ''' <summary>
+  ''' A FindReplace plugin's hosted editor (UseHostedEditor) saves its rule list to an .ffr file with
+  ''' its Save button, clears it with Clear and loads the file back with Load; then
+  ''' <paramref name="check"/> runs on the editor.
+  ''' </summary>
+  Friend Sub SaveClearAndLoadRuleList(assemblyName As String, settings As Object, check As Action(Of FS.Plugins.Forms.Editors.SettingsEditor))
+    Dim list = Path.Combine(TempFolder(), "rules.ffr")
+    UseHostedEditor(assemblyName, settings, Sub(editor)
+                                              Dim toolbar = EditorControl(Of ToolStrip)(editor, "tbrEntries")
+                                              ClickThroughFileDialog(editor, "dlgSave", list, toolbar.Items("tbrEntries_Save"))
+                                              Assert.True(System.IO.File.Exists(list))
+                                              toolbar.Items("tbrEntries_Clear").PerformClick()
+                                              Assert.Empty(settings.FindReplaceEntries)
+
+                                              ClickThroughFileDialog(editor, "dlgOpen", list, toolbar.Items("tbrEntries_Load"))
+
+                                              check(editor)
+                                            End Sub)
+  End Sub
+
+  ''' <summary>
   ''' The files sorted by Method.Extension (fresh settings; <paramref name="ignoreExtensionless"/> leaves
   ''' extensionless files unprocessed), then the modifier run on those items as Core/Modifiers.vb does:
   ''' Starting, then Process on each item (here also on the items the Method skipped, which the
   ''' modifiers must leave alone).
   ''' </summary>
   Friend Function MethodThenModifier(modifierName As String, dest As String, source As String, files As String(), Optional ignoreExtensionless As Boolean = False) As List(Of FS.Plugins.Item)
-    FreshSettings("Method.Extension").IgnoreExtensionlessItems = ignoreExtensionless
+    PluginRun.Fresh("Method.Extension").Settings.IgnoreExtensionlessItems = ignoreExtensionless
     Dim items = PluginRun.Process(PluginRun.Loaded("Method.Extension"), dest, source, files)
     Dim modifier = PluginRun.Loaded(modifierName)
     modifier.Starting(items(0).NewFile.Profile)
@@ -93,6 +120,31 @@ Friend Module PluginsB
     modifier.Finishing(items(0).NewFile.Profile)
     modifier.Finished(items(0).NewFile.Profile)
     Return items
+  End Function
+
+  ''' <summary>
+  ''' MethodThenModifier on a new file <paramref name="fileName"/> and a new extensionless file
+  ''' <paramref name="skippedName"/>, which the Method is set to leave unprocessed; checks that the
+  ''' modifier left that one so, under its own name, and returns the processed item.
+  ''' </summary>
+  Friend Function ModifiedBesideASkippedFile(modifierName As String, fileName As String, skippedName As String) As FS.Plugins.Item
+    Dim source = TempFolder(), dest = TempFolder()
+    Dim items = MethodThenModifier(modifierName, dest, source, {MakeFile(source, fileName), MakeFile(source, skippedName)}, ignoreExtensionless:=True)
+    Assert.False(items(1).IsProcessed)
+    Assert.Equal(skippedName, items(1).NewFile.FileName)
+    Return items(0)
+  End Function
+
+  ''' <summary>Checks that the plugin's Validate fails with a message holding <paramref name="message"/>.</summary>
+  Friend Sub AssertValidateFails(assemblyName As String, message As String)
+    Dim result = PluginRun.Loaded(assemblyName).Validate(Nothing)
+    Assert.Equal(FS.Plugins.ValidateResult.ValidateStatuses.Failed, result.Status)
+    Assert.Contains(message, result.Message)
+  End Sub
+
+  ''' <summary>The member <paramref name="member"/> of the enum type of <paramref name="current"/> (a plugin's own enum, read late-bound).</summary>
+  Friend Function EnumMember(current As Object, member As String) As Object
+    Return [Enum].Parse(current.GetType, member)
   End Function
 
   ''' <summary>

@@ -10,15 +10,7 @@ Namespace MethodPlugins
   ''' leaves the file unprocessed.
   ''' </summary>
   Public Class SubstringTests
-    Implements IDisposable
-
-    Private ReadOnly _source As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "fs_sub_" & Guid.NewGuid.ToString("N"))).FullName
-
-    Private Function Run(plugin As Interfaces.IPlugin, name As String) As Item
-      Dim file As String = Path.Combine(_source, name)
-      System.IO.File.WriteAllText(file, name)
-      Return PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, file).Single
-    End Function
+    Inherits SourceFolderTests
 
     <Fact>
     Public Sub FolderIsTheSubstringOfTheFileName()
@@ -26,7 +18,7 @@ Namespace MethodPlugins
       plugin.Settings.CaptureMode = 4 ' FileName
       plugin.Settings.StartIndex = 8
       plugin.Settings.Length = 4
-      Dim item = Run(plugin, "Invoice 2021-03.pdf")
+      Dim item = RunFile(plugin, "Invoice 2021-03.pdf")
 
       Assert.True(item.IsProcessed)
       Assert.Equal("2021", item.NewFile.Path)
@@ -45,7 +37,7 @@ Namespace MethodPlugins
       plugin.Settings.StartIndex = start
       plugin.Settings.Length = length
 
-      Assert.Equal(expected, Run(plugin, "Invoice 2021-03.pdf").NewFile.Path)
+      Assert.Equal(expected, RunFile(plugin, "Invoice 2021-03.pdf").NewFile.Path)
     End Sub
 
     <Fact>
@@ -53,10 +45,10 @@ Namespace MethodPlugins
       Dim plugin = PluginRun.Fresh("Method.Substring")
       plugin.Settings.CaptureMode = 4 ' FileName
       plugin.Settings.StartIndex = 20
-      Assert.Equal("short", Run(plugin, "short.txt").NewFile.Path)
+      Assert.Equal("short", RunFile(plugin, "short.txt").NewFile.Path)
 
       plugin.Settings.Fallback = 1 ' Null
-      Dim item = Run(plugin, "tiny.txt")
+      Dim item = RunFile(plugin, "tiny.txt")
       Assert.False(item.IsProcessed)
       Assert.Equal("", item.NewFile.Path)
     End Sub
@@ -81,25 +73,18 @@ Namespace MethodPlugins
       plugin.Settings.StartIndex = 2
       plugin.Settings.Length = 3
       plugin.Settings.IgnoreSpaces = False
-      ' The editor lives on the program's UI thread, in its Methods window.
-      TestApp.OnUi(Sub()
-                     Dim editor = ShowEditor(plugin)
-                     Dim capture = EditorControl(Of ComboBox)(editor, "cboCaptureMode")
-                     Assert.Equal(4, capture.SelectedIndex)
-                     Assert.Equal(2D, EditorControl(Of NumericUpDown)(editor, "numStartIndex").Value)
-                     Assert.Equal(3D, EditorControl(Of NumericUpDown)(editor, "numLength").Value)
-                     Assert.False(EditorControl(Of CheckBox)(editor, "chkIgnoreSpaces").Checked)
+      EditInMethodsWindow(plugin, Sub(editor)
+                                    Dim capture = EditorControl(Of ComboBox)(editor, "cboCaptureMode")
+                                    Assert.Equal(4, capture.SelectedIndex)
+                                    Assert.Equal(2D, EditorControl(Of NumericUpDown)(editor, "numStartIndex").Value)
+                                    Assert.Equal(3D, EditorControl(Of NumericUpDown)(editor, "numLength").Value)
+                                    Assert.False(EditorControl(Of CheckBox)(editor, "chkIgnoreSpaces").Checked)
 
-                     capture.SelectedIndex = 5 ' Extension
-                     EditorControl(Of NumericUpDown)(editor, "numLength").Value = 0
-                     ReleaseEditor(editor)
-                   End Sub)
+                                    capture.SelectedIndex = 5 ' Extension
+                                    EditorControl(Of NumericUpDown)(editor, "numLength").Value = 0
+                                  End Sub)
 
-      Assert.Equal("txt", Run(plugin, "notes.txt").NewFile.Path)
-    End Sub
-
-    Public Sub Dispose() Implements IDisposable.Dispose
-      Directory.Delete(_source, True)
+      Assert.Equal("txt", RunFile(plugin, "notes.txt").NewFile.Path)
     End Sub
 
   End Class

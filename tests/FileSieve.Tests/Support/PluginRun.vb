@@ -40,3 +40,33 @@ Friend Module PluginRun
   End Function
 
 End Module
+
+''' <summary>
+''' A plugin test class's own temp source folder (new for each test, deleted after it), files
+''' written into it, and runs of them through <see cref="PluginRun.Process"/> into its "out" folder.
+''' </summary>
+Public MustInherit Class SourceFolderTests
+  Inherits TestWithTempFolder
+
+  ''' <summary>The test's temp folder, which holds the files run.</summary>
+  Protected ReadOnly _source As String = _folder
+
+  ''' <summary>Files of these names in the source folder, each holding its name.</summary>
+  Protected Function MakeFiles(ParamArray names As String()) As String()
+    Return names.Select(Function(n)
+                          Dim file As String = Path.Combine(_source, n)
+                          System.IO.File.WriteAllText(file, n)
+                          Return file
+                        End Function).ToArray
+  End Function
+
+  Protected Function Run(plugin As Interfaces.IPlugin, ParamArray files As String()) As List(Of Item)
+    Return PluginRun.Process(plugin, Path.Combine(_source, "out"), _source, files)
+  End Function
+
+  ''' <summary>A file of this name (holding its name) run alone.</summary>
+  Protected Function RunFile(plugin As Interfaces.IPlugin, name As String) As Item
+    Return Run(plugin, MakeFiles(name)).Single
+  End Function
+
+End Class
