@@ -12,19 +12,6 @@ Namespace MethodPlugins
   Public Class SubstringTests
     Inherits SourceFolderTests
 
-    <Fact>
-    Public Sub FolderIsTheSubstringOfTheFileName()
-      Dim plugin = PluginRun.Fresh("Method.Substring")
-      plugin.Settings.CaptureMode = 4 ' FileName
-      plugin.Settings.StartIndex = 8
-      plugin.Settings.Length = 4
-      Dim item = RunFile(plugin, "Invoice 2021-03.pdf")
-
-      Assert.True(item.IsProcessed)
-      Assert.Equal("2021", item.NewFile.Path)
-      Assert.Equal("Invoice 2021-03.pdf", item.NewFile.FileName)
-    End Sub
-
     <Theory>
     <InlineData(0, True, 1, 0, "Invoice2021-03.pdf")>
     <InlineData(0, False, 1, 7, "Invoice")>
@@ -37,7 +24,11 @@ Namespace MethodPlugins
       plugin.Settings.StartIndex = start
       plugin.Settings.Length = length
 
-      Assert.Equal(expected, RunFile(plugin, "Invoice 2021-03.pdf").NewFile.Path)
+      Dim item = RunFile(plugin, "Invoice 2021-03.pdf")
+
+      Assert.True(item.IsProcessed)
+      Assert.Equal(expected, item.NewFile.Path)
+      Assert.Equal("Invoice 2021-03.pdf", item.NewFile.FileName)
     End Sub
 
     <Fact>
