@@ -140,6 +140,34 @@ Namespace MainProgram
       Assert.False(Directory.Exists(_destination))
     End Sub
 
+    <Fact>
+    Public Sub PauseHoldsTheRunUntilResumeIsPressed()
+      For i As Integer = 1 To 50
+        MakeFiles($"file{i:00}.txt")
+      Next
+      TestApp.Instance()
+      Dim previous As Profile = Core.Profiles.Active
+      Try
+        TestApp.OnUi(Sub()
+                       PressStart(NewProfile(Profile.CopyModes.Copy))
+                       Common.Forms.Main.cmdProcessing_PauseResume.PerformClick()
+                     End Sub)
+        Thread.Sleep(500)
+        Dim held As Integer = Tree(_destination).Length
+        Thread.Sleep(1500)
+        Assert.True(Core.Process.IsSieving)
+        Assert.Equal(held, Tree(_destination).Length)
+        Assert.True(held < 50)
+
+        TestApp.OnUi(Sub() Common.Forms.Main.cmdProcessing_PauseResume.PerformClick())
+        Assert.True(SpinWait.SpinUntil(Function() Not Core.Process.IsSieving, 30000))
+      Finally
+        TestApp.OnUi(Sub() Core.Profiles.Active = previous)
+      End Try
+
+      Assert.Equal(50, Tree(_destination).Length)
+    End Sub
+
   End Class
 
 End Namespace

@@ -1,11 +1,14 @@
 Imports System.IO
 Imports FS.Main
+Imports FS.Main.Core.TriggerPool.DateTime
 Imports FS.Main.Core.TriggerPool.DirectoryWatcher
+Imports FS.Main.Core.TriggerPool.UserIdle
 Imports Xunit
 
 ''' <summary>
 ''' Profile triggers (Source items panel - Triggers): a Directory Watcher trigger set up in the
-''' Triggers window runs the profile when a file lands in the watched folder.
+''' Triggers window runs the profile when a file lands in the watched folder, a DateTime trigger
+''' runs it at the time set, and a User Idle trigger keeps the idle time set in its editor.
 ''' </summary>
 Public Class TriggersTests
 
@@ -40,6 +43,69 @@ Public Class TriggersTests
         Assert.Equal("first", File.ReadAllText(ScratchProfile.Copies(scratch.Destination).Single()))
       Finally
         TestApp.OnUi(Sub() Core.Triggers.Enabled = False)
+        Common.Features._profileTriggers = False
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub ADateTimeTriggerRunsTheProfileAtTheTimeSetInItsEditor()
+    Using scratch As New ScratchProfile("DateTime Trigger Test")
+      Common.Features._profileTriggers = True
+      Try
+        TestApp.OnUi(Sub() Core.Triggers.Enabled = True)
+        Dim window As FS.Main.Forms.ProfileTriggers = Screens.Opened(Of FS.Main.Forms.ProfileTriggers)(Sub() Screens.ClickLink(Common.Forms.Main.lnkSourceItems_ProfileTriggers))
+        TestApp.OnUi(Sub() window.tbrTriggers_List.DropDownItems.OfType(Of ToolStripMenuItem)().First(Function(m) m.Text = "DateTime").PerformClick())
+        Dim editor As DateTimeTriggerSettingsEditor = DirectCast(scratch.Profile.Triggers.Single().Trigger.SettingsEditor, DateTimeTriggerSettingsEditor)
+        ' A moment some seconds ahead, with seconds (the trigger then looks every second).
+        Dim moment As Date = Date.Now.AddSeconds(10)
+        If moment.Second = 0 Then moment = moment.AddSeconds(1)
+        Dim at As New TimeSpan(moment.Hour, moment.Minute, moment.Second)
+        TestApp.OnUi(Sub()
+                       editor.cboDateTimeTypes.SelectItemByData(DateTimeTriggerSettings.Modes.Target)
+                       Screens.Find(Of CheckBox)(editor, "chkModeTarget_Day" & moment.DayOfWeek.ToString()).Checked = True
+                       editor.tbrModeTarget_Times_Add.PerformClick()
+                       editor.txtModeTarget_Time.Text = at.ToString()
+                     End Sub)
+        ScratchProfile.Shot("triggers-datetime")
+        TestApp.OnUi(Sub() window.graFooter.Button1.PerformClick())
+        Screens.Settle()
+
+        Assert.True(scratch.Profile.Triggers.Single().IsRunning)
+        Assert.Contains(at.ToString(), File.ReadAllText(scratch.Profile.FileName))
+        ' Read back from the file (as at the next start), the trigger keeps its own settings.
+        Dim saved As DateTimeTriggerSettings = DirectCast(FS.Plugins.Profile.Load(scratch.Profile.FileName).Triggers.Single().TriggerSettings, DateTimeTriggerSettings)
+        Assert.Equal(DateTimeTriggerSettings.Modes.Target, saved.Mode)
+        Assert.Equal(at, saved.Times.Single().TimeSpan)
+        Assert.Equal([Enum].Parse(GetType(DateTimeTriggerSettings.Days), moment.DayOfWeek.ToString()), saved.ActiveDays)
+
+        ScratchProfile.WaitForRuns(Sub()
+                                   End Sub)
+
+        Assert.True(Date.Now >= moment)
+        Assert.Equal("first", File.ReadAllText(ScratchProfile.Copies(scratch.Destination).Single()))
+      Finally
+        TestApp.OnUi(Sub() Core.Triggers.Enabled = False)
+        Common.Features._profileTriggers = False
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub AUserIdleTriggerKeepsTheIdleTimePickedInItsEditor()
+    Using scratch As New ScratchProfile("User Idle Trigger Test")
+      Common.Features._profileTriggers = True
+      Try
+        Dim window As FS.Main.Forms.ProfileTriggers = Screens.Opened(Of FS.Main.Forms.ProfileTriggers)(Sub() Screens.ClickLink(Common.Forms.Main.lnkSourceItems_ProfileTriggers))
+        TestApp.OnUi(Sub() window.tbrTriggers_List.DropDownItems.OfType(Of ToolStripMenuItem)().First(Function(m) m.Text = "User Idle").PerformClick())
+        Dim editor As UserIdleTriggerSettingsEditor = DirectCast(scratch.Profile.Triggers.Single().Trigger.SettingsEditor, UserIdleTriggerSettingsEditor)
+        ' The "30 Seconds" preset of the presets button's menu.
+        TestApp.OnUi(Sub() editor.ctxTimeSpan_Presets_01.PerformClick())
+        TestApp.OnUi(Sub() window.graFooter.Button1.PerformClick())
+        Screens.Settle()
+
+        Assert.Equal(TimeSpan.FromSeconds(30), DirectCast(FS.Plugins.Profile.Load(scratch.Profile.FileName).Triggers.Single().TriggerSettings, UserIdleTriggerSettings).Interval)
+      Finally
         Common.Features._profileTriggers = False
       End Try
     End Using
