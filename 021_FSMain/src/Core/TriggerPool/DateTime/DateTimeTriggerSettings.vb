@@ -56,9 +56,10 @@ Namespace Core.TriggerPool.DateTime
 
 		''' <summary>
 		''' Read-only and created with the instance, so it is never Nothing; callers add to it
-		''' rather than replace it.
+		''' rather than replace it; loading fills this same list.
 		''' </summary>
 		Private _Times As New List(Of TimeComponent)
+		<JsonProperty(ObjectCreationHandling:=ObjectCreationHandling.Reuse)>
 		<Category("Behavior")>
 		<Description("")>
 		<Browsable(True)>
