@@ -144,6 +144,38 @@ Public Class ExtrasTests
   End Sub
 
   <Fact>
+  Public Sub TheInterfaceEditorSavesTheThemeToAFileAndLoadsItBack()
+    TestApp.Instance()
+    Dim themeFile As String = Path.Combine(_folder, "theme.fui")
+    Dim original As FS.Plugins.SettingsClasses.Theme = Startup.AppSettings.Theme
+    Dim angle As Integer = original.Banner_GradientAngle
+    Dim editor As FS.Main.Forms.Extras.InterfaceEditor = Screens.Opened(Of FS.Main.Forms.Extras.InterfaceEditor)(Sub() Common.Forms.Main.ctxMenu_Extras_InterfaceEditor.PerformClick())
+    Try
+      Dim shown As (Editor As Decimal, Header As Integer)
+      TestApp.OnUi(Sub()
+                     editor.numWindowBanners_GradientAngle.Value = 45
+                     ClickAnsweringDialogs(editor.tbrMain_Save, themeFile)
+                     editor.numWindowBanners_GradientAngle.Value = 10
+                     ClickAnsweringDialogs(editor.tbrMain_Load, themeFile)
+                     shown = (editor.numWindowBanners_GradientAngle.Value, Common.Forms.Main.graHeader.GradientAngle)
+                   End Sub)
+
+      Assert.Matches("""Banner_GradientAngle"":\s*45", File.ReadAllText(themeFile))
+      Assert.Equal((45D, 45), shown)
+      Assert.NotSame(original, Startup.AppSettings.Theme)
+      Assert.Equal(45, Startup.AppSettings.Theme.Banner_GradientAngle)
+      Assert.Equal(original.Banner_Start.ToArgb(), Startup.AppSettings.Theme.Banner_Start.ToArgb())
+    Finally
+      original.Banner_GradientAngle = angle
+      Startup.AppSettings.Theme = original
+      TestApp.OnUi(Sub()
+                     editor.Close()
+                     FS.Main.Theming.Theme.Apply(CType(Common.Forms.Main, Form))
+                   End Sub)
+    End Try
+  End Sub
+
+  <Fact>
   Public Sub TheLanguageEditorOpensFromTheMenuOverTheMainWindow()
     Dim app As FW.AppFramework.App = TestApp.Instance()
     Dim editor As FW.AppFramework.Forms.Editors.LanguageEditor = Screens.Opened(Of FW.AppFramework.Forms.Editors.LanguageEditor)(Sub() Common.Forms.Main.ctxMenu_Extras_LanguageEditor.PerformClick())
