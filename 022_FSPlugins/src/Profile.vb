@@ -1139,8 +1139,8 @@ Public Class Profile
                 ' Skip profiles hidden from Windows Explorer if only those
                 ' shown within Windows Explorer were requested
                 If (loadOptions And LoadProfilesOptions.ShowInWindowsExplorer) = LoadProfilesOptions.ShowInWindowsExplorer Then
-                    ' Filtering happens before this method's own migration check. A hidden profile
-                    ' is migrated and saved only by Load.
+                    ' Filtering happens before this method's own migration check, so a hidden
+                    ' profile is not saved.
                     If Not loadedProfile.ShowInWindowsExplorer Then
                         Continue For
                     End If
@@ -1196,13 +1196,12 @@ Public Class Profile
 
                 ' populate the character substitutions with defaults if none exist
                 If oProfile.InvalidPathFilenameSubstitutions.Count = 0 Then
-                    ' Defaults added here are written to disk only if the migration below triggers
-                    ' a Save.
+                    ' Defaults added here are written to disk only when the caller saves.
                     oProfile.PopulateDefaultInvalidFilenameSubstitutions()
                 End If
 
-                ' migrate older profile
-                If oProfile.MigrateOlderProfile() Then oProfile.Save()
+                ' migrate older profile; the caller saves it (an imported file stays unchanged)
+                Call oProfile.MigrateOlderProfile()
 
             End If
 

@@ -424,6 +424,7 @@ Partial Friend Class ProfileManager
         Call preProfile.Save()
 
         ' Create the new ListViewItem entry for the newly-created profile.
+        Call FS.Main.Core.Profiles.LinkProfileMetadata(preProfile)
         Call FS.Main.Core.Profiles.List.Add(preProfile)
         Dim NewLi As New ListViewItem(preProfile.Name) With {
             .Checked = preProfile.IsEnabled,

@@ -179,4 +179,61 @@ Public Class ProfilesTests
     Assert.Same(original, Core.Profiles.Active)
   End Sub
 
+  <Fact>
+  Public Sub AProfileExportedFromTheProfileManagerIsImportedBackWithItsSettings()
+    TestApp.Instance()
+    Dim exported As String = Path.Combine(Path.GetTempPath(), $"fs_export_{Guid.NewGuid():N}.fsp")
+    Dim name As String = "Exported " & Guid.NewGuid().ToString("N").Substring(0, 8)
+    Dim sent As Profile = Nothing
+    Dim imported As Profile = Nothing
+    Dim selected As Object = Nothing
+    Common.Features._multipleProfiles = True
+    Try
+      ' The licence would enable the button with the feature.
+      TestApp.OnUi(Sub() Common.Forms.Main.cmdSourceItems_ProfilesManager.Enabled = True)
+      Using scratch As New ScratchProfile(name)
+        sent = scratch.Profile
+        ' The manager opens with the active profile, the scratch one, selected.
+        Dim manager As FS.Main.Forms.ProfileManager = Screens.Opened(Of FS.Main.Forms.ProfileManager)(Sub() Common.Forms.Main.cmdSourceItems_ProfilesManager.PerformClick())
+        TestApp.OnUi(Sub() PluginsA.ClickAnsweringDialogs(manager.tbrProfiles_Export, exported))
+        TestApp.OnUi(Sub() manager.Close())
+        Screens.Settle()
+      End Using
+      Dim written As String = File.ReadAllText(exported)
+      Dim json As Newtonsoft.Json.Linq.JObject = Newtonsoft.Json.Linq.JObject.Parse(written)
+      Assert.Equal((name, sent.Guid, sent.Destination), (json.Value(Of String)("Name"), json.Value(Of String)("Guid"), json.Value(Of String)("Destination")))
+
+      ' The profile is gone from the program (as on another computer); its exported file brings it back.
+      Dim again As FS.Main.Forms.ProfileManager = Screens.Opened(Of FS.Main.Forms.ProfileManager)(Sub() Common.Forms.Main.cmdSourceItems_ProfilesManager.PerformClick())
+      TestApp.OnUi(Sub()
+                     PluginsA.ClickAnsweringDialogs(again.tbrProfiles_Import, exported)
+                     imported = Core.Profiles.List.Last()
+                     selected = again.lvwProfiles.SelectedItems(0).Tag
+                     again.Close()
+                   End Sub)
+      Screens.Settle()
+
+      Assert.NotSame(sent, imported)
+      Assert.Same(imported, selected)
+      Assert.Equal((name, sent.Guid, sent.Destination), (imported.Name, imported.Guid, imported.Destination))
+      Assert.Equal(Path.Combine(Startup.App.Locations.Path.Custom("AppData-Profiles"), name & ".fsp"), imported.FileName)
+      Assert.True(File.Exists(imported.FileName))
+      Assert.Equal(sent.SourceItems.Single().Path, imported.SourceItems.Single().Path)
+      Assert.Same(TestApp.Plugin("Method.Extension"), imported.ActiveMethod.Method)
+      ' The copy in the profiles folder is the one saved; the imported file stays as it was.
+      Assert.Equal(written, File.ReadAllText(exported))
+    Finally
+      TestApp.OnUi(Sub()
+                     Common.Forms.Main.cmdSourceItems_ProfilesManager.Enabled = False
+                     If imported IsNot Nothing Then
+                       File.Delete(imported.FileName)
+                       Core.Profiles.List.Remove(imported)
+                       Core.Profiles.Display(Common.Forms.Main.cboSourceItems_Profile)
+                     End If
+                   End Sub)
+      Common.Features._multipleProfiles = False
+      File.Delete(exported)
+    End Try
+  End Sub
+
 End Class
