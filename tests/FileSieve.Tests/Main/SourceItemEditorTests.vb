@@ -132,4 +132,54 @@ Public Class SourceItemEditorTests
     Assert.Equal("^keep\..+$", Assert.Single(_item.RegexPatterns).Pattern)
   End Sub
 
+  <Fact>
+  Public Sub TheRulesAreExportedToAFileAndImportedBackSkippingTheRulesStillListed()
+    Dim editor As FS.Main.Forms.SourceItemEditor = EditSourceItem()
+    Dim rules As String = Path.Combine(_folder, "rules.sir")
+    TestApp.OnUi(Sub()
+                   editor.tbrSearch_List_Add.PerformClick()
+                   editor.txtSearchRules_Regex.Text = "\.txt$"
+                   editor.tbrSearch_List_Add.PerformClick()
+                   editor.radSearchRules_Type_Ignore.Checked = True
+                   editor.txtSearchRules_Regex.Text = "\.log$"
+                   PluginsA.ClickAnsweringDialogs(editor.tbrSearch_List_Menu_Export, rules)
+                 End Sub)
+    Dim exported As String = File.ReadAllText(rules)
+    TestApp.OnUi(Sub()
+                   ' The second rule is still selected: it goes, the first stays listed.
+                   editor.tbrSearch_List_Remove.PerformClick()
+                   PluginsA.ClickAnsweringDialogs(editor.tbrSearch_List_Menu_Import, rules)
+                   editor.graFooter.Button1.PerformClick()
+                 End Sub)
+    Screens.Settle()
+
+    Assert.Contains("\\.txt$", exported)
+    Assert.Contains("\\.log$", exported)
+    Assert.Equal({"\.txt$", "\.log$"}, _item.RegexPatterns.Select(Function(r) r.Pattern).ToArray())
+    Assert.Equal({RegexPattern.RegexPatternTypes.Allow, RegexPattern.RegexPatternTypes.Ignore}, _item.RegexPatterns.Select(Function(r) r.PatternType).ToArray())
+  End Sub
+
+  <Fact>
+  Public Sub TheRegexTesterSavesItsExpressionToAFileAndLoadsItBack()
+    Dim editor As FS.Main.Forms.SourceItemEditor = EditSourceItem()
+    Dim saved As String = Path.Combine(_folder, "expression.txt")
+    TestApp.OnUi(Sub() editor.tbrSearch_List_Add.PerformClick())
+    Dim tester As FS.Main.Forms.RegexTester = Screens.Opened(Of FS.Main.Forms.RegexTester)(Sub() Common.Forms.ShowRegexTester(editor.txtSearchRules_Regex))
+    Dim written As String = Nothing
+    TestApp.OnUi(Sub()
+                   tester.rtbRegex.Text = "^keep\..+$"
+                   PluginsA.ClickAnsweringDialogs(tester.tbrMain_Test_SaveRegEx, saved)
+                   written = File.ReadAllText(saved)
+                   tester.rtbRegex.Text = "changed"
+                   PluginsA.ClickAnsweringDialogs(tester.tbrMain_Test_LoadRegEx, saved)
+                   tester.graFooter.Button2.PerformClick()
+                 End Sub)
+    Screens.Settle()
+    TestApp.OnUi(Sub() editor.graFooter.Button1.PerformClick())
+    Screens.Settle()
+
+    Assert.Equal("^keep\..+$", written)
+    Assert.Equal("^keep\..+$", Assert.Single(_item.RegexPatterns).Pattern)
+  End Sub
+
 End Class
