@@ -55,6 +55,47 @@ Public Class OverwriteRulesTests
   End Sub
 
   <Fact>
+  Public Sub TheEditorSavesItsRulesToAListFileAndLoadsThemBack()
+    Using scratch As New ScratchProfile("Rules List Test")
+      Dim list As String = Path.Combine(scratch.Folder, "rules.fso")
+      Common.Features._overwriteRules = True
+      Try
+        TestApp.OnUi(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_RuleEditor.Enabled = True)
+        Dim editor As FS.Main.Forms.OverwriteRulesEditor = Screens.Opened(Of FS.Main.Forms.OverwriteRulesEditor)(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_RuleEditor.PerformClick())
+        TestApp.OnUi(Sub()
+                       editor.tbrRules_Clear.PerformClick()
+                       editor.tbrRules_Presets_Rename.PerformClick()
+                       editor.tbrRules_New.PerformClick()
+                       editor.cboAction.SelectItemByData(Rule.Actions.Ignore, -1)
+                       editor.txtRegEx.Text = "\.log$"
+                       editor.lvwRules.Items(1).Checked = False
+                       PluginsA.ClickAnsweringDialogs(editor.tbrRules_Save, list)
+                     End Sub)
+        Assert.Contains("""RegEx"":""\\.log$""", File.ReadAllText(list))
+
+        TestApp.OnUi(Sub()
+                       editor.tbrRules_Clear.PerformClick()
+                       editor.tbrRules_New.PerformClick()
+                       PluginsA.ClickAnsweringDialogs(editor.tbrRules_Load, list)
+                     End Sub)
+        ScratchProfile.Shot("overwriterules_loaded")
+        TestApp.OnUi(Sub() editor.graFooter.Button2.PerformClick())
+        Screens.Settle()
+
+        Dim rules As List(Of Rule) = scratch.Profile.OverwriteRules.ToList()
+        Assert.Equal({Fields.NewFilenameExtension, Fields.NewPathFilenameExtension}, rules.Select(Function(r) r.Field).ToArray())
+        Assert.Equal({Rule.Actions.RenameUsingMask, Rule.Actions.Ignore}, rules.Select(Function(r) r.Action).ToArray())
+        Assert.Equal({".*", "\.log$"}, rules.Select(Function(r) r.RegEx).ToArray())
+        Assert.Equal({True, False}, rules.Select(Function(r) r.IsEnabled).ToArray())
+        Assert.Equal("%file_name% (%file_number%).%file_ext%", rules(0).RenameMask)
+      Finally
+        TestApp.OnUi(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_RuleEditor.Enabled = False)
+        Common.Features._overwriteRules = False
+      End Try
+    End Using
+  End Sub
+
+  <Fact>
   Public Sub TheOptionsWindowSetsTheDuplicateCheckToAHashOfTheContent()
     Using scratch As New ScratchProfile("Options Test")
       Common.Features._overwriteRules = True
