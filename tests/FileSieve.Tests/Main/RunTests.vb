@@ -120,6 +120,24 @@ Namespace MainProgram
     End Sub
 
     <Fact>
+    Public Sub CreateFoldersModeChosenOnTheOptionsPanelMakesTheFoldersWithoutTheFiles()
+      MakeFiles("report.txt", "photo.jpg")
+      Dim profile As Profile = NewProfile(Profile.CopyModes.Copy)
+      TestApp.OnUi(Sub()
+                     Dim previous As Profile = Core.Profiles.Active
+                     Core.Profiles.Active = profile
+                     Common.Forms.Main.radOptions_CopyMode_CreateFolders.Checked = True
+                     Core.Profiles.Active = previous
+                   End Sub)
+      Assert.Equal(Profile.CopyModes.CreateFolders, profile.CopyMode)
+      Run(profile)
+
+      Assert.Equal({"jpg", "txt"}, Directory.GetDirectories(_destination).Select(Function(d) Path.GetFileName(d)).OrderBy(Function(d) d))
+      Assert.Empty(Tree(_destination))
+      Assert.Equal(2, Tree(_source).Length)
+    End Sub
+
+    <Fact>
     Public Sub StopPressedRightAfterStartEndsTheRunBeforeAnyFileIsTouched()
       MakeFiles("report.txt", "photo.jpg")
       TestApp.Instance()
