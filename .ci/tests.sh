@@ -11,7 +11,7 @@ for class in $classes; do
   for try in 1 2; do
     out=$(timeout 240 dotnet test "$project" --no-build --filter "FullyQualifiedName~FileSieve.Tests.$class." 2>&1)
     line=$(grep -E '^(Passed|Failed)!' <<<"$out" | tail -1)
-    [ -n "$line" ] && ! grep -q 'Could not open display' <<<"$out" && break
+    [ -n "$line" ] && ! grep -qE "Could not open display|type initializer for 'System.Windows.Forms.XplatUI'" <<<"$out" && break
     echo "tests: $class: test host aborted or could not reach the X display (try $try)"
   done
   if [ -z "$line" ]; then

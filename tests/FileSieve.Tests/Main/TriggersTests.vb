@@ -12,102 +12,102 @@ Imports Xunit
 ''' </summary>
 Public Class TriggersTests
 
+  ''' <summary>Runs <paramref name="test"/> with the triggers feature on and the triggers started, as the start-up timer does when the feature is on.</summary>
+  Private Shared Sub WithTriggersOn(test As Action)
+    Common.Features._profileTriggers = True
+    Try
+      TestApp.OnUi(Sub() Core.Triggers.Enabled = True)
+      test()
+    Finally
+      TestApp.OnUi(Sub() Core.Triggers.Enabled = False)
+      Common.Features._profileTriggers = False
+    End Try
+  End Sub
+
+  ''' <summary>The Triggers window opened from the Source items panel, with a trigger of the named kind added from its list.</summary>
+  Private Shared Function OpenWithTrigger(kind As String) As FS.Main.Forms.ProfileTriggers
+    Dim window As FS.Main.Forms.ProfileTriggers = Screens.Opened(Of FS.Main.Forms.ProfileTriggers)(Sub() Screens.ClickLink(Common.Forms.Main.lnkSourceItems_ProfileTriggers))
+    TestApp.OnUi(Sub() window.tbrTriggers_List.DropDownItems.OfType(Of ToolStripMenuItem)().First(Function(m) m.Text = kind).PerformClick())
+    Return window
+  End Function
+
+  ''' <summary>Presses the window's Okay button, then reads the trigger's settings back from the profile file, as at the next start.</summary>
+  Private Shared Function OkayAndReadBack(Of T)(window As FS.Main.Forms.ProfileTriggers, scratch As ScratchProfile) As T
+    TestApp.OnUi(Sub() window.graFooter.Button1.PerformClick())
+    Screens.Settle()
+    Return DirectCast(CObj(FS.Plugins.Profile.Load(scratch.Profile.FileName).Triggers.Single().TriggerSettings), T)
+  End Function
+
   <Fact>
   Public Sub ADirectoryWatcherTriggerRunsTheProfileWhenAFileLands()
     Using scratch As New ScratchProfile("Trigger Test")
       Dim watched As String = scratch.NewFolder("watched")
-      Common.Features._profileTriggers = True
-      Try
-        ' As the start-up timer does when the feature is on.
-        TestApp.OnUi(Sub() Core.Triggers.Enabled = True)
-        Dim window As FS.Main.Forms.ProfileTriggers = Screens.Opened(Of FS.Main.Forms.ProfileTriggers)(Sub() Screens.ClickLink(Common.Forms.Main.lnkSourceItems_ProfileTriggers))
-        TestApp.OnUi(Sub() window.tbrTriggers_List.DropDownItems.OfType(Of ToolStripMenuItem)().First(Function(m) m.Text = "Directory Watcher").PerformClick())
-        Dim editor As DirectoryWatcherTriggerSettingsEditor = DirectCast(scratch.Profile.Triggers.Single().Trigger.SettingsEditor, DirectoryWatcherTriggerSettingsEditor)
-        TestApp.OnUi(Sub()
-                       editor.tbrWatchers_Add.PerformClick()
-                       editor.txtPath.Text = watched
-                       editor.txtProperties_Filter.Text = "*.*"
-                       editor.tbrWatchers_Delay.Text = "1"
+      WithTriggersOn(Sub()
+                       Dim window = OpenWithTrigger("Directory Watcher")
+                       Dim editor As DirectoryWatcherTriggerSettingsEditor = DirectCast(scratch.Profile.Triggers.Single().Trigger.SettingsEditor, DirectoryWatcherTriggerSettingsEditor)
+                       TestApp.OnUi(Sub()
+                                      editor.tbrWatchers_Add.PerformClick()
+                                      editor.txtPath.Text = watched
+                                      editor.txtProperties_Filter.Text = "*.*"
+                                      editor.tbrWatchers_Delay.Text = "1"
+                                    End Sub)
+                       ScratchProfile.Shot("triggers")
+                       Dim saved = OkayAndReadBack(Of DirectoryWatcherTriggerSettings)(window, scratch)
+
+                       Assert.True(scratch.Profile.Triggers.Single().IsRunning)
+                       Assert.Equal(watched, saved.Watchers.Single().Path)
+
+                       ScratchProfile.WaitForRuns(Sub() File.WriteAllText(Path.Combine(watched, "landed.txt"), "x"))
+
+                       Assert.Equal("first", File.ReadAllText(ScratchProfile.Copies(scratch.Destination).Single()))
                      End Sub)
-        ScratchProfile.Shot("triggers")
-        TestApp.OnUi(Sub() window.graFooter.Button1.PerformClick())
-        Screens.Settle()
-
-        Assert.True(scratch.Profile.Triggers.Single().IsRunning)
-        Assert.Contains(watched.Replace("\", "\\"), File.ReadAllText(scratch.Profile.FileName))
-        ' Read back from the file (as at the next start), the trigger keeps its own settings.
-        Assert.Equal(watched, DirectCast(FS.Plugins.Profile.Load(scratch.Profile.FileName).Triggers.Single().TriggerSettings, DirectoryWatcherTriggerSettings).Watchers.Single().Path)
-
-        ScratchProfile.WaitForRuns(Sub() File.WriteAllText(Path.Combine(watched, "landed.txt"), "x"))
-
-        Assert.Equal("first", File.ReadAllText(ScratchProfile.Copies(scratch.Destination).Single()))
-      Finally
-        TestApp.OnUi(Sub() Core.Triggers.Enabled = False)
-        Common.Features._profileTriggers = False
-      End Try
     End Using
   End Sub
 
   <Fact>
   Public Sub ADateTimeTriggerRunsTheProfileAtTheTimeSetInItsEditor()
     Using scratch As New ScratchProfile("DateTime Trigger Test")
-      Common.Features._profileTriggers = True
-      Try
-        TestApp.OnUi(Sub() Core.Triggers.Enabled = True)
-        Dim window As FS.Main.Forms.ProfileTriggers = Screens.Opened(Of FS.Main.Forms.ProfileTriggers)(Sub() Screens.ClickLink(Common.Forms.Main.lnkSourceItems_ProfileTriggers))
-        TestApp.OnUi(Sub() window.tbrTriggers_List.DropDownItems.OfType(Of ToolStripMenuItem)().First(Function(m) m.Text = "DateTime").PerformClick())
-        Dim editor As DateTimeTriggerSettingsEditor = DirectCast(scratch.Profile.Triggers.Single().Trigger.SettingsEditor, DateTimeTriggerSettingsEditor)
-        ' A moment some seconds ahead, with seconds (the trigger then looks every second).
-        Dim moment As Date = Date.Now.AddSeconds(10)
-        If moment.Second = 0 Then moment = moment.AddSeconds(1)
-        Dim at As New TimeSpan(moment.Hour, moment.Minute, moment.Second)
-        TestApp.OnUi(Sub()
-                       editor.cboDateTimeTypes.SelectItemByData(DateTimeTriggerSettings.Modes.Target)
-                       Screens.Find(Of CheckBox)(editor, "chkModeTarget_Day" & moment.DayOfWeek.ToString()).Checked = True
-                       editor.tbrModeTarget_Times_Add.PerformClick()
-                       editor.txtModeTarget_Time.Text = at.ToString()
+      WithTriggersOn(Sub()
+                       Dim window = OpenWithTrigger("DateTime")
+                       Dim editor As DateTimeTriggerSettingsEditor = DirectCast(scratch.Profile.Triggers.Single().Trigger.SettingsEditor, DateTimeTriggerSettingsEditor)
+                       ' A moment some seconds ahead, with seconds (the trigger then looks every second).
+                       Dim moment As Date = Date.Now.AddSeconds(10)
+                       If moment.Second = 0 Then moment = moment.AddSeconds(1)
+                       Dim at As New TimeSpan(moment.Hour, moment.Minute, moment.Second)
+                       TestApp.OnUi(Sub()
+                                      editor.cboDateTimeTypes.SelectItemByData(DateTimeTriggerSettings.Modes.Target)
+                                      Screens.Find(Of CheckBox)(editor, "chkModeTarget_Day" & moment.DayOfWeek.ToString()).Checked = True
+                                      editor.tbrModeTarget_Times_Add.PerformClick()
+                                      editor.txtModeTarget_Time.Text = at.ToString()
+                                    End Sub)
+                       ScratchProfile.Shot("triggers-datetime")
+                       Dim saved = OkayAndReadBack(Of DateTimeTriggerSettings)(window, scratch)
+
+                       Assert.True(scratch.Profile.Triggers.Single().IsRunning)
+                       Assert.Equal(DateTimeTriggerSettings.Modes.Target, saved.Mode)
+                       Assert.Equal(at, saved.Times.Single().TimeSpan)
+                       Assert.Equal([Enum].Parse(GetType(DateTimeTriggerSettings.Days), moment.DayOfWeek.ToString()), saved.ActiveDays)
+
+                       ScratchProfile.WaitForRuns(Sub()
+                                                  End Sub)
+
+                       Assert.True(Date.Now >= moment)
+                       Assert.Equal("first", File.ReadAllText(ScratchProfile.Copies(scratch.Destination).Single()))
                      End Sub)
-        ScratchProfile.Shot("triggers-datetime")
-        TestApp.OnUi(Sub() window.graFooter.Button1.PerformClick())
-        Screens.Settle()
-
-        Assert.True(scratch.Profile.Triggers.Single().IsRunning)
-        Assert.Contains(at.ToString(), File.ReadAllText(scratch.Profile.FileName))
-        ' Read back from the file (as at the next start), the trigger keeps its own settings.
-        Dim saved As DateTimeTriggerSettings = DirectCast(FS.Plugins.Profile.Load(scratch.Profile.FileName).Triggers.Single().TriggerSettings, DateTimeTriggerSettings)
-        Assert.Equal(DateTimeTriggerSettings.Modes.Target, saved.Mode)
-        Assert.Equal(at, saved.Times.Single().TimeSpan)
-        Assert.Equal([Enum].Parse(GetType(DateTimeTriggerSettings.Days), moment.DayOfWeek.ToString()), saved.ActiveDays)
-
-        ScratchProfile.WaitForRuns(Sub()
-                                   End Sub)
-
-        Assert.True(Date.Now >= moment)
-        Assert.Equal("first", File.ReadAllText(ScratchProfile.Copies(scratch.Destination).Single()))
-      Finally
-        TestApp.OnUi(Sub() Core.Triggers.Enabled = False)
-        Common.Features._profileTriggers = False
-      End Try
     End Using
   End Sub
 
   <Fact>
   Public Sub AUserIdleTriggerKeepsTheIdleTimePickedInItsEditor()
     Using scratch As New ScratchProfile("User Idle Trigger Test")
-      Common.Features._profileTriggers = True
-      Try
-        Dim window As FS.Main.Forms.ProfileTriggers = Screens.Opened(Of FS.Main.Forms.ProfileTriggers)(Sub() Screens.ClickLink(Common.Forms.Main.lnkSourceItems_ProfileTriggers))
-        TestApp.OnUi(Sub() window.tbrTriggers_List.DropDownItems.OfType(Of ToolStripMenuItem)().First(Function(m) m.Text = "User Idle").PerformClick())
-        Dim editor As UserIdleTriggerSettingsEditor = DirectCast(scratch.Profile.Triggers.Single().Trigger.SettingsEditor, UserIdleTriggerSettingsEditor)
-        ' The "30 Seconds" preset of the presets button's menu.
-        TestApp.OnUi(Sub() editor.ctxTimeSpan_Presets_01.PerformClick())
-        TestApp.OnUi(Sub() window.graFooter.Button1.PerformClick())
-        Screens.Settle()
+      WithTriggersOn(Sub()
+                       Dim window = OpenWithTrigger("User Idle")
+                       Dim editor As UserIdleTriggerSettingsEditor = DirectCast(scratch.Profile.Triggers.Single().Trigger.SettingsEditor, UserIdleTriggerSettingsEditor)
+                       ' The "30 Seconds" preset of the presets button's menu.
+                       TestApp.OnUi(Sub() editor.ctxTimeSpan_Presets_01.PerformClick())
 
-        Assert.Equal(TimeSpan.FromSeconds(30), DirectCast(FS.Plugins.Profile.Load(scratch.Profile.FileName).Triggers.Single().TriggerSettings, UserIdleTriggerSettings).Interval)
-      Finally
-        Common.Features._profileTriggers = False
-      End Try
+                       Assert.Equal(TimeSpan.FromSeconds(30), OkayAndReadBack(Of UserIdleTriggerSettings)(window, scratch).Interval)
+                     End Sub)
     End Using
   End Sub
 
