@@ -98,6 +98,38 @@ Public Class TriggersTests
   End Sub
 
   <Fact>
+  Public Sub ADateTimeTriggerInElapsedModeRunsTheProfileOnceTheIntervalSetInItsEditorHasPassed()
+    Using scratch As New ScratchProfile("DateTime Elapsed Trigger Test")
+      WithTriggersOn(Sub()
+                       Dim window = OpenWithTrigger("DateTime")
+                       Dim editor As DateTimeTriggerSettingsEditor = DirectCast(scratch.Profile.Triggers.Single().Trigger.SettingsEditor, DateTimeTriggerSettingsEditor)
+                       ' 0 h 0 m 5 s, the shortest interval the trigger accepts.
+                       TestApp.OnUi(Sub()
+                                      editor.cboDateTimeTypes.SelectItemByData(DateTimeTriggerSettings.Modes.Elapsed)
+                                      editor.numTimeSpan_Hours.Value = 0
+                                      editor.numTimeSpan_Minutes.Value = 0
+                                      editor.numTimeSpan_Seconds.Value = 5
+                                    End Sub)
+                       ScratchProfile.Shot("triggers-datetime-elapsed")
+                       Dim saved As DateTimeTriggerSettings = Nothing
+                       Dim okayed As Date
+
+                       ' Okay inside the wait, so a run that follows it at once is counted too.
+                       ScratchProfile.WaitForRuns(Sub()
+                                                    okayed = Date.Now
+                                                    saved = OkayAndReadBack(Of DateTimeTriggerSettings)(window, scratch)
+                                                    Assert.True(scratch.Profile.Triggers.Single().IsRunning)
+                                                  End Sub)
+
+                       Assert.Equal(DateTimeTriggerSettings.Modes.Elapsed, saved.Mode)
+                       Assert.Equal(TimeSpan.FromSeconds(5), saved.ElapsedTimeSpan)
+                       Assert.True(Date.Now >= okayed.AddSeconds(5))
+                       Assert.Equal("first", File.ReadAllText(ScratchProfile.Copies(scratch.Destination).Single()))
+                     End Sub)
+    End Using
+  End Sub
+
+  <Fact>
   Public Sub AUserIdleTriggerKeepsTheIdleTimePickedInItsEditor()
     Using scratch As New ScratchProfile("User Idle Trigger Test")
       WithTriggersOn(Sub()
