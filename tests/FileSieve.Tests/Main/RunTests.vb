@@ -60,6 +60,97 @@ Namespace MainProgram
     End Sub
 
     <Fact>
+    Public Sub TheSimulationWindowsFolderToolsExpandAndCollapseThePlannedFoldersAndShowTheirFileCounts()
+      Dim window As Form = SimulateIntoDateFolders()
+      Dim counts As Boolean = Startup.AppSettings.Simulation.ShowFolderFileCount
+      Try
+        Dim seen As New List(Of String)
+        TestApp.OnUi(Sub()
+                       Dim root As TreeNode = Screens.Find(Of TreeView)(window, "tvwFolders").Nodes(0)
+                       Dim labels As Func(Of String) = Function() String.Join(", ", root.Nodes.Cast(Of TreeNode).SelectMany(Function(y) {y.Text}.Concat(y.Nodes.Cast(Of TreeNode).Select(Function(d) y.Text & "/" & d.Text))))
+                       For i As Integer = 1 To 3
+                         SimulationTool(window, "tbrFolders_ExpandCollapseAll").PerformClick()
+                         seen.Add(root.IsExpanded & ":" & String.Join(",", root.Nodes.Cast(Of TreeNode).Select(Function(n) n.IsExpanded)))
+                       Next
+                       seen.Add(labels())
+                       SimulationTool(window, "tbrFolders_View_ShowFileCounts").PerformClick()
+                       seen.Add(labels())
+                       SimulationTool(window, "tbrFolders_View_ShowFileCounts").PerformClick()
+                       seen.Add(labels())
+                     End Sub)
+
+        ' The selected 2020/12-24 had opened 2020, so the first click collapses the years; the root stays open.
+        Assert.Equal({"True:False,False", "True:True,True", "True:False,False",
+                      "2020, 2020/12-24 [2], 2021, 2021/03-05 [2]",
+                      "2020, 2020/12-24, 2021, 2021/03-05",
+                      "2020, 2020/12-24 [2], 2021, 2021/03-05 [2]"}, seen)
+      Finally
+        Startup.AppSettings.Simulation.ShowFolderFileCount = counts
+        TestApp.OnUi(Sub() window.Close())
+      End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheSimulationWindowListsThePickedFoldersFilesWithDetailsPreviewAndTheColumnsChosenInTheColumnEditor()
+      Dim window As Form = SimulateIntoDateFolders()
+      Dim shows As New Tuple(Of Boolean, Boolean)(Startup.AppSettings.Simulation.ShowingFileDetails, Startup.AppSettings.Simulation.ShowingFilePreview)
+      Try
+        Dim tree As TreeView = Nothing, files As ListView = Nothing
+        Dim pick As Action(Of String) = Sub(file As String)
+                                          files.SelectedItems.Clear()
+                                          files.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = file).Selected = True
+                                        End Sub
+        Dim listed As String() = Nothing, details As String() = Nothing
+        TestApp.OnUi(Sub()
+                       tree = Screens.Find(Of TreeView)(window, "tvwFolders")
+                       files = Screens.Find(Of ListView)(window, "lvwFiles")
+                       tree.SelectedNode = tree.Nodes(0).Nodes(1).Nodes(0)
+                       listed = files.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & " " & i.SubItems(1).Text).ToArray()
+                     End Sub)
+        ' The picked folder's first file is selected and previewed; then the user picks another.
+        Assert.True(Eventually(Function() Screens.Find(Of TextBox)(window, "txtFilePreview").Text = "a.txt"))
+        TestApp.OnUi(Sub()
+                       pick("c.txt")
+                       details = Screens.Find(Of TreeView)(window, "tvwFileDetails").Nodes.Cast(Of TreeNode).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)).Select(Function(n) n.Text).ToArray()
+                     End Sub)
+        Assert.Equal({"a.txt 5 bytes", "c.txt 5 bytes"}, listed)
+        Assert.Contains("FileName: c.txt", details)
+        Assert.Contains("Path: 2021\03-05", details)
+        Assert.True(Eventually(Function() Screens.Find(Of TextBox)(window, "txtFilePreview").Text = "c.txt"))
+        TestApp.OnUi(Sub()
+                       tree.SelectedNode = tree.Nodes(0).Nodes(0).Nodes(0)
+                       pick("p.jpg")
+                     End Sub)
+        Assert.True(Eventually(Function() Screens.Find(Of FW.Forms.Controls.PictureBoxEx)(window, "picFilePreview").Image IsNot Nothing))
+
+        ' Details off leaves the preview alone, preview off too hides the whole pane; both on show both again.
+        Dim panes As New List(Of String)
+        TestApp.OnUi(Sub()
+                       Dim pane As SplitContainer = Screens.Find(Of SplitContainer)(window, "splitContainerFileDetails")
+                       Dim split As SplitContainer = Screens.Find(Of SplitContainer)(window, "splitContainerFileDetailsPreview")
+                       For Each tool As String In {"tbrFiles_ShowDetails", "tbrFiles_PreviewFile", "tbrFiles_ShowDetails", "tbrFiles_PreviewFile"}
+                         SimulationTool(window, tool).PerformClick()
+                         panes.Add($"{Not pane.Panel2Collapsed} {Not split.Panel1Collapsed} {Not split.Panel2Collapsed}")
+                       Next
+                     End Sub)
+        Assert.Equal({"True False True", "False False True", "True True False", "True True True"}, panes)
+
+        Dim columns As String = Nothing
+        Dim shown As Action = Sub() columns = String.Join(",", files.Columns.Cast(Of ColumnHeader).Select(Function(c) c.Text)) & " = " & String.Join(",", files.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "p.jpg").SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(c) c.Text))
+        EditSimulationColumns(window, Sub(editor) Screens.Find(Of ListView)(editor, "lvwColumns").Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "Source Path/File").Checked = True)
+        TestApp.OnUi(shown)
+        Assert.Equal($"Name,Size,Source Path/File = p.jpg,707 bytes,{Path.Combine(_source, "p.jpg")}", columns)
+        EditSimulationColumns(window, Sub(editor) Screens.Find(Of Button)(editor, "cmdReset").PerformClick())
+        TestApp.OnUi(shown)
+        Assert.Equal("Name,Size = p.jpg,707 bytes", columns)
+      Finally
+        Startup.AppSettings.Simulation.ShowingFileDetails = shows.Item1
+        Startup.AppSettings.Simulation.ShowingFilePreview = shows.Item2
+        TestApp.OnUi(Sub() window.Close())
+      End Try
+    End Sub
+
+    <Fact>
     Public Sub AnExistingTargetWithTheSameNameIsADuplicateAndIsSkipped()
       MakeFiles("report.txt")
       PluginsB.MakeFile(_destination, Path.Combine("txt", "report.txt"), "older")
@@ -185,6 +276,45 @@ Namespace MainProgram
 
       Assert.Equal(50, Tree(_destination).Length)
     End Sub
+
+    ''' <summary>Simulates a Method.DateStamp profile (year\month-day) over a.txt, c.txt (2021-03-05), d.bin and the photo p.jpg (2020-12-24) and returns the Simulation window it opened.</summary>
+    Private Function SimulateIntoDateFolders() As Form
+      Dim settings As Object = NewSettings("Method.DateStamp")
+      settings.NameMask_NameMask = "%WRITTEN_YEAR%\%WRITTEN_MONTH%-%WRITTEN_DAY%"
+      settings.NameMask_UseLeadingZeroes = True
+      System.IO.File.SetLastWriteTime(MakeFile("a.txt"), #3/5/2021 2:07:09 PM#)
+      System.IO.File.SetLastWriteTime(MakeFile("c.txt"), #3/5/2021 2:07:09 PM#)
+      System.IO.File.SetLastWriteTime(MakeFile("d.bin"), #12/24/2020 6:00:00 PM#)
+      System.IO.File.SetLastWriteTime(MediaFiles.MakePhoto(_source, "p.jpg"), #12/24/2020 6:00:00 PM#)
+      Run(NewProfile(Profile.CopyModes.Simulate, "Method.DateStamp", settings))
+      Assert.True(SpinWait.SpinUntil(Function() Common.Forms.Simulation IsNot Nothing AndAlso Common.Forms.Simulation.Visible, 10000))
+      Return Common.Forms.Simulation
+    End Function
+
+    ''' <summary>A button of the Simulation window's toolbars, or an item of their drop-down menus.</summary>
+    Private Shared Function SimulationTool(window As Form, name As String) As ToolStripItem
+      Dim bars = {"tbrFolders", "tbrFiles"}.Select(Function(bar) Screens.Find(Of ToolStrip)(window, bar))
+      Return bars.SelectMany(Function(bar) bar.Items.Cast(Of ToolStripItem).Concat(bar.Items.OfType(Of ToolStripDropDownItem).SelectMany(Function(d) d.DropDownItems.Cast(Of ToolStripItem)))).Single(Function(i) i.Name = name)
+    End Function
+
+    ''' <summary>Opens the Column Editor from the Simulation window's View menu, lets <paramref name="edit"/> change it and presses OK.</summary>
+    Private Shared Sub EditSimulationColumns(window As Form, edit As Action(Of Form))
+      Dim editor As Form = Screens.OpenedNamed("ColumnEditorForm", Sub() SimulationTool(window, "tbrFiles_View_ColumnEditor").PerformClick())
+      TestApp.OnUi(Sub()
+                     edit(editor)
+                     Screens.Find(Of Button)(editor, "cmdOkay").PerformClick()
+                   End Sub)
+      Screens.Settle()
+    End Sub
+
+    ''' <summary>Waits up to 10 s until the check, run on the UI thread, holds (the window loads its previews asynchronously).</summary>
+    Private Shared Function Eventually(check As Func(Of Boolean)) As Boolean
+      Return SpinWait.SpinUntil(Function()
+                                  Dim holds As Boolean
+                                  TestApp.OnUi(Sub() holds = check())
+                                  Return holds
+                                End Function, 10000)
+    End Function
 
   End Class
 
