@@ -51,11 +51,11 @@ Public Class DestinationsTests
       Common.Features._multipleDestinations = True
       Try
         Dim window As FS.Main.Forms.Destinations = AddMirror(mirror)
-        ScratchProfile.AnswerFileDialog(list, Sub() window.tbrDestinations_Export.PerformClick())
+        TestApp.OnUi(Sub() PluginsA.ClickAnsweringDialogs(window.tbrDestinations_Export, list))
         Assert.Contains(mirror.Replace("\", "\\"), File.ReadAllText(list))
 
         TestApp.OnUi(Sub() window.tbrDestinations_Remove.PerformClick())
-        ScratchProfile.AnswerFileDialog(list, Sub() window.tbrDestinations_Import.PerformClick())
+        TestApp.OnUi(Sub() PluginsA.ClickAnsweringDialogs(window.tbrDestinations_Import, list))
         TestApp.OnUi(Sub() window.graFooter.Button1.PerformClick())
         Screens.Settle()
 

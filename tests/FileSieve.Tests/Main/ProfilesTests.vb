@@ -100,19 +100,6 @@ Friend NotInheritable Class ScratchProfile
     End Using
   End Sub
 
-  ''' <summary>Answers the file dialog that <paramref name="open"/> shows with a file name, as the user types it and clicks Open/Save.</summary>
-  Friend Shared Sub AnswerFileDialog(fileName As String, open As Action)
-    Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
-    ' Mono shows the dialog in a DialogForm whose owner is the FileDialog.
-    Dim shown As Form = Screens.OpenedNamed("DialogForm", open)
-    TestApp.OnUi(Sub()
-                   Dim dialog As FileDialog = DirectCast(shown.GetType().GetField("owner", flags).GetValue(shown), FileDialog)
-                   DirectCast(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(dialog), ComboBox).Text = fileName
-                   DirectCast(GetType(FileDialog).GetField("openSaveButton", flags).GetValue(dialog), Button).PerformClick()
-                 End Sub)
-    Screens.Settle()
-  End Sub
-
   Public Sub Dispose() Implements IDisposable.Dispose
     ' What the run does after it has finished (the window's last update) is let through first.
     Threading.Thread.Sleep(500)

@@ -19,13 +19,13 @@ Public Class SourceListTests
                        Common.Forms.Main.tbrSourceItems_IO_SaveList.Enabled = True
                        Common.Forms.Main.tbrSourceItems_IO_LoadList.Enabled = True
                      End Sub)
-        ScratchProfile.AnswerFileDialog(list, Sub() Common.Forms.Main.tbrSourceItems_IO_SaveList.PerformClick())
+        TestApp.OnUi(Sub() PluginsA.ClickAnsweringDialogs(Common.Forms.Main.tbrSourceItems_IO_SaveList, list))
         Assert.Contains(scratch.Source.Replace("\", "\\"), File.ReadAllText(list))
 
         TestApp.OnUi(Sub() Common.Forms.Main.tbrSourceItems_Clear.PerformClick())
         Assert.Empty(scratch.Profile.SourceItems)
 
-        ScratchProfile.AnswerFileDialog(list, Sub() Common.Forms.Main.tbrSourceItems_IO_LoadList.PerformClick())
+        TestApp.OnUi(Sub() PluginsA.ClickAnsweringDialogs(Common.Forms.Main.tbrSourceItems_IO_LoadList, list))
 
         Assert.Equal(scratch.Source, scratch.Profile.SourceItems.Single().Path)
         Assert.Equal(1, Common.Forms.Main.lvwSourceItems_List.Items.Count)

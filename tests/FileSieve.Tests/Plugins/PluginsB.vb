@@ -92,12 +92,12 @@ Friend Module PluginsB
     Dim list = Path.Combine(TempFolder(), "rules.ffr")
     UseHostedEditor(assemblyName, settings, Sub(editor)
                                               Dim toolbar = EditorControl(Of ToolStrip)(editor, "tbrEntries")
-                                              ClickThroughFileDialog(editor, "dlgSave", list, toolbar.Items("tbrEntries_Save"))
+                                              ClickAnsweringDialogs(toolbar.Items("tbrEntries_Save"), list)
                                               Assert.True(System.IO.File.Exists(list))
                                               toolbar.Items("tbrEntries_Clear").PerformClick()
                                               Assert.Empty(settings.FindReplaceEntries)
 
-                                              ClickThroughFileDialog(editor, "dlgOpen", list, toolbar.Items("tbrEntries_Load"))
+                                              ClickAnsweringDialogs(toolbar.Items("tbrEntries_Load"), list)
 
                                               check(editor)
                                             End Sub)
@@ -146,28 +146,6 @@ Friend Module PluginsB
   Friend Function EnumMember(current As Object, member As String) As Object
     Return [Enum].Parse(current.GetType, member)
   End Function
-
-  ''' <summary>
-  ''' Answers the editor's file dialog <paramref name="dialogName"/> with <paramref name="fileName"/> once it
-  ''' is shown (Mono's managed FileDialog: its file name box and Open/Save button), then clicks
-  ''' <paramref name="button"/>, which shows it. Call on the UI thread, where the timer ticks inside
-  ''' the dialog's modal loop.
-  ''' </summary>
-  Friend Sub ClickThroughFileDialog(editor As Control, dialogName As String, fileName As String, button As ToolStripItem)
-    Const Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
-    Dim dialog = editor.GetType().GetProperty(dialogName, Hidden).GetValue(editor)
-    Dim timer As New Timer With {.Interval = 100}
-    AddHandler timer.Tick, Sub()
-                             Dim form = DirectCast(GetType(FileDialog).GetField("form", Hidden).GetValue(dialog), Form)
-                             If form Is Nothing OrElse Not form.Visible Then Return
-                             timer.Stop()
-                             DirectCast(GetType(FileDialog).GetField("fileNameComboBox", Hidden).GetValue(dialog), ComboBox).Text = fileName
-                             DirectCast(GetType(FileDialog).GetField("openSaveButton", Hidden).GetValue(dialog), Button).PerformClick()
-                           End Sub
-    timer.Start()
-    button.PerformClick()
-    timer.Dispose()
-  End Sub
 
   Friend Function TempFolder() As String
     Dim folder = Path.Combine(Path.GetTempPath(), "fs-pluginsb-" & Guid.NewGuid().ToString("N"))
