@@ -53,11 +53,7 @@ Public MustInherit Class SourceFolderTests
 
   ''' <summary>Files of these names in the source folder, each holding its name.</summary>
   Protected Function MakeFiles(ParamArray names As String()) As String()
-    Return names.Select(Function(n)
-                          Dim file As String = Path.Combine(_source, n)
-                          System.IO.File.WriteAllText(file, n)
-                          Return file
-                        End Function).ToArray
+    Return names.Select(Function(n) PluginsB.MakeFile(_source, n, n)).ToArray
   End Function
 
   Protected Function Run(plugin As Interfaces.IPlugin, ParamArray files As String()) As List(Of Item)
