@@ -33,7 +33,9 @@ Friend Module TestApp
       _thread.Start()
       AddHandler AppDomain.CurrentDomain.DomainUnload, AddressOf Close
       Dim waited As Stopwatch = Stopwatch.StartNew()
-      Do While Startup.IsStarting OrElse Common.Forms.Main Is Nothing OrElse Not Common.Forms.Main.IsHandleCreated
+      ' Mono shows the main window's handle before it records the thread that made it; until then its
+      ' Invoke runs the action on the calling thread, so the wait lasts until Invoke is required here.
+      Do While Startup.IsStarting OrElse Common.Forms.Main Is Nothing OrElse Not Common.Forms.Main.InvokeRequired
         If _failure IsNot Nothing Then Throw New InvalidOperationException("FileSieve4 failed to start.", _failure)
         If Not _thread.IsAlive Then Throw New InvalidOperationException("FileSieve4 ended before its main window opened.")
         If waited.Elapsed.TotalSeconds > 120 Then Throw New TimeoutException("FileSieve4 did not reach its main window.")
