@@ -72,6 +72,7 @@ Public Class TriggersTests
                        Dim editor As DateTimeTriggerSettingsEditor = DirectCast(scratch.Profile.Triggers.Single().Trigger.SettingsEditor, DateTimeTriggerSettingsEditor)
                        ' A moment some seconds ahead, with seconds (the trigger then looks every second).
                        Dim moment As Date = Date.Now.AddSeconds(10)
+                       moment = moment.AddTicks(-(moment.Ticks Mod TimeSpan.TicksPerSecond))
                        If moment.Second = 0 Then moment = moment.AddSeconds(1)
                        Dim at As New TimeSpan(moment.Hour, moment.Minute, moment.Second)
                        TestApp.OnUi(Sub()
