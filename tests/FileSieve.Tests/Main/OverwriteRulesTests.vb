@@ -9,48 +9,57 @@ Imports Xunit
 ''' </summary>
 Public Class OverwriteRulesTests
 
+  ''' <summary>Runs the test with the overwrite rules feature on and the Destination panel's Rule editor and Options buttons enabled (the licence would enable them with it), then turns them off again.</summary>
+  Private Shared Sub WithRulesOn(test As Action)
+    Common.Features._overwriteRules = True
+    Try
+      TestApp.OnUi(Sub()
+                     Common.Forms.Main.cmdDestination_OverwriteRules_RuleEditor.Enabled = True
+                     Common.Forms.Main.cmdDestination_OverwriteRules_Options.Enabled = True
+                   End Sub)
+      test()
+    Finally
+      TestApp.OnUi(Sub()
+                     Common.Forms.Main.cmdDestination_OverwriteRules_RuleEditor.Enabled = False
+                     Common.Forms.Main.cmdDestination_OverwriteRules_Options.Enabled = False
+                   End Sub)
+      Common.Features._overwriteRules = False
+    End Try
+  End Sub
+
   <Fact>
   Public Sub ARenameRuleMadeInTheEditorRenamesTheCopyWhenTheTargetExists()
     Using scratch As New ScratchProfile("Rules Test")
-      Common.Features._overwriteRules = True
-      Try
-        ScratchProfile.Run()
-        File.WriteAllText(Path.Combine(scratch.Source, "a.txt"), "second, longer")
+      WithRulesOn(Sub()
+                    ScratchProfile.Run()
+                    File.WriteAllText(Path.Combine(scratch.Source, "a.txt"), "second, longer")
 
-        ' Same name and a different size: not a duplicate, so the rules decide.
-        TestApp.OnUi(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_Options.Enabled = True)
-        Dim options As FS.Main.Forms.OverwriteRulesOptions = Screens.Opened(Of FS.Main.Forms.OverwriteRulesOptions)(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_Options.PerformClick())
-        TestApp.OnUi(Sub()
-                       options.radCompareMetadata.Checked = True
-                       options.chkCompareMetadata_FileName.Checked = True
-                       options.chkCompareMetadata_FileSize.Checked = True
-                       options.graFooter.Button2.PerformClick()
-                     End Sub)
-        Screens.Settle()
-        TestApp.OnUi(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_RuleEditor.Enabled = True)
-        Dim editor As FS.Main.Forms.OverwriteRulesEditor = Screens.Opened(Of FS.Main.Forms.OverwriteRulesEditor)(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_RuleEditor.PerformClick())
-        TestApp.OnUi(Sub()
-                       editor.tbrRules_Clear.PerformClick()
-                       editor.tbrRules_Presets_Rename.PerformClick()
-                     End Sub)
-        ScratchProfile.Shot("overwriterules")
-        TestApp.OnUi(Sub() editor.graFooter.Button2.PerformClick())
-        Screens.Settle()
+                    ' Same name and a different size: not a duplicate, so the rules decide.
+                    Dim options As FS.Main.Forms.OverwriteRulesOptions = Screens.Opened(Of FS.Main.Forms.OverwriteRulesOptions)(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_Options.PerformClick())
+                    TestApp.OnUi(Sub()
+                                   options.radCompareMetadata.Checked = True
+                                   options.chkCompareMetadata_FileName.Checked = True
+                                   options.chkCompareMetadata_FileSize.Checked = True
+                                   options.graFooter.Button2.PerformClick()
+                                 End Sub)
+                    Screens.Settle()
+                    Dim editor As FS.Main.Forms.OverwriteRulesEditor = Screens.Opened(Of FS.Main.Forms.OverwriteRulesEditor)(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_RuleEditor.PerformClick())
+                    TestApp.OnUi(Sub()
+                                   editor.tbrRules_Clear.PerformClick()
+                                   editor.tbrRules_Presets_Rename.PerformClick()
+                                 End Sub)
+                    ScratchProfile.Shot("overwriterules")
+                    TestApp.OnUi(Sub() editor.graFooter.Button2.PerformClick())
+                    Screens.Settle()
 
-        Assert.Equal(Rule.Actions.RenameUsingMask, scratch.Profile.OverwriteRules.Single().Action)
+                    Assert.Equal(Rule.Actions.RenameUsingMask, scratch.Profile.OverwriteRules.Single().Action)
 
-        ScratchProfile.Run()
+                    ScratchProfile.Run()
 
-        Dim copies As String() = ScratchProfile.Copies(scratch.Destination)
-        Assert.Equal({"first", "second, longer"}, copies.Select(Function(f) File.ReadAllText(f)).OrderBy(Function(t) t).ToArray())
-        Assert.Contains(copies, Function(f) Path.GetFileName(f) = "a.txt")
-      Finally
-        TestApp.OnUi(Sub()
-                       Common.Forms.Main.cmdDestination_OverwriteRules_RuleEditor.Enabled = False
-                       Common.Forms.Main.cmdDestination_OverwriteRules_Options.Enabled = False
-                     End Sub)
-        Common.Features._overwriteRules = False
-      End Try
+                    Dim copies As String() = ScratchProfile.Copies(scratch.Destination)
+                    Assert.Equal({"first", "second, longer"}, copies.Select(Function(f) File.ReadAllText(f)).OrderBy(Function(t) t).ToArray())
+                    Assert.Contains(copies, Function(f) Path.GetFileName(f) = "a.txt")
+                  End Sub)
     End Using
   End Sub
 
@@ -58,65 +67,55 @@ Public Class OverwriteRulesTests
   Public Sub TheEditorSavesItsRulesToAListFileAndLoadsThemBack()
     Using scratch As New ScratchProfile("Rules List Test")
       Dim list As String = Path.Combine(scratch.Folder, "rules.fso")
-      Common.Features._overwriteRules = True
-      Try
-        TestApp.OnUi(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_RuleEditor.Enabled = True)
-        Dim editor As FS.Main.Forms.OverwriteRulesEditor = Screens.Opened(Of FS.Main.Forms.OverwriteRulesEditor)(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_RuleEditor.PerformClick())
-        TestApp.OnUi(Sub()
-                       editor.tbrRules_Clear.PerformClick()
-                       editor.tbrRules_Presets_Rename.PerformClick()
-                       editor.tbrRules_New.PerformClick()
-                       editor.cboAction.SelectItemByData(Rule.Actions.Ignore, -1)
-                       editor.txtRegEx.Text = "\.log$"
-                       editor.lvwRules.Items(1).Checked = False
-                       PluginsA.ClickAnsweringDialogs(editor.tbrRules_Save, list)
-                     End Sub)
-        Assert.Contains("""RegEx"":""\\.log$""", File.ReadAllText(list))
+      WithRulesOn(Sub()
+                    Dim editor As FS.Main.Forms.OverwriteRulesEditor = Screens.Opened(Of FS.Main.Forms.OverwriteRulesEditor)(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_RuleEditor.PerformClick())
+                    TestApp.OnUi(Sub()
+                                   editor.tbrRules_Clear.PerformClick()
+                                   editor.tbrRules_Presets_Rename.PerformClick()
+                                   editor.tbrRules_New.PerformClick()
+                                   editor.cboAction.SelectItemByData(Rule.Actions.Ignore, -1)
+                                   editor.txtRegEx.Text = "\.log$"
+                                   editor.lvwRules.Items(1).Checked = False
+                                   PluginsA.ClickAnsweringDialogs(editor.tbrRules_Save, list)
+                                 End Sub)
+                    Assert.Contains("""RegEx"":""\\.log$""", File.ReadAllText(list))
 
-        TestApp.OnUi(Sub()
-                       editor.tbrRules_Clear.PerformClick()
-                       editor.tbrRules_New.PerformClick()
-                       PluginsA.ClickAnsweringDialogs(editor.tbrRules_Load, list)
-                     End Sub)
-        ScratchProfile.Shot("overwriterules_loaded")
-        TestApp.OnUi(Sub() editor.graFooter.Button2.PerformClick())
-        Screens.Settle()
+                    TestApp.OnUi(Sub()
+                                   editor.tbrRules_Clear.PerformClick()
+                                   editor.tbrRules_New.PerformClick()
+                                   PluginsA.ClickAnsweringDialogs(editor.tbrRules_Load, list)
+                                 End Sub)
+                    ScratchProfile.Shot("overwriterules_loaded")
+                    TestApp.OnUi(Sub() editor.graFooter.Button2.PerformClick())
+                    Screens.Settle()
 
-        Dim rules As List(Of Rule) = scratch.Profile.OverwriteRules.ToList()
-        Assert.Equal({Fields.NewFilenameExtension, Fields.NewPathFilenameExtension}, rules.Select(Function(r) r.Field).ToArray())
-        Assert.Equal({Rule.Actions.RenameUsingMask, Rule.Actions.Ignore}, rules.Select(Function(r) r.Action).ToArray())
-        Assert.Equal({".*", "\.log$"}, rules.Select(Function(r) r.RegEx).ToArray())
-        Assert.Equal({True, False}, rules.Select(Function(r) r.IsEnabled).ToArray())
-        Assert.Equal("%file_name% (%file_number%).%file_ext%", rules(0).RenameMask)
-      Finally
-        TestApp.OnUi(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_RuleEditor.Enabled = False)
-        Common.Features._overwriteRules = False
-      End Try
+                    Dim rules As List(Of Rule) = scratch.Profile.OverwriteRules.ToList()
+                    Assert.Equal({Fields.NewFilenameExtension, Fields.NewPathFilenameExtension}, rules.Select(Function(r) r.Field).ToArray())
+                    Assert.Equal({Rule.Actions.RenameUsingMask, Rule.Actions.Ignore}, rules.Select(Function(r) r.Action).ToArray())
+                    Assert.Equal({".*", "\.log$"}, rules.Select(Function(r) r.RegEx).ToArray())
+                    Assert.Equal({True, False}, rules.Select(Function(r) r.IsEnabled).ToArray())
+                    Assert.Equal("%file_name% (%file_number%).%file_ext%", rules(0).RenameMask)
+                  End Sub)
     End Using
   End Sub
 
   <Fact>
   Public Sub TheOptionsWindowSetsTheDuplicateCheckToAHashOfTheContent()
     Using scratch As New ScratchProfile("Options Test")
-      Common.Features._overwriteRules = True
-      Try
-        TestApp.OnUi(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_Options.Enabled = True)
-        Dim options As FS.Main.Forms.OverwriteRulesOptions = Screens.Opened(Of FS.Main.Forms.OverwriteRulesOptions)(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_Options.PerformClick())
-        TestApp.OnUi(Sub()
-                       options.radCompareContent.Checked = True
-                       options.cboCompareHashes_Hash.SelectItemByData(ProfileClasses.OverwriteOptionsClass.ComparisonHashes.sha256, -1)
-                     End Sub)
-        ScratchProfile.Shot("overwriteoptions")
-        TestApp.OnUi(Sub() options.graFooter.Button2.PerformClick())
-        Screens.Settle()
+      WithRulesOn(Sub()
+                    Dim options As FS.Main.Forms.OverwriteRulesOptions = Screens.Opened(Of FS.Main.Forms.OverwriteRulesOptions)(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_Options.PerformClick())
+                    TestApp.OnUi(Sub()
+                                   options.radCompareContent.Checked = True
+                                   options.cboCompareHashes_Hash.SelectItemByData(ProfileClasses.OverwriteOptionsClass.ComparisonHashes.sha256, -1)
+                                 End Sub)
+                    ScratchProfile.Shot("overwriteoptions")
+                    TestApp.OnUi(Sub() options.graFooter.Button2.PerformClick())
+                    Screens.Settle()
 
-        Assert.Equal(ProfileClasses.OverwriteOptionsClass.ComparisonMethods.Content, scratch.Profile.OverwriteOptions.ComparisonMethod)
-        Assert.Equal(ProfileClasses.OverwriteOptionsClass.ComparisonHashes.sha256, scratch.Profile.OverwriteOptions.ComparisonContentHashAlgorithm)
-        Assert.Equal(scratch.Profile.GetOverwriteOptionsSummary(), Common.Forms.Main.labDestination_OverwriteRules_Options.Text)
-      Finally
-        TestApp.OnUi(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_Options.Enabled = False)
-        Common.Features._overwriteRules = False
-      End Try
+                    Assert.Equal(ProfileClasses.OverwriteOptionsClass.ComparisonMethods.Content, scratch.Profile.OverwriteOptions.ComparisonMethod)
+                    Assert.Equal(ProfileClasses.OverwriteOptionsClass.ComparisonHashes.sha256, scratch.Profile.OverwriteOptions.ComparisonContentHashAlgorithm)
+                    Assert.Equal(scratch.Profile.GetOverwriteOptionsSummary(), Common.Forms.Main.labDestination_OverwriteRules_Options.Text)
+                  End Sub)
     End Using
   End Sub
 
