@@ -89,10 +89,10 @@ Public Class ExtrasTests
     Dim editor As Form = Screens.OpenedNamed("RegExEditor", Sub() Common.Forms.Main.ctxMenu_Extras_RegexEditor.PerformClick())
     Dim result As String = Nothing
     TestApp.OnUi(Sub()
-                   editor.Controls.Find("rtbMatch_Regex", True).First().Text = "\.mp3$"
-                   editor.Controls.Find("rtbMatch_TestData", True).First().Text = "D:\Music\Song.mp3" & vbLf & "D:\Video\Film.mp4"
-                   Screens.Find(Of Button)(editor, "cmdResult_Test").PerformClick()
-                   result = editor.Controls.Find("rtbResult", True).First().Text
+                   EditorControl(Of Control)(editor, "rtbMatch_Regex").Text = "\.mp3$"
+                   EditorControl(Of Control)(editor, "rtbMatch_TestData").Text = "D:\Music\Song.mp3" & vbLf & "D:\Video\Film.mp4"
+                   EditorControl(Of Button)(editor, "cmdResult_Test").PerformClick()
+                   result = EditorControl(Of Control)(editor, "rtbResult").Text
                    Screens.PressFooter(editor, "Button1")
                  End Sub)
     Screens.Settle()
@@ -107,19 +107,15 @@ Public Class ExtrasTests
     Dim editor As Form = Screens.OpenedNamed("DateTimeEditor", Sub() Common.Forms.Main.ctxMenu_Extras_DateTimeEditor.PerformClick())
     Dim texts As String = Nothing
     TestApp.OnUi(Sub()
-                   editor.Controls.Find("txtFormat", True).First().Text = "yyyy"
+                   EditorControl(Of Control)(editor, "txtFormat").Text = "yyyy"
                    texts = String.Join("|", editor.Controls.Find("labExample", True).Select(Function(c) c.Text))
-                   If texts.Length = 0 Then texts = String.Join("|", AllTexts(editor))
+                   If texts.Length = 0 Then texts = String.Join("|", AllControls(editor).Select(Function(c) c.Text))
                    Screens.PressFooter(editor, "Button1")
                  End Sub)
     Screens.Settle()
 
     Assert.Contains(Date.Now.Year.ToString(), texts)
   End Sub
-
-  Private Shared Function AllTexts(parent As Control) As IEnumerable(Of String)
-    Return parent.Controls.Cast(Of Control)().SelectMany(Function(c) {c.Text}.Concat(AllTexts(c)))
-  End Function
 
   <Fact>
   Public Sub TheInterfaceEditorOpensFromTheMenuAndResetsTheTheme()

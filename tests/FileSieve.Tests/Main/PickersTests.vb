@@ -42,7 +42,7 @@ Public Class PickersTests
     Try
       Dim picker As FS.Main.Forms.Methods = PickMethod(extension)
       TestApp.OnUi(Sub()
-                     Screens.Find(Of TextBox)(picker.panelEditors, "txtCatchAllDirectory").Text = folder
+                     EditorControl(Of TextBox)(picker.panelEditors, "txtCatchAllDirectory").Text = folder
                      picker.graFooter.Button1.PerformClick()
                    End Sub)
       Screens.Settle()
@@ -93,7 +93,7 @@ Public Class PickersTests
                          li.Checked = True
                        End If
                      Next
-                     Screens.Find(Of TextBox)(picker.panelEditors, "txtForceLower").Text = word
+                     EditorControl(Of TextBox)(picker.panelEditors, "txtForceLower").Text = word
                      picker.graFooter.Button1.PerformClick()
                    End Sub)
       Screens.Settle()

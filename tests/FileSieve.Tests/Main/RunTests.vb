@@ -52,7 +52,7 @@ Namespace MainProgram
       Assert.True(SpinWait.SpinUntil(Function() Common.Forms.Simulation IsNot Nothing AndAlso Common.Forms.Simulation.Visible, 10000))
       Dim folders As String() = Nothing
       TestApp.OnUi(Sub()
-                     Dim tree As TreeView = Common.Forms.Simulation.Controls.Find("tvwFolders", True).OfType(Of TreeView).Single()
+                     Dim tree As TreeView = EditorControl(Of TreeView)(Common.Forms.Simulation, "tvwFolders")
                      folders = tree.Nodes(0).Nodes.Cast(Of TreeNode).Select(Function(n) n.Name).OrderBy(Function(n) n).ToArray()
                      Common.Forms.Simulation.Close()
                    End Sub)
@@ -66,7 +66,7 @@ Namespace MainProgram
       Try
         Dim seen As New List(Of String)
         TestApp.OnUi(Sub()
-                       Dim root As TreeNode = Screens.Find(Of TreeView)(window, "tvwFolders").Nodes(0)
+                       Dim root As TreeNode = EditorControl(Of TreeView)(window, "tvwFolders").Nodes(0)
                        Dim labels As Func(Of String) = Function() String.Join(", ", root.Nodes.Cast(Of TreeNode).SelectMany(Function(y) {y.Text}.Concat(y.Nodes.Cast(Of TreeNode).Select(Function(d) y.Text & "/" & d.Text))))
                        For i As Integer = 1 To 3
                          SimulationTool(window, "tbrFolders_ExpandCollapseAll").PerformClick()
@@ -102,32 +102,32 @@ Namespace MainProgram
                                         End Sub
         Dim listed As String() = Nothing, details As String() = Nothing
         TestApp.OnUi(Sub()
-                       tree = Screens.Find(Of TreeView)(window, "tvwFolders")
-                       files = Screens.Find(Of ListView)(window, "lvwFiles")
+                       tree = EditorControl(Of TreeView)(window, "tvwFolders")
+                       files = EditorControl(Of ListView)(window, "lvwFiles")
                        tree.SelectedNode = tree.Nodes(0).Nodes(1).Nodes(0)
                        listed = files.Items.Cast(Of ListViewItem).Select(Function(i) i.Text & " " & i.SubItems(1).Text).ToArray()
                      End Sub)
         ' The picked folder's first file is selected and previewed; then the user picks another.
-        Assert.True(Eventually(Function() Screens.Find(Of TextBox)(window, "txtFilePreview").Text = "a.txt"))
+        Assert.True(Eventually(Function() EditorControl(Of TextBox)(window, "txtFilePreview").Text = "a.txt"))
         TestApp.OnUi(Sub()
                        pick("c.txt")
-                       details = Screens.Find(Of TreeView)(window, "tvwFileDetails").Nodes.Cast(Of TreeNode).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)).Select(Function(n) n.Text).ToArray()
+                       details = EditorControl(Of TreeView)(window, "tvwFileDetails").Nodes.Cast(Of TreeNode).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)).Select(Function(n) n.Text).ToArray()
                      End Sub)
         Assert.Equal({"a.txt 5 bytes", "c.txt 5 bytes"}, listed)
         Assert.Contains("FileName: c.txt", details)
         Assert.Contains("Path: 2021\03-05", details)
-        Assert.True(Eventually(Function() Screens.Find(Of TextBox)(window, "txtFilePreview").Text = "c.txt"))
+        Assert.True(Eventually(Function() EditorControl(Of TextBox)(window, "txtFilePreview").Text = "c.txt"))
         TestApp.OnUi(Sub()
                        tree.SelectedNode = tree.Nodes(0).Nodes(0).Nodes(0)
                        pick("p.jpg")
                      End Sub)
-        Assert.True(Eventually(Function() Screens.Find(Of FW.Forms.Controls.PictureBoxEx)(window, "picFilePreview").Image IsNot Nothing))
+        Assert.True(Eventually(Function() EditorControl(Of FW.Forms.Controls.PictureBoxEx)(window, "picFilePreview").Image IsNot Nothing))
 
         ' Details off leaves the preview alone, preview off too hides the whole pane; both on show both again.
         Dim panes As New List(Of String)
         TestApp.OnUi(Sub()
-                       Dim pane As SplitContainer = Screens.Find(Of SplitContainer)(window, "splitContainerFileDetails")
-                       Dim split As SplitContainer = Screens.Find(Of SplitContainer)(window, "splitContainerFileDetailsPreview")
+                       Dim pane As SplitContainer = EditorControl(Of SplitContainer)(window, "splitContainerFileDetails")
+                       Dim split As SplitContainer = EditorControl(Of SplitContainer)(window, "splitContainerFileDetailsPreview")
                        For Each tool As String In {"tbrFiles_ShowDetails", "tbrFiles_PreviewFile", "tbrFiles_ShowDetails", "tbrFiles_PreviewFile"}
                          SimulationTool(window, tool).PerformClick()
                          panes.Add($"{Not pane.Panel2Collapsed} {Not split.Panel1Collapsed} {Not split.Panel2Collapsed}")
@@ -137,10 +137,10 @@ Namespace MainProgram
 
         Dim columns As String = Nothing
         Dim shown As Action = Sub() columns = String.Join(",", files.Columns.Cast(Of ColumnHeader).Select(Function(c) c.Text)) & " = " & String.Join(",", files.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "p.jpg").SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(c) c.Text))
-        EditSimulationColumns(window, Sub(editor) Screens.Find(Of ListView)(editor, "lvwColumns").Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "Source Path/File").Checked = True)
+        EditSimulationColumns(window, Sub(editor) EditorControl(Of ListView)(editor, "lvwColumns").Items.Cast(Of ListViewItem).Single(Function(i) i.Text = "Source Path/File").Checked = True)
         TestApp.OnUi(shown)
         Assert.Equal($"Name,Size,Source Path/File = p.jpg,707 bytes,{Path.Combine(_source, "p.jpg")}", columns)
-        EditSimulationColumns(window, Sub(editor) Screens.Find(Of Button)(editor, "cmdReset").PerformClick())
+        EditSimulationColumns(window, Sub(editor) EditorControl(Of Button)(editor, "cmdReset").PerformClick())
         TestApp.OnUi(shown)
         Assert.Equal("Name,Size = p.jpg,707 bytes", columns)
       Finally
@@ -293,7 +293,7 @@ Namespace MainProgram
 
     ''' <summary>A button of the Simulation window's toolbars, or an item of their drop-down menus.</summary>
     Private Shared Function SimulationTool(window As Form, name As String) As ToolStripItem
-      Dim bars = {"tbrFolders", "tbrFiles"}.Select(Function(bar) Screens.Find(Of ToolStrip)(window, bar))
+      Dim bars = {"tbrFolders", "tbrFiles"}.Select(Function(bar) EditorControl(Of ToolStrip)(window, bar))
       Return bars.SelectMany(Function(bar) bar.Items.Cast(Of ToolStripItem).Concat(bar.Items.OfType(Of ToolStripDropDownItem).SelectMany(Function(d) d.DropDownItems.Cast(Of ToolStripItem)))).Single(Function(i) i.Name = name)
     End Function
 
@@ -302,7 +302,7 @@ Namespace MainProgram
       Dim editor As Form = Screens.OpenedNamed("ColumnEditorForm", Sub() SimulationTool(window, "tbrFiles_View_ColumnEditor").PerformClick())
       TestApp.OnUi(Sub()
                      edit(editor)
-                     Screens.Find(Of Button)(editor, "cmdOkay").PerformClick()
+                     EditorControl(Of Button)(editor, "cmdOkay").PerformClick()
                    End Sub)
       Screens.Settle()
     End Sub

@@ -65,7 +65,7 @@ Friend Module Screens
 
   ''' <summary>Presses a footer button (GradientPanel Button1/Button2) of a window the tests can't name.</summary>
   Friend Sub PressFooter(form As Form, button As String)
-    Dim footer As Object = form.Controls.Find("graFooter", True).First()
+    Dim footer As Object = EditorControl(Of Control)(form, "graFooter")
     DirectCast(CallByName(footer, button, CallType.Get), Button).PerformClick()
   End Sub
 
@@ -93,10 +93,5 @@ Friend Module Screens
   Friend Sub ClickLink(link As LinkLabel)
     GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(link, {New LinkLabelLinkClickedEventArgs(If(link.Links.Count > 0, link.Links(0), Nothing))})
   End Sub
-
-  ''' <summary>The control of a window (or of a plugin editor hosted in it) by its name.</summary>
-  Friend Function Find(Of T As Control)(parent As Control, name As String) As T
-    Return parent.Controls.Find(name, True).OfType(Of T)().First()
-  End Function
 
 End Module

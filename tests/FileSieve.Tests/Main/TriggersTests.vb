@@ -77,7 +77,7 @@ Public Class TriggersTests
                        Dim at As New TimeSpan(moment.Hour, moment.Minute, moment.Second)
                        TestApp.OnUi(Sub()
                                       editor.cboDateTimeTypes.SelectItemByData(DateTimeTriggerSettings.Modes.Target)
-                                      Screens.Find(Of CheckBox)(editor, "chkModeTarget_Day" & moment.DayOfWeek.ToString()).Checked = True
+                                      EditorControl(Of CheckBox)(editor, "chkModeTarget_Day" & moment.DayOfWeek.ToString()).Checked = True
                                       editor.tbrModeTarget_Times_Add.PerformClick()
                                       editor.txtModeTarget_Time.Text = at.ToString()
                                     End Sub)

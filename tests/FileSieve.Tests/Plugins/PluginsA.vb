@@ -61,7 +61,7 @@ Friend Module PluginsA
                  End Sub)
   End Sub
 
-  ''' <summary>An editor's control by its designer name.</summary>
+  ''' <summary>A control of an editor or a window by its designer name.</summary>
   Friend Function EditorControl(Of T As Control)(editor As Control, name As String) As T
     Return DirectCast(editor.Controls.Find(name, True).Single(), T)
   End Function
@@ -95,7 +95,8 @@ Friend Module PluginsA
     timer.Dispose()
   End Sub
 
-  Private Function AllControls(parent As Control) As List(Of Control)
+  ''' <summary>The controls below <paramref name="parent"/>, each before its own children.</summary>
+  Friend Function AllControls(parent As Control) As List(Of Control)
     Dim found As New List(Of Control)
     For Each child As Control In parent.Controls
       found.Add(child)
