@@ -12,13 +12,17 @@
  *                    nothing and answers as Windows does when nothing happened (0, NULL or
  *                    FALSE); SendMessage returns 0, as Mono's own does. The exceptions: the
  *                    shutdown block reason calls report success (there is no shutdown to hold
- *                    up), and SetWindowPos, InvalidateRect, ReleaseCapture and DestroyIcon report
- *                    success too.
+ *                    up), SetWindowPos, InvalidateRect, ReleaseCapture and DestroyIcon report
+ *                    success too, and GetLastInputInfo answers from the X server's idle time
+ *                    (MIT-SCREEN-SAVER; libX11 and libXss are loaded at run time), FALSE where
+ *                    no display answers.
  *
  * The strings StrCmpLogicalW reads arrive as UTF-16 (CharSet.Unicode / LPWStr).
  */
 #include <stdint.h>
 #include <stddef.h>
+#include <dlfcn.h>
+#include <time.h>
 
 typedef uint16_t WCHAR;
 
@@ -128,7 +132,38 @@ BOOL LockWorkStation(void) { return 0; }
 BOOL DestroyIcon(void *hIcon) { (void)hIcon; return 1; }
 int DrawText(void *hDC, const WCHAR *lpString, int nCount, int32_t *lpRect, uint32_t uFormat)
 { (void)hDC; (void)lpString; (void)nCount; (void)lpRect; (void)uFormat; return 0; }
-BOOL GetLastInputInfo(void *plii) { (void)plii; return 0; }
+
+/* Xlib's and libXss's types, as far as GetLastInputInfo needs them. */
+typedef struct { unsigned long window; int state, kind; unsigned long til_or_since, idle, event_mask; } XScreenSaverInfo;
+typedef struct { uint32_t cbSize; uint32_t dwTime; } LASTINPUTINFO;
+
+/* The moment of the last input as Environment.TickCount counts under Mono: CLOCK_MONOTONIC ms, 32 bits. */
+BOOL GetLastInputInfo(LASTINPUTINFO *plii)
+{
+    static void *display;
+    static void *(*open_display)(const char *);
+    static unsigned long (*root_window)(void *);
+    static int (*query_extension)(void *, int *, int *);
+    static int (*query_info)(void *, unsigned long, XScreenSaverInfo *);
+    XScreenSaverInfo info;
+    struct timespec now;
+    int event_base, error_base;
+    if (!query_info) {
+        void *x11 = dlopen("libX11.so.6", RTLD_LAZY), *xss = dlopen("libXss.so.1", RTLD_LAZY);
+        if (!x11 || !xss) return 0;
+        open_display = dlsym(x11, "XOpenDisplay");
+        root_window = dlsym(x11, "XDefaultRootWindow");
+        query_extension = dlsym(xss, "XScreenSaverQueryExtension");
+        query_info = dlsym(xss, "XScreenSaverQueryInfo");
+    }
+    if (!display) display = open_display(NULL);
+    if (!display || !query_extension(display, &event_base, &error_base) || !query_info(display, root_window(display), &info))
+        return 0;
+    clock_gettime(CLOCK_MONOTONIC, &now);
+    plii->dwTime = (uint32_t)(now.tv_sec * 1000 + now.tv_nsec / 1000000 - info.idle);
+    return 1;
+}
+
 void *GetSystemMenu(void *hWnd, BOOL bRevert) { (void)hWnd; (void)bRevert; return NULL; }
 BOOL AppendMenu(void *hMenu, uint32_t uFlags, uintptr_t uIDNewItem, const WCHAR *lpNewItem)
 { (void)hMenu; (void)uFlags; (void)uIDNewItem; (void)lpNewItem; return 0; }

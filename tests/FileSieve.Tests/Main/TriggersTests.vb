@@ -8,7 +8,8 @@ Imports Xunit
 ''' <summary>
 ''' Profile triggers (Source items panel - Triggers): a Directory Watcher trigger set up in the
 ''' Triggers window runs the profile when a file lands in the watched folder, a DateTime trigger
-''' runs it at the time set, and a User Idle trigger keeps the idle time set in its editor.
+''' runs it at the time set, and a User Idle trigger keeps the idle time set in its editor and runs it
+''' once the X server has had no input for that long.
 ''' </summary>
 Public Class TriggersTests
 
@@ -30,6 +31,17 @@ Public Class TriggersTests
     TestApp.OnUi(Sub() window.tbrTriggers_List.DropDownItems.OfType(Of ToolStripMenuItem)().First(Function(m) m.Text = kind).PerformClick())
     Return window
   End Function
+
+  Private Declare Function XOpenDisplay Lib "libX11.so.6" (name As IntPtr) As IntPtr
+  Private Declare Function XResetScreenSaver Lib "libX11.so.6" (display As IntPtr) As Integer
+  Private Declare Function XCloseDisplay Lib "libX11.so.6" (display As IntPtr) As Integer
+
+  ''' <summary>Starts the X server's idle time from zero, as the user's input does.</summary>
+  Private Shared Sub ResetIdleTime()
+    Dim display As IntPtr = XOpenDisplay(IntPtr.Zero)
+    XResetScreenSaver(display)
+    XCloseDisplay(display)
+  End Sub
 
   ''' <summary>Presses the window's Okay button, then reads the trigger's settings back from the profile file, as at the next start.</summary>
   Private Shared Function OkayAndReadBack(Of T)(window As FS.Main.Forms.ProfileTriggers, scratch As ScratchProfile) As T
@@ -138,8 +150,36 @@ Public Class TriggersTests
                        Dim editor As UserIdleTriggerSettingsEditor = DirectCast(scratch.Profile.Triggers.Single().Trigger.SettingsEditor, UserIdleTriggerSettingsEditor)
                        ' The "30 Seconds" preset of the presets button's menu.
                        TestApp.OnUi(Sub() editor.ctxTimeSpan_Presets_01.PerformClick())
+                       ' Input just now, so the trigger that Okay starts does not run the profile while the test ends.
+                       ResetIdleTime()
 
                        Assert.Equal(TimeSpan.FromSeconds(30), OkayAndReadBack(Of UserIdleTriggerSettings)(window, scratch).Interval)
+                     End Sub)
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub AUserIdleTriggerRunsTheProfileOnceNoInputHasComeForTheIdleTimeSetInItsEditor()
+    Using scratch As New ScratchProfile("User Idle Run Test")
+      WithTriggersOn(Sub()
+                       Dim window = OpenWithTrigger("User Idle")
+                       Dim editor As UserIdleTriggerSettingsEditor = DirectCast(scratch.Profile.Triggers.Single().Trigger.SettingsEditor, UserIdleTriggerSettingsEditor)
+                       ' 0 m 3 s (the editor starts at 10 m).
+                       TestApp.OnUi(Sub()
+                                      editor.numTimeSpan_Minutes.Value = 0
+                                      editor.numTimeSpan_Seconds.Value = 3
+                                    End Sub)
+                       Dim lastInput As Date
+
+                       ' The last input just before Okay: the run comes once there has been none for 3 seconds, not before.
+                       ScratchProfile.WaitForRuns(Sub()
+                                                    lastInput = Date.Now
+                                                    ResetIdleTime()
+                                                    OkayAndReadBack(Of UserIdleTriggerSettings)(window, scratch)
+                                                  End Sub)
+
+                       Assert.True(Date.Now >= lastInput.AddSeconds(3))
+                       Assert.Equal("first", File.ReadAllText(ScratchProfile.Copies(scratch.Destination).Single()))
                      End Sub)
     End Using
   End Sub
