@@ -131,7 +131,7 @@ Namespace Automation
     Friend Shared Function SetSources(paths As String) As AutomationResults
       ' Empty pieces are dropped here, and pieces that are only whitespace are skipped after
       ' trimming.
-      Dim sources As String() = paths.Split(CommandLine.SourceDelimiters, StringSplitOptions.RemoveEmptyEntries)
+      Dim sources As String() = If(paths, "").Split(CommandLine.SourceDelimiters, StringSplitOptions.RemoveEmptyEntries)
 
       If sources.IsEmpty Then
         App.Logging.Add("No path specified for Source.", Logging.LogLevel.Warning, "Automation")
@@ -172,7 +172,7 @@ Namespace Automation
         Return AutomationResults.HardFail
       End If
 
-      Dim files As String() = paths.Split(CommandLine.SourceDelimiters, StringSplitOptions.RemoveEmptyEntries)
+      Dim files As String() = If(paths, "").Split(CommandLine.SourceDelimiters, StringSplitOptions.RemoveEmptyEntries)
 
       If files.IsEmpty Then
         App.Logging.Add("No files specified for LoadSources.", Logging.LogLevel.Warning, "Automation")

@@ -113,15 +113,14 @@ Namespace Automation
 
         ''' <summary>
         ''' Only the five ThreadPriority names are accepted, in any case. Numeric strings such as
-        ''' "2" are rejected. A Nothing value throws NullReferenceException at ToUpperInvariant
-        ''' rather than returning InvalidValue.
+        ''' "2" are rejected, and a Nothing value counts as empty.
         ''' </summary>
         Private Shared Function SetProperty_Advanced_ProcessingPriority(ByVal value As String) As AutomationResults
             ' This is captured before the Select so the log can report the change. On an invalid
             ' value the method returns before any assignment, so the priority stays as it was.
             Dim OriginalValue As System.Threading.ThreadPriority = Startup.AppSettings.Advanced.ProcessingPriority
 
-            Select Case value.ToUpperInvariant
+            Select Case If(value, "").ToUpperInvariant
                 Case "LOWEST"
                     Startup.AppSettings.Advanced.ProcessingPriority = Threading.ThreadPriority.Lowest
                 Case "BELOWNORMAL"
