@@ -87,9 +87,9 @@ Namespace Automation
                     ' command handling on the Windows Forms UI thread.
                     Case "WAIT" : Await Commands.Wait(value).ConfigureAwait(True)
                     Case "AUTOFILE" : result = Await AutoFile.Process(value).ConfigureAwait(True)
-                        ' AutoFileDepth is reset only when the automation feature is on.
+                        ' AutoFileDepth goes back down by one as each AUTOFILE returns, nested ones too.
                         If Main.Common.Features.Automation Then
-                            Startup.App.Logging.Add(String.Format("AutoFile exited with a result of {0}.", result), FW.AppFramework.Logging.LogLevel.Information, CATEGORY) : AutoFile.AutoFileDepth = 0 : End If
+                            Startup.App.Logging.Add(String.Format("AutoFile exited with a result of {0}.", result), FW.AppFramework.Logging.LogLevel.Information, CATEGORY) : AutoFile.AutoFileDepth -= 1 : End If
 
                     Case "PROFILE" : result = Commands.SetProfile(value)
 
