@@ -67,9 +67,10 @@ Namespace MainProgram
       Assert.Equal(AutomationResults.Success, Command("SOURCES", _source & "|" & second))
       Assert.Equal({_source, second}, _profile.SourceItems.Select(Function(s) s.Path).ToArray())
 
-      ' Already present: nothing added, a soft fail with 704; nothing but delimiters: 701.
+      ' Already present: nothing added, a soft fail with 704; nothing but delimiters or no value (/sources): 701.
       AssertFails(AutomationResults.SoftFail, 704, "sources", _source)
       AssertFails(AutomationResults.HardFail, 701, "sources", "|")
+      AssertFails(AutomationResults.HardFail, 701, "sources", Nothing)
 
       Assert.Equal(AutomationResults.Success, Command("clearsources", Nothing))
       Assert.Empty(_profile.SourceItems)
@@ -112,6 +113,7 @@ Namespace MainProgram
         ' Loaded again: everything already present, nothing added.
         Assert.Equal(AutomationResults.SoftFail, Command("loadsources", list))
         AssertFails(AutomationResults.HardFail, 710, "loadsources", "|")
+        AssertFails(AutomationResults.HardFail, 710, "loadsources", Nothing)
       Finally
         Common.Features._sourceItemsImportExporting = False
       End Try
@@ -272,6 +274,7 @@ Namespace MainProgram
         Assert.Equal(AutomationResults.Success, Command("set:SourceItemRootDriveCheck", (Not check).ToString()))
         Assert.Equal(Not check, Startup.AppSettings.Advanced.SourceItemRootDriveCheck)
         Assert.Equal(AutomationResults.SoftFail, Command("set:SourceItemRootDriveCheck", "1"))
+        Assert.Equal(AutomationResults.SoftFail, Command("set:ProcessingPriority", Nothing))
         ' An unknown name is only logged.
         Assert.Equal(AutomationResults.Success, Command("set:NoSuchSetting", "1"))
       Finally
@@ -304,7 +307,8 @@ Namespace MainProgram
     <Fact>
     Public Sub AnAutoFileCallingItselfStopsAtTheDepthLimit()
       Dim script As String = Path.Combine(_folder, "self.txt")
-      File.WriteAllLines(script, {"autofile=" & script})
+      ' Named twice: each call runs two nested ones until the depth passes the limit.
+      File.WriteAllLines(script, {"autofile=" & script, "autofile=" & script})
       Dim limit As Integer = Properties.AutoFileDepthLimit
       Common.Features._automation = True
       Try
