@@ -520,7 +520,9 @@ Namespace Forms
 
     Private Sub lnkSourceItems_AdvancedProjectSettings_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles lnkSourceItems_AdvancedProjectSettings.LinkClicked
       Using ps As New ProfileSettings(Profiles.Active)
-        ps.ShowDialog(Me)
+        If ps.ShowDialog(Me) = DialogResult.OK Then
+          Profiles.Save()
+        End If
       End Using
     End Sub
 

@@ -127,8 +127,10 @@ Public Class PickersTests
       ' "Automatic" and 1 thread: the free edition's limit.
       Assert.Equal(1 + Common.Features.MaximumPreScanThreads, offered)
       Assert.Equal(1, Core.Profiles.Active.PreScanThreads)
+      Assert.Matches("""PreScanThreads""\s*:\s*1", SavedProfile())
     Finally
       Core.Profiles.Active.PreScanThreads = before
+      TestApp.OnUi(Sub() Core.Profiles.Save())
     End Try
   End Sub
 
