@@ -284,6 +284,9 @@ Partial Friend Class ProfileManager
                     ' We have a new unique copy. Change the profile name, add it into the UI and list.
                     duplicatedProfile.ChangeNameOnly(uniqueNameStripped)
                     duplicatedProfile.RegenerateFileName(App.Locations.Path.Custom("AppData-Profiles"))
+                    ' The copy gets a Guid of its own, as a new profile does, and is saved with it.
+                    duplicatedProfile.Guid = System.Guid.NewGuid.ToString()
+                    duplicatedProfile.Save()
                     Dim listItem As New ListViewItem(duplicatedProfile.Name) With {
                         .Checked = duplicatedProfile.IsEnabled,
                         .Tag = duplicatedProfile

@@ -223,4 +223,42 @@ Public Class ProfilesTests
     End Try
   End Sub
 
+  <Fact>
+  Public Sub ADuplicateMadeInTheProfileManagerIsSavedWithAGuidOfItsOwn()
+    TestApp.Instance()
+    Dim copy As Profile = Nothing
+    Common.Features._multipleProfiles = True
+    Try
+      ' The licence would enable the button with the feature.
+      TestApp.OnUi(Sub() Common.Forms.Main.cmdSourceItems_ProfilesManager.Enabled = True)
+      Using scratch As New ScratchProfile("Duplicated " & Guid.NewGuid().ToString("N").Substring(0, 8))
+        ' The manager opens with the active profile, the scratch one, selected.
+        Dim manager As FS.Main.Forms.ProfileManager = Screens.Opened(Of FS.Main.Forms.ProfileManager)(Sub() Common.Forms.Main.cmdSourceItems_ProfilesManager.PerformClick())
+        Dim saved As String = Nothing
+        ' The copy's file is read before Close, which saves every listed profile.
+        TestApp.OnUi(Sub()
+                       manager.tbrProfiles_Duplicate.PerformClick()
+                       copy = Core.Profiles.List.Last()
+                       saved = File.ReadAllText(copy.FileName)
+                       manager.Close()
+                     End Sub)
+        Screens.Settle()
+
+        ' Jobs find their profile by Guid: the copy's Guid finds the copy, not the original.
+        Assert.Same(copy, Core.Profiles.GetProfileByGuid(copy.Guid))
+        Assert.Equal(copy.Guid, Newtonsoft.Json.Linq.JObject.Parse(saved).Value(Of String)("Guid"))
+      End Using
+    Finally
+      TestApp.OnUi(Sub()
+                     Common.Forms.Main.cmdSourceItems_ProfilesManager.Enabled = False
+                     If copy IsNot Nothing Then
+                       File.Delete(copy.FileName)
+                       Core.Profiles.List.Remove(copy)
+                       Core.Profiles.Display(Common.Forms.Main.cboSourceItems_Profile)
+                     End If
+                   End Sub)
+      Common.Features._multipleProfiles = False
+    End Try
+  End Sub
+
 End Class
