@@ -87,6 +87,8 @@ Partial Public Class Main
             Gui.ShowPanel(Startup.AppSettings.Gui.DefaultPanelAtStartup.Value)
         End If
 
+        Startup.App.Systray.Enabled = Startup.AppSettings.Gui.EnableSystray
+
         ' Fades between the menu colour and the error label colour in 32 steps, for the log error
         ' indicator.
         LogHasErrorColorRamp = New FW.Forms.Components.ColorRamp(graMenu.StartColor, labLogContainsErrors.BackColor, 32) With {.AnimationMode = FW.Forms.Components.ColorRamp.AnimationModes.PingPongForwards, .AnimationInterval = 90}

@@ -163,6 +163,7 @@ Friend Class Settings
         ' The controls are copied into AppSettings first, so the saved file holds the values from
         ' this dialog.
         App.Settings.Save()
+        App.Systray.Enabled = AppSettings.Gui.EnableSystray
 
         ' Should we disable the log error color ramp?
         If Not AppSettings.Gui.IndicateProcessingErrorsWithIndicator Then

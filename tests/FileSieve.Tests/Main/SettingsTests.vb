@@ -31,6 +31,25 @@ Public Class SettingsTests
   End Sub
 
   <Fact>
+  Public Sub SavingWithTheSystemTrayOptionTickedShowsTheTrayIcon()
+    Dim app As FW.AppFramework.App = TestApp.Instance()
+    Try
+      Dim settings As FS.Main.Forms.Settings = Screens.Opened(Of FS.Main.Forms.Settings)(Sub() Screens.ClickLink(Common.Forms.Main.lnkMenu_Settings))
+      TestApp.OnUi(Sub()
+                     settings.chkInterface_EnableSystray.Checked = True
+                     settings.graFooter.Button2.PerformClick()
+                   End Sub)
+      Screens.Settle()
+
+      Assert.True(app.Systray.Enabled)
+    Finally
+      TestApp.OnUi(Sub() app.Systray.Enabled = False)
+      Startup.AppSettings.Gui.EnableSystray = False
+      app.Settings.Save()
+    End Try
+  End Sub
+
+  <Fact>
   Public Sub CancelLeavesTheSettingsAsTheyWere()
     TestApp.Instance()
     Dim before As Boolean = Startup.AppSettings.Gui.ExitOnCtrlW
