@@ -578,8 +578,9 @@ Namespace AppFramework
 
     ''' <summary>
     ''' Tells the plugins, saves the plugin settings, statistics, system settings, program
-    ''' settings and log, cleans up, and releases the mutex. An App that never started (expired or
-    ''' already running) saves nothing.
+    ''' settings and log, cleans up, releases the mutex, and starts the program again when
+    ''' Settings.System.RestartRequired is set. An App that never started (expired or already
+    ''' running) saves nothing.
     ''' </summary>
     Public Sub Dispose() Implements IDisposable.Dispose
       If _disposed Then Exit Sub
@@ -627,6 +628,10 @@ Namespace AppFramework
       End If
 
       If _activeInstance Is Me Then _activeInstance = Nothing
+
+      ' A restart asked for (Settings.System.RestartRequired) starts the program anew once this one
+      ' has saved everything and let go of the single-instance check.
+      If _settings.System.RestartRequired Then Global.System.Diagnostics.Process.Start(_locations.File.Application)
     End Sub
 
     Private Sub SaveAll()

@@ -196,6 +196,8 @@ Namespace AppFramework
 
 				If frm.BackupRestoreResult = BackupRestore.BackupRestoreResultFlag.RestartRequired Then
 					Me.Parent.Settings.System.RestartRequired = True
+					' The program ends here; App.Dispose starts it again, and the restore is applied at that start.
+					If Me.Parent.MainForm IsNot Nothing Then Me.Parent.MainForm.Close()
 				End If
 			End Using
 		End Sub
