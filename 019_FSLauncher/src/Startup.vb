@@ -33,6 +33,10 @@ Public Class Startup
 		' Must be set before Initialize so that Initialize already sees it.
 		Startup.App.Settings.PrependFilenames = "Launcher"
 		Startup._AppSettings = Startup.App.Initialize(Of FS.Plugins.LauncherSettings)()
+		' Another launcher with the same settings folder holds its lock; Initialize stopped at once.
+		If Startup.App.State.ShouldExit = True Then
+			Exit Sub
+		End If
 
 		' Both run after Initialize and before the main window exists.
 		Setup_Locations()

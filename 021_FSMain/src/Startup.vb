@@ -171,6 +171,11 @@ Public NotInheritable Class Startup
     _AppSettings = _app.Initialize(Of FS.Plugins.Settings)(Common.Plugins.Host)
     Common.Plugins.Host._settings = _AppSettings
     FS.Plugins.Settings.ActiveSettings = _AppSettings
+    ' Another FileSieve4.exe with the same settings folder holds its lock; Initialize stopped at once.
+    If _app.State = AppState.AlreadyRunning Then
+      _app.Dispose()
+      Return
+    End If
 
     ' Custom paths are registered here, before CreatePathsCustom is called. New entries belong in
     ' Setup_Paths.

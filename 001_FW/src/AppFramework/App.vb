@@ -49,6 +49,7 @@ Namespace AppFramework
     Private _portableMode As PortableMode?
     Private _mutex As Mutex
     Private _ownsMutex As Boolean
+    Private _instanceLock As Global.System.IO.FileStream
     Private _splashForm As Form
     Private _initialized As Boolean
     Private _disposed As Boolean
@@ -296,7 +297,8 @@ Namespace AppFramework
     ''' <summary>
     ''' Sets up and creates the folders, loads the statistics, the system settings and the
     ''' program's own settings (type T; a new T when no file exists), attaches the exception
-    ''' handlers, and scans the plugins folder and languages as the application settings ask.
+    ''' handlers, and scans the plugins folder and languages as the application settings ask. When
+    ''' another process holds the settings folder's lock, State is AlreadyRunning and Nothing returns.
     ''' </summary>
     ''' <returns>The program's settings, also held in Settings.Custom.</returns>
     Public Function Initialize(Of T)(Optional host As PluginHost = Nothing) As T
@@ -307,6 +309,17 @@ Namespace AppFramework
 
       SetupPaths(False)
       CreatePaths()
+      ' Under Mono the mutex holds only within one process; a lock on a file in the settings folder,
+      ' held until Dispose, holds between processes (programs with other settings folders run side by side).
+      If _mutex IsNot Nothing AndAlso Not _neverSaveAnything Then
+        Try
+          _instanceLock = New Global.System.IO.FileStream(_locations.File.Settings & ".lock", Global.System.IO.FileMode.OpenOrCreate, Global.System.IO.FileAccess.ReadWrite, Global.System.IO.FileShare.None)
+          _instanceLock.Lock(0, 1)
+        Catch ex As Global.System.IO.IOException
+          _state = AppState.AlreadyRunning
+          Return Nothing
+        End Try
+      End If
       RestoreBackup()
       ' The Backup/Restore window backs up the settings folder unless the program named its own locations.
       If _settings.BackupRestore.Locations.Count = 0 Then _settings.BackupRestore.Locations.Add(New BackupRestoreSettings.LocationPath("", Nothing, "Settings", $"The settings of {_settings.Application.NameReadable}", _locations.Path.ApplicationData))
@@ -626,6 +639,7 @@ Namespace AppFramework
         _mutex.Dispose()
         _mutex = Nothing
       End If
+      If _instanceLock IsNot Nothing Then _instanceLock.Dispose()
 
       If _activeInstance Is Me Then _activeInstance = Nothing
 

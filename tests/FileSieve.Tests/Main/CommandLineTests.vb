@@ -339,10 +339,21 @@ Namespace MainProgram
       Assert.Equal(602 Mod 256, RunProgram(sort.Select(Function(a) If(a.StartsWith("/destination="), "/destination=" & Path.Combine(_folder, "missing"), a)).ToArray()))
     End Sub
 
-    ''' <summary>Runs FileSieve4.exe beside the tests (portable settings, Plugins) with the arguments; its exit code.</summary>
+    ''' <summary>
+    ''' Runs FileSieve4.exe with the arguments from a copy of the program beside the tests (Plugins,
+    ''' portable) without their settings, as the program the tests run holds those; its exit code.
+    ''' </summary>
     Private Function RunProgram(args As String()) As Integer
+      Dim beside As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)
+      Dim copied As String = Path.Combine(_folder, "program")
+      For Each file As String In Directory.GetFiles(beside, "*", SearchOption.AllDirectories)
+        Dim copy As String = Path.Combine(copied, file.Substring(beside.Length + 1))
+        If copy.StartsWith(Path.Combine(copied, "Settings")) Then Continue For
+        Directory.CreateDirectory(Path.GetDirectoryName(copy))
+        System.IO.File.Copy(file, copy, True)
+      Next
       Dim info As New ProcessStartInfo("mono", "FileSieve4.exe " & String.Join(" ", args.Select(Function(a) """" & a & """"))) With {
-        .WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory, .UseShellExecute = False}
+        .WorkingDirectory = copied, .UseShellExecute = False}
       info.EnvironmentVariables("MONO_IOMAP") = "all"
       Using program As System.Diagnostics.Process = System.Diagnostics.Process.Start(info)
         If Not program.WaitForExit(120000) Then
