@@ -602,8 +602,8 @@ Namespace Core
             If profile.ActiveMethod.Method Is Nothing Then Return False
             If profile.ActiveMethod.Method.IPluginFS() Is Nothing Then Return False
             Dim result As Plugins.ValidateResult = profile.ActiveMethod.Method.IPluginFS().Validate(profile)
-            ' Only a Failed status blocks processing. Any other status passes.
-            If result.Status = Plugins.ValidateResult.ValidateStatuses.Failed Then
+            ' Only a Failed or Error status blocks processing. Any other status passes.
+            If result.Status = Plugins.ValidateResult.ValidateStatuses.Failed OrElse result.Status = Plugins.ValidateResult.ValidateStatuses.Error Then
                 If Not quiet Then
                     Msg(String.Format("The {0} method has indicated that the verification has failed and there are invalid settings set.||    Error: {1}", profile.ActiveMethod.Method.Name, result.Message), profile.ActiveMethod.Method.Name, MessageBoxButtons.OK, MessageBoxIcon.Information, "\t\")
                 End If
@@ -618,7 +618,7 @@ Namespace Core
                         If data.Modifier.IPluginFS() Is Nothing Then Return False
                         result = data.Modifier.IPluginFS().Validate(profile)
                         If result Is Nothing Then Return False
-                        If result.Status = Plugins.ValidateResult.ValidateStatuses.Failed Then
+                        If result.Status = Plugins.ValidateResult.ValidateStatuses.Failed OrElse result.Status = Plugins.ValidateResult.ValidateStatuses.Error Then
                             If Not quiet Then
                                 Msg(String.Format("The {0} modifier has indicated that the verification has failed and there are invalid settings set.||    Error: {1}", data.Modifier.Name, result.Message), data.Modifier.Name, MessageBoxButtons.OK, MessageBoxIcon.Information, "\t\")
                             End If

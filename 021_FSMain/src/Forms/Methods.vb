@@ -415,7 +415,7 @@ Friend Class Methods
                     ' The notice shows for 2000 ms and is skipped when only errors are wanted.
                     If Not onlyShowErrors Then labVerificationIsOk.VisibleForDuration(2000)
 
-                Case ValidateResult.ValidateStatuses.Failed
+                Case ValidateResult.ValidateStatuses.Failed, ValidateResult.ValidateStatuses.Error
                     Common.Messages.Msg(result.Message, _selectedMethod.Method.Name,
                                          MessageBoxButtons.OK, MessageBoxIcon.Error, "\t\")
 

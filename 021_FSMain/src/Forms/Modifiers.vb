@@ -262,7 +262,7 @@ Friend Class Modifiers
                 If onlyShowErrors = False Then
                     labVerificationIsOk.VisibleForDuration(2000)
                 End If
-            Case ValidateResult.ValidateStatuses.Failed
+            Case ValidateResult.ValidateStatuses.Failed, ValidateResult.ValidateStatuses.Error
                 Common.Messages.Msg(result.Message, _selectedModifier.Name, MessageBoxButtons.OK, MessageBoxIcon.Error, "\t\")
             Case ValidateResult.ValidateStatuses.Unsupported
                 App.Message(String.Format("The {0} modifier has indicated that it doesn't support settings verification.", _selectedModifier.Name), Nothing, MessageBoxButtons.OK, MessageBoxIcon.Information, "\t\", "|")

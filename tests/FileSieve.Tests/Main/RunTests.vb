@@ -185,6 +185,24 @@ Namespace MainProgram
     End Sub
 
     <Fact>
+    Public Sub StartIsRefusedWhenTheMethodAnswersErrorForItsSettings()
+      MakeFiles("Artist - Song.mp3")
+      Dim previous As Profile = Core.Profiles.Active
+      Try
+        ' Method.Delimiter's new settings have an empty delimiter, which it answers with Error.
+        Dim message As Form = Screens.OpenedNamed("MessageBoxForm", Sub() PressStart(NewProfile(method:="Method.Delimiter")))
+        Assert.Equal("Delimiter", message.Text)
+        message.Invoke(Sub() message.Close())
+        Screens.Settle()
+      Finally
+        TestApp.OnUi(Sub() Core.Profiles.Active = previous)
+      End Try
+
+      Assert.False(Core.Process.IsSieving)
+      Assert.False(Directory.Exists(_destination))
+    End Sub
+
+    <Fact>
     Public Sub DeleteModeChosenOnTheOptionsPanelDeletesTheMatchedSourcesWithTheFeature()
       MakeFiles("report.txt", "photo.jpg")
       Dim profile As Profile = NewProfile(Profile.CopyModes.Copy)

@@ -71,9 +71,10 @@ Public MustInherit Class ProfileRunTests
     End Try
   End Sub
 
-  ''' <summary>Makes the profile active and presses Start Processing on the Review Settings panel. Call on the UI thread (TestApp.OnUi).</summary>
+  ''' <summary>Makes the profile active and shown (its plugins take its settings) and presses Start Processing on the Review Settings panel. Call on the UI thread (TestApp.OnUi).</summary>
   Protected Shared Sub PressStart(profile As Profile)
     Core.Profiles.Active = profile
+    Core.Profiles.DisplayActive()
     Common.Gui.ShowPanel(Enumerations.Panels.ReviewSettings)
     Common.Forms.Main.cmdReviewSettings_Start.PerformClick()
   End Sub
