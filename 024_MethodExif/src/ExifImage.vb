@@ -58,8 +58,8 @@ Friend Class ExifImage
     ''' limited to JPEG (or basically any other type), then the task can be excluded upstream and never calls stuff like this, regardless.</remarks>
     Friend Overloads Shared Function GetValue(fileName As String, settings As Settings, tags As String, ByRef atLeastOneTagFailed As Boolean, Optional filenameFriendlyResult As Boolean = False) As String
 
-        ' Before Initialize has run, the pattern comes back unchanged. After it, a failed JPEG
-        ' read also returns the pattern unchanged, but any HEIC failure returns Nothing.
+        ' Before Initialize has run, the pattern comes back unchanged. After it, a JPEG read that
+        ' finds no EXIF profile returns Nothing, as any HEIC failure does.
         ' atLeastOneTagFailed is read as well as set: passing True removes every token that is
         ' present.
         If tagMappings Is Nothing OrElse tagMappings?.Count = 0 Then
@@ -197,8 +197,8 @@ Friend Class ExifImage
 
             End If
 
-            ' Equals tags when ImageSharp read no profile and LibHeif was not tried.
-            Return returnString
+            ' Nothing when ImageSharp read no profile and LibHeif was not tried.
+            Return If(exifProfile Is Nothing, Nothing, returnString)
 
         End If
     End Function

@@ -25,6 +25,15 @@ Namespace MethodPlugins
       Assert.Equal("IMG_1.jpg", item.NewFile.FileName)
     End Sub
 
+    <Fact>
+    Public Sub AJpegWithoutExifIsSkipped()
+      PluginRun.Fresh(Name)
+
+      Dim item = ProcessAlone(Name, Function(source) MakePhoto(source, "IMG_0.jpg", exif:=False))
+
+      Assert.False(item.IsProcessed)
+    End Sub
+
     <Theory>
     <InlineData(False, "%MAKE% Cam X")>
     <InlineData(True, " Cam X")>

@@ -12,13 +12,15 @@ Imports Xunit
 ''' </summary>
 Friend Module MediaFiles
 
-  ''' <summary>A small JPEG taken "2021:07:04 13:05:22" by a "Cam X".</summary>
-  Friend Function MakePhoto(folder As String, fileName As String) As String
+  ''' <summary>A small JPEG taken "2021:07:04 13:05:22" by a "Cam X" (without <paramref name="exif"/>, one with no EXIF at all).</summary>
+  Friend Function MakePhoto(folder As String, fileName As String, Optional exif As Boolean = True) As String
     Dim file = Path.Combine(folder, fileName)
     Using image As New Image(Of Rgba32)(8, 6)
-      image.Metadata.ExifProfile = New ExifProfile()
-      image.Metadata.ExifProfile.SetValue(ExifTag.DateTimeDigitized, "2021:07:04 13:05:22")
-      image.Metadata.ExifProfile.SetValue(ExifTag.Model, "Cam X")
+      If exif Then
+        image.Metadata.ExifProfile = New ExifProfile()
+        image.Metadata.ExifProfile.SetValue(ExifTag.DateTimeDigitized, "2021:07:04 13:05:22")
+        image.Metadata.ExifProfile.SetValue(ExifTag.Model, "Cam X")
+      End If
       image.SaveAsJpeg(file)
     End Using
     Return file
