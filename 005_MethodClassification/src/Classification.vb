@@ -357,8 +357,8 @@ Public Class Plugin
   End Function
 
   Public Function Validate(profile As FS.Plugins.Profile) As FS.Plugins.ValidateResult Implements FS.Plugins.Interfaces.IPlugin.Validate
-    ' A single top-level folder with no subfolders counts as having no entries.
-    If Me._settings.Folders Is Nothing OrElse (Me._settings.Folders.Count = 1 AndAlso Me._settings.Folders(0).Folders?.Count = 0) Then
+    ' An empty list, or a single top-level folder with no subfolders, counts as having no entries.
+    If Me._settings.Folders Is Nothing OrElse Me._settings.Folders.Count = 0 OrElse (Me._settings.Folders.Count = 1 AndAlso Me._settings.Folders(0).Folders?.Count = 0) Then
       Return New FS.Plugins.ValidateResult(FS.Plugins.ValidateResult.ValidateStatuses.Error, "The Classification method doesn't contain any entries that should be used for classifying processed items.")
     Else
       Dim result = ValidateFolders(Me._settings.Folders)
