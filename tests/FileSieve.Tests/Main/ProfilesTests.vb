@@ -124,15 +124,32 @@ End Class
 ''' </summary>
 Public Class ProfilesTests
 
+  ''' <summary>Turns the Multiple Profiles feature on, and its Manage... button, which the licence would enable with it.</summary>
+  Private Shared Sub ManagerOn()
+    Common.Features._multipleProfiles = True
+    TestApp.OnUi(Sub() Common.Forms.Main.cmdSourceItems_ProfilesManager.Enabled = True)
+  End Sub
+
+  ''' <summary>Turns the feature and its button off again, and removes the profile the test made (if any) with its file.</summary>
+  Private Shared Sub ManagerOff(made As Profile)
+    TestApp.OnUi(Sub()
+                   Common.Forms.Main.cmdSourceItems_ProfilesManager.Enabled = False
+                   If made IsNot Nothing Then
+                     made.Delete(False)
+                     Core.Profiles.List.Remove(made)
+                     Core.Profiles.Display(Common.Forms.Main.cboSourceItems_Profile)
+                   End If
+                 End Sub)
+    Common.Features._multipleProfiles = False
+  End Sub
+
   <Fact>
   Public Sub AProfileMadeInTheProfileManagerIsSavedAndSwitchedToFromTheProfileBox()
     TestApp.Instance()
     Dim original As Profile = Core.Profiles.Active
     Dim made As Profile = Nothing
-    Common.Features._multipleProfiles = True
+    ManagerOn()
     Try
-      ' The licence would enable the button with the feature.
-      TestApp.OnUi(Sub() Common.Forms.Main.cmdSourceItems_ProfilesManager.Enabled = True)
       Dim manager As FS.Main.Forms.ProfileManager = Screens.Opened(Of FS.Main.Forms.ProfileManager)(Sub() Common.Forms.Main.cmdSourceItems_ProfilesManager.PerformClick())
       TestApp.OnUi(Sub()
                      manager.tbrProfiles_New.PerformClick()
@@ -152,16 +169,8 @@ Public Class ProfilesTests
       Assert.Equal(made.Guid, Startup.AppSettings.Profile.ActiveProfile)
       Assert.Equal(0, Common.Forms.Main.lvwSourceItems_List.Items.Count)
     Finally
-      TestApp.OnUi(Sub()
-                     Common.Forms.Main.cboSourceItems_Profile.SelectItemByData(original, 0)
-                     Common.Forms.Main.cmdSourceItems_ProfilesManager.Enabled = False
-                     If made IsNot Nothing Then
-                       made.Delete(False)
-                       Core.Profiles.List.Remove(made)
-                       Core.Profiles.Display(Common.Forms.Main.cboSourceItems_Profile)
-                     End If
-                   End Sub)
-      Common.Features._multipleProfiles = False
+      TestApp.OnUi(Sub() Common.Forms.Main.cboSourceItems_Profile.SelectItemByData(original, 0))
+      ManagerOff(made)
     End Try
     Assert.Same(original, Core.Profiles.Active)
   End Sub
@@ -174,10 +183,8 @@ Public Class ProfilesTests
     Dim sent As Profile = Nothing
     Dim imported As Profile = Nothing
     Dim selected As Object = Nothing
-    Common.Features._multipleProfiles = True
+    ManagerOn()
     Try
-      ' The licence would enable the button with the feature.
-      TestApp.OnUi(Sub() Common.Forms.Main.cmdSourceItems_ProfilesManager.Enabled = True)
       Using scratch As New ScratchProfile(name)
         sent = scratch.Profile
         ' The manager opens with the active profile, the scratch one, selected.
@@ -210,15 +217,7 @@ Public Class ProfilesTests
       ' The copy in the profiles folder is the one saved; the imported file stays as it was.
       Assert.Equal(written, File.ReadAllText(exported))
     Finally
-      TestApp.OnUi(Sub()
-                     Common.Forms.Main.cmdSourceItems_ProfilesManager.Enabled = False
-                     If imported IsNot Nothing Then
-                       File.Delete(imported.FileName)
-                       Core.Profiles.List.Remove(imported)
-                       Core.Profiles.Display(Common.Forms.Main.cboSourceItems_Profile)
-                     End If
-                   End Sub)
-      Common.Features._multipleProfiles = False
+      ManagerOff(imported)
       File.Delete(exported)
     End Try
   End Sub
@@ -227,10 +226,8 @@ Public Class ProfilesTests
   Public Sub ADuplicateMadeInTheProfileManagerIsSavedWithAGuidOfItsOwn()
     TestApp.Instance()
     Dim copy As Profile = Nothing
-    Common.Features._multipleProfiles = True
+    ManagerOn()
     Try
-      ' The licence would enable the button with the feature.
-      TestApp.OnUi(Sub() Common.Forms.Main.cmdSourceItems_ProfilesManager.Enabled = True)
       Using scratch As New ScratchProfile("Duplicated " & Guid.NewGuid().ToString("N").Substring(0, 8))
         ' The manager opens with the active profile, the scratch one, selected.
         Dim manager As FS.Main.Forms.ProfileManager = Screens.Opened(Of FS.Main.Forms.ProfileManager)(Sub() Common.Forms.Main.cmdSourceItems_ProfilesManager.PerformClick())
@@ -249,15 +246,7 @@ Public Class ProfilesTests
         Assert.Equal(copy.Guid, Newtonsoft.Json.Linq.JObject.Parse(saved).Value(Of String)("Guid"))
       End Using
     Finally
-      TestApp.OnUi(Sub()
-                     Common.Forms.Main.cmdSourceItems_ProfilesManager.Enabled = False
-                     If copy IsNot Nothing Then
-                       File.Delete(copy.FileName)
-                       Core.Profiles.List.Remove(copy)
-                       Core.Profiles.Display(Common.Forms.Main.cboSourceItems_Profile)
-                     End If
-                   End Sub)
-      Common.Features._multipleProfiles = False
+      ManagerOff(copy)
     End Try
   End Sub
 
