@@ -13,6 +13,8 @@ for class in $classes; do
     line=$(grep -E '^(Passed|Failed)!' <<<"$out" | tail -1)
     [ -n "$line" ] && ! grep -qE "Could not open display|type initializer for 'System.Windows.Forms.XplatUI'" <<<"$out" && break
     echo "tests: $class: test host aborted or could not reach the X display (try $try)"
+    # A host left after a timeout still holds the program's settings lock (one instance per settings folder).
+    pkill -f testhost.net48.exe; sleep 1
   done
   if [ -z "$line" ]; then
     echo "$out" | tail -30; broken=$((broken + 1)); echo "tests: $class: no result"; continue
