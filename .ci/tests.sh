@@ -7,14 +7,17 @@ set -uo pipefail
 project=tests/FileSieve.Tests
 classes=$(dotnet test "$project" --no-build --list-tests 2>/dev/null | sed -n 's/^    FileSieve\.Tests\.//p' | sed 's/(.*//; s/\.[^.]*$//' | sort -u)
 passed=0; failed=0; broken=0
+log=$(mktemp); trap 'rm -f "$log"' EXIT
 for class in $classes; do
   for try in 1 2; do
-    out=$(timeout 240 dotnet test "$project" --no-build --filter "FullyQualifiedName~FileSieve.Tests.$class." 2>&1)
+    # timeout leads a process group of its own, which dotnet test and its Mono test host join; what is left of
+    # that group (a host left after a timeout still holds the program's settings lock) is ended by its id.
+    timeout 240 dotnet test "$project" --no-build --filter "FullyQualifiedName~FileSieve.Tests.$class." </dev/null >"$log" 2>&1 &
+    pid=$!; wait $pid; kill -- -$pid 2>/dev/null && sleep 1
+    out=$(<"$log")
     line=$(grep -E '^(Passed|Failed)!' <<<"$out" | tail -1)
     [ -n "$line" ] && ! grep -qE "Could not open display|type initializer for 'System.Windows.Forms.XplatUI'" <<<"$out" && break
     echo "tests: $class: test host aborted or could not reach the X display (try $try)"
-    # A host left after a timeout still holds the program's settings lock (one instance per settings folder).
-    pkill -f testhost.net48.exe; sleep 1
   done
   if [ -z "$line" ]; then
     echo "$out" | tail -30; broken=$((broken + 1)); echo "tests: $class: no result"; continue
