@@ -307,8 +307,8 @@ Namespace AppFramework
 			''' Auto sits far above the other bits, so it can be combined with them.
 			''' </summary>
 			Auto = 65536
-			MetricsAll = 39
-			All = 63
+			MetricsAll = 7
+			All = 127
 		End Enum
 
 	End Class
