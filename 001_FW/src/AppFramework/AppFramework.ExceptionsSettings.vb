@@ -60,7 +60,7 @@ Namespace AppFramework
 			End Set
 		End Property
 
-		Private _AllowScreenshot As Boolean
+		Private _AllowScreenshot As Boolean = True
 		<Category("")> <Description("")> <Browsable(True)>
 		<DefaultValue(True)>
 		Public Property AllowScreenshot() As Boolean
