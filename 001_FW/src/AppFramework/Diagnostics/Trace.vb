@@ -7,7 +7,7 @@ Namespace AppFramework.Diagnostics
             None = 0
             File = 1
             Directory = 2
-            Registry = 3
+            Registry = 4
         End Enum
 
         <EditorBrowsable(System.ComponentModel.EditorBrowsableState.Advanced)> <XmlType(TypeName:="VellaZa.Framework.AppFramework.Diagnostics.Trace.AppTrace")> Private Class AppTrace
