@@ -169,7 +169,7 @@ Namespace AppFramework.ExceptionHandlers.Handlers
           If(Core.AppRunningTime.Days <= 0, "", CInt(Core.AppRunningTime.Days).ToString("0") & " day(s), "),
           If(Core.AppRunningTime.Hours <= 0, "", CInt(Core.AppRunningTime.Hours).ToString("0") & " hour(s), "),
           If(Core.AppRunningTime.Minutes <= 0, "", CInt(Core.AppRunningTime.Minutes).ToString("0") & " minutes(s), "),
-          If(Core.AppRunningTime.Seconds <= 0, "- immediate crash -", CInt(Core.AppRunningTime.Seconds).ToString("0") & " seconds")
+          If(Core.AppRunningTime.TotalSeconds < 1, "- immediate crash -", CInt(Core.AppRunningTime.Seconds).ToString("0") & " seconds")
         ), ReportItems.Application_Uptime, "")
 
       ' Command line
@@ -379,7 +379,9 @@ Namespace AppFramework.ExceptionHandlers.Handlers
           If (m_Versionname = "v4") Then
             Dim m_Tempnames2() As String
             Try
-              m_Tempnames2 = m_KeyNdp.OpenSubKey(m_Versionname).GetSubKeyNames()
+              Using m_KeyV4 As RegistryKey = m_KeyNdp.OpenSubKey(m_Versionname)
+                m_Tempnames2 = m_KeyV4.GetSubKeyNames()
+              End Using
             Catch ex As Exception
               ' If the v4 subkey cannot be opened, OpenSubKey returns Nothing and the call throws,
               ' so v4 is left out of the list entirely.
@@ -740,7 +742,7 @@ Namespace AppFramework.ExceptionHandlers.Handlers
       m_CommandLine = ""
 
       For Each m_Arg As String In Environment.GetCommandLineArgs
-        m_CommandLine &= String.Format("{0} ", m_Arg.ToEscapedMarkdown)
+        m_CommandLine &= String.Format("{0} ", m_Arg)
       Next
 
       m_CommandLine = m_CommandLine.TrimEnd(" "c)
