@@ -480,7 +480,7 @@ Namespace AppFramework
 
         <EditorBrowsable(EditorBrowsableState.Advanced)>
         <XmlType("VellaZa.Framework.AppFramework.Settings.StatisticalSettings")>
-        <JsonObject(memberSerialization:=MemberSerialization.OptIn)>
+        <JsonObject(memberSerialization:=MemberSerialization.OptOut)>
         Public Class StatisticalSettings
 
             Public Sub New(app As App)
