@@ -135,7 +135,7 @@ Public Class BackupRestore
     End Sub
 
     Private Sub lvwItems_ItemChecked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ItemCheckedEventArgs) Handles lvwItems.ItemChecked
-        If cmdOkay.Text <> "Restore" Then
+        If cmdOkay.Text <> "&Restore" AndAlso cmdOkay.Text <> "Restart" AndAlso cmdCancel.Enabled Then
             cmdOkay.Enabled = (lvwItems.CheckedItems.Count > 0 AndAlso txtFile.TextLength > 0)
         End If
     End Sub
@@ -157,11 +157,16 @@ Public Class BackupRestore
             End If
         End If
 
-        ' This disables OK and Close until a worker, or a failed file check, calls
-        ' SetProcessingState(False).
+        ' This disables OK and Close until a worker, a failed file check or a failed backup setup
+        ' calls SetProcessingState(False).
         SetProcessingState(True)
         If radBackup.Checked = True Then
-            PerformBackup()
+            Try
+                PerformBackup()
+            Catch
+                SetProcessingState(False)
+                Throw
+            End Try
         Else
             PerformRestore()
         End If
