@@ -94,9 +94,9 @@ Public Class Logging
 
         ' Create
         Dim tmpList As New List(Of FW.AppFramework.Logging.Entry)
-        ' Any item whose text contains "current" is treated as the live session and copies the
-        ' in-memory entries. That includes a log file whose name happens to contain that word.
-        If e.NewItem.Text.Contains("current") = True Then
+        ' The item that carries no Data is treated as the live session and copies the
+        ' in-memory entries.
+        If e.NewItem.Data Is Nothing Then
 
             ' Add everything
             tmpList.AddRange(Me.App.Logging.Entries)
@@ -158,7 +158,7 @@ Public Class Logging
         Me.activeLog = New ObjectModel.ReadOnlyCollection(Of FW.AppFramework.Logging.Entry)(tmpList)
 
         ' Toggle clear log context menu
-        Me.ctxMenu_ClearLog.Enabled = e.NewItem.Text.Contains("current")
+        Me.ctxMenu_ClearLog.Enabled = (e.NewItem.Data Is Nothing)
 
         ' Populate entries
         Me.PopulateEntries()
@@ -424,9 +424,9 @@ Public Class Logging
             Next
         Else
 
-            ' Go through all current entries
-            For i = 0 To Me.App.Logging.Entries.Count - 1
-                With Me.App.Logging.Entries.Item(i)
+            ' Go through the entries shown for the checked categories
+            For i = 0 To Me.lvwEntries.Items.Count - 1
+                With CType(Me.lvwEntries.Items(i).Tag, FW.AppFramework.Logging.Entry)
 
                     ' Add information
                     sb.Append(.Time.ToString)
