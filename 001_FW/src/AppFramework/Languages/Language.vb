@@ -197,7 +197,7 @@ Public NotInheritable Class Language
         If path.IsEmpty(True) Then Throw New InvalidOperationException("Unable to determine the control's full path.")
         If ctrl.Text.IsEmpty(True) Then Throw New InvalidOperationException("The control has an empty (null or zero-length) .Text property.")
 
-        _Dialogs.Add(New TranslatedString(path, "", "", text))
+        _Dialogs.Add(New TranslatedString(path, "", If(text.IsEmpty(True), ctrl.Text, text)) With {.ControlPath = path})
     End Sub
 
     Public Function GetMessage(category As String, key As String, Optional [default] As String = "") As TranslatedString
@@ -221,16 +221,18 @@ Public NotInheritable Class Language
     ''' </summary>
     ''' <param name="fileItem">The fileItem containing the path directing to the language file.</param>
     Public Shared Function Load(fileItem As FileItem) As Language
-        Dim obj As New Language(fileItem)
         ' The result comes straight from the JSON file. FileItem is JsonIgnore'd, so it is not
-        ' read from the file.
-        Return FW.IO.File.Serializer.LoadJson(Of Language)(fileItem.PathAndFilename, FW.IO.File.Serializer.SerializerOptions.None)
+        ' read from the file and is set here instead.
+        Dim obj As Language = FW.IO.File.Serializer.LoadJson(Of Language)(fileItem.PathAndFilename, FW.IO.File.Serializer.SerializerOptions.None)
+        If obj IsNot Nothing Then obj._FileItem = fileItem
+        Return obj
     End Function
 
     Public Shared Function Load(fileName As String) As Language
         Dim fi As New FileItem(fileName)
-        Dim obj As New Language(fi)
-        Return FW.IO.File.Serializer.LoadJson(Of Language)(fileName, FW.IO.File.Serializer.SerializerOptions.None)
+        Dim obj As Language = FW.IO.File.Serializer.LoadJson(Of Language)(fileName, FW.IO.File.Serializer.SerializerOptions.None)
+        If obj IsNot Nothing Then obj._FileItem = fi
+        Return obj
     End Function
 
 
