@@ -99,7 +99,7 @@ Namespace AppFramework
 
       Try
 
-        Dim fileReader As System.IO.TextReader = System.IO.File.OpenText(fileName)
+        Using fileReader As System.IO.TextReader = System.IO.File.OpenText(fileName)
 
         While fileReader.Peek <> -1
 
@@ -123,7 +123,7 @@ Namespace AppFramework
           End If
         End While
 
-        fileReader.Close()
+        End Using
 
       Catch ex As Exception
 
@@ -151,14 +151,14 @@ Namespace AppFramework
         ' parses the text back with the current culture.
         builder.Append(entry.Time.ToString("yyyy/MM/dd HH:mm:ss"))
         builder.Append(vbTab)
-        ' Replacing tabs and CR LF pairs keeps each entry on one line with exactly four fields.
-        builder.Append(If(entry.Category IsNot Nothing, entry.Category.Replace(vbTab, "\t").Replace(vbCrLf, "\n"), ""))
+        ' Replacing tabs, CR LF pairs and lone line feeds keeps each entry on one line with exactly four fields.
+        builder.Append(If(entry.Category IsNot Nothing, entry.Category.Replace(vbTab, "\t").Replace(vbCrLf, "\n").Replace(vbLf, "\n"), ""))
         builder.Append(vbTab)
         ' The level is written only for non-empty text; blank entries get an empty level, which
         ' Load cannot parse.
         builder.Append(If(entry.Text.IsNotEmpty, entry.Level.ToString(), ""))
         builder.Append(vbTab)
-        builder.AppendLine(If(entry.Text.IsNotEmpty, entry.Text.Replace(vbTab, "\t").Replace(vbCrLf, "\n"), ""))
+        builder.AppendLine(If(entry.Text.IsNotEmpty, entry.Text.Replace(vbTab, "\t").Replace(vbCrLf, "\n").Replace(vbLf, "\n"), ""))
       Next
 
       ' Now begin writing the output file.
