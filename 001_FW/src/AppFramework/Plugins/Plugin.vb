@@ -111,11 +111,15 @@ Namespace AppFramework.Plugins
       ' "\Plugins\Tools.dll". A Nothing path gives Nothing here, not the empty default, and
       ' invalid path characters throw ArgumentException.
       _FileName = System.IO.Path.GetFileName(path)
-      ' Only Guid, Version and Name are copied from the attribute. Category, settings type,
-      ' UserCanDisable and UserVisible keep their initial values: empty, Nothing, False and False.
+      ' Guid, Version, Name, Category, settings type, UserCanDisable and UserVisible are copied
+      ' from the attribute.
       _Guid = attribute.Guid
       _Version = attribute.Version
       _Name = attribute.Name
+      _category = attribute.Category
+      _settingsType = attribute.SettingsType
+      _UserCanDisable = attribute.UserCanDisable
+      _UserVisible = attribute.UserVisible
 
     End Sub
 
@@ -359,7 +363,7 @@ Namespace AppFramework.Plugins
      Browsable(True)>
     Public ReadOnly Property UserCanDisable() As Boolean
       Get
-        ' The field starts False and no constructor shown assigns it. DefaultValue(True) is only
+        ' The field starts False and only the attribute constructor assigns it. DefaultValue(True) is only
         ' metadata for designers and does not set the value.
         Return _UserCanDisable
       End Get
@@ -378,8 +382,8 @@ Namespace AppFramework.Plugins
      Browsable(True)>
     Public ReadOnly Property UserVisible() As Boolean
       Get
-        ' Like UserCanDisable, this starts False whatever the attribute says, because neither
-        ' constructor copies the attribute's UserVisible.
+        ' Like UserCanDisable, this starts False and only the attribute constructor copies the
+        ' attribute's UserVisible.
         Return _UserVisible
       End Get
     End Property
