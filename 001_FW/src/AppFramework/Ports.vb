@@ -116,7 +116,12 @@ Namespace AppFramework
 			If _Name.IsEmpty(True) Then Throw New ArgumentNullException("Name", String.Format("The {0} property needs to be set before starting.", NameOf(Name)))
 
 			' A background thread cannot keep the process alive, and WaitForConnection blocks it.
-			' Each call to Start creates a new thread and pipe.
+			' Each call to Start stops any previous server, then creates a new thread and pipe.
+			[Stop]()
+			' A max instance count of -1 means the maximum allowed instances. The pipe is created
+			' before the worker thread starts, so IsListening is True when Start returns.
+			_pipeServer = New NamedPipeServerStream(_Name, PipeDirection.InOut, -1, PipeTransmissionMode.Message, PipeOptions.None)
+			_IsListening = True
 			_pipeServerThread = New Threading.Thread(AddressOf doStart) With {
 				.Name = "IPC Server",
 				.IsBackground = True,
@@ -126,11 +131,6 @@ Namespace AppFramework
 		End Sub
 
 		Private Sub doStart()
-
-			' A max instance count of -1 means the maximum allowed instances. The pipe is created
-			' on the worker thread, so Start returns before IsListening turns True.
-			_pipeServer = New NamedPipeServerStream(_Name, PipeDirection.InOut, -1, PipeTransmissionMode.Message, PipeOptions.None)
-			_IsListening = True
 
 			' Exceptions are swallowed, for example when Stop disposes the pipe while it is still
 			' waiting for a client.
@@ -162,8 +162,11 @@ Namespace AppFramework
 				If Not pipeClient.IsConnected Then Return False
 
 				Dim clientString = New StreamString(pipeClient)
-				MsgBox(clientString.ReadString())
-				If clientString.ReadString() = "I am the one true server!" Then
+				Dim greeting As String = clientString.ReadString()
+				MsgBox(greeting)
+				If greeting = "I am the one true server!" Then
+					clientString.WriteString(message)
+					Return True
 				End If
 			End Using
 			Return False
@@ -260,10 +263,10 @@ Namespace AppFramework
 				' Big-endian split: 300 becomes 1 and 44.
 				ioStream.WriteByte(CByte((len \ 256)))
 				ioStream.WriteByte(CByte(len Mod 256))
-				ioStream.Write(outBuffer, 0, outBuffer.Length)
+				ioStream.Write(outBuffer, 0, len)
 				ioStream.Flush()
 				' The count includes the 2-byte prefix: "hello" is 10 bytes, so 12 are returned.
-				Return outBuffer.Length + 2
+				Return len + 2
 			End Function
 #End Region
 
