@@ -86,7 +86,7 @@ Namespace AppFramework.Settings
       If _SaveLocationsInRegistry = False Then Return False
       _parent.AddLogEntryIfEnabled("Adding locational keys to registry.", Logging.LogLevel.Debug, Nothing)
 
-      Dim reg As Microsoft.Win32.RegistryKey
+      Dim reg As Microsoft.Win32.RegistryKey = Nothing
       ' Without forceUpdate, an existing top-level application key counts as done and nothing is
       ' rewritten, even if the stored paths are stale.
       If forceUpdate = False Then
@@ -108,11 +108,15 @@ Namespace AppFramework.Settings
         _parent.AddLogEntryIfEnabled(String.Format("  Added SOFTWARE\{0}.", _parent._settings.Application.Name), Logging.LogLevel.Debug, Nothing)
         ' reg is reassigned to each nested subkey in turn, so the values below land on
         ' AppFramework and then on Locations.
-        reg = reg.CreateSubKey("AppFramework")
+        Dim parentKey As Microsoft.Win32.RegistryKey = reg
+        reg = parentKey.CreateSubKey("AppFramework")
+        parentKey.Close()
         reg.SetValue("Version", System.Reflection.Assembly.GetExecutingAssembly().GetName().Version.ToString)
         _parent.AddLogEntryIfEnabled(String.Format("  Added {0}\AppFramework.", _parent._settings.Application.Name), Logging.LogLevel.Debug, Nothing)
 
-        reg = reg.CreateSubKey("Locations")
+        parentKey = reg
+        reg = parentKey.CreateSubKey("Locations")
+        parentKey.Close()
         _parent.AddLogEntryIfEnabled(String.Format("  Added {0}\AppFramework\Locations.", _parent._settings.Application.Name), Logging.LogLevel.Debug, Nothing)
         reg.SetValue("App", _parent._locations.Path.Application, Microsoft.Win32.RegistryValueKind.String)
         reg.SetValue("AppData", _parent._locations.Path.ApplicationData, Microsoft.Win32.RegistryValueKind.String)
@@ -122,6 +126,7 @@ Namespace AppFramework.Settings
 
       Catch ex As Exception
         _parent.AddLogEntryIfEnabled(String.Format("Error accessing registry: {0}", ex.Message), Logging.LogLevel.Debug, Nothing)
+        If reg IsNot Nothing Then reg.Close()
         Return False
       End Try
 
@@ -251,6 +256,8 @@ Namespace AppFramework.Settings
       Dim dst As String = System.IO.Path.Combine(_Path._application, "Settings")
       If IO.Directory.Copy(_Path._applicationData, dst).Item1 = False Then Return FileResult.CopyFailure
 
+      If deleteOriginal Then _Path._applicationData.DeleteDirectoryFromDisk(True, False)
+
       _parent.SetupPaths(True)
 
       Return FileResult.OK
@@ -275,7 +282,7 @@ Namespace AppFramework.Settings
       If IO.Directory.Copy(_Path._applicationData, dst).Item1 = False Then Return FileResult.CopyFailure
 
       ' The result of deleting the source is ignored. The method still reports OK.
-      _Path._applicationData.DeleteDirectoryFromDisk(True, False)
+      If deleteOriginal Then _Path._applicationData.DeleteDirectoryFromDisk(True, False)
 
       _parent.SetupPaths(True)
       Return FileResult.OK
