@@ -28,6 +28,13 @@ Public Class MostRecentlyUsedColorsSettings
     End Function
 
 
+    <EditorBrowsable(EditorBrowsableState.Advanced)>
+    <Browsable(False)>
+    Public Function ShouldSerializeItems() As Boolean
+        Return ShouldSerializeColors()
+    End Function
+
+
     Public Sub New()
         Items = New List(Of MruColor)
     End Sub
