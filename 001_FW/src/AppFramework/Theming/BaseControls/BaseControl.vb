@@ -227,11 +227,11 @@ Namespace AppFramework.Theming.BaseControls
 
                 Dim axControl As Control = CType(control, Control)
 
-                If Not axControl.BackColor.ToArgb.Equals(Me.BackColor) Then
+                If Not axControl.BackColor.ToArgb.Equals(Me.BackColor.ToArgb) Then
                     axControl.BackColor = Me.BackColor
                 End If
 
-                If Not axControl.ForeColor.ToArgb.Equals(Me.ForeColor) Then
+                If Not axControl.ForeColor.ToArgb.Equals(Me.ForeColor.ToArgb) Then
                     axControl.ForeColor = Me.ForeColor
                 End If
 
