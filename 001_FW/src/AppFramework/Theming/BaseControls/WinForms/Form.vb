@@ -21,7 +21,7 @@ Namespace AppFramework.Theming.BaseControls.WinForms
         End Sub
 
         <Category("Appearance (Form)")>
-        <DefaultValue(1.0F)>
+        <DefaultValue(1.0R)>
         <Description("")>
         <Browsable(True)>
         <XmlAttribute>
