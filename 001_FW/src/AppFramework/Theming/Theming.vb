@@ -273,8 +273,8 @@ Namespace AppFramework.Theming
             Me, fileName, FW.IO.File.Serializer.SerializerOptions.None)
       ' A failed save keeps the previous FileName.
       If success.Item1 Then _fileName = fileName
-      ' The error element is always Nothing here, so only the success flag carries information.
-      Return New Global.System.ValueTuple(Of Boolean, String)(success.Item1, Nothing)
+      ' The error element carries the serializer's message when the save fails.
+      Return New Global.System.ValueTuple(Of Boolean, String)(success.Item1, success.Item2)
     End Function
 
     ''' <summary>
