@@ -213,7 +213,7 @@ Public Class ColumnEditor
 	''' property must already be set.
 	''' </summary>
 	Public Sub Save()
-		If Not Me.preventSaving Then
+		If Not Me.preventSaving AndAlso Not String.IsNullOrEmpty(Me._filename) Then
 			Me.Save(Me._filename)
 		End If
 	End Sub
@@ -252,6 +252,9 @@ Public Class ColumnEditor
 	''' <returns>The dialog result from the form, either OK or Cancel.</returns>
 	Public Function ShowDialog(ByVal parentForm As Form) As DialogResult
 		' A new form is built on every call; the field keeps only the latest one.
+		If Me.columnEditorForm IsNot Nothing Then
+			Me.columnEditorForm.Dispose()
+		End If
 		Me.columnEditorForm = New ColumnEditorForm(Me)
 		Return Me.columnEditorForm.ShowDialog(parentForm)
 	End Function
@@ -342,8 +345,8 @@ Public Class ColumnEditor
 			Next
 			If foundmovingColumn Then
 				' NewDisplayIndex counts visible headers, while Columns also holds hidden
-				' entries.
-				Me.Columns.Insert(e.NewDisplayIndex, movingColumn)
+				' entries, so it is mapped to a position in the full list.
+				Me.Columns.Insert(Me.FullIndexFromDisplayIndex(e.NewDisplayIndex), movingColumn)
 				Me.Save()
 			End If
 		End If
@@ -403,6 +406,23 @@ Public Class ColumnEditor
 	End Sub
 
 #Region "Private Methods"
+
+	''' <summary>
+	''' Converts an index among visible columns to an index within <see cref="Columns" />.
+	''' </summary>
+	Private Function FullIndexFromDisplayIndex(ByVal displayIndex As Integer) As Integer
+		Dim visibleCount As Integer
+		For i As Integer = 0 To Me.Columns.Count - 1
+			If Me.Columns(i).Visible Then
+				If visibleCount = displayIndex Then
+					Return i
+				End If
+				visibleCount += 1
+			End If
+		Next
+
+		Return Me.Columns.Count
+	End Function
 
 	''' <summary>
 	''' Adds custom data to the columns that were created by scanning the listview.
@@ -495,6 +515,10 @@ Public Class ColumnEditor
 				If Me._handlersAddedColumnReordered Then
 					RemoveHandler Me._listView.ColumnReordered, AddressOf Me.ColumnReorderedEvent
 				End If
+			End If
+			If Me.columnEditorForm IsNot Nothing Then
+				Me.columnEditorForm.Dispose()
+				Me.columnEditorForm = Nothing
 			End If
 		End If
 
