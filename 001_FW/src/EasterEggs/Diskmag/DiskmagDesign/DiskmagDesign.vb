@@ -197,7 +197,7 @@ Public Class BackgroundDesign
     <Category("")>
     <Description("")>
     <Browsable(True)>
-    <DefaultValue(GetType(Color), "0,0,0,0")>
+    <DefaultValue(GetType(Color), "Black")>
     Public Property BackgroundStartColor As Color
         Get
             Return _backgroundStartColor
