@@ -23,8 +23,8 @@ Namespace ExtensionMethods
 #Region " Visibility "
 
     ''' <summary>
-    ''' This is one timer shared by the whole module. Its Tag holds the single control being shown,
-    ''' so only one control is tracked at a time.
+    ''' This holds the most recently started timer. Each call creates its own timer whose Tag holds
+    ''' the control being shown, so several controls can be tracked at a time.
     ''' </summary>
     Private tmrVisibility As Timer
 
@@ -176,10 +176,14 @@ Namespace ExtensionMethods
       If ctrl.IsNotAvailable Then Throw New ArgumentNullException(NameOf(ctrl), "Control is null (Nothing in Visual Basic) or is disposed.")
       If duration < 1 Then Throw New ArgumentOutOfRangeException(NameOf(duration), "Duration must be a positive integer.")
 
-      ' The timer is created on first use.
-      If tmrVisibility Is Nothing Then
-        tmrVisibility = New Timer
+      ' The timer must be created on the control's own thread, which runs a message loop.
+      If ctrl.InvokeRequired Then
+        ctrl.BeginInvoke(DirectCast(Sub() VisibleForDuration(ctrl, duration), MethodInvoker))
+        Return
       End If
+
+      ' A new timer is created for each call.
+      tmrVisibility = New Timer
 
       tmrVisibility.Interval = duration
       tmrVisibility.Tag = ctrl
@@ -201,8 +205,9 @@ Namespace ExtensionMethods
     ''' </summary>
     Private Sub tmrVisibility_Tick(sender As Object, e As EventArgs)
       ' The timer is disabled first so the hide runs once per start.
-      tmrVisibility.Enabled = False
-      Dim ctrl As Control = DirectCast(tmrVisibility.Tag, Control)
+      Dim tmr As Timer = DirectCast(sender, Timer)
+      tmr.Enabled = False
+      Dim ctrl As Control = DirectCast(tmr.Tag, Control)
 
       If ctrl.InvokeRequired Then
         ctrl.BeginInvoke(DirectCast(Sub() If ctrl.Visible Then ctrl.Visible = False, MethodInvoker))
@@ -210,8 +215,8 @@ Namespace ExtensionMethods
         If ctrl.Visible Then ctrl.Visible = False
       End If
 
-      RemoveHandler tmrVisibility.Tick, AddressOf tmrVisibility_Tick
-      tmrVisibility.Dispose()
+      RemoveHandler tmr.Tick, AddressOf tmrVisibility_Tick
+      tmr.Dispose()
     End Sub
 
     ''' <summary>
