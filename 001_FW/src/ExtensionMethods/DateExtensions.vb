@@ -20,6 +20,7 @@ Namespace ExtensionMethods
     ''' </summary>
     Private secondsTimeSpan As TimeSpan
     Private timeSpans As Dictionary(Of Integer, TimeSpan)
+    Private ReadOnly timeSpansLock As New Object
 
 #End Region
 
@@ -30,10 +31,12 @@ Namespace ExtensionMethods
     ''' </summary>
     ''' <remarks></remarks>
     Friend Sub CleanUpDateExtensions()
-      If timeSpans IsNot Nothing Then
-        secondsTimeSpan = Nothing
-        timeSpans.Clear()
-      End If
+      SyncLock timeSpansLock
+        If timeSpans IsNot Nothing Then
+          secondsTimeSpan = Nothing
+          timeSpans = Nothing
+        End If
+      End SyncLock
     End Sub
 
     ''' <summary>
@@ -101,13 +104,20 @@ Namespace ExtensionMethods
     Public Function ToRelativeTimeString(value As Date) As String
 
       ' Each threshold below is inclusive, checked from the smallest upward.
-      If timeSpans Is Nothing Then
-        timeSpans = New Dictionary(Of Integer, TimeSpan)
-        secondsTimeSpan = TimeSpan.FromSeconds(60)
-        timeSpans.Add(60, TimeSpan.FromMinutes(60))
-        timeSpans.Add(24, TimeSpan.FromHours(24))
-        timeSpans.Add(30, TimeSpan.FromDays(30))
-        timeSpans.Add(365, TimeSpan.FromDays(365))
+      Dim spans = timeSpans
+      If spans Is Nothing Then
+        SyncLock timeSpansLock
+          If timeSpans Is Nothing Then
+            Dim created = New Dictionary(Of Integer, TimeSpan)
+            secondsTimeSpan = TimeSpan.FromSeconds(60)
+            created.Add(60, TimeSpan.FromMinutes(60))
+            created.Add(24, TimeSpan.FromHours(24))
+            created.Add(30, TimeSpan.FromDays(30))
+            created.Add(365, TimeSpan.FromDays(365))
+            timeSpans = created
+          End If
+          spans = timeSpans
+        End SyncLock
       End If
 
       ' A future value gives a negative span, which falls into the first branch.
@@ -117,13 +127,13 @@ Namespace ExtensionMethods
         ' Each branch reports a component such as Seconds, Minutes or Hours, not a total. For
         ' example, 90 minutes passes the 60-minute test, and Hours = 1 gives "an hour ago".
         Return If(time.Seconds > 1, String.Format("{0} seconds ago", time.Seconds.ToString), "a second ago")
-      ElseIf time <= timeSpans(60) Then
+      ElseIf time <= spans(60) Then
         Return If(time.Minutes > 1, String.Format("{0} minutes ago", time.Minutes.ToString), "a minute ago")
-      ElseIf time <= timeSpans(24) Then
+      ElseIf time <= spans(24) Then
         Return If(time.Hours > 1, String.Format("{0} hours ago", time.Hours.ToString), "an hour ago")
-      ElseIf time <= timeSpans(30) Then
+      ElseIf time <= spans(30) Then
         Return If(time.Days > 1, String.Format("{0} days ago", time.Days.ToString), "a day ago")
-      ElseIf time <= timeSpans(365) Then
+      ElseIf time <= spans(365) Then
         ' Months are counted as 30 days, so 75 days gives 75 \ 30 = "2 months ago".
         Return If(time.Days > 30, String.Format("{0} months ago", (time.Days \ 30).ToString), "a month ago")
       Else
