@@ -105,8 +105,9 @@ Namespace ExtensionMethods
                 If Not margin.Bottom = Nothing Then y -= margin.Bottom
             End If
 
-            ' Set form's location to our computed X and Y location.
-            form.Location = New Point(x, y) : Exit Sub
+            ' Set form's location to our computed X and Y location, offset by the working area's origin.
+            Dim workingArea As Rectangle = Screen.FromHandle(form.Handle).WorkingArea
+            form.Location = New Point(workingArea.X + x, workingArea.Y + y) : Exit Sub
         End Sub
 
         ''' <summary>
@@ -253,18 +254,17 @@ Namespace ExtensionMethods
 
             Dim newLeft As Integer = form.Left
             Dim newTop As Integer = form.Top
-            ' The clamp compares the form's Left and Top with the working area's width and height
-            ' only, so the allowed range runs from 0 up to those sizes.
-            Dim screenWidth As Integer = Screen.GetWorkingArea(form).Width
-            Dim screenHeight As Integer = Screen.GetWorkingArea(form).Height
+            ' The clamp compares the form's edges with those of the working area, so the allowed
+            ' range runs from the working area's Left and Top up to its Right and Bottom.
+            Dim workingArea As Rectangle = Screen.GetWorkingArea(form)
 
-            If form.Left < 0 Then newLeft = 0
-            If form.Top < 0 Then newTop = 0
+            If form.Left < workingArea.Left Then newLeft = workingArea.Left
+            If form.Top < workingArea.Top Then newTop = workingArea.Top
 
-            ' This test runs after the negative check and overrides it. A form 1400 wide in a
-            ' working area 1280 wide ends at Left -120.
-            If form.Left + form.Width > screenWidth Then newLeft = screenWidth - form.Width
-            If form.Top + form.Height > screenHeight Then newTop = screenHeight - form.Height
+            ' This test runs after the left/top check and overrides it. A form 1400 wide in a
+            ' working area 1280 wide starting at X 0 ends at Left -120.
+            If form.Left + form.Width > workingArea.Right Then newLeft = workingArea.Right - form.Width
+            If form.Top + form.Height > workingArea.Bottom Then newTop = workingArea.Bottom - form.Height
 
             ' Location is set only when at least one coordinate changed.
             If Not newLeft = form.Left Or Not newTop = form.Top Then form.Location = New Point(newLeft, newTop) : Exit Sub
@@ -284,14 +284,13 @@ Namespace ExtensionMethods
             Dim newTop As Integer = form.Top
             ' GetBounds takes the screen that contains the form's top-left point, and uses that
             ' screen's full bounds, including areas such as the taskbar.
-            Dim screenWidth As Integer = Screen.GetBounds(form.Location).Width
-            Dim screenHeight As Integer = Screen.GetBounds(form.Location).Height
+            Dim screenBounds As Rectangle = Screen.GetBounds(form.Location)
 
-            If form.Left < 0 Then newLeft = 0
-            If form.Top < 0 Then newTop = 0
+            If form.Left < screenBounds.Left Then newLeft = screenBounds.Left
+            If form.Top < screenBounds.Top Then newTop = screenBounds.Top
 
-            If form.Left + form.Width > screenWidth Then newLeft = screenWidth - form.Width
-            If form.Top + form.Height > screenHeight Then newTop = screenHeight - form.Height
+            If form.Left + form.Width > screenBounds.Right Then newLeft = screenBounds.Right - form.Width
+            If form.Top + form.Height > screenBounds.Bottom Then newTop = screenBounds.Bottom - form.Height
 
             If Not newLeft = form.Left Or Not newTop = form.Top Then form.Location = New Point(newLeft, newTop) : Exit Sub
         End Sub
@@ -379,7 +378,7 @@ Namespace ExtensionMethods
             Dim winImage As New Bitmap(bounds.Width, bounds.Height)
 
             Using grab As Graphics = Graphics.FromImage(winImage)
-                grab.CopyFromScreen(topLeftPointOnScreenDiffToForm, Point.Empty, bounds.Size)
+                grab.CopyFromScreen(bounds.Location, Point.Empty, bounds.Size)
             End Using
 
             ' Copy generated image to clipboard; if specified.
@@ -438,9 +437,9 @@ Namespace ExtensionMethods
             Dim screenHeight As Integer = If(ignoreWorkingArea, currentScreen.Bounds.Height, currentScreen.WorkingArea.Height)
 
             ' A working area 1920 wide and a form 801 wide give 559.5, which CInt rounds to 560.
-            ' The result is measured from (0, 0), not from the screen's own origin.
-            Dim x As Integer = CInt((screenWidth / 2) - (form.Width / 2))
-            Dim y As Integer = CInt((screenHeight / 2) - (form.Height / 2))
+            ' The result is then offset by the screen's own origin.
+            Dim x As Integer = If(ignoreWorkingArea, currentScreen.Bounds.X, currentScreen.WorkingArea.X) + CInt((screenWidth / 2) - (form.Width / 2))
+            Dim y As Integer = If(ignoreWorkingArea, currentScreen.Bounds.Y, currentScreen.WorkingArea.Y) + CInt((screenHeight / 2) - (form.Height / 2))
 
             form.Location = New Point(x, y)
         End Sub
@@ -633,14 +632,16 @@ Namespace ExtensionMethods
             ' Nothing compares as 0 here, so a zero or negative delay closes the form right away.
             If closeDelay > Nothing Then
 
-                ' The target form and the timer live in module fields, so only one delayed close
-                ' can be pending at a time. A second call before the first one fires replaces
-                ' both, and the first form is not closed.
-                FormExtensions.closeAsync_Form = form
+                ' Each delayed close has its own timer and form, so several can be pending at
+                ' once. The timer fires once and is disposed when it does.
                 ' The interval is in milliseconds. Elapsed is raised on a thread-pool thread,
                 ' which is why the handler goes through UiThread_Perform.
-                FormExtensions.tmrClose = New Timers.Timer(closeDelay)
-                FormExtensions.tmrClose.Start() : Return
+                Dim closeTimer As New Timers.Timer(closeDelay) With {.AutoReset = False}
+                AddHandler closeTimer.Elapsed, Sub(sender As Object, e As Timers.ElapsedEventArgs)
+                                                   closeTimer.Dispose()
+                                                   If Not form.IsNotAvailable Then UiThread_Perform(form, UiThreadAction.Close)
+                                               End Sub
+                closeTimer.Start() : Return
 
             Else
                 UiThread_Perform(form, UiThreadAction.Close) : Return
@@ -666,7 +667,7 @@ Namespace ExtensionMethods
         End Sub
 
         ''' <summary>
-        ''' Keeps a reference to the last form given a delay until a later delayed call replaces it.
+        ''' Read by tmrClose_Elapsed. CloseAsync keeps the form of each delayed close with its own timer.
         ''' </summary>
         Private closeAsync_Form As Form
 
@@ -753,7 +754,7 @@ Namespace ExtensionMethods
             If runAfterDuration > Int32.MaxValue Then runAfterDuration = Int32.MaxValue - 1
 
             ' Get the scheduler for this control per thread-safety.
-            Dim scheduler As TaskScheduler = ctrl.Invoke(Function() TaskScheduler.FromCurrentSynchronizationContext)
+            Dim scheduler As TaskScheduler = If(ctrl.InvokeRequired, CType(ctrl.Invoke(Function() TaskScheduler.FromCurrentSynchronizationContext), TaskScheduler), TaskScheduler.FromCurrentSynchronizationContext)
 
             ' Delay the specified amount of time then run the action immediately in the specified form thread.
             Dim delayTask As Task = Task.Delay(runAfterDuration)
@@ -885,7 +886,7 @@ Namespace ExtensionMethods
                                            ByVal action As Action(Of Task))
             ' Run the action immediately in the current thread.
             System.Threading.Tasks.Task.Delay(runAfterDuration). _
-                ContinueWith(action, System.Threading.Tasks.TaskScheduler.Current)
+                ContinueWith(action, If(System.Threading.SynchronizationContext.Current IsNot Nothing, System.Threading.Tasks.TaskScheduler.FromCurrentSynchronizationContext, System.Threading.Tasks.TaskScheduler.Current))
         End Sub
 
 #End Region
