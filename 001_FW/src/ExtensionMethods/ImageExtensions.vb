@@ -100,9 +100,21 @@ Namespace ExtensionMethods
         <Extension()>
         Public Function ToIcon(ByVal image As Image) As Icon
             ' Nothing returns Nothing instead of throwing. Icon.FromHandle does not take ownership
-            ' of the HICON that GetHicon creates. Disposing the returned Icon therefore leaves the
-            ' native handle alive until DestroyIcon is called on it.
-            Return If(image Is Nothing, Nothing, Icon.FromHandle(CType(image, Bitmap).GetHicon))
+            ' of the HICON that GetHicon creates, so a clone that owns its own handle is returned
+            ' and the temporary HICON is released with DestroyIcon.
+            If image Is Nothing Then Return Nothing
+            Dim hIcon As IntPtr = CType(image, Bitmap).GetHicon
+            Try
+                Using tempIcon As Icon = Icon.FromHandle(hIcon)
+                    Return CType(tempIcon.Clone(), Icon)
+                End Using
+            Finally
+                DestroyIcon(hIcon)
+            End Try
+        End Function
+
+        <DllImport("user32.dll", SetLastError:=True)>
+        Private Function DestroyIcon(ByVal hIcon As IntPtr) As <MarshalAs(UnmanagedType.Bool)> Boolean
         End Function
 
 #End Region
@@ -195,7 +207,7 @@ Namespace ExtensionMethods
                     .CompositingQuality = compositingQuality
                     .InterpolationMode = interpolationMode
                     .SmoothingMode = smoothingMode
-                    Dim rotationMatrix As New Drawing2D.Matrix()
+                    Using rotationMatrix As New Drawing2D.Matrix()
                     ' Rotating about the centre keeps the picture centred. For a 100 x 60 bitmap
                     ' the pivot is (50, 30).
                     rotationMatrix.RotateAt(angle:=degrees, point:=New PointF(x:=bitmap.Width / 2.0F, y:=bitmap.Height / 2.0F))
@@ -205,6 +217,7 @@ Namespace ExtensionMethods
                     ' Passing width and height draws the source at its pixel size. DrawImage with
                     ' only a position would scale by the image's DPI relative to the target.
                     .DrawImage(image:=bitmap, x:=0, y:=0, width:=bitmap.Width, height:=bitmap.Height)
+                    End Using
                 End With
             End Using
 
