@@ -25,7 +25,7 @@ Namespace ExtensionMethods
 
                 Me.Width = columnHeader.Width
 
-                If StringExtensions.IsEmpty(columnHeader.Name, True) AndAlso StringExtensions.IsEmpty(columnHeader.Tag.ToString, True) Then
+                If StringExtensions.IsEmpty(columnHeader.Name, True) AndAlso (columnHeader.Tag Is Nothing OrElse StringExtensions.IsEmpty(columnHeader.Tag.ToString, True)) Then
                     Throw New ArgumentNullException(paramName:=NameOf(ColumnHeaderMetric.Name),
                                                     message:=String.Format("{0} cannot be null (Nothing in Visual Basic) or empty otherwise it cannot be persisted. The WinForms designer doesn't seem to set the Name property correctly, so you can either set it in-code or set it using the Tag property and this method will use it instead.",
                                                     NameOf(ColumnHeaderMetric.Name)))
