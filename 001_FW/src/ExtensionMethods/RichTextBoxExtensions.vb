@@ -96,9 +96,9 @@ Public Module RichTextBoxExtensions
             If Not backColor.Equals(Color.Empty) Then
                 richTextBox.SelectionBackColor = backColor
             End If
-            ' style.Equals(Nothing) compares against FontStyle.Regular (0). A Regular request
-            ' therefore never changes the font, and whatever style is current carries on.
-            If Not style.Equals(Nothing) AndAlso
+            ' The font changes only when the requested style, Regular included, differs from the
+            ' current one.
+            If richTextBox.SelectionFont IsNot Nothing AndAlso
                Not richTextBox.SelectionFont.Style = style Then
                 ' The key combines face name, size and style, for example "name,9,Bold". The size
                 ' text follows the current culture.
@@ -133,23 +133,19 @@ Public Module RichTextBoxExtensions
     Public Sub EditLastLine(ByVal richTextBox As RichTextBox, ByVal text As String)
         ' Positions come from Text, which is plain text.
         Dim rtf As String = richTextBox.Text
-        Dim lastLine As Integer = rtf.LastIndexOf(vbLf, StringComparison.OrdinalIgnoreCase)
+        ' The last line starts after the final line feed, or at the start when there is none.
+        Dim lastLine As Integer = rtf.LastIndexOf(vbLf, StringComparison.OrdinalIgnoreCase) + 1
         Dim range As Integer = (rtf.Length - lastLine)
-        If range > 5 Then
-            ' The selection starts at the line feed itself, so the break before the last line is
-            ' removed along with the line.
-            richTextBox.SelectionStart = lastLine
-            richTextBox.SelectionLength = range
-            richTextBox.SelectedText = ""
-        End If
+        ' The break before the last line is kept, and the line itself is replaced with text.
+        richTextBox.SelectionStart = lastLine
+        richTextBox.SelectionLength = range
+        richTextBox.SelectedText = text
     End Sub
 
     <Extension()>
     Public Sub AddToLastLine(ByVal richTextBox As RichTextBox, ByVal text As String, Optional ByVal embolden As Boolean = False)
-        ' Replaces the font of the whole box, not just the appended text, and creates a new Font
-        ' on every call.
-        richTextBox.Font = New Font(richTextBox.Font.Name, richTextBox.Font.Size, If(embolden, FontStyle.Bold, FontStyle.Regular))
-        richTextBox.AppendText(text)
+        ' Styles only the appended text, using the fonts cached by Add.
+        richTextBox.Add(text, If(embolden, FontStyle.Bold, FontStyle.Regular))
         richTextBox.SelectionStart = richTextBox.Text.Length
     End Sub
 
