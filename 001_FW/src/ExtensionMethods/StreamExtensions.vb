@@ -26,9 +26,10 @@ Public Module StreamExtensions
                 Loop
             End Using
         Catch ex As Exception
+            Throw
         End Try
-        ' Reached only when Read or Write throws. The exception is swallowed and the caller gets
-        ' Nothing.
+        ' Not reached: the loop returns at the end of the stream, and an exception from Read or
+        ' Write is passed on to the caller.
         Return Nothing
     End Function
 
