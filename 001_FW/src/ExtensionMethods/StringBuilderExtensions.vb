@@ -34,7 +34,9 @@ Public Module StringBuilderExtensions
             ' of 10 characters with length 2 and startIndex 1 gives index 7, returning characters
             ' 1 through 7.
             Dim index As Integer = value.Length - length - startIndex
-            If index > value.Length Then
+            If index < 0 Then
+                Return String.Empty
+            ElseIf index > value.Length Then
                 Return value.ToString(startIndex, (value.Length - startIndex))
             Else
                 Return value.ToString(startIndex, index)
