@@ -47,7 +47,7 @@ Namespace ExtensionMethods
         ''' <returns>A formatted <see cref="Version"/> representation.</returns>
         <Runtime.CompilerServices.Extension()>
         Public Function TrimZeroesToString(ByVal value As Version) As String
-            If IsEmpty(value) Then
+            If value Is Nothing Then
                 Throw New ArgumentNullException(NameOf(value), String.Format("{0} is null (Nothing in Visual Basic).", NameOf(value)))
             Else
                 Dim formatted As String = value.ToString()
