@@ -182,7 +182,18 @@ Public NotInheritable Class Shell
   Public Shared Function ShowWindowsAbout(ByVal form As Form, ByVal applicationName As String, Optional ByVal otherText As String = Nothing, Optional ByVal image As Bitmap = Nothing) As Boolean
     ' ShellAbout returns nonzero on success. Without an image, IntPtr.Zero is passed and no icon
     ' is shown.
-    Return Win32.Shell32.Shell32.UnsafeNativeMethods.ShellAbout(form.Handle, applicationName, otherText, If(image IsNot Nothing, image.GetHicon(), IntPtr.Zero)) <> 0
+    Dim hIcon As IntPtr = If(image IsNot Nothing, image.GetHicon(), IntPtr.Zero)
+    Try
+      Return Win32.Shell32.Shell32.UnsafeNativeMethods.ShellAbout(form.Handle, applicationName, otherText, hIcon) <> 0
+    Finally
+      If (hIcon <> IntPtr.Zero) Then
+        DestroyIcon(hIcon)
+      End If
+    End Try
+  End Function
+
+  <DllImport("user32.dll", SetLastError:=True)>
+  Private Shared Function DestroyIcon(ByVal hIcon As IntPtr) As <MarshalAs(UnmanagedType.Bool)> Boolean
   End Function
 
   ''' <summary>
@@ -328,6 +339,19 @@ Public NotInheritable Class Shell
 
     End Select
 
+    If (fileClass = ExplorerClass.AllDirectories AndAlso (options And ExplorerShellOptions.FolderBackground) = ExplorerShellOptions.FolderBackground) Then
+      Dim backgroundSubKey As String = String.Format("Directory\Background\shell\{0}", name)
+      If ((options And ExplorerShellOptions.Folder) <> ExplorerShellOptions.Folder) Then
+        subKey = backgroundSubKey
+      Else
+        Using bgKey As RegistryKey = Registry.ClassesRoot.OpenSubKey(backgroundSubKey, RegistryKeyPermissionCheck.ReadSubTree, RegistryRights.ExecuteKey)
+          If (bgKey Is Nothing) Then
+            Return IntegrationType.NotIntegrated
+          End If
+        End Using
+      End If
+    End If
+
     Using key As RegistryKey = Registry.ClassesRoot.OpenSubKey(subKey, RegistryKeyPermissionCheck.ReadSubTree, RegistryRights.ExecuteKey)
 
       ' If the key is absent the entry is not integrated. No exception is raised.
@@ -419,7 +443,9 @@ Public NotInheritable Class Shell
 
           ' A Nothing name sets the unnamed default value of "command", which holds the command
           ' line Explorer runs.
-          sub_key.CreateSubKey("command", RegistryKeyPermissionCheck.ReadWriteSubTree).SetValue(Nothing, keyValue, RegistryValueKind.String)
+          Using commandKey As RegistryKey = sub_key.CreateSubKey("command", RegistryKeyPermissionCheck.ReadWriteSubTree)
+            commandKey.SetValue(Nothing, keyValue, RegistryValueKind.String)
+          End Using
 
           If ((options And ExplorerShellOptions.ShiftKeyRequired) = ExplorerShellOptions.ShiftKeyRequired) Then
             ' The value is empty on purpose. Its presence alone makes the entry appear only with
@@ -461,7 +487,9 @@ Public NotInheritable Class Shell
         ' True opens the new keys writable, the same as the ReadWriteSubTree calls above.
         Using sub_key As RegistryKey = key.CreateSubKey(name, True)
 
-          sub_key.CreateSubKey("command", True).SetValue(Nothing, keyValue, RegistryValueKind.String)
+          Using commandKey As RegistryKey = sub_key.CreateSubKey("command", True)
+            commandKey.SetValue(Nothing, keyValue, RegistryValueKind.String)
+          End Using
 
           If ((options And ExplorerShellOptions.ShiftKeyRequired) = ExplorerShellOptions.ShiftKeyRequired) Then
             sub_key.SetValue("Extended", "", RegistryValueKind.String)
@@ -651,7 +679,7 @@ Public NotInheritable Class Shell
   Public Shared Function ExecuteVerb(ByVal form As Form, ByVal path As String, ByVal verb As Verb) As Boolean
     ' The enum name is upper-cased, so Verb.OpenAs becomes "OPENAS" and Verb.Properties becomes
     ' "PROPERTIES".
-    Return ExecuteVerb(form, path, verb.ToString.ToUpper(System.Globalization.CultureInfo.CurrentUICulture))
+    Return ExecuteVerb(form, path, If(verb = Shell.Verb.Default, Nothing, verb.ToString.ToUpperInvariant()))
   End Function
 
 #End Region
