@@ -298,12 +298,14 @@ Namespace Forms.Common
       ''' Register and Unregister use their own locals.
       ''' </summary>
       Private abd As New APPBARDATA()
+      Private ReadOnly _abdLock As New Object()
 
       ''' <summary>
       ''' Reading Form.Handle creates the window handle if it does not exist yet. Registration
       ''' happens at construction.
       ''' </summary>
       Public Sub New(ByVal form As System.Windows.Forms.Form)
+        _form = form
         _handle = form.Handle
         _size = form.Size
 
@@ -349,9 +351,10 @@ Namespace Forms.Common
           Return _dock
         End Get
         Set(value As DockEdge)
-          ' Setting None removes the registration. Register runs only from the constructors.
+          ' Setting None removes the registration. Setting an edge registers again if needed.
           _dock = value
           If _dock <> DockEdge.None Then
+            Register()
             SetPosition()
           Else
             Unregister()
@@ -404,6 +407,7 @@ Namespace Forms.Common
           _size = _form.Size
         End If
 
+        SyncLock _abdLock
         abd.cbSize = Marshal.SizeOf(abd)
         abd.hWnd = _handle
         ' This cast relies on Left, Top, Right and Bottom being 0 to 3, matching the ABE_ edge
@@ -455,6 +459,7 @@ Namespace Forms.Common
         End Select
 
         FW.Win32.Shell32.Shell32.UnsafeNativeMethods.SHAppBarMessage(ABMsg.ABM_SETPOS, abd)
+        End SyncLock
 
         ' The window move is delayed 100 ms. System.Timers.Timer raises Elapsed on a thread-pool
         ' thread, so MoveWindow runs off the UI thread. Every call creates a new timer.
@@ -472,9 +477,21 @@ Namespace Forms.Common
         Dim timer As System.Timers.Timer = DirectCast(sender, System.Timers.Timer)
         ' Disabling the timer makes the move run only once per SetPosition.
         timer.Enabled = False
+        RemoveHandler timer.Elapsed, AddressOf DoResize
+        timer.Dispose()
+
+        Dim hWnd As IntPtr
+        Dim left, top, width, height As Integer
+        SyncLock _abdLock
+          hWnd = abd.hWnd
+          left = abd.rc.left
+          top = abd.rc.top
+          width = abd.rc.right - abd.rc.left
+          height = abd.rc.bottom - abd.rc.top
+        End SyncLock
 
         ' Width and height come from the agreed rectangle, for example 1920 - 1720 = 200.
-        FW.Win32.User32.UnsafeNativeMethods.MoveWindow(abd.hWnd, abd.rc.left, abd.rc.top, abd.rc.right - abd.rc.left, abd.rc.bottom - abd.rc.top, True)
+        FW.Win32.User32.UnsafeNativeMethods.MoveWindow(hWnd, left, top, width, height, True)
       End Sub
 
 
