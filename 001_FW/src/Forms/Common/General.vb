@@ -22,9 +22,9 @@ Namespace Forms.Common
         Throw (New ArgumentException("e is null (Nothing in Visual Basic).", "e"))
       End If
       Select Case e.KeyCode
-        ' KeyCode excludes modifiers, so a digit key pressed with Shift is also let through.
+        ' KeyCode excludes modifiers, so a digit key pressed with Shift is checked separately.
         Case Keys.NumPad0 To Keys.NumPad9, Keys.D0 To Keys.D9
-          e.SuppressKeyPress = False
+          e.SuppressKeyPress = e.Shift
         ' Editing and navigation keys pass. Every other key, including Tab and Enter, has its
         ' KeyPress suppressed.
         Case Keys.Delete, Keys.Back, Keys.Escape, Keys.Left, Keys.Right, Keys.Up, Keys.Down, Keys.Home, Keys.End
