@@ -82,7 +82,7 @@ Namespace Forms.Common
                 _richTextBoxContextMenu.Items("rtbSelectAll").Enabled = rtb.TextLength > 0
                 _richTextBoxContextMenu.Items("rtbDelete").Enabled = Not rtb.ReadOnly
                 _richTextBoxContextMenu.Items("rtbGoToAddress").Enabled = rtb.SelectedText.Length > 0 AndAlso
-            (rtb.SelectedText.ToLower().StartsWith("http://") OrElse rtb.SelectedText.ToLower().StartsWith("www."))
+            (rtb.SelectedText.ToLower().StartsWith("http://") OrElse rtb.SelectedText.ToLower().StartsWith("https://") OrElse rtb.SelectedText.ToLower().StartsWith("www."))
                 _richTextBoxContextMenu.Items("rtbSearchGoogle").Enabled = rtb.SelectedText.Length > 0
             End If
         End Sub
@@ -309,7 +309,8 @@ Namespace Forms.Common
             ''' </summary>
             Public Sub PopulateMenu()
                 If _items IsNot Nothing AndAlso _items.Count > 0 Then
-                    For Each i As Item In _items
+                    For idx As Integer = _items.Count - 1 To 0 Step -1
+                        Dim i As Item = _items(idx)
                         _parentMenu.DropDownItems.Insert(0, New ToolStripMenuItem(i.Name, Nothing, AddressOf DoItemClick) With {.Tag = i})
                     Next
                     RecalculateItems()
@@ -338,6 +339,8 @@ Namespace Forms.Common
                             ElseIf number = 10 Then
                                 ' The tenth entry uses 0, the last key of the digit row.
                                 mnuItem.ShortcutKeys = _shortcutQualifiers Or Keys.D0
+                            Else
+                                mnuItem.ShortcutKeys = Keys.None
                             End If
                         End If
                     End If
@@ -406,7 +409,7 @@ Namespace Forms.Common
                         ' leaves Name unchanged. Setting File after Name can therefore overwrite
                         ' Name.
                         If _file.IsNotEmpty Then
-                            If _file.Contains("\") Then
+                            If _file.Contains("\") OrElse _file.Contains("/") Then
                                 _name = System.IO.Path.GetFileName(_file)
                             ElseIf _file.Length = 3 Then
                                 _name = _file
