@@ -11,9 +11,9 @@ Namespace Forms.Common
             ' Font creation failures are swallowed and leave the fonts Nothing, which makes
             ' Validate report CanUse False.
             Try
-                _headerFont = New Font("Segoe UI", 24)
-                _bodyFont = New Font("Segoe UI", 10)
-                _footerFont = New Font("Segoe UI", 8)
+                _headerFont = New Font(fontName, 24)
+                _bodyFont = New Font(fontName, 10)
+                _footerFont = New Font(fontName, 8)
             Catch ex As Exception
             End Try
         End Sub
