@@ -74,6 +74,7 @@ Public Class ClipboardMonitor
 
 
     Sub New(ByVal parentForm As Form, ByVal enabled As Boolean)
+        InitializeComponent()
         duplicatePulse = New Pulse With
             {
                 .Interval = 100
@@ -86,7 +87,7 @@ Public Class ClipboardMonitor
     Sub New(ByVal container As IContainer)
         Me.New()
         If container IsNot Nothing Then container.Add(Me)
-        If (Not DesignMode) Then
+        If (Not DesignMode) AndAlso duplicatePulse Is Nothing Then
             duplicatePulse = New Pulse With
             {
                 .Interval = 100
@@ -110,6 +111,8 @@ Public Class ClipboardMonitor
             Return Me._parentForm
         End Get
         Set(ByVal value As Form)
+            Dim wasEnabled As Boolean = Me._enabled
+            If Not DesignMode Then Me.Enabled = False
             Me._parentForm = value
             If Not DesignMode Then
                 ' An existing hook is re-pointed at the new form rather than replaced. Setting
@@ -123,6 +126,7 @@ Public Class ClipboardMonitor
                 ElseIf Me._parentForm IsNot Nothing Then
                     hookedWindow = New NativeWindowClipboardMonitor(Me._parentForm, Me)
                 End If
+                Me.Enabled = wasEnabled
             End If
         End Set
     End Property
@@ -133,8 +137,8 @@ Public Class ClipboardMonitor
             Return Me._enabled
         End Get
         Set(ByVal value As Boolean)
-            ' Without a parent form there is no handle to register, so setting Enabled is silently
-            ' ignored.
+            ' Without a parent form there is no handle to register, so the value is kept and
+            ' applied when ParentForm is set.
             If Me._parentForm IsNot Nothing Then
                 If value Then
                     If Not Me._enabled Then
@@ -150,6 +154,8 @@ Public Class ClipboardMonitor
                         RaiseEvent EnabledChanged(Me, New EnabledChangedEventArgs(Me._enabled))
                     End If
                 End If
+            Else
+                Me._enabled = value
             End If
         End Set
     End Property
@@ -178,6 +184,7 @@ Public Class ClipboardMonitor
             If (disposing AndAlso (components IsNot Nothing)) Then
                 ' On dispose, the clipboard listener is unregistered from the form's handle.
                 If Me._parentForm IsNot Nothing Then FW.Win32.User32.UnsafeNativeMethods.Clipboard.RemoveClipboardFormatListener(Me._parentForm.Handle)
+                If Me.hookedWindow IsNot Nothing Then Me.hookedWindow.ReleaseHandle()
                 If Me.duplicatePulse IsNot Nothing Then Me.duplicatePulse.Dispose()
                 Me.components.Dispose()
             End If
