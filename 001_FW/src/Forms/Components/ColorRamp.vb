@@ -22,6 +22,7 @@ Public Class ColorRamp
 	Private _PlayLimit As Integer = 1
 	Private _playCount As Integer = 1
 	Private _playDirection As PlayDirections = PlayDirections.None
+	Private _stoppedDirection As PlayDirections = PlayDirections.None
 	Private _animationMode As AnimationModes = AnimationModes.Forwards
 
 	<System.Diagnostics.DebuggerStepThrough()>
@@ -237,15 +238,21 @@ Public Class ColorRamp
 		tmrAnimation.Enabled = False
 		If _startColor.Equals(Color.Empty) Then Throw New ArgumentNullException(NameOf(StartColor), String.Format("{0} must equal a color and not Color.Empty.", NameOf(StartColor)))
 		If _endColor.Equals(Color.Empty) Then Throw New ArgumentNullException(NameOf(EndColor), String.Format("{0} must equal a color and not Color.Empty.", NameOf(EndColor)))
-		If _steps <= 0 Then Throw New ArgumentNullException(NameOf(Steps), String.Format("{0} must be a positive integer.", NameOf(Steps)))
+		If _steps <= 0 Then Throw New ArgumentOutOfRangeException(NameOf(Steps), String.Format("{0} must be a positive integer.", NameOf(Steps)))
 		' The list is reused only when its size already matches Steps. Otherwise a new list is
-		' made at that capacity.
+		' made at that capacity. Reused brushes are recoloured in place, so a brush a listener
+		' got from ColorChanging stays usable.
 		If _ramp Is Nothing OrElse _ramp.Count <> _steps Then
 			_ramp = New List(Of Color)(_steps)
+			If _rampBrushes IsNot Nothing Then
+				For Each b As SolidBrush In _rampBrushes
+					b.Dispose()
+				Next
+				_rampBrushes.Clear()
+			End If
 			If _createRampBrushes Then _rampBrushes = New List(Of SolidBrush)(_steps)
 		Else
 			_ramp.Clear()
-			If _rampBrushes IsNot Nothing Then _rampBrushes.Clear()
 		End If
 		' This covers CreateRampBrushes being switched on after a ramp of the right size already
 		' exists.
@@ -265,7 +272,9 @@ Public Class ColorRamp
 			For i As Integer = 0 To Me.Steps - 1
 				Dim c As Color = bmp.GetPixel(i, 0)
 				Me.Ramp.Add(c)
-				If _createRampBrushes Then Me.RampBrushes.Add(New SolidBrush(c))
+				If _createRampBrushes Then
+					If i < Me.RampBrushes.Count Then Me.RampBrushes(i).Color = c Else Me.RampBrushes.Add(New SolidBrush(c))
+				End If
 			Next
 		End Using
 		_rampIndex = 0
@@ -296,8 +305,9 @@ Public Class ColorRamp
 	End Sub
 
 	Public Sub ResumeAnimation()
-		' The index, play count and PlayDirection are left as they were, so playback continues
-		' from where StopAnimation left it.
+		' The index and play count are left as they were, and PlayDirection is restored to its
+		' value before StopAnimation, so playback continues from where StopAnimation left it.
+		If _playDirection = PlayDirections.None Then _playDirection = _stoppedDirection
 		tmrAnimation.Enabled = True
 	End Sub
 
@@ -305,6 +315,7 @@ Public Class ColorRamp
 		' Returns False when nothing was playing, so callers can tell whether a run was cut short.
 		If Not tmrAnimation.Enabled Then Return False
 		tmrAnimation.Enabled = False
+		_stoppedDirection = _playDirection
 		_playDirection = PlayDirections.None
 		Return True
 	End Function
@@ -425,6 +436,7 @@ Public Class ColorRamp
 				_rampBrushes.Clear()
 			End If
 			If disposing Then
+				tmrAnimation.Dispose()
 				If components IsNot Nothing Then components.Dispose()
 			End If
 		Finally
