@@ -88,14 +88,13 @@ Public Class BreadcrumbLabel : Inherits Label
                 margin = 3
             End If
 
-            Dim openTagSize As Size
+            Dim openTagSize As Size = TextRenderer.MeasureText(itemText, Font, e.ClipRectangle.Size,
+                                                       TextFormatFlags.NoPrefix Or TextFormatFlags.WordEllipsis Or TextFormatFlags.SingleLine)
 
             ' No need to draw the text if the user is entering their mouse into it
             ' since it will draw their tooltip on top of it.
             If Not item.IsMouseOver Then
 
-                openTagSize = TextRenderer.MeasureText(itemText, Font, e.ClipRectangle.Size,
-                                                       TextFormatFlags.NoPrefix Or TextFormatFlags.WordEllipsis Or TextFormatFlags.SingleLine)
                 TextRenderer.DrawText(e.Graphics, itemText, Font, New Rectangle(runningAccumulation, 0, Width, Height), ForeColor,
                                       TextFormatFlags.NoPrefix Or TextFormatFlags.WordEllipsis Or TextFormatFlags.SingleLine)
             End If
@@ -148,7 +147,7 @@ Public Class BreadcrumbLabel : Inherits Label
                     ' reverse of BreadcrumbClicked.
                     RaiseEvent BreadcrumbHover(Me, New BreadcrumbClickedEventArgs(LastHoveredEventItem.Path, LastHoveredEventItem.FullPath))
                 End If
-            Else
+            ElseIf item.IsMouseOver Then
                 ' For initialization of the item. Report the first item hovered too!
                 LastHoveredEventItem = item
                 RaiseEvent BreadcrumbHover(Me, New BreadcrumbClickedEventArgs(LastHoveredEventItem.Path, LastHoveredEventItem.FullPath))
