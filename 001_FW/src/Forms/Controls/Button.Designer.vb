@@ -8,7 +8,7 @@ Partial Class Button
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         Try
-            If disposing AndAlso components IsNot Nothing Then
+            If disposing Then
                 If _borderPen IsNot Nothing Then _borderPen.Dispose()
                 If _normalBackPen IsNot Nothing Then _normalBackPen.Dispose()
                 If _normalGradientBrush IsNot Nothing Then _normalGradientBrush.Dispose()
@@ -24,7 +24,7 @@ Partial Class Button
                 If _imageCold IsNot Nothing Then _imageCold.Dispose()
                 If _imageHot IsNot Nothing Then _imageHot.Dispose()
                 If _imageToDraw IsNot Nothing Then _imageToDraw.Dispose()
-                components.Dispose()
+                If components IsNot Nothing Then components.Dispose()
             End If
 
         Finally
