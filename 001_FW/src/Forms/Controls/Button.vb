@@ -513,7 +513,7 @@ Partial Public Class Button
             ' derived from it.
             If value IsNot Nothing Then
 
-                If _font IsNot Nothing Then _font.Dispose()
+                If _font IsNot Nothing AndAlso _font IsNot value Then _font.Dispose()
 
                 If _fontBold IsNot Nothing Then _fontBold.Dispose()
 
@@ -627,8 +627,10 @@ Partial Public Class Button
 
             ' The cold variant is a greyscale copy at ImageColdAlpha. The hot variant is a copy
             ' redrawn with the saturation attributes from PictureBoxEx.
+            If _imageCold IsNot Nothing Then _imageCold.Dispose()
             _imageCold = Utility.Image.GreyscaleImage(_image, _imageColdAlpha)
 
+            If _imageHot IsNot Nothing Then _imageHot.Dispose()
             _imageHot = New Bitmap(_image)
 
             Using g As Graphics = Graphics.FromImage(_imageHot)
@@ -717,8 +719,9 @@ Partial Public Class Button
             _imageColdAlpha = value
 
             If _image IsNot Nothing Then
+                If _imageCold IsNot Nothing Then _imageCold.Dispose()
                 _imageCold = Utility.Image.GreyscaleImage(_image, _imageColdAlpha)
-                If _imageMode = ImageModeFlag.Cold Then Me.Invalidate()
+                If _imageMode = ImageModeFlag.Cold Then ImageMode = _imageMode
             End If
 
         End Set
@@ -853,6 +856,7 @@ Partial Public Class Button
 
         _highlightGradientBrush.InterpolationColors = _blendColor
 
+        If _normalBackPen IsNot Nothing Then _normalBackPen.Dispose()
         _normalBackPen = New Pen(_normalStartColor)
 
     End Sub
