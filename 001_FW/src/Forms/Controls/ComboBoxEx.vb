@@ -191,7 +191,9 @@ Public Class ComboBoxEx
                             End Select
                         Else
                             flags = TextFormatFlags.NoPrefix
-                            TextRenderer.DrawText(e.Graphics, item.Text, New Font(MyBase.Font, FontStyle.Underline), New Point(x, y), If(Not Me._HighlightOverrideColor.Equals(Color.Empty), Me._HighlightOverrideColor, item.HighlightColor), flags)
+                            Using underlineFont As New Font(MyBase.Font, FontStyle.Underline)
+                                TextRenderer.DrawText(e.Graphics, item.Text, underlineFont, New Point(x, y), If(Not Me._HighlightOverrideColor.Equals(Color.Empty), Me._HighlightOverrideColor, item.HighlightColor), flags)
+                            End Using
                         End If
                     ElseIf Not item.IsLink Then
                         flags = TextFormatFlags.NoPrefix
@@ -200,7 +202,9 @@ Public Class ComboBoxEx
                         flags = TextFormatFlags.NoPrefix
                         ' Unselected links are always drawn blue and underlined, whatever the
                         ' item's ForeColor.
-                        TextRenderer.DrawText(e.Graphics, item.Text, New Font(MyBase.Font, FontStyle.Underline), New Point(x, y), Color.Blue, flags)
+                        Using underlineFont As New Font(MyBase.Font, FontStyle.Underline)
+                            TextRenderer.DrawText(e.Graphics, item.Text, underlineFont, New Point(x, y), Color.Blue, flags)
+                        End Using
                     End If
                 End If
                 If StringExtensions.IsNotEmpty(item.TextSubtitle) Then
@@ -211,13 +215,10 @@ Public Class ComboBoxEx
                         y -= 1
                     End If
                     If ((e.State And DrawItemState.Selected) = DrawItemState.Selected) Then
-                        If Not item.TextSubtitleForeColor.Equals(Color.Empty) Then
-                            ' The subtitle is right-aligned with a 2 px margin. In a 231 px row, a
-                            ' subtitle 40 px wide starts at x = 189.
-                            TextRenderer.DrawText(e.Graphics, item.TextSubtitle, MyBase.Font, New Point((((e.Bounds.Width - subtitleSize.Width) - 2)), y), item.HighlightColor, TextFormatFlags.NoPrefix)
-                        Else
-                            TextRenderer.DrawText(e.Graphics, item.TextSubtitle, MyBase.Font, New Point((((e.Bounds.Width - subtitleSize.Width) - 2)), y), item.TextSubtitleForeColor, TextFormatFlags.NoPrefix)
-                        End If
+                        ' The subtitle is right-aligned with a 2 px margin. In a 231 px row, a
+                        ' subtitle 40 px wide starts at x = 189. A selected row draws it in the
+                        ' item's HighlightColor, as it does the item text.
+                        TextRenderer.DrawText(e.Graphics, item.TextSubtitle, MyBase.Font, New Point((((e.Bounds.Width - subtitleSize.Width) - 2)), y), item.HighlightColor, TextFormatFlags.NoPrefix)
                     Else
                         TextRenderer.DrawText(e.Graphics, item.TextSubtitle, MyBase.Font, New Point((((e.Bounds.Width - subtitleSize.Width) - 2)), y), item.TextSubtitleForeColor, TextFormatFlags.NoPrefix)
                     End If
@@ -512,9 +513,21 @@ Public Class ComboBoxEx
             Select Case e.Action
                 Case NotifyCollectionChangedAction.Add
                     Dim item As ComboBoxExBaseItem
+                    Dim insertAt As Integer = e.NewStartingIndex
                     For Each item In e.NewItems
-                        MyBase.Items.Add(item)
+                        If (insertAt < 0) Then
+                            MyBase.Items.Add(item)
+                        Else
+                            MyBase.Items.Insert(insertAt, item)
+                            insertAt += 1
+                        End If
                     Next
+                    Exit Select
+                Case NotifyCollectionChangedAction.Replace
+                    If (Me.previouslySelectedItem Is e.OldItems(0)) Then
+                        Me.previouslySelectedItem = Nothing
+                    End If
+                    MyBase.Items(e.NewStartingIndex) = e.NewItems(0)
                     Exit Select
                 Case NotifyCollectionChangedAction.Remove
                     If (Not e.OldItems Is Nothing) Then
@@ -662,7 +675,7 @@ Public Class ComboBoxEx
     End Sub
 
     Private Sub Subscription_PropertyChanged(sender As Object, e As MetroBackend.PropertyChangedEventArgs) Handles Subscription.PropertyChanged
-        If Me._highlightStyle = HighlightStyleFlag.TranslucentMetro OrElse Me._highlightStyle = HighlightStyleFlag.PaintDotNetMetro Then
+        If Me._highlightStyle = HighlightStyleFlag.Metro OrElse Me._highlightStyle = HighlightStyleFlag.TranslucentMetro OrElse Me._highlightStyle = HighlightStyleFlag.PaintDotNetMetro Then
             ' A brush built from ActiveTheme.Colors.Accent keeps the colour it was created with,
             ' so a theme change rebuilds the brush and repaints.
             Me.CreateHighlightBrush()
@@ -996,7 +1009,9 @@ Public Class ComboBoxEx
                 Return Nothing
             End Get
             Set(value As ComboBoxExBaseItem)
+                Dim oldItem As ComboBoxExBaseItem = Me.list(index)
                 Me.list(index) = value
+                RaiseEvent CollectionChanged(Me, New NotifyCollectionChangedEventArgs(NotifyCollectionChangedAction.Replace, value, oldItem, index))
             End Set
         End Property
 
@@ -1169,7 +1184,7 @@ Public Class ComboBoxEx
 
         Public Sub Insert(index As Integer, item As ComboBoxExBaseItem) Implements IList(Of ComboBoxExBaseItem).Insert
             Me.list.Insert(index, item)
-            RaiseEvent CollectionChanged(Me, New NotifyCollectionChangedEventArgs(NotifyCollectionChangedAction.Add, item))
+            RaiseEvent CollectionChanged(Me, New NotifyCollectionChangedEventArgs(NotifyCollectionChangedAction.Add, item, index))
         End Sub
 
         Public Sub RemoveAt(index As Integer) Implements IList(Of ComboBoxExBaseItem).RemoveAt
