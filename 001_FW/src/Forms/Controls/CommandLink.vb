@@ -40,6 +40,7 @@ Namespace Forms.Controls
 		Private _image As Bitmap
 		Private _note As String = ""
 		Private _IsCommandLink As Boolean
+		Private _imageIcon As IntPtr
 
 #End Region
 
@@ -51,6 +52,16 @@ Namespace Forms.Controls
 			If OperatingSystem.IsWindowsVistaOrAbove Then
 				_IsCommandLink = True
 				FlatStyle = FlatStyle.System
+			End If
+		End Sub
+
+		Private Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Boolean
+
+		Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+			MyBase.Dispose(disposing)
+			If _imageIcon <> IntPtr.Zero Then
+				DestroyIcon(_imageIcon)
+				_imageIcon = IntPtr.Zero
 			End If
 		End Sub
 
@@ -117,10 +128,14 @@ Namespace Forms.Controls
 
 				' The bitmap is converted to an icon handle because the message is sent with
 				' IMAGE_ICON. Nothing sends a zero handle instead of an icon.
+				Dim previousIcon As IntPtr = _imageIcon
+				_imageIcon = IntPtr.Zero
+				If _image IsNot Nothing Then _imageIcon = _image.GetHicon()
 				If _image IsNot Nothing Then _
-					Message.SendMessage(Handle, CommandLinkButtonMessages.BM_SETIMAGE, New IntPtr(CommandLinkButtonImageType.IMAGE_ICON), New IntPtr(_image.GetHicon().ToInt32())) _
+					Message.SendMessage(Handle, CommandLinkButtonMessages.BM_SETIMAGE, New IntPtr(CommandLinkButtonImageType.IMAGE_ICON), _imageIcon) _
 				Else _
 					Message.SendMessage(Handle, CommandLinkButtonMessages.BM_SETIMAGE, New IntPtr(CommandLinkButtonImageType.IMAGE_ICON), IntPtr.Zero)
+				If previousIcon <> IntPtr.Zero Then DestroyIcon(previousIcon)
 			End Set
 		End Property
 
