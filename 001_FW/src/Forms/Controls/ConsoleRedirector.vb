@@ -146,6 +146,16 @@ Namespace Forms.Controls
 			Me._richTextBox.Add(CStr(value), Nothing, Nothing, FontStyle.Regular)
 		End Sub
 
+		''' <summary>
+		''' Writes a segment of a character array to the RichTextBox as one call.
+		''' </summary>
+		''' <param name="buffer">The character array holding the data.</param>
+		''' <param name="index">The position of the first character to write.</param>
+		''' <param name="count">The number of characters to write.</param>
+		Public Overrides Sub Write(ByVal buffer As Char(), ByVal index As Integer, ByVal count As Integer)
+			Me.Write(New String(buffer, index, count))
+		End Sub
+
 		''' <summary>WriteLine version of ~Write() applies</summary>
 		Public Overrides Sub WriteLine()
 			' A WriteLine with no text still writes a prefix before the line break.
