@@ -89,6 +89,7 @@ Namespace Forms.Controls
 
 		Public Function ShowDialog(ByVal parent As System.Windows.Forms.IWin32Window, ByVal options As FolderTreeView.FolderOptions) As System.Windows.Forms.DialogResult
 			' Each call builds a fresh form, so settings changed between calls are picked up.
+			If Me.folderDialogForm IsNot Nothing Then Me.folderDialogForm.Dispose()
 			Me.folderDialogForm = New FolderDialogForm(Me)
 			' The options argument applies only to this call; the Options property keeps its value
 			' for later calls.
@@ -96,6 +97,7 @@ Namespace Forms.Controls
 			Return Me.folderDialogForm.ShowDialog(parent)
 		End Function
 		Public Function ShowDialog(ByVal parent As System.Windows.Forms.IWin32Window) As System.Windows.Forms.DialogResult
+			If Me.folderDialogForm IsNot Nothing Then Me.folderDialogForm.Dispose()
 			Me.folderDialogForm = New FolderDialogForm(Me)
 			Me.folderDialogForm.tvwItems.Options = Me.Options
 			Return Me.folderDialogForm.ShowDialog(parent)
