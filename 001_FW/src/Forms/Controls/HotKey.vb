@@ -106,6 +106,8 @@ Namespace Forms.Controls
 
     End Property
 
+    Private _registeredHandle As IntPtr
+
     Public Sub Register()
         ' Registration uses this form's handle, so the hooked window only sees hotkeys registered
         ' while this form is the parent.
@@ -119,6 +121,7 @@ Namespace Forms.Controls
         End If
 
         Dim id As Integer = 1
+        Me._registeredHandle = Me._parentForm.Handle
 
         For Each key In Me._keys
             ' Ids restart at 1 on each call and follow list order, so three keys get ids 1, 2 and
@@ -137,7 +140,7 @@ Namespace Forms.Controls
                 ' UnregisterHotKey returns True on success, so IsRegistered clears only when the
                 ' call succeeds. KeyId goes back to 0, which Event_Pressed can never match because
                 ' ids start at 1.
-                key._isRegistered = Not User32.UnsafeNativeMethods.UnregisterHotKey(Me._parentForm.Handle, key.KeyId)
+                key._isRegistered = Not User32.UnsafeNativeMethods.UnregisterHotKey(Me._registeredHandle, key.KeyId)
                 key._keyId = Nothing
             End If
 
@@ -148,7 +151,7 @@ Namespace Forms.Controls
     Public Sub UnregisterKey(key As KeyCombination)
         If key.IsRegistered Then
             ' Same rule as Unregister. Keys or Modifiers can only be changed after this succeeds.
-            key._isRegistered = Not User32.UnsafeNativeMethods.UnregisterHotKey(Me._parentForm.Handle, key.KeyId)
+            key._isRegistered = Not User32.UnsafeNativeMethods.UnregisterHotKey(Me._registeredHandle, key.KeyId)
             key._keyId = Nothing
         End If
     End Sub
