@@ -31,18 +31,18 @@ Partial Class ItemGrid
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         Try
-            If disposing AndAlso components IsNot Nothing Then
+            If disposing Then
                 If Not (Me.backBuffer Is Nothing) Then
                     backBuffer.Dispose()
                 End If
-                If _gridColorPen IsNot Nothing Then
+                If _gridColorPen IsNot Nothing AndAlso _gridColorPen IsNot SystemPens.ScrollBar Then
                     _gridColorPen.Dispose()
                 End If
                 If (Me._highlightBrush IsNot Nothing) Then
                     Me._highlightBrush.Dispose()
                 End If
 
-                components.Dispose()
+                If components IsNot Nothing Then components.Dispose()
             End If
         Finally
             MyBase.Dispose(disposing)
