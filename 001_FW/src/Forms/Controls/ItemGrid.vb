@@ -31,13 +31,16 @@ Public Class ItemGrid
     <System.ComponentModel.Category("")>
     <System.ComponentModel.Description("")>
     <System.ComponentModel.Browsable(True)>
-    <System.ComponentModel.DefaultValue(GetType(SystemColors), "ScrollBar")>
+    <System.ComponentModel.DefaultValue(GetType(Color), "ScrollBar")>
     Public Property GridColor As Color
         Get
             Return Me._gridColor
         End Get
         Set(ByVal Value As Color)
             Me._gridColor = Value
+            If Me._gridColorPen IsNot Nothing AndAlso Me._gridColorPen IsNot SystemPens.ScrollBar Then
+                Me._gridColorPen.Dispose()
+            End If
             Me._gridColorPen = New Pen(Me._gridColor)
             ' Lines and highlights are baked into the bitmap, so every setter rebuilds the buffer.
             ' Invalidate alone would only repaint the old image.
@@ -204,21 +207,22 @@ Public Class ItemGrid
     ''' Figures out if the current back buffer is invalid, and if so, recreates it.
     '''</summary>
     Private Sub RecreateBuffer()
-        ' Integer division drops the remainder. A 289 by 335 control with 4 columns and 4 rows
-        ' gets cells of 72 by 83, so the last lines fall at x 288 and y 332. A count of zero
-        ' throws DivideByZeroException here.
-        Dim columnWidth = backBufferWidth \ _columnCount
-        Dim rowHeight = backBufferHeight \ _rowCount
-
         'Create our back buffer if it doesn't exist or anything's changed
         If (backBuffer Is Nothing OrElse backBufferWidth <> Me.Width OrElse backBufferHeight <> Me.Height) Then
             ' The size is stored so later calls can tell whether it changed.
             backBufferWidth = Me.Width
             backBufferHeight = Me.Height
             ' The bitmap is reallocated only when the size changes, but every call redraws all of
-            ' it. A width or height of 0 makes this constructor throw ArgumentException.
-            backBuffer = New Bitmap(backBufferWidth, backBufferHeight, Drawing.Imaging.PixelFormat.Format32bppPArgb)
+            ' it. A width or height of 0 still gets a bitmap of at least 1 by 1.
+            If backBuffer IsNot Nothing Then backBuffer.Dispose()
+            backBuffer = New Bitmap(System.Math.Max(1, backBufferWidth), System.Math.Max(1, backBufferHeight), Drawing.Imaging.PixelFormat.Format32bppPArgb)
         End If
+
+        ' Integer division drops the remainder. A 289 by 335 control with 4 columns and 4 rows
+        ' gets cells of 72 by 83, so the last lines fall at x 288 and y 332. A count of zero
+        ' throws DivideByZeroException here.
+        Dim columnWidth = backBufferWidth \ _columnCount
+        Dim rowHeight = backBufferHeight \ _rowCount
 
         'Fill the buffer
         Using graphics As Graphics = Graphics.FromImage(backBuffer)
