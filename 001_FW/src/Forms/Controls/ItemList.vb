@@ -70,6 +70,9 @@ Public Class ItemList
         End Get
         Set(ByVal Value As Color)
             Me._highlightColor = Value
+            Me._highlightBrush.Dispose()
+            Me._highlightPen.Dispose()
+            Me._highlightOutlinePen.Dispose()
             Me._highlightBrush = New SolidBrush(Me._highlightColor)
             ' The pen takes the brush color, so the edges match the fill.
             Me._highlightPen = New Pen(Me._highlightBrush)
@@ -213,6 +216,10 @@ Public Class ItemList
     <System.Serializable()>
     <System.Xml.Serialization.XmlType("VellaZa.Framework.Forms.Controls.ItemList.TextItem")>
     Public Class TextItem
+
+        Public Sub New()
+
+        End Sub
 
         Public Sub New(text As String)
             Me._text = text
