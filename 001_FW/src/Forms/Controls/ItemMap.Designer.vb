@@ -10,9 +10,9 @@ Partial Class ItemMap
 
         Try
 
-            If disposing AndAlso components IsNot Nothing Then
+            If disposing Then
 
-                If Me._gridBorderPen IsNot Nothing Then
+                If Me._gridBorderPen IsNot Nothing AndAlso Me._gridBorderPen IsNot Pens.Black Then
                     Me._gridBorderPen.Dispose()
                 End If
 
@@ -21,7 +21,7 @@ Partial Class ItemMap
                 End If
 
                 ' dispose of components created at design time
-                components.Dispose()
+                If components IsNot Nothing Then components.Dispose()
 
             End If
 
