@@ -396,7 +396,8 @@ Namespace Forms.Controls
 
                     End If
 
-                    Item.BackColor = Item.BackColor
+                    Item.BackColor = If(i Mod 2 = 0, BackColor, Item.BackColor)
+                    i += 1
 
                 Next
 
@@ -701,7 +702,8 @@ Namespace Forms.Controls
                 If Groups.Count > 0 AndAlso ShowGroups AndAlso item.Group IsNot Nothing Then
 
                     Dim itemGroup As ListViewGroup = item.Group
-                    Dim newIndexWithinGroup As Integer = item.Group.Items.IndexOf(item) - 1
+                    oldIndex = itemGroup.Items.IndexOf(item) : newIndex = System.Math.Max(oldIndex - 1, 0)
+                    Dim newIndexWithinGroup As Integer = newIndex
 
                     itemGroup.Items.Remove(item)
                     itemGroup.Items.Insert(newIndexWithinGroup, item)
@@ -2277,6 +2279,7 @@ Namespace Forms.Controls
 
                 'Initiate the drag-drop process
                 DoDragDrop(e.Item, DragDropEffects.Move)
+                _isItemBeingReordered = False
 
             End If
 
