@@ -34,6 +34,7 @@ Namespace Forms.Controls
         Private _updateInterval As Integer = 16
         Private _enabled As Boolean
         Private _isLayered As Boolean
+        Private _layeredHwnd As IntPtr
         Private _isInitialized As Boolean
         Private _magnificationHwnd As IntPtr
 
@@ -198,9 +199,8 @@ Namespace Forms.Controls
 
             Set(ByVal value As Integer)
 
-                ' Only negative values are replaced by 16; zero is passed on to the timer
-                ' unchanged.
-                If (value < 0) Then value = 16
+                ' Zero and negative values are replaced by 16.
+                If (value <= 0) Then value = 16
 
                 _updateInterval = value
                 Me.tmrUpdate.Interval = _updateInterval
@@ -242,6 +242,7 @@ Namespace Forms.Controls
                     If _enabled Then
 
                         'Initialize the Magnification API
+                        Uninitialize()
                         Initialize()
 
                         'Setup Magnification
@@ -341,6 +342,8 @@ Namespace Forms.Controls
 
 #Region " Private Methods "
 
+        Private Declare Function DestroyWindow Lib "user32.dll" (ByVal hWnd As IntPtr) As Boolean
+
 
         ''' <summary>
         ''' Initialize the Magnification API
@@ -364,15 +367,22 @@ Namespace Forms.Controls
         ''' </summary>
         Private Function Uninitialize() As Boolean
 
+            If Not _magnificationHwnd.Equals(IntPtr.Zero) Then
+
+                DestroyWindow(_magnificationHwnd)
+                _magnificationHwnd = IntPtr.Zero
+
+            End If
+
             'If we are initialized then we can un-initialize
             If _isInitialized Then
 
                 'We exist as an overlay over the target,
                 'toggle the WS_EX_LAYERED style of the
-                'target back to its original setting
+                'excluded form back to its original setting
                 If _isLayered Then
 
-                    _isLayered = NativeUser32.SetWindowLong(_form.Handle, SetWindowLongOffsets.GWL_EXSTYLE, NativeUser32.GetWindowLong(_form.Handle, SetWindowLongOffsets.GWL_EXSTYLE) And Not WindowExStyles.WS_EX_LAYERED)
+                    _isLayered = NativeUser32.SetWindowLong(_layeredHwnd, SetWindowLongOffsets.GWL_EXSTYLE, NativeUser32.GetWindowLong(_layeredHwnd, SetWindowLongOffsets.GWL_EXSTYLE) And Not WindowExStyles.WS_EX_LAYERED)
                     _isLayered = False
 
                 End If
@@ -439,8 +449,10 @@ Namespace Forms.Controls
 
                 'Set the WS_EX_LAYERED style 
                 'on the excluded form
-                newWindowStyle = NativeUser32.GetWindowLong(_form.Handle, SetWindowLongOffsets.GWL_EXSTYLE) Or WindowExStyles.WS_EX_LAYERED
+                newWindowStyle = NativeUser32.GetWindowLong(_excludeForms(0), SetWindowLongOffsets.GWL_EXSTYLE) Or WindowExStyles.WS_EX_LAYERED
                 NativeUser32.SetWindowLong(_excludeForms(0), SetWindowLongOffsets.GWL_EXSTYLE, newWindowStyle)
+                _layeredHwnd = _excludeForms(0)
+                _isLayered = True
 
                 'Set the opacity to 90
                 NativeUser32.SetLayeredWindowAttributes(_excludeForms(0), _
@@ -510,7 +522,7 @@ Namespace Forms.Controls
             'to go beyond the edges of the form
             sourceRect.top = mousePoint.Y - (sourceHeight \ 2)
 
-            ' Only the size of this control's screen is used for clamping; 0 is taken as the lower
+            ' Only this control's screen is used for clamping; 0 is taken as the lower
             ' limit in both axes.
             Dim currentScreen As Screen = Screen.FromHandle(Handle)
 
@@ -539,7 +551,7 @@ Namespace Forms.Controls
 
             If Me.sourceRect.top > (currentScreen.Bounds.Bottom - sourceHeight) Then
 
-                Me.sourceRect.top = currentScreen.Bounds.Height - sourceHeight
+                Me.sourceRect.top = currentScreen.Bounds.Bottom - sourceHeight
 
             End If
             ' Bottom is derived after clamping so the source height stays exactly sourceHeight.
