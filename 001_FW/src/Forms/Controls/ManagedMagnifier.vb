@@ -166,6 +166,7 @@ Namespace Forms.Controls
 
                 Me._crosshairColor = Value
                 ' A new pen is built so the next paint draws in the new colour.
+                Me._crosshairPen.Dispose()
                 Me._crosshairPen = New Pen(Me._crosshairColor)
                 Me.Invalidate()
 
@@ -209,6 +210,7 @@ Namespace Forms.Controls
             Set(ByVal Value As Color)
 
                 Me._gridColor = Value
+                Me._gridColorPen.Dispose()
                 Me._gridColorPen = New Pen(Me._gridColor)
                 Me.Invalidate()
 
@@ -333,7 +335,7 @@ Namespace Forms.Controls
                         Dim gridSize As Integer = CInt(Zoom)
                         ' Both line sets use this count and extent, taken from Width only. At
                         ' width 259 and zoom 4 that gives 64 lines spanning 256 pixels each way.
-                        Dim gridCount As Integer = Me.Width \ gridSize
+                        Dim gridCount As Integer = If(gridSize > 0, Me.Width \ gridSize, 0)
                         '-- Draw our 'grid'
                         For i As Integer = 0 To gridCount - 1
                             e.Graphics.DrawLine(_gridColorPen, 0, i * gridSize, gridCount * gridSize, i * gridSize)
@@ -357,9 +359,9 @@ Namespace Forms.Controls
 
         Private Sub tmrUpdateMagnifier_Tick(sender As Object, e As System.EventArgs) Handles tmrUpdateMagnifier.Tick
 
-            ' The top-left of the copied area is the cursor less half the control's size. At Zoom
+            ' The top-left of the copied area is the cursor less half the chunk's size. At Zoom
             ' 1 the chunk is about the control's size, so the cursor falls near its centre.
-            _sourceArea = New Point(Cursor.Position.X - Me.Width \ 2, Cursor.Position.Y - Me.Height \ 2)
+            _sourceArea = New Point(Cursor.Position.X - CInt(_screenChunkWidth) \ 2, Cursor.Position.Y - CInt(_screenChunkHeight) \ 2)
             Me.Invalidate()
 
         End Sub
