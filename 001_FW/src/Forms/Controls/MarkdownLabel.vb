@@ -43,6 +43,7 @@ Namespace Forms.Controls
             End Get
             Set(value As String)
                 _MarkdownText = value
+                Invalidate()
             End Set
         End Property
 
