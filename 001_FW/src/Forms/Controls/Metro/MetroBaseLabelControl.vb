@@ -96,6 +96,7 @@ Partial Public Class MetroBaseLabelControl
 			' The color is resolved against the BackColor and ForeColor in effect at this moment,
 			' and each assignment builds a new brush.
 			_themeForeColor = MetroBackend.GetThemedColor(_themeColor, Me.BackColor, Me.ForeColor)
+			If _themeForeColorBrush IsNot Nothing Then _themeForeColorBrush.Dispose()
 			_themeForeColorBrush = New SolidBrush(_themeForeColor)
 			Me.Invalidate()
 		End Set
@@ -141,6 +142,7 @@ Partial Public Class MetroBaseLabelControl
 		If form IsNot Nothing Then
 			If TypeOf form Is MetroForm Then
 				_metroForm = DirectCast(FindForm(), MetroForm)
+				RemoveHandler _metroForm.WindowActivityChanged, AddressOf MetroBaseLabelControl_WindowActivityChanged
 				AddHandler _metroForm.WindowActivityChanged, AddressOf MetroBaseLabelControl_WindowActivityChanged
 				If Not _addedAsFormDragger AndAlso _allowFormDrag Then
 					_metroForm.AddFormDragger(Me)
@@ -150,6 +152,10 @@ Partial Public Class MetroBaseLabelControl
 					_addedAsFormDragger = False
 				End If
 			ElseIf TypeOf form Is Form Then
+				If formEventsAlreadyAdded AndAlso _parentForm IsNot Nothing Then
+					RemoveHandler _parentForm.Activated, AddressOf MetroForm_Activated
+					RemoveHandler _parentForm.Deactivate, AddressOf MetroForm_Deactivate
+				End If
 				_parentForm = form
 				AddHandler _parentForm.Activated, AddressOf MetroForm_Activated
 				AddHandler _parentForm.Deactivate, AddressOf MetroForm_Deactivate
@@ -169,6 +175,11 @@ Partial Public Class MetroBaseLabelControl
 				_addedAsFormDragger = False
 			End If
 			handlersInstalled = False
+		End If
+		If _parentForm IsNot Nothing AndAlso formEventsAlreadyAdded Then
+			RemoveHandler _parentForm.Activated, AddressOf MetroForm_Activated
+			RemoveHandler _parentForm.Deactivate, AddressOf MetroForm_Deactivate
+			formEventsAlreadyAdded = False
 		End If
 	End Sub
 
@@ -191,13 +202,14 @@ Partial Public Class MetroBaseLabelControl
 		If TypeOf form Is MetroForm Then
 			_metroForm = DirectCast(form, MetroForm)
 			If Not handlersInstalled Then
-				If Not _addedAsFormDragger AndAlso _addedAsFormDragger Then
+				If Not _addedAsFormDragger AndAlso _allowFormDrag Then
 					MetroForm.AddFormDragger(Me)
 					_addedAsFormDragger = True
 				ElseIf _addedAsFormDragger AndAlso Not _allowFormDrag Then
 					MetroForm.RemoveFormDragger(Me)
 					_addedAsFormDragger = False
 				End If
+				RemoveHandler _metroForm.WindowActivityChanged, AddressOf MetroBaseLabelControl_WindowActivityChanged
 				AddHandler _metroForm.WindowActivityChanged, AddressOf MetroBaseLabelControl_WindowActivityChanged
 				RecreateColors()
 				handlersInstalled = True
