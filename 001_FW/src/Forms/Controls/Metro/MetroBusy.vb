@@ -90,7 +90,8 @@ Partial Public Class MetroBusy
 		End Get
 		Set(ByVal value As Integer)
 			' The Horizontal and Vertical styles divide by this count, so it must be at least 1.
-			_segments = value
+			' The Square style keeps exactly four quadrants.
+			_segments = If(_indicatorStyle = StyleFlag.Square, 4, value)
 			segmentRects = New List(Of Rectangle)(_segments)
 			PopulateSegmentRects()
 			RedrawBackbuffer()
@@ -214,9 +215,11 @@ Partial Public Class MetroBusy
 
 	Public Overrides Sub RecreateColors()
 		_segmentInactiveColor = MetroBackend.GetThemedColor(_segmentInactiveTheme, Me.BackColor, Me.ForeColor)
+		If hasStartedUp AndAlso _segmentInactiveBrush IsNot Nothing Then _segmentInactiveBrush.Dispose()
 		_segmentInactiveBrush = New SolidBrush(_segmentInactiveColor)
 
 		_segmentActiveColor = MetroBackend.GetThemedColor(_segmentActiveTheme, Me.BackColor, Me.ForeColor)
+		If hasStartedUp AndAlso _segmentActiveBrush IsNot Nothing Then _segmentActiveBrush.Dispose()
 		_segmentActiveBrush = New SolidBrush(_segmentActiveColor)
 
 		RedrawBackbuffer()
@@ -321,6 +324,7 @@ Partial Public Class MetroBusy
 			If backBuffer Is Nothing OrElse backBufferWidth <> Me.Width OrElse backBufferHeight <> Me.Height Then
 				backBufferWidth = Me.Width
 				backBufferHeight = Me.Height
+				If backBuffer IsNot Nothing Then backBuffer.Dispose()
 				backBuffer = New Bitmap(backBufferWidth, backBufferHeight, PixelFormat.Format32bppPArgb)
 				PopulateSegmentRects()
 			End If
