@@ -24,6 +24,7 @@ Namespace Forms.Controls.Metro
 		Private mouseHoveringClicked As Boolean
 
 		Private hoverBrush As Brush
+		Private uncheckBrush As SolidBrush
 
 #End Region
 
@@ -213,6 +214,8 @@ Namespace Forms.Controls.Metro
 		End Sub
 
 		Private Sub MetroCheckBox_ParentChanged(ByVal sender As Object, ByVal e As EventArgs) Handles Me.ParentChanged
+			If Me.formEventsAlreadyAdded Then Me.MetroCheckBox_HandleDestroyed(Me, EventArgs.Empty)
+			Me._metroForm = Nothing : Me._ParentForm = Nothing
 			Dim frm As Form = Me.FindForm()
 			If frm IsNot Nothing Then
 				If TypeOf frm Is MetroForm Then
@@ -242,7 +245,8 @@ Namespace Forms.Controls.Metro
 				' Unchecking marks the next MouseLeave to be skipped and paints the hover fill in
 				' the back colour, so no highlight remains after the click.
 				Me.mouseHovering = False : Me.mouseHoveringClicked = True
-				Me.hoverBrush = New SolidBrush(Me.BackColor) : Me.Invalidate()
+				If Me.uncheckBrush Is Nothing Then Me.uncheckBrush = New SolidBrush(Me.BackColor) Else Me.uncheckBrush.Color = Me.BackColor
+				Me.hoverBrush = Me.uncheckBrush : Me.Invalidate()
 			End If
 		End Sub
 
