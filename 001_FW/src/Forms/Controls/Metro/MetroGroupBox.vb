@@ -75,6 +75,7 @@ Public Partial Class MetroGroupBox : Inherits GroupBox
 
     Private textSize As Size
     Private _metroForm As MetroForm
+    Private _formHooked As Boolean
 
     ''' <summary>
     ''' Gets the form this control is drawn on top of.
@@ -129,17 +130,33 @@ Public Partial Class MetroGroupBox : Inherits GroupBox
     ''' the dragger.
     ''' </summary>
     Private Sub MetroGroupBox_ParentChanged(sender As Object, e As EventArgs) Handles Me.ParentChanged
+        If Me._metroForm IsNot Nothing AndAlso Me._formHooked Then
+            RemoveHandler Me._metroForm.WindowActivityChanged, AddressOf Me.MetroGroupBox_WindowActivityChanged
+            Me._metroForm.RemoveFormDragger(Me)
+            Me._formHooked = False
+        End If
+        Me._metroForm = Nothing
         If TypeOf Me.FindForm Is MetroForm Then
             Me._metroForm = DirectCast(Me.FindForm, MetroForm)
             Me.MetroForm.AddFormDragger(Me)
             AddHandler Me._metroForm.WindowActivityChanged, AddressOf Me.MetroGroupBox_WindowActivityChanged
+            Me._formHooked = True
         End If
     End Sub
 
     Private Sub MetroGroupBox_HandleDestroyed(sender As Object, e As EventArgs) Handles Me.HandleDestroyed
-        If Me._metroForm IsNot Nothing Then
+        If Me._metroForm IsNot Nothing AndAlso Me._formHooked Then
             RemoveHandler Me._metroForm.WindowActivityChanged, AddressOf Me.MetroGroupBox_WindowActivityChanged
             Me._metroForm.RemoveFormDragger(Me)
+            Me._formHooked = False
+        End If
+    End Sub
+
+    Private Sub MetroGroupBox_HandleCreated(sender As Object, e As EventArgs) Handles Me.HandleCreated
+        If Me._metroForm IsNot Nothing AndAlso Not Me._formHooked Then
+            Me._metroForm.AddFormDragger(Me)
+            AddHandler Me._metroForm.WindowActivityChanged, AddressOf Me.MetroGroupBox_WindowActivityChanged
+            Me._formHooked = True
         End If
     End Sub
 
@@ -151,7 +168,7 @@ Public Partial Class MetroGroupBox : Inherits GroupBox
     End Sub
 
     Private Sub Subscription_PropertyChanged(ByVal sender As Object, ByVal e As MetroBackend.PropertyChangedEventArgs) Handles Subscription.PropertyChanged
-        Me.Recalculate
+        Me.ThemeColor = Me._themeColor
         Me.Invalidate
     End Sub
 
