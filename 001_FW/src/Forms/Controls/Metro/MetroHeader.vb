@@ -75,7 +75,7 @@ Partial Public Class MetroHeader : Inherits MetroBaseLabelControl
         ' control.
         Font = MetroBackend.ActiveTheme.Fonts.Header3
 
-        activeColorBrush = New SolidBrush(MetroBackend.ActiveTheme.Colors.Accent)
+        activeColorBrush = MetroBackend.ActiveTheme.Brushes.Accent
 
         RecreateColors()
     End Sub
