@@ -95,6 +95,8 @@ Partial Public Class MetroLabel : Inherits MetroBaseLabelControl
         ' Sets textFlagsComputed before the first paint.
         PositionElements()
         RecreateColors()
+
+        AddHandler Disposed, AddressOf ReleaseForeColorBrush
     End Sub
 
 #End Region
@@ -105,6 +107,7 @@ Partial Public Class MetroLabel : Inherits MetroBaseLabelControl
         MyBase.OnForeColorChanged(e)
 
         ' Only the compatible-rendering path in OnPaint draws with this brush.
+        If Not foreColorBrush Is Nothing Then foreColorBrush.Dispose()
         foreColorBrush = New SolidBrush(ForeColor)
 
         Invalidate()
@@ -182,6 +185,7 @@ Partial Public Class MetroLabel : Inherits MetroBaseLabelControl
 
             ' The brush takes the colour chosen above. The disabled-parent check below changes
             ' only textForeColor.
+            If Not foreColorBrush Is Nothing Then foreColorBrush.Dispose()
             foreColorBrush = New SolidBrush(textForeColor)
 
             If (Not Me.Parent Is Nothing AndAlso Not Me.Parent.Enabled) Then
@@ -276,6 +280,13 @@ Partial Public Class MetroLabel : Inherits MetroBaseLabelControl
     Private handlersInstalled As Boolean
 
     Private Sub InitialiseForParent()
+    End Sub
+
+    Private Sub ReleaseForeColorBrush(sender As Object, e As EventArgs)
+        If Not foreColorBrush Is Nothing Then
+            foreColorBrush.Dispose()
+            foreColorBrush = Nothing
+        End If
     End Sub
 
     ''' <summary>
