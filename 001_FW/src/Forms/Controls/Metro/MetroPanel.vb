@@ -62,6 +62,11 @@ Namespace Forms.Controls.Metro
         Private _backgroundImageProcessed As Image
 
         ''' <summary>
+        ''' True when the processed background image is a separate copy owned by this control.
+        ''' </summary>
+        Private _backgroundImageProcessedIsCopy As Boolean
+
+        ''' <summary>
         ''' Real background image.
         ''' </summary>
         Private _backgroundImage As Image
@@ -192,6 +197,7 @@ Namespace Forms.Controls.Metro
                 ' The colour is resolved from the current BackColor and ForeColor, so it has to be
                 ' resolved again whenever those change.
                 _backThemeColor = MetroBackend.GetThemedColor(_backTheme, BackColor, ForeColor)
+                _backThemeBrush?.Dispose()
                 _backThemeBrush = New SolidBrush(_backThemeColor)
                 Invalidate()
                 ' The event is raised on every assignment, even when the value is unchanged.
@@ -355,6 +361,7 @@ Namespace Forms.Controls.Metro
                 ' assigned.
                 e.Graphics.DrawImage(_backgroundImageProcessed, _backgroundImagePosition.X, _backgroundImagePosition.Y, _backgroundRectangle.Width, _backgroundRectangle.Height)
             End If
+            MyBase.OnPaint(e)
         End Sub
 
 #End Region
@@ -427,8 +434,11 @@ Namespace Forms.Controls.Metro
         Private Sub ProcessImage()
             ' The image is processed only when at least one factor is below 1.0. For example,
             ' opacity 1.0, saturation 1.0 and brightness 1.5 leave the original image unchanged.
+            If _backgroundImageProcessedIsCopy Then _backgroundImageProcessed.Dispose()
+            _backgroundImageProcessedIsCopy = False
             If _backgroundImage IsNot Nothing AndAlso (_backgroundImageOpacity < 1.0! OrElse _backgroundImageSaturation < 1.0! OrElse _backgroundImageBrightness < 1.0!) Then
                 _backgroundImageProcessed = _backgroundImage.SetOpacitySaturationBrightness(_backgroundImageOpacity, _backgroundImageSaturation, _backgroundImageBrightness)
+                _backgroundImageProcessedIsCopy = True
                 Return
             End If
             If _backgroundImage IsNot Nothing Then
