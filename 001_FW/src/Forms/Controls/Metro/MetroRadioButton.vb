@@ -170,6 +170,9 @@ Public Class MetroRadioButton
 			Else
 				mouseHoveringClicked = False
 			End If
+		ElseIf Checked Then
+			mouseHovering = False
+			mouseHoveringOut = False
 		End If
 	End Sub
 
