@@ -32,6 +32,7 @@ Namespace Forms.Controls.Metro
 #End Region
 
         Private previousActiveTab As TabPage
+        Private lastSelectedTab As TabPage
         Private tabAlpha As Integer = 0
         Private handlersInstalled As Boolean
 
@@ -151,6 +152,7 @@ Namespace Forms.Controls.Metro
                         AddHandler _metroForm.Activated, AddressOf Form_Activated
                         AddHandler _metroForm.Deactivate, AddressOf Form_Deactivated
                         AddHandler _metroForm.FormClosing, AddressOf Form_Closing
+                        AddHandler _metroForm.FormClosed, AddressOf Form_Closed
                         If MetroForm.Movable Then
                             _metroForm.AddFormDragger(Me)
                             If TabPages.Count > 0 Then
@@ -177,12 +179,12 @@ Namespace Forms.Controls.Metro
             If Not DesignMode Then
                 Select e.Button
                     Case MouseButtons.XButton1
-                        If previousActiveTab IsNot Nothing Then
-                            SelectedTab = previousActiveTab
+                        If lastSelectedTab IsNot Nothing Then
+                            SelectedTab = lastSelectedTab
                         End If
                     Case MouseButtons.XButton2
-                        If previousActiveTab IsNot Nothing Then
-                            SelectedTab = previousActiveTab
+                        If lastSelectedTab IsNot Nothing Then
+                            SelectedTab = lastSelectedTab
                         End If
                 End Select
             End If
@@ -210,10 +212,12 @@ Namespace Forms.Controls.Metro
 
                 If MetroForm.Movable Then
                     MetroForm.AddFormDragger(e.TabPage)
+                    lastSelectedTab = previousActiveTab
                     previousActiveTab = e.TabPage
                 Else
                     ' With a fixed window nothing is recorded, so the mouse back buttons then do
                     ' nothing.
+                    lastSelectedTab = Nothing
                     previousActiveTab = Nothing
                 End If
             End If
@@ -229,10 +233,14 @@ Namespace Forms.Controls.Metro
 
         Private Sub Form_Closing(sender As Object, e As FormClosingEventArgs)
             tmrAnimateTab.Stop()
-            ' Unhooking here stops the closing form's events from keeping this control referenced.
+        End Sub
+
+        Private Sub Form_Closed(sender As Object, e As FormClosedEventArgs)
+            ' Unhooking here stops the closed form's events from keeping this control referenced.
             RemoveHandler _metroForm.Activated, AddressOf Form_Activated
             RemoveHandler _metroForm.Deactivate, AddressOf Form_Deactivated
             RemoveHandler _metroForm.FormClosing, AddressOf Form_Closing
+            RemoveHandler _metroForm.FormClosed, AddressOf Form_Closed
         End Sub
 
         Private Sub tmrAnimateTab_Tick(sender As Object, e As EventArgs) Handles tmrAnimateTab.Tick
