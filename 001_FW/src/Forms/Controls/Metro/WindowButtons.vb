@@ -396,7 +396,7 @@ Partial Public Class WindowButtons
             For i As Integer = 0 To _buttons.Count - 1
                 ' Each button receives the form's current active state so brushes built from theme
                 ' colours are rebuilt.
-                _buttons(i).MetroThemeChanged(_metroForm.IsActive)
+                _buttons(i).MetroThemeChanged(_metroForm IsNot Nothing AndAlso _metroForm.IsActive)
             Next
         End If
         RedrawButtons()
@@ -674,7 +674,7 @@ Partial Public Class WindowButtons
                 ' A 20-alpha black fill darkens the button slightly while hovered.
                 gfx.FillRectangle(_hoverBackBrush, ClipRectangle)
             End If
-            Dim textColor As Color
+            Dim textColor As Color = ActiveTheme.Colors.Glyph
             TextRenderer.DrawText(gfx, "?", ActiveTheme.Fonts.Caption, New Point(_clipRectangle.X + 4, _clipRectangle.Y), textColor)
         End Sub
 
@@ -1160,6 +1160,22 @@ Partial Public Class WindowButtons
             _hoverBackBrush = New SolidBrush(Color.FromArgb(20, Color.Black))
         End Sub
 
+        Private _toolTip As String
+
+        <Category(""), DefaultValue("Close"), Description(""), Browsable(True)> _
+        Public Overrides Property ToolTip() As String
+            Get
+                Dim hostForm As MetroForm = TryCast(_parentForm, MetroForm)
+                If _toolTip = "Close" AndAlso hostForm IsNot Nothing AndAlso hostForm.CloseBox AndAlso hostForm.EscapeKeyAction = MetroForm.FormActions.Close Then
+                    Return "Close [Key: Escape]"
+                End If
+                Return _toolTip
+            End Get
+            Set(ByVal value As String)
+                _toolTip = value
+            End Set
+        End Property
+
         Public Overrides Sub Draw(ByVal gfx As Graphics)
             MyBase.Draw(gfx)
             If State = ButtonStates.Hover Then
@@ -1265,6 +1281,12 @@ Partial Public Class WindowButtons
             ' Once a parent form has been assigned it must be a MetroForm, because the cast fails
             ' for any other type.
             Dim isActive As Boolean = _parentForm IsNot Nothing AndAlso CType(_parentForm, MetroForm).IsActive
+            If _checkedBackBrush IsNot Nothing Then
+                _checkedBackBrush.Dispose()
+            End If
+            If _hoverBackBrush IsNot Nothing Then
+                _hoverBackBrush.Dispose()
+            End If
             ' A vertical gradient over a fixed 80×24 area at the origin, fading from the accent
             ' (active) or Control (inactive) colour to transparent.
             _checkedBackBrush = New LinearGradientBrush(New Rectangle(0, 0, 80, 24), If(isActive, ActiveTheme.Colors.AccentLightLight, ActiveTheme.Colors.Control), Color.Transparent, LinearGradientMode.Vertical)
@@ -1276,6 +1298,9 @@ Partial Public Class WindowButtons
                 ' After a change in Checked the gradient is rebuilt to span the button's own clip
                 ' rectangle, always starting from AccentLightLight. It is skipped before the first
                 ' layout.
+                If _checkedBackBrush IsNot Nothing Then
+                    _checkedBackBrush.Dispose()
+                End If
                 _checkedBackBrush = New LinearGradientBrush(_clipRectangle, ActiveTheme.Colors.AccentLightLight, Color.Transparent, LinearGradientMode.Vertical)
             End If
         End Sub
