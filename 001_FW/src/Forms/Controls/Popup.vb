@@ -301,7 +301,7 @@ Namespace Forms.Controls
                                                   ByVal position As Popup.PopupPosition,
                                                   Optional ByVal options As Popup.KeyDescriptionOptions = Popup.KeyDescriptionOptions.None)
 
-            Dim popupContainer As KeyValueContainer = New KeyValueContainer(keyValues, parentComboBox, KeyDescriptionOptions.None)
+            Dim popupContainer As KeyValueContainer = New KeyValueContainer(keyValues, parentComboBox, options)
 
             Dim popup As New Popup(parentControl, popupContainer)
             popup.Show(parentControl.FindForm, position)
