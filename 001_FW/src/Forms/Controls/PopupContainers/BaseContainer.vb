@@ -12,7 +12,7 @@ Namespace Forms.Controls.PopupContainers
     ''' Serves as the base class for all popup containers. Any custom containers to be used 
     ''' in a <see cref="FW.Forms.Controls.Popup">Popup</see> must derive from this class.
     ''' </summary>
-    <ToolboxItem(False), DefaultEvent("PopupClosing"), DefaultProperty("ShowGradient"), XmlType("VellaZa.Framework.Forms.Controls.PopupContainers.BaseContainer")>
+    <ToolboxItem(False), DefaultEvent("PopupClosing"), DefaultProperty("DisplayGradient"), XmlType("VellaZa.Framework.Forms.Controls.PopupContainers.BaseContainer")>
     Partial Public Class BaseContainer
         Inherits UserControl
 
@@ -181,7 +181,7 @@ Namespace Forms.Controls.PopupContainers
 
             ' Render the control style
 
-            If Me._displayGradient = True Then
+            If Me._displayGradient = True AndAlso Me.linearGradientBrush IsNot Nothing Then
 
                 ' controlBounds and the brush are rebuilt on every resize, so the fill matches the
                 ' current size.
@@ -221,13 +221,16 @@ Namespace Forms.Controls.PopupContainers
                 ' Every appearance setter and every resize calls this, so the previous brush is
                 ' released each time before a new one replaces it.
                 Me.linearGradientBrush.Dispose()
+                Me.linearGradientBrush = Nothing
             End If
 
             ' Create the linear gradient brush based on the indicated bounds
             Me.controlBounds = New Rectangle(0, 0, Me.Width, Me.Height)
             ' Width and Height must both be above zero, because LinearGradientBrush throws
             ' ArgumentException for a rectangle with zero width or height.
-            Me.linearGradientBrush = New LinearGradientBrush(Me.controlBounds, Me._startColor, Me._endColor, Me._gradientDirection)
+            If Me.Width > 0 AndAlso Me.Height > 0 Then
+                Me.linearGradientBrush = New LinearGradientBrush(Me.controlBounds, Me._startColor, Me._endColor, Me._gradientDirection)
+            End If
         End Sub
 
         ''' <summary>
