@@ -139,7 +139,7 @@ Public Partial Class HotKeyTextBoxDropDownContainer
       End If
     Next
 
-    If cboKeys.SelectedItem Is Nothing Then cboKeys.SelectedItem = Keys.None.ToString()
+    If cboKeys.SelectedItem Is Nothing Then cboKeys.SelectedItem = cboKeys.Items.OfType(Of KeyItem)().FirstOrDefault(Function(i) i.Key = Keys.None)
 
     cboKeys.EndUpdate()
   End Sub
