@@ -80,6 +80,14 @@ Partial Public Class KeyValueContainer
     PopulateList()
   End Sub
 
+  Private Sub KeyValueContainer_Disposed(sender As Object, e As EventArgs) Handles MyBase.Disposed
+    If parentTextBox IsNot Nothing Then
+      RemoveHandler parentTextBox.TextChanged, AddressOf parentTextBox_TextChanged
+    ElseIf parentComboBox IsNot Nothing Then
+      RemoveHandler parentComboBox.TextChanged, AddressOf parentComboBox_TextChanged
+    End If
+  End Sub
+
   ''' <summary>
   ''' Handles the DoubleClick event of the lvwItems control.
   ''' </summary>
