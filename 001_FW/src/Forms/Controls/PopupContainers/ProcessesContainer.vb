@@ -62,21 +62,27 @@ Partial Public Class ProcessesContainer
 #Region "Event Handlers"
 
     Private Sub ProcessesContainer_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
-        Me.iconManager = New Shell32.SystemIconManager(16, 16)
+        If Me.iconManager Is Nothing Then
+            Me.iconManager = New Shell32.SystemIconManager(16, 16)
+        End If
         Me.lvwApplications_List.SmallImageList = Me.iconManager.ImageList
         Me.lvwApplications_List.MultiSelect = (Me.options And ProcessesOptions.AllowMultiSelect) = ProcessesOptions.AllowMultiSelect
 
         Me.groupApps = Me.lvwApplications_List.GetOrCreateGroup("Applications")
         Me.groupBackgroundProcesses = Me.lvwApplications_List.GetOrCreateGroup("Background Processes")
         Me.groupWindowsProcesses = Me.lvwApplications_List.GetOrCreateGroup("Windows Processes")
-        ' With the designer widths (246, 158, 70) this sets the name column to 788 minus the
-        ' list's client width.
-        Me.lvwApplications_List_Name.Width = Me.lvwApplications_List_Name.Width + Me.lvwApplications_List_ProcessName.Width + Me.lvwApplications_List_Memory.Width - Me.lvwApplications_List.ClientSize.Width + 314
+        ' The name column takes the client width left over by the other columns and a vertical
+        ' scroll bar.
+        Me.lvwApplications_List_Name.Width = Me.lvwApplications_List.ClientSize.Width - Me.lvwApplications_List_ProcessName.Width - Me.lvwApplications_List_Memory.Width - SystemInformation.VerticalScrollBarWidth
 
         ' Filling is deferred to a timer, so the popup and its busy panel can show before the slow
         ' process scan runs.
         Me.tmrPopulateProcesses.Enabled = True
 
+    End Sub
+
+    Private Sub ProcessesContainer_Disposed(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Disposed
+        If Me.iconManager IsNot Nothing Then Me.iconManager.ImageList.Dispose()
     End Sub
 
     Private Sub lvwApplications_List_DoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lvwApplications_List.DoubleClick
