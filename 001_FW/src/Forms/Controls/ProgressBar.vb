@@ -65,18 +65,22 @@ Partial Public Class ProgressBar
           ' The fill is Value / (Maximum - Minimum) of the size. For example, with Minimum 0,
           ' Maximum 100, Value 25 and Width 200, the fill is 50 px.
           fillRect.Width = CType((Me.Value * 1.0F / (Me.Maximum - Me.Minimum) * Me.Width), Integer)
-          If fillRect.Width = 0 Then Exit Sub
+        ElseIf _Orientation = OrientationFlag.RightToLeft Then
+          fillRect.Width = CType((Me.Value * 1.0F / (Me.Maximum - Me.Minimum) * Me.Width), Integer)
+          fillRect.X = Me.Width - fillRect.Width
         ElseIf _Orientation = OrientationFlag.TopToBottom Then
           fillRect.Height = CType((Me.Value * 1.0F / (Me.Maximum - Me.Minimum) * Me.Height), Integer)
-          If fillRect.Height = 0 Then Exit Sub
+        ElseIf _Orientation = OrientationFlag.BottomToTop Then
+          fillRect.Height = CType((Me.Value * 1.0F / (Me.Maximum - Me.Minimum) * Me.Height), Integer)
+          fillRect.Y = Me.Height - fillRect.Height
         End If
-        e.Graphics.FillRectangle(Me.fillBrush, Me.fillRect)
+        If fillRect.Width <> 0 AndAlso fillRect.Height <> 0 AndAlso Me.fillBrush IsNot Nothing Then e.Graphics.FillRectangle(Me.fillBrush, Me.fillRect)
 
       End If
 
       Select Case _borderStyle
         Case System.Windows.Forms.BorderStyle.FixedSingle
-          e.Graphics.DrawRectangle(_borderPen, 0, 0, e.ClipRectangle.Width - 1, e.ClipRectangle.Height - 1)
+          e.Graphics.DrawRectangle(_borderPen, 0, 0, Me.Width - 1, Me.Height - 1)
       End Select
 
     End Sub
@@ -111,6 +115,7 @@ Partial Public Class ProgressBar
         _borderColor = value
         ' A new pen is made on each set. The repaint is skipped when no border is drawn, since
         ' nothing visible changes.
+        If _borderPen IsNot Nothing Then _borderPen.Dispose()
         _borderPen = New Pen(_borderColor, 1.0F)
         If _borderStyle = BorderStyle.None Then Exit Property
         Me.Invalidate()
@@ -127,6 +132,7 @@ Partial Public Class ProgressBar
       End Get
       Set(ByVal value As OrientationFlag)
         _Orientation = value
+        Me.RecreateBrushes()
       End Set
     End Property
 
@@ -183,12 +189,14 @@ Partial Public Class ProgressBar
     ''' </summary>
     Private Sub RecreateBrushes()
 
-      ' Painting later overwrites the width or height of this rectangle.
+      ' Painting later overwrites the size or position of this rectangle.
       fillRect = New Rectangle(0, 0, Me.Width, Me.Height)
 
       Dim fillAngle As Single = 0.0F
       If _Orientation = OrientationFlag.TopToBottom Then fillAngle = 90.0F
-      fillBrush = New LinearGradientBrush(fillRect, _startColor, _endColor, fillAngle)
+      If fillBrush IsNot Nothing Then fillBrush.Dispose()
+      fillBrush = Nothing
+      If fillRect.Width > 0 AndAlso fillRect.Height > 0 Then fillBrush = New LinearGradientBrush(fillRect, _startColor, _endColor, fillAngle)
 
       Me.Invalidate()
 
