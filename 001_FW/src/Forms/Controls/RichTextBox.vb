@@ -104,6 +104,13 @@ Public Class RichTextBox
         End If
     End Sub
 
+    Private Sub rtbRichTextBox_KeyDown(sender As Object, e As KeyEventArgs) Handles rtbRichTextBox.KeyDown
+        If _isReadOnly AndAlso e.KeyCode = Keys.Delete Then
+            e.Handled = True
+            e.SuppressKeyPress = True
+        End If
+    End Sub
+
     Private Sub rtbRichTextBox_MouseUp(sender As Object, e As MouseEventArgs) Handles rtbRichTextBox.MouseUp
         RaiseEvent RtbMouseUp(sender, e)
     End Sub
@@ -197,7 +204,7 @@ Public Class RichTextBox
             _fontUnderline.Dispose()
         End If
 
-        _fontRegular = Me.Font
+        _fontRegular = New Font(Me.Font, Me.Font.Style)
         _fontBold = New Font(Me.Font.Name, Me.Font.Size, FontStyle.Bold)
         _fontItalic = New Font(Me.Font.Name, Me.Font.Size, FontStyle.Italic)
         _fontUnderline = New Font(Me.Font.Name, Me.Font.Size, FontStyle.Underline)
