@@ -9,20 +9,20 @@ Partial Class Separator
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         Try
-            If disposing AndAlso components IsNot Nothing Then
+            If disposing Then
                 If _bitmap IsNot Nothing Then
                     _bitmap.Dispose()
                 End If
-                If _separatorCustomColorPen IsNot Nothing Then
+                If _separatorCustomColorPen IsNot Nothing AndAlso _separatorCustomColorPen IsNot SystemPens.ActiveCaption Then
                     _separatorCustomColorPen.Dispose()
                 End If
-                If _foreColorPen IsNot Nothing Then
+                If _foreColorPen IsNot Nothing AndAlso _foreColorPen IsNot SystemPens.ControlText Then
                     _foreColorPen.Dispose()
                 End If
-                If _disabledForeColorPen IsNot Nothing Then
+                If _disabledForeColorPen IsNot Nothing AndAlso _disabledForeColorPen IsNot SystemPens.ActiveBorder Then
                     _disabledForeColorPen.Dispose()
                 End If
-                components.Dispose()
+                If components IsNot Nothing Then components.Dispose()
             End If
         Finally
             MyBase.Dispose(disposing)
