@@ -24,6 +24,7 @@ Public Class Separator : Inherits UserControl
         UpdateStyles()
 
         BackColor = Color.Transparent
+        DetermineSeparatorOrientation()
     End Sub
 
 #End Region
@@ -117,6 +118,7 @@ Public Class Separator : Inherits UserControl
         End Get
         Set(value As Color)
             _foreColor = value
+            If _foreColorPen IsNot SystemPens.ControlText Then _foreColorPen.Dispose()
             _foreColorPen = New Pen(_foreColor, 1)
             Invalidate()
         End Set
@@ -132,6 +134,8 @@ Public Class Separator : Inherits UserControl
         End Get
         Set(value As Color)
             _disabledForeColor = value
+            If _disabledForeColorPen IsNot SystemPens.ActiveBorder Then _disabledForeColorPen.Dispose()
+            _disabledForeColorPen = New Pen(_disabledForeColor, 1)
             Invalidate()
         End Set
     End Property
@@ -184,6 +188,7 @@ Public Class Separator : Inherits UserControl
         End Get
         Set(value As Color)
             _separatorCustomColor = value
+            If _separatorCustomColorPen IsNot SystemPens.ActiveCaption Then _separatorCustomColorPen.Dispose()
             _separatorCustomColorPen = New Pen(_separatorCustomColor)
             Invalidate()
         End Set
@@ -318,11 +323,11 @@ Public Class Separator : Inherits UserControl
                 End If
 
             Case StyleFlag.HeaderGradientVertical
-                If e.ClipRectangle.Width > 0 AndAlso e.ClipRectangle.Height > 0 Then
+                If e.ClipRectangle.Width > 0 AndAlso e.ClipRectangle.Height > 0 AndAlso Height >= textSize.Height Then
                     ' The brush starts at the caption's height and fades downward over the
-                    ' remaining height of the clip area.
-                    Using brush As New LinearGradientBrush(New Rectangle(0, textSize.Height, e.ClipRectangle.Width, e.ClipRectangle.Height - textSize.Height + 1), Me._separatorCustomColor, Me.BackColor, LinearGradientMode.Vertical)
-                        e.Graphics.FillRectangle(brush, 2, textSize.Height + 1, e.ClipRectangle.Width, e.ClipRectangle.Height - textSize.Height)
+                    ' remaining height of the control.
+                    Using brush As New LinearGradientBrush(New Rectangle(0, textSize.Height, e.ClipRectangle.Width, Height - textSize.Height + 1), Me._separatorCustomColor, Me.BackColor, LinearGradientMode.Vertical)
+                        e.Graphics.FillRectangle(brush, 2, textSize.Height + 1, e.ClipRectangle.Width, Height - textSize.Height)
                     End Using
                 End If
 
@@ -340,8 +345,8 @@ Public Class Separator : Inherits UserControl
 
     Private Sub DrawVerticalSeparator(ByVal e As PaintEventArgs, textSize As Size, ByVal xPos As Int32, ByVal yPos As Int32, ByVal lineHeight As Int32)
         ' The length passed in is replaced, so a vertical line always runs to the bottom of the
-        ' clip rectangle.
-        lineHeight = e.ClipRectangle.Height
+        ' control.
+        lineHeight = Height
         Select Case _separatorStyle
             Case StyleFlag.Custom
                 e.Graphics.DrawLine(_separatorCustomColorPen, xPos, yPos, xPos, lineHeight)
