@@ -11,7 +11,7 @@ Namespace Forms.Controls
                     If _bitmap IsNot Nothing Then _bitmap.Dispose()
                     If _borderPen IsNot Nothing Then _borderPen.Dispose()
                     If _gradientBrush IsNot Nothing Then _gradientBrush.Dispose()
-                    If _image IsNot Nothing Then _image.Dispose()
+                    _image = Nothing
                     components.Dispose()
                 End If
             Finally
