@@ -87,7 +87,7 @@ Namespace Forms.Controls
             End Set
         End Property
         Private _endColor As Color = SystemColors.Control
-        <Category("Appearance"), DefaultValue(GetType(SystemColors), "Control"), Description(""), Browsable(True)> _
+        <Category("Appearance"), DefaultValue(GetType(Color), "Control"), Description(""), Browsable(True)> _
         Public Property EndColor() As Color
             Get
                 Return _endColor
@@ -163,6 +163,11 @@ Namespace Forms.Controls
         End Property
 #End Region
 
+        Protected Overrides Sub OnBackColorChanged(ByVal e As EventArgs)
+            Redraw()
+            MyBase.OnBackColorChanged(e)
+        End Sub
+
         Protected Overrides Sub OnResize(ByVal eventargs As EventArgs)
             ' A zero width or height is skipped, because neither a bitmap nor a gradient brush can
             ' be created with an empty size.
@@ -185,7 +190,7 @@ Namespace Forms.Controls
             End If
 
             If _text.IsNotEmpty Then
-                TextRenderer.DrawText(e.Graphics, _text, Font, e.ClipRectangle, ForeColor, _textFlags)
+                TextRenderer.DrawText(e.Graphics, _text, Font, ClientRectangle, ForeColor, _textFlags)
             End If
         End Sub
 
