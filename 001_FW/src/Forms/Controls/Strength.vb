@@ -118,7 +118,7 @@ Namespace Forms.Controls
         End Sub
 
         Public Sub Increment()
-            If _value = Strength.SEGMENTS - 1 Then
+            If _value = Strength.SEGMENTS Then
                 Return
             End If
 
