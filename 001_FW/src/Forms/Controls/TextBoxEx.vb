@@ -55,9 +55,12 @@ Partial Public Class TextBoxEx
 
     ''' <summary>
     ''' The cue banner is sent here only at run time, when there is text and the system check
-    ''' passes. cueBannerEnabled is set only on that path.
+    ''' passes. cueBannerEnabled is set whenever the system check passes.
     ''' </summary>
     Public Sub New()
+        If OperatingSystem.IsWindowsXpOrAbove Then
+            cueBannerEnabled = True
+        End If
         If (Not DesignMode) AndAlso _cueBanner.IsNotEmpty Then
             If OperatingSystem.IsWindowsXpOrAbove Then
                 FW.Win32.User32.UnsafeNativeMethods.Message.SendMessage(Handle,
@@ -163,8 +166,8 @@ Partial Public Class TextBoxEx
             Return tmrDelayedAcceptance.Interval
         End Get
         Set(ByVal value As Integer)
-            ' Negative timeouts are raised to zero before use.
-            If value < 0 Then value = 0
+            ' Timeouts below one are raised to one, the smallest interval a timer accepts.
+            If value < 1 Then value = 1
 
             ' In design mode the value is dropped, so the getter keeps returning the timer's
             ' current interval.
@@ -318,7 +321,7 @@ Partial Public Class TextBoxEx
                     If e.KeyChar = c Then
                         RaiseEvent InvalidInputEntered(Me, New InvalidInputEnteredEventArgs(New String() {c}))
                         e.Handled = True
-                        Exit For
+                        Return
                     End If
                 Next
                 ' The file-name set is checked after the path set, so characters such as \ / :
