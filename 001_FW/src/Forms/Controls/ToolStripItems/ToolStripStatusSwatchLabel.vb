@@ -11,14 +11,14 @@ Public Class ToolStripStatusSwatchLabel
         ' Field and brush start in step with the DefaultValue of Control, so an untouched label
         ' paints the system colour.
         _backColor = SystemColors.Control
-        _backBrush = CType(SystemBrushes.Control, SolidBrush)
+        _backBrush = New SolidBrush(SystemColors.Control)
 
     End Sub
 
     <Category("")> _
     <Description("")> _
     <Browsable(True)> _
-    <DefaultValue(GetType(SystemColors), "Control")> _
+    <DefaultValue(GetType(Color), "Control")> _
     Public Overrides Property BackColor() As Color
         Get
             Return _backColor
@@ -28,20 +28,29 @@ Public Class ToolStripStatusSwatchLabel
             ' the paint code.
             MyBase.BackColor = value
             _backColor = value
+            If _backBrush IsNot Nothing Then _backBrush.Dispose()
             _backBrush = New SolidBrush(_backColor)
             Invalidate()
         End Set
     End Property
 
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso _backBrush IsNot Nothing Then
+            _backBrush.Dispose()
+            _backBrush = Nothing
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
 
     Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-        ' With a 40x20 clip: width 39 and height 18. The fill is 38x17 at (1,1), inside the border
+        ' With a 40x20 item: width 39 and height 18. The fill is 38x17 at (1,1), inside the border
         ' lines.
-        Dim width As Integer = e.ClipRectangle.Width - 1
-        Dim height As Integer = e.ClipRectangle.Height - 2
+        Dim width As Integer = Me.Width - 1
+        Dim height As Integer = Me.Height - 2
 
         ' Paint background
-        e.Graphics.FillRectangle(_backBrush, e.ClipRectangle.Left + 1, e.ClipRectangle.Top + 1, width - 1, height - 1)
+        e.Graphics.FillRectangle(_backBrush, 1, 1, width - 1, height - 1)
 
         ' Paint border
         e.Graphics.DrawLine(Pens.Black, 0, 0, 0, height)
