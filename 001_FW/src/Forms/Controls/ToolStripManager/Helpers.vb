@@ -68,6 +68,7 @@ Public Class Helpers
             Dim current As Region = _old.Clone()
             current.Intersect(path)
             _g.Clip = current
+            current.Dispose()
         End Sub
 
         Public Sub New(g As Graphics, region As Region)
@@ -78,10 +79,12 @@ Public Class Helpers
             Dim current As Region = _old.Clone()
             current.Intersect(region)
             _g.Clip = current
+            current.Dispose()
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
             _g.Clip = _old
+            _old.Dispose()
         End Sub
     End Class
 
