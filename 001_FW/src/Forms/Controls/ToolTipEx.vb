@@ -104,6 +104,7 @@ Namespace Forms.Controls
                 _borderColor = value
                 ' The pen is rebuilt so the next Draw uses the new colour. Draw reads _borderPen,
                 ' not BorderColor.
+                If _borderPen IsNot Nothing Then _borderPen.Dispose()
                 _borderPen = New Pen(_borderColor)
             End Set
         End Property
@@ -216,6 +217,7 @@ Namespace Forms.Controls
             Private Sub GetIcon(ByVal value As String)
                 ' The match ignores case, so "warn", "Warn" and "W" all pick the warning icon. Any
                 ' unknown name falls back to the information icon.
+                If _IconWatermark IsNot Nothing Then _IconWatermark.Dispose()
                 Select Case value.ToUpperInvariant()
                     Case "INFORMATION", "INFO", "I"
                         _IconWatermark = My.Resources.icon_about128
@@ -391,6 +393,9 @@ Namespace Forms.Controls
             Dim fields As String() = Me.GetToolTip(e.AssociatedControl).Split(_FieldSeparator)
 
             ' Initialize the ToolTip properties object.
+            If Me.activeToolTipProperties IsNot Nothing AndAlso Me.activeToolTipProperties.IconWatermark IsNot Nothing Then
+                Me.activeToolTipProperties.IconWatermark.Dispose()
+            End If
             Me.activeToolTipProperties = New TooltipProperties(fields)
 
             ' Use the activeToolTip.Title if it exists else use the Control's Text.
@@ -467,6 +472,7 @@ Namespace Forms.Controls
 
                 ' Draw the background with a gradient.
                 e.Graphics.FillRectangle(background, rect)
+                background.Dispose()
 
                 ' Draw the tooltip icon watermark in the background.
                 If Me.activeToolTipProperties.IconWatermark IsNot Nothing Then
@@ -513,7 +519,7 @@ Namespace Forms.Controls
         <System.Diagnostics.DebuggerNonUserCode()> _
         Protected Overrides Sub Dispose(ByVal disposing As Boolean)
             Try
-                If disposing AndAlso (Not (components Is Nothing)) Then
+                If disposing Then
                     If Me.titleFont IsNot Nothing Then
                         Me.titleFont.Dispose()
                     End If
@@ -523,7 +529,7 @@ Namespace Forms.Controls
                     If Me._borderPen IsNot Nothing Then
                         Me._borderPen.Dispose()
                     End If
-                    components.Dispose()
+                    If components IsNot Nothing Then components.Dispose()
                 End If
             Finally
                 ' The Finally block makes sure the base ToolTip is disposed even if releasing the
