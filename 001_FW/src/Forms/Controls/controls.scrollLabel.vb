@@ -355,6 +355,7 @@ Public Class ScrollLabel
         If scrollingPausedDueToMouseHover AndAlso Not txtViewer.Visible Then
             ResumeScrolling()
         End If
+        scrollingPausedDueToMouseHover = False
 
     End Sub
 
@@ -429,6 +430,9 @@ Public Class ScrollLabel
     ''' </summary>
     Private Sub SetupScroll()
 
+        Dim oldBrushFadeStart As LinearGradientBrush = brushFadeStart
+        Dim oldBrushFadeEnd As LinearGradientBrush = brushFadeEnd
+
         If _scrollDirection = DirectionFlag.Vertical Then
 
             textHeightFade = (Me.Font.Size * _scrollMultiplier)
@@ -451,7 +455,7 @@ Public Class ScrollLabel
             ' IS NOT NECESSARY
             textWidthFade = (Me.Font.Size * _scrollMultiplier)
             textPositionX = Me.Width + 10
-            textOnlyTotalWidth = TextRenderer.MeasureText(_text, Me.Font).Width
+            textOnlyTotalWidth = TextRenderer.MeasureText(textHorizontal, Me.Font).Width
             textTotalWidth = textOnlyTotalWidth + Me.Width + 10
 
             brushFadeStart = New LinearGradientBrush(New RectangleF(0, 0, textWidthFade, Me.Height), _startFadeOutColor, Color.Transparent, LinearGradientMode.Horizontal)
@@ -459,6 +463,9 @@ Public Class ScrollLabel
             brushFadeEnd = New LinearGradientBrush(New RectangleF(Me.Width - textWidthFade - 1, 0, textWidthFade, Me.Height), Color.Transparent, _endFadeOutColor, LinearGradientMode.Horizontal)
 
         End If
+
+        If oldBrushFadeStart IsNot Nothing AndAlso oldBrushFadeStart IsNot brushFadeStart Then oldBrushFadeStart.Dispose()
+        If oldBrushFadeEnd IsNot Nothing AndAlso oldBrushFadeEnd IsNot brushFadeEnd Then oldBrushFadeEnd.Dispose()
 
     End Sub
 
