@@ -61,6 +61,7 @@ Public Class InputBox
             If (Me.Options And FW.InputBox.InputOptions.Multiline) = FW.InputBox.InputOptions.Multiline Then
                 Me.txtInput.Multiline = True
                 Me.txtInput.ScrollBars = ScrollBars.Vertical
+            Else
                 Me.Size = New Size(570, 140)
             End If
         End Set
