@@ -187,7 +187,10 @@ Partial Public Class MetroForm
     ' The timer was created with period -1 and fires once, so each frame re-arms it. Ticks never
     ' overlap, and a frame takes about 16 ms plus paint time. Once StopParticleTimer is set, or
     ' Particles is None, the timer is not re-armed and the animation ends after the current tick.
-    If Not StopParticleTimer AndAlso _particles <> ParticleTypes.None Then newTimer.Change(16, -1)
+    Try
+      If Not StopParticleTimer AndAlso _particles <> ParticleTypes.None Then newTimer.Change(16, -1)
+    Catch ex As ObjectDisposedException
+    End Try
   End Sub
 
 #End Region
@@ -283,6 +286,7 @@ Partial Public Class MetroForm
           createParamsHack = True
           MyBase.WndProc(m)
           createParamsHack = False
+          Return
         Case &H112    'WM_SYSCOMMAND
           ' WParam is pointer-sized, so on 64-bit it is read as Int64 before narrowing. The low
           ' four bits of an SC_* command are used by Windows itself, so each test masks with
@@ -290,9 +294,10 @@ Partial Public Class MetroForm
           Dim sc As UInteger = CUInt(If(IntPtr.Size = 4, m.WParam.ToInt32(), m.WParam.ToInt64()))
           SuspendLayout()
 
-          ' SC_RESTORE puts back the size saved at SC_MINIMIZE or by the WindowState setter. Both
-          ' restore routes therefore return the form to the size it had before minimising.
-          If (sc And &HFFF0UL) = &HF120UL Then          'SC_RESTORE
+          ' SC_RESTORE from the minimised state puts back the size saved at SC_MINIMIZE or by the
+          ' WindowState setter. Both restore routes therefore return the form to the size it had
+          ' before minimising.
+          If (sc And &HFFF0UL) = &HF120UL AndAlso WindowState = FormWindowState.Minimized Then          'SC_RESTORE
             Height = heightBeforeMinimise
             Width = widthBeforeMinimise
           ElseIf (sc And &HFFF0UL) = &HF020UL Then      'SC_MINIMIZE
@@ -515,7 +520,8 @@ Partial Public Class MetroForm
           labFormCaption.Height = 19
           labFormCaption.TextAlign = ContentAlignment.MiddleCenter
           labFormCaption.Font = ActiveTheme.Fonts.Caption
-          labFormCaption.Text = MyBase.Text
+          labFormCaption.Visible = _textVisible
+          SetText()
 
         Case FormStyles.Dialog
           TextLeftEdge = 16
@@ -867,6 +873,7 @@ Partial Public Class MetroForm
           RecreateBuffers(True)
           SetupParticles(_particles)
           StopParticleTimer = False
+          newTimer?.Dispose()
           newTimer = New System.Threading.Timer(New System.Threading.TimerCallback(AddressOf timerParticles_Tick), Nothing, 16, -1)
         Else
           StopParticleTimer = True
@@ -1227,7 +1234,7 @@ Partial Public Class MetroForm
     Set
       _EscapeKeyAction = Value
 
-      If Value = FormActions.Close Then
+      If Value = FormActions.Close OrElse Value = FormActions.None Then
         Dim btn As FW.Forms.Controls.Metro.WindowButtons.Button = FW.Forms.Controls.Metro.WindowButtons.FindButtonByType(WindowButtons, GetType(FW.Forms.Controls.Metro.WindowButtons.CloseButton))
 
         If btn IsNot Nothing Then
@@ -1392,6 +1399,7 @@ Partial Public Class MetroForm
   Private _watermarkImageProcessed As Image
   Private _watermarkImageProcessedWidth As Integer
   Private _watermarkImageProcessedHeight As Integer
+  Private _watermarkImageProcessedIsCopy As Boolean
 
   <Category("Appearance")>
   <DefaultValue(GetType(Image), Nothing)>
@@ -1654,6 +1662,11 @@ Partial Public Class MetroForm
     UnhookFormDraggers()
   End Sub
 
+  Private Sub MetroForm_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+    StopParticleTimer = True
+    newTimer?.Dispose()
+  End Sub
+
 #End Region
 
 #Region "Activation"
@@ -1691,8 +1704,9 @@ Partial Public Class MetroForm
     ActiveTheme.FinishAnimation()
 
     ' DoEvents pumps pending messages here, so other handlers, including Activated, can run before
-    ' the grey colours below are applied.
+    ' the grey colours below are applied. If the form became active again, they are skipped.
     Application.DoEvents()
+    If _IsActive Then Return
 
     If _ToolRenderer IsNot Nothing Then _ToolRenderer.UpdateColors()
     labFormCaption.ForeColor = ActiveTheme.Colors.ControlGreyText
@@ -1824,27 +1838,30 @@ Partial Public Class MetroForm
 
   Private Sub ctxSizer_SizeToTop_Click(sender As Object, e As EventArgs) Handles ctxSizer_SizeToTop.Click
     Dim oldtop As Integer = Top
-    ' The top edge moves to 0 and the height grows by the old offset, so the bottom edge stays
-    ' where it was. Top 120 with Height 400 becomes Top 0 with Height 520.
-    Top = 0
-    Height += oldtop
+    Dim screenTop As Integer = Screen.FromControl(Me).Bounds.Top
+    ' The top edge moves to the screen's top and the height grows by the old offset, so the bottom
+    ' edge stays where it was. On a screen at 0, Top 120 with Height 400 becomes Top 0 with Height 520.
+    Top = screenTop
+    Height += oldtop - screenTop
   End Sub
 
   Private Sub ctxSizer_SizeToRight_Click(sender As Object, e As EventArgs) Handles ctxSizer_SizeToRight.Click
-    ' Grows the form until its right edge reaches the screen's width. A screen 1920 wide with
-    ' Right at 1500 adds 420.
-    Width += Screen.FromControl(Me).Bounds.Width - Right
+    ' Grows the form until its right edge reaches the screen's right edge. A screen from 0 to 1920
+    ' with Right at 1500 adds 420.
+    Width += Screen.FromControl(Me).Bounds.Right - Right
   End Sub
 
   Private Sub ctxSizer_SizeToBottom_Click(sender As Object, e As EventArgs) Handles ctxSizer_SizeToBottom.Click
-    Height += Screen.FromControl(Me).Bounds.Height - Bottom
+    Height += Screen.FromControl(Me).Bounds.Bottom - Bottom
   End Sub
 
   Private Sub ctxSizer_SizeToLeft_Click(sender As Object, e As EventArgs) Handles ctxSizer_SizeToLeft.Click
     Dim oldleft As Integer = Left
-    ' The left edge moves to 0 and the width grows by the old offset, so the right edge stays put.
-    Left = 0
-    Width += oldleft
+    Dim screenLeft As Integer = Screen.FromControl(Me).Bounds.Left
+    ' The left edge moves to the screen's left and the width grows by the old offset, so the right
+    ' edge stays put.
+    Left = screenLeft
+    Width += oldleft - screenLeft
   End Sub
 
 #End Region
@@ -2106,8 +2123,12 @@ Partial Public Class MetroForm
     For Each dragControl As FormDragObject In dragControls
       If TypeOf dragControl.Control Is Control Then
         RemoveHandler CType(dragControl.Control, Control).MouseDown, AddressOf DragControl_MouseDown
+        RemoveHandler CType(dragControl.Control, Control).MouseMove, AddressOf DragControl_MouseMove
+        RemoveHandler CType(dragControl.Control, Control).MouseUp, AddressOf DragControl_MouseUp
       ElseIf TypeOf dragControl.Control Is ToolStripItem Then
         RemoveHandler CType(dragControl.Control, ToolStripItem).MouseDown, AddressOf DragControl_MouseDown
+        RemoveHandler CType(dragControl.Control, ToolStripItem).MouseMove, AddressOf DragControl_MouseMove
+        RemoveHandler CType(dragControl.Control, ToolStripItem).MouseUp, AddressOf DragControl_MouseUp
       End If
     Next dragControl
   End Sub
@@ -2362,14 +2383,17 @@ Partial Public Class MetroForm
 
       ' A premultiplied-alpha format is the one GDI+ draws fastest. The bitmap is reallocated only
       ' when the form's size differs from the buffer's.
+      backBuffer?.Dispose()
       backBuffer = New Bitmap(bitmapWidth, bitmapHeight, Imaging.PixelFormat.Format32bppPArgb)
     End If
 
-    ' The brush is built with height _textGradientHeight while this test compares against
-    ' bitmapHeight. It is therefore rebuilt on nearly every call and picks up the current
-    ' captionGradientStartColor.
-    If lgbCaptionGradient Is Nothing OrElse lgbCaptionGradient.Rectangle.Width <> bitmapWidth OrElse lgbCaptionGradient.Rectangle.Height <> bitmapHeight Then _
+    ' The brush is built with height _textGradientHeight and rebuilt whenever its size or colours
+    ' differ, so it picks up the current captionGradientStartColor. The old brush is disposed.
+    If lgbCaptionGradient Is Nothing OrElse lgbCaptionGradient.Rectangle.Width <> bitmapWidth OrElse lgbCaptionGradient.Rectangle.Height <> _textGradientHeight OrElse
+       lgbCaptionGradient.LinearColors(0).ToArgb() <> captionGradientStartColor.ToArgb() OrElse lgbCaptionGradient.LinearColors(1).ToArgb() <> BackColor.ToArgb() Then
+      lgbCaptionGradient?.Dispose()
       lgbCaptionGradient = New Drawing2D.LinearGradientBrush(New Rectangle(0, 0, bitmapWidth, _textGradientHeight), captionGradientStartColor, BackColor, Drawing2D.LinearGradientMode.Vertical)
+    End If
 
     If redrawBackBuffer Then Me.RedrawBackBuffer()
   End Sub
@@ -2479,14 +2503,21 @@ Partial Public Class MetroForm
       If _watermarkImageOpacity < 1.0F OrElse _watermarkImageSaturation < 1.0F OrElse _watermarkImageBrightness < 1.0F Then
         ' If filtering fails, the previously processed image stays in place.
         Try
-          _watermarkImageProcessed = _watermarkImage.SetOpacitySaturationBrightness(_watermarkImageOpacity, _watermarkImageSaturation, _watermarkImageBrightness)
+          Dim filtered As Image = _watermarkImage.SetOpacitySaturationBrightness(_watermarkImageOpacity, _watermarkImageSaturation, _watermarkImageBrightness)
+          If _watermarkImageProcessedIsCopy AndAlso _watermarkImageProcessed IsNot filtered Then _watermarkImageProcessed.Dispose()
+          _watermarkImageProcessed = filtered
+          _watermarkImageProcessedIsCopy = filtered IsNot _watermarkImage
         Catch ex As Exception
         End Try
       Else
+        If _watermarkImageProcessedIsCopy Then _watermarkImageProcessed.Dispose()
         _watermarkImageProcessed = _watermarkImage
+        _watermarkImageProcessedIsCopy = False
       End If
     Else
+      If _watermarkImageProcessedIsCopy Then _watermarkImageProcessed.Dispose()
       _watermarkImageProcessed = _watermarkImage
+      _watermarkImageProcessedIsCopy = False
     End If
 
     ' The size comes from the source image, so the processed copy is always drawn at the original
