@@ -82,7 +82,7 @@ Namespace Hardware.Computer
             RemoveHandler form.FormClosing, AddressOf Form_FormClosing
             ' The flag is reset along with the handler, so the next CreateShutdownReason attaches
             ' it again.
-            If attachedToSessionEvents Then
+            If attachedToSessionEvents AndAlso attachedForms.Count = 1 Then
                 RemoveHandler SystemEvents.SessionEnding, AddressOf Session_Ending
                 attachedToSessionEvents = False
             End If
@@ -250,7 +250,8 @@ Namespace Hardware.Computer
             info.ErrorDialog = False
             info.WindowStyle = ProcessWindowStyle.Hidden
             Try
-                Process.Start(info)
+                Using started As Process = Process.Start(info)
+                End Using
             Catch ex As Exception
                 Return False
             End Try
