@@ -36,7 +36,7 @@ Namespace IO
             End If
 
             ' "C:\" is cut to "C" because the colon is appended when the device path is built.
-            If driveLetter.EndsWith(":\", StringComparison.OrdinalIgnoreCase) Then driveLetter = driveLetter.Substring(0, 1)
+            If driveLetter.EndsWith(":\", StringComparison.OrdinalIgnoreCase) OrElse driveLetter.EndsWith(":", StringComparison.OrdinalIgnoreCase) Then driveLetter = driveLetter.Substring(0, 1)
             driveLetter = driveLetter.Replace("::", ":")
 
             Dim details As New DriveDetails
@@ -195,6 +195,7 @@ Namespace IO
 
             ' GetDiskFreeSpaceEx takes a root directory path with a trailing backslash; "C"
             ' becomes "C:\".
+            If drive.EndsWith(":", StringComparison.OrdinalIgnoreCase) Then drive &= "\"
             If Not drive.EndsWith(":\", StringComparison.OrdinalIgnoreCase) _
             Then drive &= ":\"
 
