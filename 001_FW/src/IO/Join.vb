@@ -137,6 +137,7 @@ Namespace IO
       ' from opening it until it is closed.
       Dim ofs As FileStream = New FileStream(Me.OutputFile, FileMode.Create, FileAccess.Write, FileShare.None, Join.BUFFER_SIZE, FileOptions.SequentialScan)
       Dim obw As BinaryWriter = New BinaryWriter(ofs)
+      Try
       ' preallocate output file... needs better handling for large filesize on many devices
       ' as older FileSystems cant handle and are produce exceptions for to many clusters
       Dim BytesToDo As Long
@@ -202,6 +203,7 @@ Namespace IO
 
       End If
 
+      Finally
       If ofs IsNot Nothing Then
         ofs.Flush()
         ofs.Close()
@@ -210,6 +212,7 @@ Namespace IO
       If obw IsNot Nothing Then
         obw.Close()
       End If
+      End Try
 
       ' PartsDeleted reports the DeleteParts setting, not a count of files removed.
       RaiseEvent JoiningFinished(Me, New JoiningFinishedEventArgs With {._partsDeleted = Me.DeleteParts})
@@ -247,9 +250,9 @@ Namespace IO
 
           ' We found "PART##### or ####", lets chop off everything after "PART"
           formatstring =
-           filename.Replace(
+           Microsoft.VisualBasic.Strings.Replace(filename,
             "PART".PadRight(4 + numerical_int, "0"c) & "1",
-            "PART?")
+            "PART?", 1, -1, Microsoft.VisualBasic.CompareMethod.Text)
           Exit For
         End If
       Next
