@@ -14,8 +14,9 @@ Namespace IO.JsonConverters
     End Function
 
     Public Overrides Function ReadJson(ByVal reader As JsonReader, ByVal objectType As Type, ByVal existingValue As Object, ByVal serializer As JsonSerializer) As Object
-      ' Expects the token to be a Base64 string. The MemoryStream is left open because an Image
+      ' Expects the token to be a Base64 string or null. The MemoryStream is left open because an Image
       ' loaded from a stream needs that stream for its whole lifetime.
+      If reader.TokenType = JsonToken.Null Then Return Nothing
       Return DirectCast(Image.FromStream(New System.IO.MemoryStream(Convert.FromBase64String(DirectCast(reader.Value, String)))), Bitmap)
     End Function
 
