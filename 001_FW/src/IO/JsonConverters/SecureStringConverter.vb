@@ -55,8 +55,8 @@ Namespace IO.JsonConverters
         Return returnObject
       End If
 
-      For Each BytS As Byte In decryptedData
-        returnObject.AppendChar(Convert.ToChar(BytS))
+      For Each CharS As Char In System.Text.Encoding.UTF8.GetChars(decryptedData)
+        returnObject.AppendChar(CharS)
       Next
 
       encryptedData.Clear()
