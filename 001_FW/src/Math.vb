@@ -167,15 +167,15 @@ Public NotInheritable Class Math
             Case ContentAlignment.MiddleRight : returnX = containerRectangle.Width - rectangle.Width
                 returnY = (containerRectangle.Height \ 2) - (rectangle.Height \ 2)
 
-            ' Bottom alignments sit one pixel below flush. A container height of 100 and a
-            ' height of 20 give 81.
-            Case ContentAlignment.BottomLeft : returnY = (containerRectangle.Height - rectangle.Height) + 1
+            ' Bottom alignments sit flush with the bottom edge. A container height of 100 and a
+            ' height of 20 give 80.
+            Case ContentAlignment.BottomLeft : returnY = (containerRectangle.Height - rectangle.Height)
 
             Case ContentAlignment.BottomCenter : returnX = (containerRectangle.Width \ 2) - (rectangle.Width \ 2)
-                returnY = (containerRectangle.Height - rectangle.Height) + 1
+                returnY = (containerRectangle.Height - rectangle.Height)
 
             Case ContentAlignment.BottomRight : returnX = containerRectangle.Width - rectangle.Width
-                returnY = (containerRectangle.Height - rectangle.Height) + 1
+                returnY = (containerRectangle.Height - rectangle.Height)
 
         End Select
 
