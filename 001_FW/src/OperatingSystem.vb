@@ -170,7 +170,7 @@ Public NotInheritable Class OperatingSystem
     Public Shared ReadOnly Property IsWindows7orAbove() As Boolean?
         Get
             If (Not _isWindows7orAbove.HasValue) Then
-                If Environment.OSVersion.Version.Major < 5 Then
+                If Environment.OSVersion.Version.Major < 6 Then
                     _isWindows7orAbove = False
                 ElseIf Environment.OSVersion.Version.Major = 6 Then
                     ' Within major 6, minor 1 and up are 7, 8 and 8.1. Any major above 6 is
@@ -242,7 +242,7 @@ Public NotInheritable Class OperatingSystem
     ''' </summary>
     Public Shared ReadOnly Property IsThemingEnabled() As Boolean?
         Get
-            If Not _isWindowsVistaOrAbove Then
+            If Not IsWindowsXpOrAbove Then
                 Return False
             Else
                 If (Not _isThemingEnabled.HasValue) Then
