@@ -144,6 +144,11 @@ Namespace Services.Account
       ' Submit the request here
       Dim retVal As FW.Network.Http.SendRequestResponse = SendRequest(Urls.ACCOUNT_VERIFY_KEY, post)
 
+      ' If no response object was returned, the request could not be sent
+      If retVal Is Nothing Then
+        Return New FeedbackData With {._errorText = "The request could not be sent.", ._hasError = True}
+      End If
+
       ' If there was a fatal error
       If (retVal.ErrorText IsNot Nothing AndAlso retVal.ErrorText.Length > 0) Then
         ' A non-empty ErrorText means the request itself failed. The transport details are
