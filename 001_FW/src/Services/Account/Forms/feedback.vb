@@ -201,7 +201,7 @@ Friend Class Feedback
 
 				' The comparison ignores case; any code other than WARNING or ERROR uses the
 				' information icon.
-				Select Case result.StatusCode.ToUpper(Globalization.CultureInfo.CurrentUICulture)
+				Select Case result.StatusCode.ToUpperInvariant()
 					Case "WARNING"
 						iconType = MessageBoxIcon.Warning
 					Case "ERROR"
