@@ -58,7 +58,7 @@ Namespace Sorters
     <Category("Behavior")>
     <Description("")>
     <Browsable(True)>
-    <DefaultValue(GetType(ColorSortBy), "Hue")>
+    <DefaultValue(GetType(ColorSortBy), "Default")>
     Public Property SortBy As ColorSortBy
       Get
         Return Me._SortBy
