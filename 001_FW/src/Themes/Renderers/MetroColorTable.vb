@@ -468,7 +468,7 @@ Namespace Themes.Renderers
             _menuItemSelected = Colors.AccentLightLight
             _checkBackground = Colors.Accent
             _checkSelectedBackground = Colors.AccentDark
-            _checkPressedBackground = Color.Red
+            _checkPressedBackground = Colors.AccentDark
 
             ' All three stops are Accent, giving the tool strip a solid accent background. The
             ' status strip below is filled the same way.
@@ -484,8 +484,8 @@ Namespace Themes.Renderers
             _toolStripContentPanelGradientBegin = SystemColors.Window
             _toolStripContentPanelGradientEnd = SystemColors.Window
 
-            _toolStripPanelGradientBegin = Color.Orange
-            _toolStripPanelGradientEnd = Color.Pink
+            _toolStripPanelGradientBegin = SystemColors.Window
+            _toolStripPanelGradientEnd = SystemColors.Window
 
             ' Checked buttons fade from AccentLightLight through AccentLightest to plain white.
             _buttonCheckedGradientBegin = Colors.AccentLightLight
@@ -494,7 +494,7 @@ Namespace Themes.Renderers
             _buttonCheckedHighlight = Color.Red
             _buttonCheckedHighlightBorder = Color.Red
 
-            _buttonPressedBorder = Color.Red
+            _buttonPressedBorder = Colors.Accent
 
             ' The image margin uses AccentLightest at every stop, both normal and revealed, so the
             ' margin looks the same in either state.
