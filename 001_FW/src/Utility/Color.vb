@@ -14,7 +14,7 @@ Namespace Utility
         ''' <returns>A random colour.</returns>
         Public Shared Function GetRandomColor(Optional alpha As Integer = 255) As System.Drawing.Color
             ' FromArgb throws ArgumentException when alpha is outside 0 to 255.
-            Return System.Drawing.Color.FromArgb(alpha, Randomisation.Random.Next(0, 255), Randomisation.Random.Next(0, 255), Randomisation.Random.Next(0, 255))
+            Return System.Drawing.Color.FromArgb(alpha, Randomisation.Random.Next(0, 256), Randomisation.Random.Next(0, 256), Randomisation.Random.Next(0, 256))
         End Function
 
         ' https://stackoverflow.com/questions/4308463/help-with-formula-to-determine-rgb-values-of-contrasting-text
