@@ -366,6 +366,8 @@ Namespace Utility
             attributes.SetColorMatrix(cm)
 
             g.DrawImage(image, rc, 0, 0, image.Width, image.Height, GraphicsUnit.Pixel, attributes)
+            g.Dispose()
+            attributes.Dispose()
 
             Return bitmap
 
@@ -677,7 +679,7 @@ Namespace Utility
                 ' bitmap; otherwise the decoded image is returned as is.
                 If width > 0 AndAlso height > 0 Then
                     Dim rect As RectangleF = ScaleToFit(img, New RectangleF(0, 0, width, height), True)
-                    Dim tmp As New Bitmap(CInt(rect.Width), CInt(rect.Height), img.PixelFormat)
+                    Dim tmp As New Bitmap(CInt(rect.Width), CInt(rect.Height), If((img.PixelFormat And PixelFormat.Indexed) = PixelFormat.Indexed, PixelFormat.Format32bppArgb, img.PixelFormat))
 
                     Using gfx As Graphics = Graphics.FromImage(tmp)
                         Select Case quality
@@ -703,9 +705,10 @@ Namespace Utility
                             'bigger image than our picturebox -> resize but preserve aspect ratio
                             gfx.DrawImage(img, -1.0F, -1.0F, rect.Width + 1, rect.Height + 1)
                         Else
-                            'smaller image than our picturebox -> center image
-                            gfx.DrawImage(img, (width - img.Width) \ 2, (height - img.Height) \ 2, img.Width, img.Height)
+                            'smaller image than our picturebox -> scale up to fill the canvas
+                            gfx.DrawImage(img, -1.0F, -1.0F, rect.Width + 1, rect.Height + 1)
                         End If
+                        img.Dispose()
                         Return tmp
                     End Using
                 Else
@@ -744,21 +747,21 @@ Namespace Utility
                     Exit Select
                 Case DrawMode.TileX
                     ' render images from left to right (until we have filled our width)
-                    For i As Integer = x To displayWidth Step image.Width - 1
+                    For i As Integer = x To displayWidth Step System.Math.Max(1, image.Width - 1)
                         gfx.DrawImage(image, i, y, image.Width, image.Height)
                     Next
                     Exit Select
                 Case DrawMode.TileY
                     ' render images from top to bottom (until we have filled our height)
-                    For i As Integer = y To displayHeight Step image.Height - 1
+                    For i As Integer = y To displayHeight Step System.Math.Max(1, image.Height - 1)
                         gfx.DrawImage(image, x, i, image.Width, image.Height)
                     Next
                     Exit Select
                 Case DrawMode.TileXY
                     ' render images from left to right (until we have filled our width)
-                    For i As Integer = x To displayWidth Step image.Width - 1
+                    For i As Integer = x To displayWidth Step System.Math.Max(1, image.Width - 1)
                         ' render images from top to bottom (until we have filled our height)
-                        For j As Integer = y To displayHeight Step image.Height - 1
+                        For j As Integer = y To displayHeight Step System.Math.Max(1, image.Height - 1)
                             gfx.DrawImage(image, i, j, image.Width, image.Height)
                         Next
                     Next
@@ -774,8 +777,10 @@ Namespace Utility
                     Exit Select
                 ' Integer values cast to DrawMode that match no member end up here.
                 Case Else
+                    image.Dispose()
                     Throw New InvalidOperationException(String.Format("The {0} parameter is not of a valid value.", "drawMode"))
             End Select
+            image.Dispose()
 
         End Sub
 
@@ -853,6 +858,10 @@ Namespace Utility
                 selectionPosition += 1
             Next
             graphics.TextRenderingHint = tmpTextRenderingHint
+            p.Dispose()
+            sb.Dispose()
+            drawPath.Dispose()
+            stringFormat.Dispose()
 
         End Sub
 
@@ -1044,6 +1053,7 @@ Namespace Utility
             g1.DrawImage(orig, 0, 0)
             g1.Dispose()
             g2.Dispose()
+            orig.Dispose()
             Return image
         End Function
 
@@ -1119,8 +1129,8 @@ Namespace Utility
                     'larger Image than our Output-Image --> resize but preserve ratio
                     thumbGraphics.DrawImage(sourceImage, -1.0F, -1.0F, rect.Width + 1, rect.Height + 1)
                 Else
-                    'smaller Image as our Output-Image --> Center Image
-                    thumbGraphics.DrawImage(sourceImage, (width - sourceImage.Width) \ 2, (height - sourceImage.Height) \ 2, sourceImage.Width, sourceImage.Height)
+                    'smaller Image as our Output-Image --> fill the thumbnail bitmap
+                    thumbGraphics.DrawImage(sourceImage, 0.0F, 0.0F, rect.Width, rect.Height)
                 End If
             End Using
 
@@ -1133,12 +1143,18 @@ Namespace Utility
                         ' GDI+ falls back to the PNG encoder.
                         Thumbnail.Save(destinationFilename)
                     Catch exception As Exception
+                        thumbGraphics.Dispose()
+                        sourceImage.Dispose()
+                        Thumbnail.Dispose()
                         Return False
                     End Try
                 Case ThumbnailFormat.GIF
                     Try
                         Thumbnail.Save(destinationFilename, ImageFormat.Gif)
                     Catch exception As Exception
+                        thumbGraphics.Dispose()
+                        sourceImage.Dispose()
+                        Thumbnail.Dispose()
                         Return False
                     End Try
                 Case ThumbnailFormat.JPG
@@ -1163,6 +1179,9 @@ Namespace Utility
                         ' Save the image using the second encoder of the list (JPEG).
                         Thumbnail.Save(destinationFilename, myImageCodecInfo(1), myEncoderParameters)
                     Catch exception As Exception
+                        thumbGraphics.Dispose()
+                        sourceImage.Dispose()
+                        Thumbnail.Dispose()
                         Return False
                     End Try
             End Select
