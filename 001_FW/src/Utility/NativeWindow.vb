@@ -45,7 +45,11 @@ Public Class NativeWindow
     Protected Overridable Sub Dispose(disposing As Boolean)
         If Not disposedValue Then
             If disposing Then
-                DestroyHandle()
+                If _Form IsNot Nothing Then
+                    ReleaseHandle()
+                Else
+                    DestroyHandle()
+                End If
             End If
         End If
         disposedValue = True
