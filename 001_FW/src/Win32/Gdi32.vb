@@ -48,7 +48,7 @@ Namespace Win32
                     Text = Ellipsis
                     GoTo Done
                 End If
-                If Text.Length = 0 Then origsize = args.OrigTextSize
+                If Text.Length = 0 Then origsize = New Size(0, args.OrigTextSize.Height)
                 Text += Ellipsis
             End If
 Done:
@@ -103,12 +103,12 @@ Done:
               Public Shared Function SetTextColor(hdc As IntPtr, color As Integer) As Integer
             End Function
 
-            <DllImport("gdi32.dll")> _
+            <DllImport("gdi32.dll", CharSet:=CharSet.Unicode)> _
               Public Shared Function GetTextExtentPoint32(hdc As IntPtr, _
              str As String, len As Integer, ByRef siz As Structures.Size) As Integer
             End Function
 
-            <DllImport("gdi32.dll")> _
+            <DllImport("gdi32.dll", CharSet:=CharSet.Unicode)> _
               Public Shared Function ExtTextOut(hdc As IntPtr, x As Integer, y As Integer, options As Integer, _
              ByRef clip As RECT, str As String, len As Integer, spacings As IntPtr) As Integer
             End Function
@@ -195,6 +195,7 @@ Done:
             ' captured too. The HDC must be released before the bitmap is used.
             FW.Win32.User32.UnsafeNativeMethods.PrintWindow(ctl.Handle, hdc, 0)
             g.ReleaseHdc(hdc)
+            g.Dispose()
 
 
             Return img
@@ -212,6 +213,7 @@ Done:
             ' bitmap as far as it handles WM_PRINT.
             User32.UnsafeNativeMethods.Message.SendMessage(ctl.Handle, WM_PRINT, hdc, Flags)
             g.ReleaseHdc(hdc)
+            g.Dispose()
 
 
             Return img
