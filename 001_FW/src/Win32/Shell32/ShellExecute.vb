@@ -21,14 +21,22 @@ Namespace Win32.Shell32
 			' form must not be Nothing, because its handle owns the About box. With no image, a
 			' zero icon handle lets the shell use its own icon. The nonzero result on success maps
 			' to True.
-			Return CBool(General.UnsafeNativeMethods.ShellAbout(form.Handle, applicationName, otherText, _
-			 If(image Is Nothing, IntPtr.Zero, image.GetHicon)))
+			Dim hIcon As IntPtr = If(image Is Nothing, IntPtr.Zero, image.GetHicon)
+			Try
+				Return CBool(General.UnsafeNativeMethods.ShellAbout(form.Handle, applicationName, otherText, hIcon))
+			Finally
+				If hIcon <> IntPtr.Zero Then General.UnsafeNativeMethods.DestroyIcon(hIcon)
+			End Try
 		End Function
 
 		Friend Class UnsafeNativeMethods
 			<System.Runtime.InteropServices.DllImport("shell32.dll", EntryPoint:="ShellAbout")> _
 			Friend Shared Function ShellAbout(ByVal hWnd As IntPtr, ByVal szApp As String, _
 			 ByVal szOtherStuff As String, ByVal hIcon As IntPtr) As Integer
+			End Function
+
+			<System.Runtime.InteropServices.DllImport("user32.dll", EntryPoint:="DestroyIcon")> _
+			Friend Shared Function DestroyIcon(ByVal hIcon As IntPtr) As Boolean
 			End Function
 		End Class 'UnsafeNativeMethods
 	End Class 'General
@@ -287,9 +295,9 @@ Namespace Win32.Shell32
 
 			Public Function GetSelectedIcon(ByVal path As String, Optional ByVal cachingMechanism As CachingMechanism = CachingMechanism.Auto) As Integer
 				Dim ext As String = System.IO.Path.GetExtension(path)
-				' Uses the same "00" keys as GetIcon, so whichever of the two runs first for a key
-				' decides the index both return.
-				Dim key As String = "00" + (If((cachingMechanism = CachingMechanism.Path OrElse (cachingMechanism = CachingMechanism.Auto AndAlso ext.ToLower() = ".exe")), path, ext))
+				' Uses "11" keys, apart from the "00" keys of GetIcon, so the open-state icon is
+				' cached separately from the normal icon.
+				Dim key As String = "11" + (If((cachingMechanism = CachingMechanism.Path OrElse (cachingMechanism = CachingMechanism.Auto AndAlso ext.ToLower() = ".exe")), path, ext))
 
 				If imageCacher.ContainsKey(key) Then
 					Return CInt(imageCacher(key))
@@ -305,6 +313,7 @@ Namespace Win32.Shell32
 				End If
 
 				Dim index As Integer = ImageList.Images.Count - 1
+				iconFile.Dispose()
 				imageCacher(key) = index
 				Return index
 			End Function
@@ -342,6 +351,10 @@ Namespace Win32.Shell32
 			Inherits IPersist
 
 			'	This interface now derive from IPersist interface
+
+			' Inherited from IPersist; declared here so it takes the first vtable slot.
+			<PreserveSig()> _
+			Shadows Sub GetClassID(ByRef pClassID As Guid)
 
 			' Returns an indicator of whether the object has changed since it was last saved to its current file.
 			<PreserveSig()> _
