@@ -340,7 +340,7 @@ End Structure
 ''' </summary>
 <StructLayout(LayoutKind.Sequential)> Public Structure FLASHWINDOWEX
     Dim cbSize As Integer
-    Public hwnd As Integer
+    Public hwnd As IntPtr
     Public dwFlags As Integer
     Dim uCount As Integer
     Dim dwTimeout As Integer
@@ -362,7 +362,7 @@ End Structure
 ''' Holds one privilege entry: the entry count, the identifier as a single 64-bit value, and its
 ''' attribute flags.
 ''' </summary>
-<StructLayout(LayoutKind.Sequential)> Public Structure Luid2
+<StructLayout(LayoutKind.Sequential, Pack:=4)> Public Structure Luid2
     Public Count As Integer
     Public Luid As Long
     Public Attr As Integer
