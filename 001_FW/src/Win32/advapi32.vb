@@ -16,16 +16,18 @@ Public NotInheritable Class AdvApi32
 
         ' &H20 is TOKEN_ADJUST_PRIVILEGES and &H8 is TOKEN_QUERY, the access AdjustTokenPrivileges
         ' needs on the token.
-        UnsafeNativeMethods.OpenProcessToken(p, &H20 Or &H8, hToken)
+        If UnsafeNativeMethods.OpenProcessToken(p, &H20 Or &H8, hToken) = 0 Then Return False
         MyLuid.Count = 1
         MyLuid.Luid = 0L
         ' 2 is SE_PRIVILEGE_ENABLED.
         MyLuid.Attr = 2
 
         ' This fills MyLuid.Luid in place, so it must run before AdjustTokenPrivileges2 reads it.
-        UnsafeNativeMethods.LookupPrivilegeValue2(Nothing, "SeShutdownPrivilege", MyLuid.Luid)
-        UnsafeNativeMethods.AdjustTokenPrivileges2(hToken, False, MyLuid, 0, IntPtr.Zero, IntPtr.Zero)
-        Return True
+        Dim ok As Boolean = UnsafeNativeMethods.LookupPrivilegeValue2(Nothing, "SeShutdownPrivilege", MyLuid.Luid) _
+            AndAlso UnsafeNativeMethods.AdjustTokenPrivileges2(hToken, False, MyLuid, 0, IntPtr.Zero, IntPtr.Zero) _
+            AndAlso Marshal.GetLastWin32Error = 0
+        UnsafeNativeMethods.CloseHandle(hToken)
+        Return ok
     End Function
 
     ''' <summary>
@@ -144,7 +146,7 @@ Public NotInheritable Class AdvApi32
         ''' </summary>
         <DllImport("advapi32.dll", EntryPoint:="AdjustTokenPrivileges", SetLastError:=True)>
         <System.Security.SuppressUnmanagedCodeSecurity>
-        Public Shared Function AdjustTokenPrivileges(TokenHandle As IntPtr, DisableAllPrivileges As Boolean, ByRef NewState As IntPtr, BufferLength As Integer, ByRef PreviousState As IntPtr, ByRef ReturnLength As Integer) As Integer
+        Public Shared Function AdjustTokenPrivileges(TokenHandle As IntPtr, DisableAllPrivileges As Boolean, ByVal NewState As IntPtr, BufferLength As Integer, ByVal PreviousState As IntPtr, ByRef ReturnLength As Integer) As Integer
         End Function
 
         Public Declare Ansi Function LookupPrivilegeValue2 Lib "advapi32.dll" Alias "LookupPrivilegeValueA" (ByVal host As String, ByVal name As String, ByRef pluid As Long) As Boolean
