@@ -70,6 +70,8 @@ Namespace Network
             If ResponseData Is Nothing Then
                 ResponseData = ""
             End If
+            srresponse.Close()
+            hwresponse.Close()
             Return ResponseData
         End Function
 
