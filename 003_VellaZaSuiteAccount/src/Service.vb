@@ -78,7 +78,9 @@ Public Class Service
 
         ' deserialize the response
         Try
-            Return Newtonsoft.Json.JsonConvert.DeserializeObject(Of FeedbackData)(result.ResponseText)
+            Dim data As FeedbackData = Newtonsoft.Json.JsonConvert.DeserializeObject(Of FeedbackData)(result.ResponseText)
+            If data Is Nothing Then Throw New InvalidOperationException("The server returned an empty response.")
+            Return data
         Catch ex As Exception
             Return New FeedbackData With {._errorException = ex, ._errorText = ex.Message, ._hasError = True}
         End Try
