@@ -51,13 +51,13 @@ Public Class UserCredentials
             Return _email
         End Get
         Set(ByVal value As String)
-            _email = value
             'Let's ensure that the value being set is a valid email address
-            If Email IsNot Nothing AndAlso Email.Length > 0 AndAlso Not Email.Contains("@") Then
+            If value IsNot Nothing AndAlso value.Length > 0 AndAlso Not value.Contains("@") Then
                 ' Nothing and an empty string are accepted. Any other value without "@"
                 ' throws, so "user@host" passes and "user" fails.
                 Throw New ArgumentException(String.Format("The {0} property value does not appear to be a valid email address.", NameOf(Email)), NameOf(Email))
             End If
+            _email = value
         End Set
     End Property
 
