@@ -206,6 +206,7 @@ Partial Class ClassificationEditor
         RootFolder.Folders.Clear()
         RootFolder.TreeNode.Nodes.Clear()
         SelectedFolder = RootFolder
+        ShowNoFoldersBanner()
     End Sub
 
 #End Region
@@ -314,6 +315,7 @@ Partial Class ClassificationEditor
 
         parentFolder.Folders.Remove(sourceFolder)
         destinationFolder.Folders.Add(sourceFolder)
+        sourceFolder._parent = destinationFolder
     End Sub
 
 #End Region
