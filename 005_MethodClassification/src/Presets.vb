@@ -158,7 +158,7 @@ Friend Class Presets
 
 	Friend Shared Function CreateDocuments_Spreadsheets() As Folder
 
-		Dim folder As New Folder("Common")
+		Dim folder As New Folder("Spreadsheets")
 		' Inside these groups, \- and \! stand for literal characters. "numbers\-tef" matches
 		' ".numbers-tef" and "wq\!" matches ".wq!".
 		folder.Items.AddRange({
@@ -461,7 +461,7 @@ Friend Class Presets
 		   New Item("Microsoft", "\.(application|com|appx|msc|wiz|pwz|wince|cmd|cpl|msi|widget|xap|pif|wsh|shs|shb|pe|lnk)$"),
 		   New Item("Console", "\.(dol|n\-gage)$"),
 		   New Item("Device", "\.(ali|pmb|g3a|cas|jax|sisx\.dm|sis\.dm|8xp|exec)$"),
-		   New Item("Other", "\.(exe|3dsx|btm|kmd|nxe|aex|azw2|lit|wwe|osx|axf|fpx|app|elf|gpu|gpe|eham|xip|som|ifs|x86|x64|rpm|mex|mexw32|trs|ns2p|wgt|fmx|agt|exp|pyz|ryb|self|)$")
+		   New Item("Other", "\.(exe|3dsx|btm|kmd|nxe|aex|azw2|lit|wwe|osx|axf|fpx|app|elf|gpu|gpe|eham|xip|som|ifs|x86|x64|rpm|mex|mexw32|trs|ns2p|wgt|fmx|agt|exp|pyz|ryb|self)$")
 		})
 
 		Return folder
