@@ -53,9 +53,9 @@ Public Class Settings
 			Return (False, "Reg-ex is disabled.")
 		End If
 
-		' The pattern is compared ignoring case, and the regex is reused only if one exists.
-		' DelimiterRegexOptions is not part of this check.
-		If Delimiter.ToUpper(CultureInfo.CurrentUICulture) = delimiterRegexBackingPattern.ToUpper(CultureInfo.CurrentUICulture) AndAlso DelimiterRegex IsNot Nothing Then
+		' The pattern is compared case-sensitively, and the regex is reused only if one exists.
+		' DelimiterRegexOptions must also match the options the regex was built with.
+		If String.Equals(Delimiter, delimiterRegexBackingPattern, StringComparison.Ordinal) AndAlso DelimiterRegex IsNot Nothing AndAlso DelimiterRegex.Options = DelimiterRegexOptions Then
 			Return (True, Nothing) 'Pattern hasn't been altered and Regex is already created.
 		End If
 
