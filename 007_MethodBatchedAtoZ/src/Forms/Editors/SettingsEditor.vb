@@ -88,6 +88,7 @@ Public Class SettingsEditor
                 Dim item = DirectCast(lvwMappings.Items(i).Tag, MappedItem)
                 pluginSettings.Mappings.Remove(item)
                 lvwMappings.Items(i).Remove()
+                IsModified = True
             End If
         Next
         lvwMappings.EndUpdate()
@@ -99,6 +100,7 @@ Public Class SettingsEditor
         lvwMappings.Items.Clear()
         ' Clearing the selection empties the property boxes and disables the panel.
         SelectedMapping = Nothing
+        IsModified = True
         UpdateUiState()
     End Sub
 
@@ -119,6 +121,7 @@ Public Class SettingsEditor
         lvwMappings.Items.Clear()
 
         pluginSettings.CreateDefaults()
+        IsModified = True
         For i = 0 To pluginSettings.Mappings.Count - 1
             Dim item As MappedItem = pluginSettings.Mappings(i)
             AddMappedItem(item, False)
@@ -194,6 +197,7 @@ Public Class SettingsEditor
         pluginSettings.Mappings.Remove(item)
         pluginSettings.Mappings.Insert(0, item)
 
+        IsModified = True
         lvwMappings.MoveItemToTop(Nothing)
         lvwMappings.MoveItemArrowsUpdate(tbrMappings_MoveUp, tbrMappings_MoveDown, tbrMappings_MoveToTop, tbrMappings_MoveToBottom)
     End Sub
@@ -206,6 +210,7 @@ Public Class SettingsEditor
         pluginSettings.Mappings.Remove(item)
         pluginSettings.Mappings.Insert(Math.Max(0, targetIndex), item)
 
+        IsModified = True
         lvwMappings.MoveItemUp(Nothing)
         lvwMappings.MoveItemArrowsUpdate(tbrMappings_MoveUp, tbrMappings_MoveDown, tbrMappings_MoveToTop, tbrMappings_MoveToBottom)
     End Sub
@@ -219,8 +224,9 @@ Public Class SettingsEditor
         Dim item = DirectCast(lvwMappings.SelectedItems(0).Tag, MappedItem)
         Dim targetIndex = pluginSettings.Mappings.IndexOf(item) + 1
         pluginSettings.Mappings.Remove(item)
-        pluginSettings.Mappings.Insert(Math.Min(pluginSettings.Mappings.Count - 1, targetIndex), item)
+        pluginSettings.Mappings.Insert(Math.Min(pluginSettings.Mappings.Count, targetIndex), item)
 
+        IsModified = True
         lvwMappings.MoveItemDown(Nothing)
         lvwMappings.MoveItemArrowsUpdate(tbrMappings_MoveUp, tbrMappings_MoveDown, tbrMappings_MoveToTop, tbrMappings_MoveToBottom)
     End Sub
@@ -230,6 +236,7 @@ Public Class SettingsEditor
         pluginSettings.Mappings.Remove(item)
         pluginSettings.Mappings.Add(item)
 
+        IsModified = True
         lvwMappings.MoveItemToBottom(Nothing)
         lvwMappings.MoveItemArrowsUpdate(tbrMappings_MoveUp, tbrMappings_MoveDown, tbrMappings_MoveToTop, tbrMappings_MoveToBottom)
     End Sub
