@@ -348,7 +348,7 @@ Partial Class SettingsEditor
         '------------------------------------------------------------------------------
         ' dtpChangeDateTimes_LastCreated
         '------------------------------------------------------------------------------
-        Me.dtpChangeDateTimes_LastCreated.CustomFormat = " hh:mm:ss, dd MMMM yyyy"
+        Me.dtpChangeDateTimes_LastCreated.CustomFormat = " HH:mm:ss, dd MMMM yyyy"
         Me.dtpChangeDateTimes_LastCreated.Enabled = False
         Me.dtpChangeDateTimes_LastCreated.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.dtpChangeDateTimes_LastCreated.Location = New System.Drawing.Point(153, 234)
@@ -358,7 +358,7 @@ Partial Class SettingsEditor
         '------------------------------------------------------------------------------
         ' dtpChangeDateTimes_LastWritten
         '------------------------------------------------------------------------------
-        Me.dtpChangeDateTimes_LastWritten.CustomFormat = " hh:mm:ss, dd MMMM yyyy"
+        Me.dtpChangeDateTimes_LastWritten.CustomFormat = " HH:mm:ss, dd MMMM yyyy"
         Me.dtpChangeDateTimes_LastWritten.Enabled = False
         Me.dtpChangeDateTimes_LastWritten.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.dtpChangeDateTimes_LastWritten.Location = New System.Drawing.Point(153, 288)
@@ -480,7 +480,7 @@ Partial Class SettingsEditor
         '------------------------------------------------------------------------------
         ' dtpChangeDateTimes_LastAccessed
         '------------------------------------------------------------------------------
-        Me.dtpChangeDateTimes_LastAccessed.CustomFormat = " hh:mm:ss, dd MMMM yyyy"
+        Me.dtpChangeDateTimes_LastAccessed.CustomFormat = " HH:mm:ss, dd MMMM yyyy"
         Me.dtpChangeDateTimes_LastAccessed.Enabled = False
         Me.dtpChangeDateTimes_LastAccessed.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.dtpChangeDateTimes_LastAccessed.Location = New System.Drawing.Point(153, 261)
