@@ -81,24 +81,25 @@ Public Class SettingsEditor
                                                   ByVal e As System.EventArgs ) _
                                               Handles radChangeDateTimes.CheckedChanged
 
-        ' One read drives the Enabled state of all three rows of check box, picker and link.
+        ' One read drives the Enabled state of all three rows of check box, picker and link. Each
+        ' picker also follows its own check box.
         Dim radChangeDateTimes_Checked As Boolean = radChangeDateTimes.Checked
 
         chkChangeDateTimes_LastCreated.Enabled = radChangeDateTimes_Checked
 
-        dtpChangeDateTimes_LastCreated.Enabled = radChangeDateTimes_Checked
+        dtpChangeDateTimes_LastCreated.Enabled = radChangeDateTimes_Checked AndAlso chkChangeDateTimes_LastCreated.Checked
 
         lnkChangeDateTimes_LastCreated_Now.Enabled = radChangeDateTimes_Checked
 
         chkChangeDateTimes_LastAccessed.Enabled = radChangeDateTimes_Checked
 
-        dtpChangeDateTimes_LastAccessed.Enabled = radChangeDateTimes_Checked
+        dtpChangeDateTimes_LastAccessed.Enabled = radChangeDateTimes_Checked AndAlso chkChangeDateTimes_LastAccessed.Checked
 
         lnkChangeDateTimes_LastAccessed_Now.Enabled = radChangeDateTimes_Checked
 
         chkChangeDateTimes_LastWritten.Enabled = radChangeDateTimes_Checked
 
-        dtpChangeDateTimes_LastWritten.Enabled = radChangeDateTimes_Checked
+        dtpChangeDateTimes_LastWritten.Enabled = radChangeDateTimes_Checked AndAlso chkChangeDateTimes_LastWritten.Checked
 
         lnkChangeDateTimes_LastWritten_Now.Enabled = radChangeDateTimes_Checked
 
@@ -136,7 +137,7 @@ Public Class SettingsEditor
 
         ' The picker follows its check box, so a stamp that is not being changed cannot be edited.
         ' The Enabled change happens even while loading.
-        dtpChangeDateTimes_LastCreated.Enabled = chkChangeDateTimes_LastCreated.Checked
+        dtpChangeDateTimes_LastCreated.Enabled = chkChangeDateTimes_LastCreated.Checked AndAlso radChangeDateTimes.Checked
 
         If userFired = True Then
 
@@ -182,7 +183,7 @@ Public Class SettingsEditor
                                                           Handles chkChangeDateTimes_LastAccessed.CheckedChanged
 
         ' The picker follows its check box, including while loading.
-        dtpChangeDateTimes_LastAccessed.Enabled = chkChangeDateTimes_LastAccessed.Checked
+        dtpChangeDateTimes_LastAccessed.Enabled = chkChangeDateTimes_LastAccessed.Checked AndAlso radChangeDateTimes.Checked
 
         If userFired = True Then
 
@@ -227,7 +228,7 @@ Public Class SettingsEditor
                                                           Handles chkChangeDateTimes_LastWritten.CheckedChanged
 
         ' The picker follows its check box, including while loading.
-        dtpChangeDateTimes_LastWritten.Enabled = chkChangeDateTimes_LastWritten.Checked
+        dtpChangeDateTimes_LastWritten.Enabled = chkChangeDateTimes_LastWritten.Checked AndAlso radChangeDateTimes.Checked
 
         If userFired = True Then
 
