@@ -224,7 +224,7 @@ Partial Class SettingsEditor
         '
         'dtpFilesOlderThanTarget_TargetDateTime
         '
-        Me.dtpFilesOlderThanTarget_TargetDateTime.CustomFormat = "dd MMMM yyyy,  hh:mm:ss"
+        Me.dtpFilesOlderThanTarget_TargetDateTime.CustomFormat = "dd MMMM yyyy,  HH:mm:ss"
         Me.dtpFilesOlderThanTarget_TargetDateTime.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.dtpFilesOlderThanTarget_TargetDateTime.Location = New System.Drawing.Point(156, 87)
         Me.dtpFilesOlderThanTarget_TargetDateTime.Name = "dtpFilesOlderThanTarget_TargetDateTime"
@@ -427,7 +427,7 @@ Partial Class SettingsEditor
         '
         'dtpFilesNewerThanTarget_TargetDateTime
         '
-        Me.dtpFilesNewerThanTarget_TargetDateTime.CustomFormat = "dd MMMM yyyy,  hh:mm:ss"
+        Me.dtpFilesNewerThanTarget_TargetDateTime.CustomFormat = "dd MMMM yyyy,  HH:mm:ss"
         Me.dtpFilesNewerThanTarget_TargetDateTime.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.dtpFilesNewerThanTarget_TargetDateTime.Location = New System.Drawing.Point(156, 87)
         Me.dtpFilesNewerThanTarget_TargetDateTime.Name = "dtpFilesNewerThanTarget_TargetDateTime"
@@ -794,7 +794,7 @@ Partial Class SettingsEditor
         '
         Me.ctxNameMask_NameMaskCodes_Presets_YyyDdMmm.Name = "ctxNameMask_NameMaskCodes_Presets_YyyDdMmm"
         Me.ctxNameMask_NameMaskCodes_Presets_YyyDdMmm.Size = New System.Drawing.Size(161, 22)
-        Me.ctxNameMask_NameMaskCodes_Presets_YyyDdMmm.Tag = "%CREATED_YEAR%\%CREATED_MONTH%-%CREATED_MONTH_MMM%"
+        Me.ctxNameMask_NameMaskCodes_Presets_YyyDdMmm.Tag = "%CREATED_YEAR%\%CREATED_DAY%-%CREATED_MONTH_MMM%"
         Me.ctxNameMask_NameMaskCodes_Presets_YyyDdMmm.Text = "YYYY\DD-MMM"
         Me.ctxNameMask_NameMaskCodes_Presets_YyyDdMmm.ToolTipText = "Year\Day-Month"
         '
