@@ -223,12 +223,13 @@ Public Class SettingsEditor
         ' ignore problem items
         chkIgnoreProblemItems.Checked = pluginSettings.IgnoreProblemItems
 
-        ' The flag is turned back on before the mode is selected so that cboMode's handler runs
-        ' ShowMode and brings the matching panel to the front. That handler also sets IsModified.
-        userFired = True
+        ' The flag stays off while the mode is selected, so ShowMode is called here to bring the
+        ' matching panel to the front without setting IsModified.
 
         ' mode
         cboMode.SelectItemByData(pluginSettings.Mode, 0)
+        ShowMode(pluginSettings.Mode)
+        userFired = True
 
         ' example
         UpdateExample()
