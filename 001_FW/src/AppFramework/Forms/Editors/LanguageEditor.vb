@@ -415,15 +415,20 @@ Public Class LanguageEditor
             .Nodes.Clear()
             ' The Strings section leaves the tree empty.
             If section = Sections.Controls Then
-                For Each f As TranslatableForm In Options.TranslatableForms
-                    ' Entries without a form are skipped. Each remaining form becomes a root node
-                    ' with its controls beneath it.
-                    If f.Form IsNot Nothing Then
-                        Dim cn As New ControlNode(f.Form)
-                        GetChildControls(cn, f.Form)
-                        .Nodes.Add(cn)
-                    End If
-                Next
+                If formNodes.Count = 0 Then
+                    For Each f As TranslatableForm In Options.TranslatableForms
+                        ' Entries without a form are skipped. Each remaining form becomes a root node
+                        ' with its controls beneath it.
+                        If f.Form IsNot Nothing Then
+                            Dim cn As New ControlNode(f.Form)
+                            currentIgnoreControls = f.IgnoreControls
+                            GetChildControls(cn, f.Form)
+                            currentIgnoreControls = Nothing
+                            formNodes.Add(cn)
+                        End If
+                    Next
+                End If
+                .Nodes.AddRange(formNodes.ToArray())
             End If
             .EndUpdate()
         End With
@@ -434,6 +439,8 @@ Public Class LanguageEditor
             ' ComboBoxes are left out of the tree entirely, together with their children.
             Dim listAlways As Boolean = IgnoreControls IsNot Nothing AndAlso IgnoreControls.Contains(c)
             If TypeOf c Is WF.ComboBox Then
+            ElseIf TypeOf c Is WF.Control AndAlso currentIgnoreControls IsNot Nothing AndAlso
+                    currentIgnoreControls.Contains(DirectCast(c, WF.Control).Name) Then
             ElseIf _options.IgnoreControlsWithEmptyText AndAlso Not listAlways AndAlso
                     ((TypeOf c Is WF.Button AndAlso DirectCast(c, WF.Button).Text.IsEmpty) OrElse
                     (TypeOf c Is WF.Label AndAlso DirectCast(c, WF.Label).Text.IsEmpty)) Then
@@ -441,7 +448,9 @@ Public Class LanguageEditor
                 Dim cn As New ControlNode(c)
                 parentNode.Nodes.Add(cn)
                 For Each cc As Object In DirectCast(c, MenuStrip).Items
-                    cn.Nodes.Add(New ControlNode(DirectCast(cc, ToolStripItem)))
+                    Dim itemNode As New ControlNode(DirectCast(cc, ToolStripItem))
+                    cn.Nodes.Add(itemNode)
+                    AddDropDownItems(itemNode, cc)
                 Next
                 GetChildControls(cn, DirectCast(c, MenuStrip))
             ElseIf TypeOf c Is WF.Control AndAlso DirectCast(c, WF.Control).HasChildren Then
@@ -458,6 +467,16 @@ Public Class LanguageEditor
                 End If
             End If
         Next
+    End Sub
+
+    Private Sub AddDropDownItems(parentNode As WF.TreeNode, item As Object)
+        If TypeOf item Is WF.ToolStripDropDownItem Then
+            For Each child As Object In DirectCast(item, WF.ToolStripDropDownItem).DropDownItems
+                Dim childNode As New ControlNode(DirectCast(child, WF.ToolStripItem))
+                parentNode.Nodes.Add(childNode)
+                AddDropDownItems(childNode, child)
+            Next
+        End If
     End Sub
 
 #End Region
@@ -542,6 +561,8 @@ Public Class LanguageEditor
     Private userFired As Boolean
     Private _options As LanguageOptions
     Private _selectedControl As ControlNode
+    Private formNodes As New List(Of ControlNode)
+    Private currentIgnoreControls As List(Of String)
 
 #End Region
 
