@@ -123,10 +123,9 @@ Public NotInheritable Class Language
     ''' <param name="text"></param>
     Public Sub AddDialog(ctrl As Windows.Forms.Control, Optional text As String = "")
         Dim fullPath As String = ctrl.GetFullPath()
-        ' Both checks run before text is chosen, so a control with empty Text is rejected even
-        ' when text is supplied.
+        ' An empty control Text is only rejected when no text is supplied.
         If fullPath.IsEmpty Then Throw New InvalidOperationException("Unable to determine the control's full path.")
-        If ctrl.Text.IsEmpty Then Throw New InvalidOperationException("The control has an empty .Text property.")
+        If text.IsEmpty() AndAlso ctrl.Text.IsEmpty Then Throw New InvalidOperationException("The control has an empty .Text property.")
 
         ' A second entry for the same control path throws.
         _dialogs.Add(fullPath, If(text.IsEmpty(), ctrl.Text, text))
