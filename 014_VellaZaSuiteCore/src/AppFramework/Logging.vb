@@ -91,7 +91,7 @@ Namespace AppFramework
             Dim r As New Collections.ObjectModel.Collection(Of Entry)
 
             Try
-                Dim tr As TextReader = IO.File.OpenText(fileName)
+                Using tr As TextReader = IO.File.OpenText(fileName)
 
                 While tr.Peek <> -1
                     Dim line As String = tr.ReadLine
@@ -120,7 +120,7 @@ Namespace AppFramework
                     End If
                 End While
 
-                tr.Close()
+                End Using
             Catch ex As Exception
                 Return Nothing
             End Try
@@ -142,15 +142,15 @@ Namespace AppFramework
                 ' and load round trip.
                 sb.Append(e.Time.ToString("yyyy/MM/dd HH:mm:ss"))
                 sb.Append(vbTab)
-                ' Tabs and CRLF pairs are escaped so that each entry stays on one line with
+                ' Tabs and line breaks are escaped so that each entry stays on one line with
                 ' exactly four tab-separated fields.
-                sb.Append(If(e.Category IsNot Nothing, e.Category.Replace(vbTab, "\t").Replace(vbCrLf, "\n"), ""))
+                sb.Append(If(e.Category IsNot Nothing, e.Category.Replace(vbTab, "\t").Replace(vbCrLf, "\n").Replace(vbLf, "\n").Replace(vbCr, "\n"), ""))
                 sb.Append(vbTab)
                 ' The level is written only for entries that have text. Blank entries get an empty
                 ' level field.
                 sb.Append(If(e.Text.IsNotEmpty(), e.Level.ToString(), ""))
                 sb.Append(vbTab)
-                sb.AppendLine(If(e.Text.IsNotEmpty(), e.Text.Replace(vbTab, "\t").Replace(vbCrLf, "\n"), ""))
+                sb.AppendLine(If(e.Text.IsNotEmpty(), e.Text.Replace(vbTab, "\t").Replace(vbCrLf, "\n").Replace(vbLf, "\n").Replace(vbCr, "\n"), ""))
             Next
 
             Try
