@@ -18,7 +18,7 @@ Namespace AppFramework.Settings
             ' Links is never Nothing after construction.
             _links = New Collections.ObjectModel.Collection(Of AboutLink)
 
-            Me.Version = If(Windows.Forms.Application.ProductVersion.Contains(".0.0"), Windows.Forms.Application.ProductVersion.Substring(0, 4), Windows.Forms.Application.ProductVersion)
+            Me.Version = If(Windows.Forms.Application.ProductVersion.Contains(".0.0"), String.Join(".", Windows.Forms.Application.ProductVersion.Split("."c), 0, 2), Windows.Forms.Application.ProductVersion)
         End Sub
 
         <Xml.Serialization.XmlIgnore()>
