@@ -563,7 +563,7 @@ Namespace AppFramework.Settings
         <System.ComponentModel.Browsable(False)>
         <System.ComponentModel.EditorBrowsable(System.ComponentModel.EditorBrowsableState.Never)>
         Public Function ShouldSerializeMetrics() As Boolean
-            Return (_metrics IsNot Nothing AndAlso _metrics.List.Count > 0)
+            Return (_metrics IsNot Nothing AndAlso _metrics.List IsNot Nothing AndAlso _metrics.List.Count > 0)
         End Function
 
         <System.ComponentModel.Category("")>
