@@ -142,17 +142,19 @@ Namespace AppFramework.Settings
       Try
         ' CreateSubKey opens the key if it already exists, so a forced update overwrites values in
         ' place.
-        key = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(String.Format("SOFTWARE\{0}", _parent._settings.Application.Name))
+        Using appKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.CreateSubKey(String.Format("SOFTWARE\{0}", _parent._settings.Application.Name))
         _parent.AddLogEntryIfEnabled(String.Format("  Added SOFTWARE\{0}.", _parent._settings.Application.Name), Logging.Levels.Debug, Nothing)
 
-        ' Each step reuses the key variable, so every subkey is created under the one before it.
-        key = key.CreateSubKey("AppFramework")
+        ' Each subkey is created under the one before it.
+        Using frameworkKey As Microsoft.Win32.RegistryKey = appKey.CreateSubKey("AppFramework")
         ' GetExecutingAssembly is the assembly containing this code, so this records the
         ' framework's version, not the host application's.
-        key.SetValue("Version", System.Reflection.Assembly.GetExecutingAssembly().GetName().Version.ToString())
+        frameworkKey.SetValue("Version", System.Reflection.Assembly.GetExecutingAssembly().GetName().Version.ToString())
         _parent.AddLogEntryIfEnabled(String.Format("  Added {0}\AppFramework.", _parent._settings.Application.Name), Logging.Levels.Debug, Nothing)
 
-        key = key.CreateSubKey("Locations")
+        key = frameworkKey.CreateSubKey("Locations")
+        End Using
+        End Using
         _parent.AddLogEntryIfEnabled(String.Format("  Added {0}\AppFramework\Locations.", _parent._settings.Application.Name), Logging.Levels.Debug, Nothing)
 
         key.SetValue("App", _parent._locations.Path.Application, Microsoft.Win32.RegistryValueKind.String)
@@ -162,6 +164,7 @@ Namespace AppFramework.Settings
         _parent.AddLogEntryIfEnabled(String.Format("  Added {0}\AppFramework\Locations.AppData.", _parent._settings.Application.Name), Logging.Levels.Debug, Nothing)
       Catch ex As Exception
         _parent.AddLogEntryIfEnabled("Error accessing registry: " & ex.Message, Logging.Levels.Debug, Nothing)
+        If key IsNot Nothing Then key.Close()
 
         Return False
       End Try
