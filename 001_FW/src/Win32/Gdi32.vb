@@ -91,7 +91,7 @@ Done:
          Public Shared Function DeleteObject(ByVal hObject As IntPtr) As Boolean
             End Function
 
-            <DllImport("gdi32.dll")> _
+            <DllImport("gdi32.dll", CharSet:=CharSet.Unicode)> _
            Public Shared Function ExtTextOut(ByVal hdc As IntPtr, ByVal x As Integer, ByVal y As Integer, ByVal fuOptions As ETOConsts, ByRef lprc As RECT, <MarshalAs(UnmanagedType.LPWStr)> ByVal lpString As String, ByVal cbCount As Integer, ByRef lpDx As Integer) As Boolean
             End Function
 
@@ -113,7 +113,7 @@ Done:
              ByRef clip As RECT, str As String, len As Integer, spacings As IntPtr) As Integer
             End Function
 
-            <DllImport("user32.dll")> _
+            <DllImport("user32.dll", CharSet:=CharSet.Unicode)> _
               Public Shared Function DrawText(hDC As IntPtr, lpString As String, nCount As Integer, ByRef lpRect As RECT, uFormat As DrawTextFormatFlags) As Integer
             End Function
 
