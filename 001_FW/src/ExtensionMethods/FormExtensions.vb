@@ -822,7 +822,7 @@ Namespace ExtensionMethods
             If runAfterDuration > Int32.MaxValue Then runAfterDuration = Int32.MaxValue - 1
 
             ' Get the scheduler for this control per thread-safety.
-            Dim scheduler As TaskScheduler = parent.Invoke(Function() TaskScheduler.FromCurrentSynchronizationContext)
+            Dim scheduler As TaskScheduler = If(parent.InvokeRequired, CType(parent.Invoke(Function() TaskScheduler.FromCurrentSynchronizationContext), TaskScheduler), TaskScheduler.FromCurrentSynchronizationContext)
 
             ' Delay the specified amount of time then run the action immediately in the specified form thread.
             Dim delayTask As Task = Task.Delay(runAfterDuration)
@@ -861,7 +861,7 @@ Namespace ExtensionMethods
             If action Is Nothing Then Throw New ArgumentNullException(NameOf(action), $"{NameOf(action)} cannot be null (Nothing in Visual Basic) and must be a method.")
 
             ' Get the scheduler for this form per thread-safety.
-            Dim scheduler As TaskScheduler = form.Invoke(Function() TaskScheduler.FromCurrentSynchronizationContext)
+            Dim scheduler As TaskScheduler = If(form.InvokeRequired, CType(form.Invoke(Function() TaskScheduler.FromCurrentSynchronizationContext), TaskScheduler), TaskScheduler.FromCurrentSynchronizationContext)
 
             ' Delay the time and run the action immediately in the specified form thread.
             Task.Delay(runAfterDuration). _
