@@ -491,10 +491,11 @@ Namespace Utility
                 g.InterpolationMode = interpolationMode
                 g.SmoothingMode = smoothingMode
 
-                Dim matrix As New Matrix()
-                matrix.RotateAt(degrees, New PointF(bitmap.Width / 2.0F, bitmap.Height / 2.0F))
-                g.Transform = matrix
-                g.DrawImage(bitmap, 0, 0, bitmap.Width, bitmap.Height)
+                Using matrix As New Matrix()
+                    matrix.RotateAt(degrees, New PointF(bitmap.Width / 2.0F, bitmap.Height / 2.0F))
+                    g.Transform = matrix
+                    g.DrawImage(bitmap, 0, 0, bitmap.Width, bitmap.Height)
+                End Using
             End Using
             Return returnBitmap
         End Function
