@@ -23,7 +23,7 @@ Partial Public Class Main
         ' later.
         Startup._syncContext = Threading.SynchronizationContext.Current
 
-        Icon = Icon.FromHandle(My.Resources.funnel_new.GetHicon)
+        Icon = My.Resources.funnel_new.ToIcon
 
         Dim cpu As String = "AnyCPU"
         cpu = "x64"

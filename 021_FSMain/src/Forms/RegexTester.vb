@@ -23,7 +23,7 @@ Friend Class RegexTester
 	End Sub
 
 	Private Sub RegexTester_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
-		Icon = Icon.FromHandle(My.Resources._16_RegularExpression.GetHicon)
+		Icon = My.Resources._16_RegularExpression.ToIcon
 		App.Forms.Register(Me, RegisterFormOptions.Auto)
 		tbrMain.RenderMode = ToolStripRenderMode.Professional
 		CancelButton = graFooter.Button1
