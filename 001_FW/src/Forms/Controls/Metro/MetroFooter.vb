@@ -116,6 +116,7 @@ Public Partial Class MetroFooter : Inherits Panel
             ' The colour is resolved against the BackColor and ForeColor in effect at this moment.
             ' Changing those later has no effect until ThemeColor is set again or SetAccents runs.
             Me._themeForeColor = MetroBackend.GetThemedColor(Me._themeColor, Me.BackColor, Me.ForeColor)
+            If Me._themeForeColorBrush IsNot Nothing Then Me._themeForeColorBrush.Dispose()
             Me._themeForeColorBrush = New SolidBrush(Me._themeForeColor)
         End Set
     End Property
