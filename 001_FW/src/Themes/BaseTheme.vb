@@ -344,7 +344,7 @@ Namespace Themes
             <Browsable(True)>
             <Category("")>
             <Description("")>
-            <DefaultValue(GetType(SystemColors), "Window")>
+            <DefaultValue(GetType(Color), "Window")>
             Public Property WindowBackColor() As Color
                 Get
                     Return _windowBackColor
