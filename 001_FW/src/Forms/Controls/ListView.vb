@@ -351,7 +351,7 @@ Namespace Forms.Controls
 
         <Category("Appearance")>
         <Browsable(True)>
-        <DefaultValue(GetType(SystemColors), "HotTrack")>
+        <DefaultValue(GetType(Color), "HotTrack")>
         <Description("The colour to use for indicating where reordering will occur.")>
         Public Property InsertionMarkColor As Color
             Get
