@@ -274,7 +274,7 @@ Partial Public Class Button
     End Property
 
     <Category("")> _
-    <DefaultValue(GetType(SystemColors), "Control")> _
+    <DefaultValue(GetType(Color), "Control")> _
     <Description("")>
     <Browsable(True)>
     Public Property NormalStartColor As Color
@@ -293,7 +293,7 @@ Partial Public Class Button
     End Property
 
     <Category("")> _
-    <DefaultValue(GetType(SystemColors), "Control")> _
+    <DefaultValue(GetType(Color), "Control")> _
     <Description("")>
     <Browsable(True)>
     Public Property NormalEndColor As Color
