@@ -69,7 +69,7 @@ Namespace Forms.Controls
     ''' The color of the border.
     ''' </value>
     <Category("Appearance")>
-    <DefaultValue(GetType(SystemColors), "ActiveCaption")>
+    <DefaultValue(GetType(Color), "ActiveCaption")>
     <Description("")>
     <Browsable(True)>
     Public Overloads Property BorderColor() As Color
