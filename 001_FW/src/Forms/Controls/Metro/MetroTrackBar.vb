@@ -117,7 +117,7 @@ Public Class MetroTrackBar
 
 	<Category("Appearance")> _
 	<Description("The starting colour of background gradient for the MetroTrackBar.")> _
-	<Browsable(True), DefaultValue(GetType(SystemColors), "Control")> _
+	<Browsable(True), DefaultValue(GetType(Color), "Control")> _
 	Public Property StartColor As Color
 		Get
 			Return _startColor
@@ -130,7 +130,7 @@ Public Class MetroTrackBar
 
 	<Category("Appearance")> _
 	<Description("The ending colour of background gradient for the MetroTrackBar.")> _
-	<Browsable(True), DefaultValue(GetType(SystemColors), "Window")> _
+	<Browsable(True), DefaultValue(GetType(Color), "Window")> _
 	Public Property EndColor As Color
 		Get
 			Return _endColor
