@@ -141,7 +141,7 @@ Namespace Forms.Controls
         <Category("Appearance")> _
         <Description("")> _
         <Browsable(true)> _
-        <DefaultValue(GetType(SystemColors), "HotTrack")> _
+        <DefaultValue(GetType(Color), "HotTrack")> _
         Public Property SubtitleColor() As Color
             Get
                 Return _SubtitleColor
