@@ -102,7 +102,7 @@ Public Class ScrollLabel
     ''' Start color to use when creating the fade out area.
     ''' </summary>
     ''' <remarks>This color is used on the area from top of label for Vertical scrolling and left to right for Horizontal scrolling.</remarks>
-    <Category(""), DefaultValue(GetType(SystemColors), "Control"), Description(""), Browsable(True)>
+    <Category(""), DefaultValue(GetType(Color), "Control"), Description(""), Browsable(True)>
     Public Property StartFadeOutColor() As Color
         Get
             Return _startFadeOutColor
@@ -117,7 +117,7 @@ Public Class ScrollLabel
     ''' End color to use when creating the fade out area.
     ''' </summary>
     ''' <remarks>This color is used on the area from bottom of label for Vertical scrolling and right to left for Horizontal scrolling.</remarks>
-    <Category(""), DefaultValue(GetType(SystemColors), "Control"), Description(""), Browsable(True)>
+    <Category(""), DefaultValue(GetType(Color), "Control"), Description(""), Browsable(True)>
     Public Property EndFadeOutColor() As Color
         Get
             Return _endFadeOutColor
