@@ -109,7 +109,7 @@ Public Class Separator : Inherits UserControl
     End Property
 
     <Category("Appearance")>
-    <DefaultValue(GetType(SystemColors), "ControlText")>
+    <DefaultValue(GetType(Color), "ControlText")>
     <Description("")>
     <Browsable(True)>
     Public Overrides Property ForeColor As Color
