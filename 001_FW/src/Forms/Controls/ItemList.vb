@@ -235,7 +235,7 @@ Public Class ItemList
         <System.ComponentModel.Category("")>
         <System.ComponentModel.Description("")>
         <System.ComponentModel.Browsable(True)>
-        <System.ComponentModel.DefaultValue(GetType(SystemColors), "ControlText")>
+        <System.ComponentModel.DefaultValue(GetType(Color), "ControlText")>
         Public Property ForeColor As Color
             Get
                 Return _foreColor
