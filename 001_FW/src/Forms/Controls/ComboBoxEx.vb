@@ -759,7 +759,7 @@ Public Class ComboBoxEx
         End Set
     End Property
 
-    <ComponentModel.Category("Appearance"), ComponentModel.DefaultValue(GetType(SystemColors), "Control"), ComponentModel.Description(""), ComponentModel.Browsable(True)>
+    <ComponentModel.Category("Appearance"), ComponentModel.DefaultValue(GetType(Color), "Control"), ComponentModel.Description(""), ComponentModel.Browsable(True)>
     Public Overrides Property BackColor() As Color
         Get
             Return Me._backColor
@@ -781,7 +781,7 @@ Public Class ComboBoxEx
         End Set
     End Property
 
-    <ComponentModel.Category("Appearance"), ComponentModel.DefaultValue(GetType(SystemColors), "Window"), ComponentModel.Description(""), ComponentModel.Browsable(True)>
+    <ComponentModel.Category("Appearance"), ComponentModel.DefaultValue(GetType(Color), "Window"), ComponentModel.Description(""), ComponentModel.Browsable(True)>
     Public Property DropDownBackStartColor() As Color
         Get
             Return Me._dropDownBackStartColor
@@ -792,7 +792,7 @@ Public Class ComboBoxEx
         End Set
     End Property
 
-    <ComponentModel.Category("Appearance"), ComponentModel.DefaultValue(GetType(SystemColors), "Window"), ComponentModel.Description(""), ComponentModel.Browsable(True)>
+    <ComponentModel.Category("Appearance"), ComponentModel.DefaultValue(GetType(Color), "Window"), ComponentModel.Description(""), ComponentModel.Browsable(True)>
     Public Property DropDownBackEndColor() As Color
         Get
             Return Me._dropDownBackEndColor
@@ -1283,7 +1283,7 @@ Public Class ComboBoxEx
             End Set
         End Property
 
-        <ComponentModel.Category("Appearance"), ComponentModel.DefaultValue(GetType(SystemColors), "ControlText"), ComponentModel.Description(""), ComponentModel.Browsable(True)>
+        <ComponentModel.Category("Appearance"), ComponentModel.DefaultValue(GetType(Color), "ControlText"), ComponentModel.Description(""), ComponentModel.Browsable(True)>
         Public Property ForeColor() As Color
             Get
                 Return Me._ForeColor
@@ -1293,7 +1293,7 @@ Public Class ComboBoxEx
             End Set
         End Property
 
-        <ComponentModel.Category("Appearance"), ComponentModel.DefaultValue(GetType(SystemColors), "MenuHighlight"), ComponentModel.Description(""), ComponentModel.Browsable(True)>
+        <ComponentModel.Category("Appearance"), ComponentModel.DefaultValue(GetType(Color), "MenuHighlight"), ComponentModel.Description(""), ComponentModel.Browsable(True)>
         Public Property TextSubtitleForeColor() As Color
             Get
                 Return Me._TextSubtitleForeColor
@@ -1306,7 +1306,7 @@ Public Class ComboBoxEx
         ''' <summary>
         ''' Gets or sets the highlight text color for the item. Should be set if <see cref="IsLink"/> is true.
         ''' </summary>
-        <ComponentModel.Category("Appearance"), ComponentModel.DefaultValue(GetType(SystemColors), "ControlText"), ComponentModel.Description(""), ComponentModel.Browsable(True)>
+        <ComponentModel.Category("Appearance"), ComponentModel.DefaultValue(GetType(Color), "ControlText"), ComponentModel.Description(""), ComponentModel.Browsable(True)>
         Public Property HighlightColor() As Color
             Get
                 Return Me._HighlightColor
@@ -1470,7 +1470,7 @@ Public Class ComboBoxEx
             End Set
         End Property
 
-        <ComponentModel.Category("Appearance"), ComponentModel.DefaultValue(GetType(SystemColors), "ActiveCaption"), ComponentModel.Description(""), ComponentModel.Browsable(True)>
+        <ComponentModel.Category("Appearance"), ComponentModel.DefaultValue(GetType(Color), "ActiveCaption"), ComponentModel.Description(""), ComponentModel.Browsable(True)>
         Public Property ForeColor() As Color
             Get
                 Return Me._foreColor
