@@ -139,6 +139,7 @@ Namespace Forms.Controls.Metro
                 ' The theme is resolved against the current BackColor and ForeColor. A later color
                 ' change is picked up only through the color-changed handlers below.
                 _backThemeColor = MetroBackend.GetThemedColor(_backTheme, BackColor, ForeColor)
+                _backThemeBrush?.Dispose()
                 _backThemeBrush = New SolidBrush(_backThemeColor)
                 Invalidate()
                 RaiseEvent BackThemeChanged(Me, New ThemeColorChangedEventArgs(oldTheme, _backTheme, oldColor, _backThemeColor))
