@@ -108,6 +108,7 @@ Public Class MetroPictureBox
     ''' </summary>
     Private Sub ProcessImage()
         If (_image IsNot Nothing) Then
+            If (_imageProcessed IsNot Nothing) Then _imageProcessed.Dispose()
             _imageProcessed = Utility.Image.SetOpacitySaturationBrightness(_image, _imageOpacity, _imageSaturation, _imageBrightness)
             _imageProcessedWidth = _imageProcessed.Width
             _imageProcessedHeight = _imageProcessed.Height
