@@ -530,6 +530,7 @@ Namespace Forms.Controls
         End Property
 
         Private Sub RecreateWatermark()
+            If _watermarkProcessed IsNot Nothing Then _watermarkProcessed.Dispose()
             _watermarkProcessed = If(_watermarkImage Is Nothing, Nothing, FW.Utility.Image.SetOpacitySaturationBrightness(_watermarkImage, _watermarkImageOpacity, _watermarkImageSaturation))
             Invalidate()
         End Sub
