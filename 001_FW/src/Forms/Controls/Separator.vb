@@ -301,24 +301,24 @@ Public Class Separator : Inherits UserControl
 
             Case StyleFlag.HeaderCustom
                 ' Header styles ignore xPos and yPos. They draw one pixel below the caption
-                ' height, starting near the left edge and spanning the clip rectangle's width.
-                e.Graphics.DrawLine(_separatorCustomColorPen, 3, textSize.Height + 1, e.ClipRectangle.Width, textSize.Height + 1)
+                ' height, starting near the left edge and spanning the control's width.
+                e.Graphics.DrawLine(_separatorCustomColorPen, 3, textSize.Height + 1, Width, textSize.Height + 1)
 
             Case StyleFlag.HeaderSystem
-                e.Graphics.DrawLine(SystemPens.ActiveCaption, 3, textSize.Height + 1, e.ClipRectangle.Width, textSize.Height + 1)
+                e.Graphics.DrawLine(SystemPens.ActiveCaption, 3, textSize.Height + 1, Width, textSize.Height + 1)
 
             Case StyleFlag.HeaderEtched
-                ControlPaint.DrawBorder3D(e.Graphics, 3, textSize.Height + 1, e.ClipRectangle.Width, textSize.Height + 1, Border3DStyle.Etched, Border3DSide.Top)
+                ControlPaint.DrawBorder3D(e.Graphics, 3, textSize.Height + 1, Width, textSize.Height + 1, Border3DStyle.Etched, Border3DSide.Top)
 
             Case StyleFlag.HeaderFlat
-                ControlPaint.DrawBorder3D(e.Graphics, 3, textSize.Height + 1, e.ClipRectangle.Width, textSize.Height + 1, Border3DStyle.Flat, Border3DSide.Top)
+                ControlPaint.DrawBorder3D(e.Graphics, 3, textSize.Height + 1, Width, textSize.Height + 1, Border3DStyle.Flat, Border3DSide.Top)
 
             Case StyleFlag.HeaderGradientHorizontal
                 ' A LinearGradientBrush cannot be built on a zero-sized rectangle, so an empty
                 ' clip area skips the gradient.
                 If e.ClipRectangle.Width > 0 AndAlso e.ClipRectangle.Height > 0 Then
-                    Using brush As New LinearGradientBrush(New Rectangle(0, 0, e.ClipRectangle.Width, 1), Me._separatorCustomColor, Me.BackColor, LinearGradientMode.Horizontal)
-                        e.Graphics.FillRectangle(brush, 2, textSize.Height + 1, e.ClipRectangle.Width, 1)
+                    Using brush As New LinearGradientBrush(New Rectangle(0, 0, Width, 1), Me._separatorCustomColor, Me.BackColor, LinearGradientMode.Horizontal)
+                        e.Graphics.FillRectangle(brush, 2, textSize.Height + 1, Width, 1)
                     End Using
                 End If
 
@@ -326,8 +326,8 @@ Public Class Separator : Inherits UserControl
                 If e.ClipRectangle.Width > 0 AndAlso e.ClipRectangle.Height > 0 AndAlso Height >= textSize.Height Then
                     ' The brush starts at the caption's height and fades downward over the
                     ' remaining height of the control.
-                    Using brush As New LinearGradientBrush(New Rectangle(0, textSize.Height, e.ClipRectangle.Width, Height - textSize.Height + 1), Me._separatorCustomColor, Me.BackColor, LinearGradientMode.Vertical)
-                        e.Graphics.FillRectangle(brush, 2, textSize.Height + 1, e.ClipRectangle.Width, Height - textSize.Height)
+                    Using brush As New LinearGradientBrush(New Rectangle(0, textSize.Height, Width, Height - textSize.Height + 1), Me._separatorCustomColor, Me.BackColor, LinearGradientMode.Vertical)
+                        e.Graphics.FillRectangle(brush, 2, textSize.Height + 1, Width, Height - textSize.Height)
                     End Using
                 End If
 
