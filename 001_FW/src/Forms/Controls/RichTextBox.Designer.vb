@@ -6,16 +6,15 @@ Partial Class RichTextBox
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         Try
-            If disposing AndAlso components IsNot Nothing Then
+            If disposing Then
                 If _borderPen IsNot Nothing Then _borderPen.Dispose()
 
-                If _font IsNot Nothing Then _font.Dispose()
                 If _fontBold IsNot Nothing Then _fontBold.Dispose()
                 If _fontItalic IsNot Nothing Then _fontItalic.Dispose()
                 If _fontRegular IsNot Nothing Then _fontRegular.Dispose()
                 If _fontUnderline IsNot Nothing Then _fontUnderline.Dispose()
 
-                components.Dispose()
+                If components IsNot Nothing Then components.Dispose()
             End If
         Finally
             MyBase.Dispose(disposing)
