@@ -121,6 +121,7 @@ Namespace Forms.Editors
 				If lvwEntries.Items(i).Selected Then
 					pluginSettings.FindReplaceEntries.Remove(CType(lvwEntries.Items(i).Tag, Types.FindReplace))
 					lvwEntries.Items(i).Remove()
+					MyBase.IsModified = True
 				End If
 			Next
 			lvwEntries.EndUpdate()
@@ -137,6 +138,7 @@ Namespace Forms.Editors
 				lvwEntries.Items.Clear()
 				pluginSettings.FindReplaceEntries.Clear()
 				SelectedEntry = Nothing
+				MyBase.IsModified = True
 
 				UpdateSelectedState()
 			End If
