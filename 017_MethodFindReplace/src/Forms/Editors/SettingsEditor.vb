@@ -137,6 +137,7 @@ Public Class SettingsEditor
             If Me.lvwEntries.Items(i).Selected Then
                 Me.pluginSettings.FindReplaceEntries.Remove(DirectCast(Me.lvwEntries.Items(i).Tag, Types.FindReplace))
                 Me.lvwEntries.Items(i).Remove()
+                MyBase.IsModified = True
             End If
 
         Next
@@ -158,6 +159,7 @@ Public Class SettingsEditor
         Me.lvwEntries.Items.Clear()
         Me.pluginSettings.FindReplaceEntries.Clear()
         Me.SelectedEntry = Nothing
+        MyBase.IsModified = True
 
     End Sub
 
