@@ -57,6 +57,17 @@ Namespace MethodPlugins
     End Sub
 
     <Fact>
+    Public Sub AnEditedPatternIsUsedByTheNextRunEvenWhenOnlyItsCaseChanged()
+      Dim plugin = PluginRun.Fresh("Method.Delimiter")
+      plugin.Settings.DelimiterIsRegex = True
+      plugin.Settings.Delimiter = "\d+"
+      Assert.Equal("2019", RunFile(plugin, "Trip2019.jpg").NewFile.Path)
+
+      plugin.Settings.Delimiter = "\D+"
+      Assert.Equal("Trip", RunFile(plugin, "Trip2019.jpg").NewFile.Path)
+    End Sub
+
+    <Fact>
     Public Sub AnEmptyDelimiterOrABadPatternIsAnError()
       Dim plugin = PluginRun.Fresh("Method.Delimiter")
       Assert.Equal(ValidateResult.ValidateStatuses.Error, plugin.Validate(Nothing).Status)
