@@ -118,6 +118,19 @@ Namespace MethodPlugins
     End Sub
 
     <Fact>
+    Public Sub MovingTheSecondToLastMappingDownChangesWhichOneTheRunUses()
+      Dim plugin = PluginRun.Fresh("Method.BatchedAtoZ")
+      AddMapping(plugin, "a", "first")
+      AddMapping(plugin, "a", "second")
+      EditInMethodsWindow(plugin, Sub(editor)
+                                    EditorControl(Of ListView)(editor, "lvwMappings").Items(0).Selected = True
+                                    EditorItem(editor, "tbrMappings_MoveDown").PerformClick()
+                                  End Sub)
+
+      Assert.Equal("second", RunFile(plugin, "apple.txt").NewFile.Path)
+    End Sub
+
+    <Fact>
     Public Sub TheEditorSavesTheMappingsToABamFileAndLoadsThemBack()
       Dim plugin = PluginRun.Fresh("Method.BatchedAtoZ")
       Dim bam As String = Path.Combine(_source, "mine.bam")
