@@ -735,7 +735,7 @@ Namespace AppFramework.ExceptionHandlers.Handlers
                                     If(Core.AppRunningTime.Days <= 0, "", String.Format("{0} day(s), ", CInt(Core.AppRunningTime.Days).ToString("0"))),
                                     If(Core.AppRunningTime.Hours <= 0, "", String.Format("{0} hour(s), ", CInt(Core.AppRunningTime.Hours).ToString("0"))),
                                     If(Core.AppRunningTime.Minutes <= 0, "", String.Format("{0} minutes(s), ", CInt(Core.AppRunningTime.Minutes).ToString("0"))),
-                                    If(Core.AppRunningTime.Seconds <= 0, "- immediate crash -", String.Format("{0} seconds", CInt(Core.AppRunningTime.Seconds).ToString("0")))
+                                    If(Core.AppRunningTime.TotalSeconds < 1, "- immediate crash -", String.Format("{0} seconds", CInt(Core.AppRunningTime.Seconds).ToString("0")))
                                    ))
 
       ' Command line
