@@ -229,7 +229,7 @@ Public NotInheritable Class Randomisation
         <Category("")>
         <Description("")>
         <Browsable(True)>
-        <DefaultValue(0.0F)>
+        <DefaultValue(0.0R)>
         Public Property Frequency As Double
             Get
                 Return _Frequency
