@@ -160,7 +160,9 @@ Namespace Services.Account
       ' into a FeedbackData with _hasError set.
       Try
         ' The response should be JavaScript Object Notation String, convert the value return to the corresponding type
-        Return JsonConvert.DeserializeObject(Of FeedbackData)(retVal.ResponseText)
+        Dim data As FeedbackData = JsonConvert.DeserializeObject(Of FeedbackData)(retVal.ResponseText)
+        If data Is Nothing Then Throw New InvalidOperationException("The server returned an empty response.")
+        Return data
       Catch ex As Exception
         ' The request succeeded here and only the response text could not be read, so no web
         ' exception is attached.
