@@ -70,7 +70,9 @@ Public Class Feedback
 			Try
 				' Any deserialization exception is also turned into an error result, so Send
 				' itself only throws for empty text.
-				Return JsonConvert.DeserializeObject(Of FeedbackData)(result.ResponseText)
+				Dim data As FeedbackData = JsonConvert.DeserializeObject(Of FeedbackData)(result.ResponseText)
+				If data Is Nothing Then Throw New InvalidOperationException("The server returned an empty response.")
+				Return data
 			Catch ex As Exception
 				Return New FeedbackData With {._errorException = ex, ._errorText = ex.Message, ._hasError = True}
 			End Try
