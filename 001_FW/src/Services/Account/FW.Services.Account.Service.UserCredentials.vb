@@ -85,12 +85,12 @@ Namespace Services.Account
         Return _email
       End Get
       Set(ByVal value As String)
-        _email = value
-        ' The value is stored before it is checked, so after the exception the property still
-        ' holds the rejected text. The only check is the presence of "@", so "a@" passes.
-        If (Not _email.IsEmpty(True) AndAlso Not _email.Contains("@")) Then
+        ' The value is checked before it is stored, so a rejected text leaves the property
+        ' unchanged. The only check is the presence of "@", so "a@" passes.
+        If (Not value.IsEmpty(True) AndAlso Not value.Contains("@")) Then
           Throw New ArgumentException(String.Format("The {0} property value does not appear to be a valid email address.", "Email"), "Email")
         End If
+        _email = value
       End Set
     End Property
 
