@@ -182,4 +182,37 @@ Public Class ExtrasTests
     End Try
   End Sub
 
+  <Fact>
+  Public Sub ATranslationInTheLanguageEditorStaysAfterSwitchingToStringsAndBack()
+    Dim editor As FW.AppFramework.Forms.Editors.LanguageEditor = Screens.Opened(Of FW.AppFramework.Forms.Editors.LanguageEditor)(Sub() Common.Forms.Main.ctxMenu_Extras_LanguageEditor.PerformClick())
+    Dim node As FW.AppFramework.Forms.Editors.LanguageEditor.ControlNode = Nothing
+    Dim original As String = Nothing
+    Dim after As (Original As String, Translated As String)
+    Try
+      TestApp.OnUi(Sub()
+                     ' The first listed control of the main window that has a caption.
+                     node = ControlNodes(editor.tvwSections.Nodes).First(Function(n) TypeOf n.Control Is Control AndAlso Not TypeOf n.Control Is Form AndAlso n.LanguageProperties.OriginalText <> "")
+                     original = node.LanguageProperties.OriginalText
+                     editor.tvwSections.SelectedNode = node
+                     editor.txtProperties_Translated.Text = "Translated caption"
+                     editor.cboSections.SelectedIndex = 1
+                     editor.cboSections.SelectedIndex = 0
+                     Dim shown = ControlNodes(editor.tvwSections.Nodes).First(Function(n) n.Control Is node.Control)
+                     after = (shown.LanguageProperties.OriginalText, shown.LanguageProperties.TranslatedText)
+                   End Sub)
+
+      Assert.Equal(original, after.Original)
+      Assert.Equal("Translated caption", after.Translated)
+    Finally
+      TestApp.OnUi(Sub()
+                     If node IsNot Nothing Then node.LanguageProperties.Reset()
+                     editor.Close()
+                   End Sub)
+    End Try
+  End Sub
+
+  Private Shared Function ControlNodes(nodes As TreeNodeCollection) As IEnumerable(Of FW.AppFramework.Forms.Editors.LanguageEditor.ControlNode)
+    Return nodes.Cast(Of TreeNode)().SelectMany(Function(n) ControlNodes(n.Nodes).Prepend(DirectCast(n, FW.AppFramework.Forms.Editors.LanguageEditor.ControlNode)))
+  End Function
+
 End Class
