@@ -146,9 +146,10 @@ Namespace MethodPlugins
                      End Using
                    End Sub)
 
-      Dim items = Run(MakeFile("holiday.png"), MakeFile("song.mp3"))
+      Dim items = Run(MakeFile("holiday.png"), MakeFile("song.mp3"), MakeFile("budget.xlsx"))
       Assert.Equal(Path.Combine("Media", "Graphics", "Bitmap"), items(0).NewFile.Path)
       Assert.Equal(Path.Combine("Media", "Audio"), items(1).NewFile.Path)
+      Assert.Equal(Path.Combine("Common", "Spreadsheets"), items(2).NewFile.Path)
     End Sub
 
   End Class
