@@ -187,13 +187,9 @@ Public NotInheritable Class Shell
       Return Win32.Shell32.Shell32.UnsafeNativeMethods.ShellAbout(form.Handle, applicationName, otherText, hIcon) <> 0
     Finally
       If (hIcon <> IntPtr.Zero) Then
-        DestroyIcon(hIcon)
+        Win32.Shell32.General.UnsafeNativeMethods.DestroyIcon(hIcon)
       End If
     End Try
-  End Function
-
-  <DllImport("user32.dll", SetLastError:=True)>
-  Private Shared Function DestroyIcon(ByVal hIcon As IntPtr) As <MarshalAs(UnmanagedType.Bool)> Boolean
   End Function
 
   ''' <summary>

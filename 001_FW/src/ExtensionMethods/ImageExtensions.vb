@@ -109,12 +109,8 @@ Namespace ExtensionMethods
                     Return CType(tempIcon.Clone(), Icon)
                 End Using
             Finally
-                DestroyIcon(hIcon)
+                Win32.Shell32.General.UnsafeNativeMethods.DestroyIcon(hIcon)
             End Try
-        End Function
-
-        <DllImport("user32.dll", SetLastError:=True)>
-        Private Function DestroyIcon(ByVal hIcon As IntPtr) As <MarshalAs(UnmanagedType.Bool)> Boolean
         End Function
 
 #End Region

@@ -55,12 +55,10 @@ Namespace Forms.Controls
 			End If
 		End Sub
 
-		Private Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Boolean
-
 		Protected Overrides Sub Dispose(ByVal disposing As Boolean)
 			MyBase.Dispose(disposing)
 			If _imageIcon <> IntPtr.Zero Then
-				DestroyIcon(_imageIcon)
+				Win32.Shell32.General.UnsafeNativeMethods.DestroyIcon(_imageIcon)
 				_imageIcon = IntPtr.Zero
 			End If
 		End Sub
@@ -135,7 +133,7 @@ Namespace Forms.Controls
 					Message.SendMessage(Handle, CommandLinkButtonMessages.BM_SETIMAGE, New IntPtr(CommandLinkButtonImageType.IMAGE_ICON), _imageIcon) _
 				Else _
 					Message.SendMessage(Handle, CommandLinkButtonMessages.BM_SETIMAGE, New IntPtr(CommandLinkButtonImageType.IMAGE_ICON), IntPtr.Zero)
-				If previousIcon <> IntPtr.Zero Then DestroyIcon(previousIcon)
+				If previousIcon <> IntPtr.Zero Then Win32.Shell32.General.UnsafeNativeMethods.DestroyIcon(previousIcon)
 			End Set
 		End Property
 
