@@ -370,9 +370,6 @@ Namespace ExtensionMethods
         Public Function GetAsImage(form As Form, Optional copyToClipboard As Boolean = False) As Image
 
             Dim bounds As Rectangle = form.Bounds
-            Dim topLeftPointOnScreen As Point = form.PointToScreen(bounds.Location)
-            Dim topLeftPointOnScreenDiffToForm As New Point(topLeftPointOnScreen.X - form.Location.X,
-                                                        topLeftPointOnScreen.Y - form.Location.Y)
 
             ' The caller owns the returned Bitmap and is responsible for disposing it.
             Dim winImage As New Bitmap(bounds.Width, bounds.Height)
@@ -648,28 +645,6 @@ Namespace ExtensionMethods
             End If
 
         End Sub
-
-        ''' <summary>
-        ''' Because the field is WithEvents, assigning a new timer moves the Handles subscription to
-        ''' it. The replaced timer no longer reaches the handler.
-        ''' </summary>
-        Private WithEvents tmrClose As Timers.Timer
-
-        Private Sub tmrClose_Elapsed(sender As Object, e As Timers.ElapsedEventArgs) Handles tmrClose.Elapsed
-            ' AutoReset is left at its default, so the timer is disabled here to make the close
-            ' happen only once.
-            tmrClose.Enabled = False
-
-            ' The form may have been closed or disposed during the delay.
-            If Not FormExtensions.closeAsync_Form.IsNotAvailable Then
-                UiThread_Perform(FormExtensions.closeAsync_Form, UiThreadAction.Close)
-            End If
-        End Sub
-
-        ''' <summary>
-        ''' Read by tmrClose_Elapsed. CloseAsync keeps the form of each delayed close with its own timer.
-        ''' </summary>
-        Private closeAsync_Form As Form
 
         ''' <summary>
         ''' Performs a change to a <see cref="Form"/> by running the method <see cref="Control.BeginInvoke(System.Delegate, Object())"/> when the <see cref="Control.InvokeRequired"/> is <c>True</c>
