@@ -54,22 +54,22 @@ Namespace AppFramework.Settings
         ''' Nothing means "not stored, keep the designed value", and EmitDefaultValue omits it from
         ''' the data contract output. The same applies to Y, Width and Height.
         ''' </summary>
-        <XmlAttribute()>
+        <XmlElement()>
         <EditorBrowsable(EditorBrowsableState.Advanced)>
         <DataMember(EmitDefaultValue:=False)>
         Public Property X As Integer?
 
-        <XmlAttribute()>
+        <XmlElement()>
         <EditorBrowsable(EditorBrowsableState.Advanced)>
         <DataMember(EmitDefaultValue:=False)>
         Public Property Y As Integer?
 
-        <XmlAttribute()>
+        <XmlElement()>
         <EditorBrowsable(EditorBrowsableState.Advanced)>
         <DataMember(EmitDefaultValue:=False)>
         Public Property Width As Integer?
 
-        <XmlAttribute()>
+        <XmlElement()>
         <EditorBrowsable(EditorBrowsableState.Advanced)>
         <DataMember(EmitDefaultValue:=False)>
         Public Property Height As Integer?
@@ -86,7 +86,7 @@ Namespace AppFramework.Settings
         ''' <summary>
         ''' Nothing leaves the form's own TopMost setting untouched when applied.
         ''' </summary>
-        <XmlAttribute()>
+        <XmlElement()>
         <EditorBrowsable(EditorBrowsableState.Advanced)>
         <DataMember(EmitDefaultValue:=False)>
         Public Property TopMost As Boolean?
@@ -162,7 +162,7 @@ Namespace AppFramework.Settings
             ' Set Defaults
             Me.SetDefaults(form.Left, form.Top, form.Width, form.Height)
 
-            If Not Me.TopMost = form.TopMost Then
+            If Me.TopMost Is Nothing OrElse Not Me.TopMost = form.TopMost Then
                 Me.TopMost = form.TopMost
             End If
 
@@ -182,8 +182,8 @@ Namespace AppFramework.Settings
 
         ''' <summary>
         ''' Bounds are only recorded while the form is Normal, because maximized or minimized bounds
-        ''' are not the restore bounds; otherwise the previous X through Height are kept. A value
-        ''' equal to its default becomes Nothing. For example, starting width 800 and current 800
+        ''' are not the restore bounds; otherwise the previous X through Height are kept. When
+        ''' purgeDefaultMetrics is True, a value equal to its default becomes Nothing. For example, starting width 800 and current 800
         ''' gives Nothing, while 1024 gives 1024. TopMost is always recorded.
         ''' </summary>
         Public Sub Update(form As Form, Optional ByVal purgeDefaultMetrics As Boolean = True)
@@ -195,13 +195,13 @@ Namespace AppFramework.Settings
 
                 If form.WindowState = FormWindowState.Normal Then
                     If Me.StoreOptions.HasFlag(StoreFlags.Location) Then
-                        If startingX <> form.Left Then
+                        If Not purgeDefaultMetrics OrElse startingX <> form.Left Then
                             X = New Integer?(form.Location.X)
                         Else
                             X = Nothing
                         End If
 
-                        If startingY <> form.Top Then
+                        If Not purgeDefaultMetrics OrElse startingY <> form.Top Then
                             Y = New Integer?(form.Location.Y)
                         Else
                             Y = Nothing
@@ -213,13 +213,13 @@ Namespace AppFramework.Settings
                     End If
 
                     If Me.StoreOptions.HasFlag(StoreFlags.Size) Then
-                        If startingWidth <> form.Width Then
+                        If Not purgeDefaultMetrics OrElse startingWidth <> form.Width Then
                             Width = New Integer?(form.Width)
                         Else
                             Width = Nothing
                         End If
 
-                        If startingHeight <> form.Height Then
+                        If Not purgeDefaultMetrics OrElse startingHeight <> form.Height Then
                             Height = New Integer?(form.Height)
                         Else
                             Height = Nothing
@@ -262,10 +262,14 @@ Namespace AppFramework.Settings
             If form.WindowState = FormWindowState.Normal Then
 
                 If options.HasFlag(StoreFlags.Location) Then
-                    ' The location is only restored when both coordinates exist. Otherwise the
+                    ' The location is restored from whichever coordinates exist. When neither exists, the
                     ' current location is recorded so that Update can later compare it.
                     If Me.X IsNot Nothing AndAlso Me.Y IsNot Nothing Then
                         form.Location = Me.ToPoint
+                    ElseIf Me.X IsNot Nothing Then
+                        form.Left = Me.X.Value
+                    ElseIf Me.Y IsNot Nothing Then
+                        form.Top = Me.Y.Value
                     Else
                         Me.X = New Integer?(form.Location.X)
                         Me.Y = New Integer?(form.Location.Y)
