@@ -61,7 +61,7 @@ Namespace AppFramework.Settings
 
             Dim name As String = String.Format("{0}.{1}", ctrl.GetFullPath, [property])
             If _list.ContainsKey(name) Then
-                Return CType(_list(name), T)
+                Return ConvertValue(Of T)(_list(name))
             Else
                 Return defaultValue
             End If
@@ -73,10 +73,17 @@ Namespace AppFramework.Settings
         ''' </summary>
         Public Function Item(Of T)(key As String) As T
             If _list.ContainsKey(key) Then
-                Return CType(_list(key), T)
+                Return ConvertValue(Of T)(_list(key))
             Else
                 Return Nothing
             End If
+        End Function
+
+        Private Shared Function ConvertValue(Of T)(value As Object) As T
+            If value Is Nothing OrElse TypeOf value Is T Then Return CType(value, T)
+            Dim token As Newtonsoft.Json.Linq.JToken = TryCast(value, Newtonsoft.Json.Linq.JToken)
+            If token Is Nothing Then token = Newtonsoft.Json.Linq.JToken.FromObject(value)
+            Return token.ToObject(Of T)()
         End Function
 
         Friend Function GetList() As Dictionary(Of String, Object)
