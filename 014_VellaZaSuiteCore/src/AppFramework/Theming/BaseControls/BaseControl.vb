@@ -177,7 +177,7 @@ Namespace AppFramework.Theming.BaseControls
         <DisplayName("Color, Background")>
         <Description("")>
         <Browsable(True)>
-        <XmlAttribute>
+        <XmlIgnore>
         Public Property BackColor() As Color
             Get
                 Return Me._BackColor
@@ -192,7 +192,7 @@ Namespace AppFramework.Theming.BaseControls
         <DisplayName("Color, Foreground")>
         <Description("")>
         <Browsable(True)>
-        <XmlAttribute>
+        <XmlIgnore>
         Public Property ForeColor() As Color
             Get
                 Return Me._foreColor
@@ -207,7 +207,7 @@ Namespace AppFramework.Theming.BaseControls
         <DisplayName("Background Image")>
         <Description("")>
         <Browsable(True)>
-        <XmlAttribute>
+        <XmlIgnore>
         Public Property BackgroundImage() As Image
             Get
                 Return Me._backgroundImage
