@@ -181,6 +181,7 @@ Namespace AppFramework.Updates
         <Description("")>
         <Browsable(True)>
         <DefaultValue(GetType(Version), "0,0,0,0")>
+        <XmlIgnore>
         Public Property RequiresAppMinVersion() As Version
             Get
                 Return _requiresAppMinVersion
@@ -190,16 +191,43 @@ Namespace AppFramework.Updates
             End Set
         End Property
 
+        <Browsable(False)>
+        <EditorBrowsable(EditorBrowsableState.Never)>
+        <XmlElement("RequiresAppMinVersion")>
+        <JsonIgnore>
+        Public Property RequiresAppMinVersionText() As String
+            Get
+                Return If(_requiresAppMinVersion Is Nothing, Nothing, _requiresAppMinVersion.ToString())
+            End Get
+            Set(value As String)
+                _requiresAppMinVersion = If(String.IsNullOrEmpty(value), New Version(), New Version(value))
+            End Set
+        End Property
+
         <Category("")>
         <Description("")>
         <Browsable(True)>
         <DefaultValue(GetType(Version), "0,0,0,0")>
+        <XmlIgnore>
         Public Property SupportsAppMaxVersion() As Version
             Get
                 Return _supportsAppMaxVersion
             End Get
             Set(value As Version)
                 _supportsAppMaxVersion = value
+            End Set
+        End Property
+
+        <Browsable(False)>
+        <EditorBrowsable(EditorBrowsableState.Never)>
+        <XmlElement("SupportsAppMaxVersion")>
+        <JsonIgnore>
+        Public Property SupportsAppMaxVersionText() As String
+            Get
+                Return If(_supportsAppMaxVersion Is Nothing, Nothing, _supportsAppMaxVersion.ToString())
+            End Get
+            Set(value As String)
+                _supportsAppMaxVersion = If(String.IsNullOrEmpty(value), New Version(), New Version(value))
             End Set
         End Property
 
