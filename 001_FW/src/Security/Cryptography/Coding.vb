@@ -45,9 +45,9 @@ Namespace Security.Cryptography
                 b = Convert.FromBase64String(text)
                 dec = Encoding.ASCII.GetString(b)
             Catch ex As Exception
-                ' Input that is not valid Base64 comes back unchanged, so callers cannot tell a
-                ' failed decode from a success.
-                dec = text
+                ' Input that is not valid Base64 gives Nothing, so callers can tell a failed
+                ' decode from a success.
+                dec = Nothing
             End Try
 
             Return dec
@@ -81,14 +81,16 @@ Namespace Security.Cryptography
 
             If text.IsEmpty Then Return Nothing
 
-            Dim algorithm As RijndaelManaged = New RijndaelManaged()
-            Dim encryptor As ICryptoTransform = algorithm.CreateEncryptor(key, iv)
+            Using algorithm As RijndaelManaged = New RijndaelManaged()
+            Using encryptor As ICryptoTransform = algorithm.CreateEncryptor(key, iv)
 
             Dim buffer As Byte() = Encoding.Unicode.GetBytes(text)
             ' Text is encoded as UTF-16 before encryption, so DecryptString must use the same
             ' encoding, key and iv. For example, "abc" is 6 bytes, padded to one 16-byte block,
             ' which gives 24 Base64 characters.
             Return Convert.ToBase64String(encryptor.TransformFinalBlock(buffer, 0, buffer.Length))
+            End Using
+            End Using
 
         End Function
 
@@ -96,12 +98,14 @@ Namespace Security.Cryptography
 
             If encryptedText.IsEmpty Then Return Nothing
 
-            Dim algorithm As RijndaelManaged = New RijndaelManaged()
-            Dim decryptor As ICryptoTransform = algorithm.CreateDecryptor(key, iv)
+            Using algorithm As RijndaelManaged = New RijndaelManaged()
+            Using decryptor As ICryptoTransform = algorithm.CreateDecryptor(key, iv)
 
             ' Bad Base64 or a wrong key or iv throws here instead of returning the input.
             Dim buffer As Byte() = Convert.FromBase64String(encryptedText)
             Return Encoding.Unicode.GetString(decryptor.TransformFinalBlock(buffer, 0, buffer.Length))
+            End Using
+            End Using
 
         End Function
 
