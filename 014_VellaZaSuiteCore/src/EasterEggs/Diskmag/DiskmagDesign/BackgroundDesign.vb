@@ -16,7 +16,7 @@ Namespace EasterEggs.Diskmag.DiskmagDesign
         <Category("")>
         <Description("")>
         <Browsable(True)>
-        <DefaultValue(GetType(Color), "0,0,0,0")>
+        <DefaultValue(GetType(Color), "Black")>
         Public Property BackgroundStartColor As Color
             Get
                 Return _backgroundStartColor
