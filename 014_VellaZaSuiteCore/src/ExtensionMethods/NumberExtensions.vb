@@ -383,6 +383,11 @@ Namespace ExtensionMethods
                 unit = "MB"
             End If
 
+            If (size > 1024) Then
+                size /= 1024
+                unit = "GB"
+            End If
+
             If (StringEmptyExtensions.IsEmpty(sizeFormat)) Then
                 Return format.Replace("%size%", size.ToString("N0")).Replace("%unit%", unit)
             End If
