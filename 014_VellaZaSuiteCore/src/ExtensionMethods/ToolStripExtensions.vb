@@ -62,11 +62,12 @@ Namespace ExtensionMethods
                             If menuItem.HasDropDownItems Then
 
                                 For Each subMenuItem As Object In menuItem.DropDownItems
-                                    ' This casts without a type test, so every entry of a nested
-                                    ' submenu must be a ToolStripMenuItem. A separator there makes
-                                    ' DirectCast throw InvalidCastException.
-                                    Dim item2 = DirectCast(subMenuItem, ToolStripMenuItem)
-                                    item2.Image = Utility.Image.SetBrightness(item2.Image, contrast, brightness)
+                                    ' Separators and other non-menu entries of a nested submenu
+                                    ' are skipped by the type test.
+                                    If TypeOf subMenuItem Is ToolStripMenuItem Then
+                                        Dim item2 = DirectCast(subMenuItem, ToolStripMenuItem)
+                                        item2.Image = Utility.Image.SetBrightness(item2.Image, contrast, brightness)
+                                    End If
                                 Next
 
                             End If
