@@ -100,12 +100,12 @@ Public Class Session
     Public Shared Function Sleep(Optional options As SleepOptions = SleepOptions.None) As Boolean
         ' Force suspends without asking running applications; DisableWakeEvent stops wake
         ' events from resuming the machine.
-        Application.SetSuspendState(PowerState.Suspend, options.HasFlag(SleepOptions.Force), options.HasFlag(SleepOptions.DisableWakeEvent))
+        Return Application.SetSuspendState(PowerState.Suspend, options.HasFlag(SleepOptions.Force), options.HasFlag(SleepOptions.DisableWakeEvent))
     End Function
 
 
     Public Shared Function Hibernate(Optional options As HibernateOptions = HibernateOptions.None) As Boolean
-        Application.SetSuspendState(PowerState.Hibernate, options.HasFlag(HibernateOptions.Force), options.HasFlag(HibernateOptions.DisableWakeEvent))
+        Return Application.SetSuspendState(PowerState.Hibernate, options.HasFlag(HibernateOptions.Force), options.HasFlag(HibernateOptions.DisableWakeEvent))
     End Function
 
     Public Shared Function Shutdown(Optional options As ShutdownOptions = ShutdownOptions.None) As Boolean
