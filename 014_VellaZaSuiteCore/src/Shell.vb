@@ -10,7 +10,12 @@ Public Class Shell
     ''' </summary>
     Public Shared Function ShowWindowsAbout(ByVal form As Form, ByVal applicationName As String, Optional ByVal otherText As String = Nothing, Optional ByVal image As Bitmap = Nothing) As Boolean
         ' ShellAbout returns nonzero on success, which becomes True.
-        Return UnsafeNativeMethods.ShellAbout(form.Handle, applicationName, otherText, If(image IsNot Nothing, image.GetHicon, IntPtr.Zero)) <> 0
+        Dim hIcon As IntPtr = If(image IsNot Nothing, image.GetHicon, IntPtr.Zero)
+        Try
+            Return UnsafeNativeMethods.ShellAbout(form.Handle, applicationName, otherText, hIcon) <> 0
+        Finally
+            If hIcon <> IntPtr.Zero Then UnsafeNativeMethods.DestroyIcon(hIcon)
+        End Try
     End Function
 
     ''' <summary>
@@ -32,6 +37,10 @@ Public Class Shell
         ByVal szOtherStuff As String,
         ByVal hIcon As IntPtr
 ) As Integer
+        End Function
+
+        <DllImport("user32.dll")>
+        Friend Shared Function DestroyIcon(ByVal hIcon As IntPtr) As Boolean
         End Function
 
     End Class
