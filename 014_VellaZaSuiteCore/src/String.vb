@@ -61,7 +61,7 @@ Public Class [String]
         Dim result As String = ""
         Dim pos As Integer
         Dim i As Integer
-        If InStr(1, s(i), equalsSign, CompareMethod.Text) > 0 Then
+        If InStr(1, text, equalsSign, CompareMethod.Text) > 0 Then
             For i = 0 To UBound(s)
                 ' The key is everything before the first equalsSign. For example,
                 ' GetValue("a=1" & vbTab & "b=2", "b") skips "a" and matches "b", returning
@@ -105,7 +105,7 @@ Public Class [String]
         ' and text with no match is rebuilt unchanged.
         For i = 0 To UBound(s)
             pos = InStr(s(i), equalsSign) - 1
-            If pos <= 0 Then pos = 1
+            If pos < 0 Then pos = 0
             If Mid$(s(i), 1, pos) = command Then
                 s(i) = s(i).Left(InStr(s(i), equalsSign) - 1) + equalsSign + value
                 Exit For
@@ -115,9 +115,8 @@ Public Class [String]
         For i = 0 To UBound(s)
             result = result + s(i) + delimiter
         Next i
-        ' Cutting one character removes the trailing delimiter only when the delimiter is a
-        ' single character, such as the default tab.
-        Return result.Substring(0, result.Length - 1)
+        ' Cutting the delimiter's length removes the trailing delimiter.
+        Return result.Substring(0, result.Length - Len(delimiter))
     End Function
 
     ''' <summary>
