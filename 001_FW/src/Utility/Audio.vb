@@ -9,8 +9,8 @@ Namespace Utility
     <XmlType("Utility.Audio")> _
     Public NotInheritable Class Audio
         ''' <summary>
-        ''' mciSendString returns an MCI error code, 0 on success; PlayMp3 discards both results.
-        ''' Its two calls share the alias Mp3File, and the file name is quoted so a path with spaces
+        ''' mciSendString returns an MCI error code, 0 on success; PlayMp3 discards all results.
+        ''' Its calls share the alias Mp3File, and the file name is quoted so a path with spaces
         ''' stays one argument.
         ''' </summary>
         <DllImport("winmm.dll")> _
@@ -23,6 +23,9 @@ Namespace Utility
         ''' </summary>
         ''' <param name="fileName">The file name.</param>
         Public Shared Sub PlayMp3(ByVal fileName As String)
+            ' Close any audio file previously opened under the alias
+            mciSendString("close Mp3File", Nothing, 0, 0)
+
             ' Open audio file
             mciSendString("open """ + fileName + """ type MPEGVideo alias Mp3File", Nothing, 0, 0)
 
