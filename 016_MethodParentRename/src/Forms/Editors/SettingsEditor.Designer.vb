@@ -413,7 +413,7 @@ Partial Class SettingsEditor
         Me.ctxDateFormatting_Yyyy.Name = "ctxDateFormatting_Yyyy"
         Me.ctxDateFormatting_Yyyy.ShortcutKeyDisplayString = "4-Digit Year (eg: 2020)"
         Me.ctxDateFormatting_Yyyy.Size = New System.Drawing.Size(220, 22)
-        Me.ctxDateFormatting_Yyyy.Tag = "yyyy-MM-dd"
+        Me.ctxDateFormatting_Yyyy.Tag = "yyyy"
         Me.ctxDateFormatting_Yyyy.Text = "yyyy"
         '
         'MMToolStripMenuItem
