@@ -227,10 +227,15 @@ Partial Public Class SettingsEditor
     End Sub
 
     Private Sub SettingsToGui()
+        Dim wasUserFired As Boolean = userFired
+        userFired = False
+
         txtRegularExpression.Text = pluginSettings.RegularExpression
         txtNamingMask.Text = pluginSettings.NamingMask
         txtDateFormatting.Text = pluginSettings.DateFormatting
         chkLimitToOneFilePerDirectory.Checked = pluginSettings.LimitToOneFilePerDirectory
+
+        userFired = wasUserFired
     End Sub
 
     Private Sub UpdateNamingMaskExample()
@@ -265,9 +270,13 @@ Partial Public Class SettingsEditor
             buildExample = buildExample.Replace("%FILE_SIZE%", FW.Utility.Randomisation.NextLong(16, Integer.MaxValue).ToString)
             buildExample = buildExample.Replace("%FILE_ATTRIBUTES%", "a----i-----")
 
-            buildExample = buildExample.Replace("%FILE_CREATIONTIME%", earlier.ToString(pluginSettings.DateFormatting))
-            buildExample = buildExample.Replace("%FILE_LASTACCESSTIME%", later.ToString(pluginSettings.DateFormatting))
-            buildExample = buildExample.Replace("%FILE_LASTWRITETIME%", longAgo.ToString(pluginSettings.DateFormatting))
+            Try
+                buildExample = buildExample.Replace("%FILE_CREATIONTIME%", earlier.ToString(pluginSettings.DateFormatting))
+                buildExample = buildExample.Replace("%FILE_LASTACCESSTIME%", later.ToString(pluginSettings.DateFormatting))
+                buildExample = buildExample.Replace("%FILE_LASTWRITETIME%", longAgo.ToString(pluginSettings.DateFormatting))
+            Catch ex As FormatException
+                ' muted
+            End Try
         End If
 
         labNamingMaskExample.Text = buildExample
