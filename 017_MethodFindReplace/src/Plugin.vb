@@ -70,7 +70,7 @@ Public Class Plugin
 
     Public ReadOnly Property Information As FS.Plugins.Information Implements FS.Plugins.Interfaces.IPlugin.Information
         Get
-            ' With no entries, NameExtended keeps whatever value it had before.
+            ' With no entries, NameExtended is cleared.
             If _settings IsNot Nothing AndAlso _settings.FindReplaceEntries.Count > 0 Then
                 Dim count As Integer = _settings.FindReplaceEntries.Count
                 Select Case count
@@ -79,6 +79,8 @@ Public Class Plugin
                     Case Else
                         _information.NameExtended = String.Format("Find Replace: {0} entries", _settings.FindReplaceEntries.Count.ToString)
                 End Select
+            ElseIf _settings IsNot Nothing Then
+                _information.NameExtended = ""
             End If
             Return _information
         End Get
@@ -224,8 +226,9 @@ Public Class Plugin
                     ' "b-12".
                     For Each matchGroup As Group In regexMatch.Groups
                         If index > -1 AndAlso index < regexMatch.Groups.Count Then
-                            newPath = newPath.Replace($"{GROUP_IDENTIFIER}{index.ToString}", matchGroup.Value)
-                            newFileName = newFileName.Replace($"{GROUP_IDENTIFIER}{index.ToString}", matchGroup.Value)
+                            Dim groupNumber As Integer = regexMatch.Groups.Count - 1 - index
+                            newPath = newPath.Replace($"{GROUP_IDENTIFIER}{groupNumber.ToString}", regexMatch.Groups(groupNumber).Value)
+                            newFileName = newFileName.Replace($"{GROUP_IDENTIFIER}{groupNumber.ToString}", regexMatch.Groups(groupNumber).Value)
                             index += 1
                         Else
                             Exit For
