@@ -130,17 +130,16 @@ Namespace Types
                 _fileFindRegEx = Nothing
             End If
 
-            ' A disabled rule reports no error and returns False before its list row is created or
-            ' refreshed.
+            ' A disabled rule reports no error, compiles no pattern and returns False after its list
+            ' row is created or refreshed.
             If Not IsEnabled Then
                 _hasError = False
-                Return False
+            Else
+                ' A blank find pattern counts as an error, so processing always skips that rule.
+                _hasError = _fileFindText.IsEmpty(True)
             End If
 
-            ' A blank find pattern counts as an error, so processing always skips that rule.
-            _hasError = _fileFindText.IsEmpty(True)
-
-            If initRegEx = True AndAlso Not _hasError Then
+            If initRegEx = True AndAlso IsEnabled AndAlso Not _hasError Then
                 Try
                     If _fileFindText.IsNotEmpty Then
                         _fileFindRegEx = New Regex(_fileFindText, Me.FindRegExOptions)
@@ -173,9 +172,9 @@ Namespace Types
                 End If
             End If
 
-            ' The result is True even when HasError is set, so callers must check HasError
-            ' themselves.
-            Return True
+            ' For an enabled rule the result is True even when HasError is set, so callers must
+            ' check HasError themselves.
+            Return IsEnabled
 
         End Function
 
