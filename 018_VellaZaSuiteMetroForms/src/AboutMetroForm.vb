@@ -205,8 +205,9 @@ Public Class AboutMetroForm
         lnkLabel.Tag = If(link IsNot Nothing, link.Url, "")
         ' An empty tooltip skips the call, so any tooltip already on this label stays.
         If link IsNot Nothing AndAlso link.ToolTip.IsNotEmpty Then ToolTip.SetToolTip(lnkLabel, link.ToolTip)
-        lnkLabel.Visible = link IsNot Nothing AndAlso link.Text.IsNotEmpty AndAlso link.Url.IsNotEmpty
-        Return lnkLabel.Visible
+        Dim isShown As Boolean = link IsNot Nothing AndAlso link.Text.IsNotEmpty AndAlso link.Url.IsNotEmpty
+        lnkLabel.Visible = isShown
+        Return isShown
     End Function
 
 #End Region
