@@ -132,7 +132,7 @@ Public Class BackupRestoreMetroForm
     End Sub
 
     Private Sub lvwItems_ItemChecked(sender As Object, e As ItemCheckedEventArgs) Handles lvwItems.ItemChecked
-        If Not cmdOkay.Text = "Restore" Then
+        If Not cmdOkay.Text = "&Restore" Then
             cmdOkay.Enabled = (lvwItems.CheckedItems.Count > 0 AndAlso txtFile.TextLength > 0)
         End If
     End Sub
@@ -156,6 +156,11 @@ Public Class BackupRestoreMetroForm
             If Not archiverAvailable Then
                 Exit Sub
             End If
+
+            radRestore.Enabled = True
+            radBackup.Enabled = True
+            txtFile.Enabled = True
+            cmdFile.Enabled = True
         End If
 
         ' The busy state is set before branching. Each path must clear it again: PerformRestore
@@ -163,7 +168,13 @@ Public Class BackupRestoreMetroForm
         SetProcessingState(True)
 
         If radBackup.Checked Then
-            PerformBackup()
+            Try
+                PerformBackup()
+            Catch ex As ArgumentException
+                SetProcessingState(False)
+
+                MessageBox.Show(ex.Message, "Backup Failed", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            End Try
         Else
             PerformRestore()
         End If
