@@ -560,7 +560,7 @@ Namespace Controls.Internal
                 _itemHoverInterval = value
                 ' Values 0 and 1 are handled in ListView_MouseMove without starting the timer. Any
                 ' other value is the rest time in milliseconds.
-                tmrItemHover.Interval = _itemHoverInterval
+                If _itemHoverInterval <> 0 Then tmrItemHover.Interval = _itemHoverInterval
             End Set
         End Property
 
@@ -743,8 +743,10 @@ Namespace Controls.Internal
                     Dim group As ListViewGroup = item.Group
                     Dim index As Integer = item.Group.Items.IndexOf(item) - 1
 
-                    group.Items.Remove(item)
-                    group.Items.Insert(index, item)
+                    If index >= 0 Then
+                        group.Items.Remove(item)
+                        group.Items.Insert(index, item)
+                    End If
 
                     item.Group = group
                 Else
@@ -986,7 +988,7 @@ Namespace Controls.Internal
             For Each group As ListViewGroup In Me.Groups
                 ' Names are compared in lower case, so the first group whose name differs only in
                 ' case is returned.
-                If group.Name.ToLower = key.ToLower Then Return group
+                If group.Name IsNot Nothing AndAlso group.Name.ToLower = key.ToLower Then Return group
             Next
 
             Return Nothing
@@ -1010,7 +1012,7 @@ Namespace Controls.Internal
             If groupKey.IsEmpty Then groupKey = groupLabel
 
             For Each group As ListViewGroup In Me.Groups
-                If group.Name.ToLower = groupKey.ToLower Then Return group
+                If group.Name IsNot Nothing AndAlso group.Name.ToLower = groupKey.ToLower Then Return group
             Next
 
             ' Groups.Add returns the new group's index, which is used to fetch it back.
@@ -1163,12 +1165,13 @@ Namespace Controls.Internal
 
         ''' <summary>
         ''' Selects, inverts or clears the selection of all items as per the specified mode.
-        ''' If SelectedItems.Count > 0, SelectedItems.Clear() is executed immediately before the select operation.
+        ''' If SelectedItems.Count > 0, SelectedItems.Clear() is executed immediately before the select operation,
+        ''' except in Inverse mode.
         ''' </summary>
         Public Sub SelectItems(mode As ItemSelections)
             If Items.Count = 0 Then Exit Sub
 
-            If SelectedItems.Count > 0 Then SelectedItems.Clear()
+            If SelectedItems.Count > 0 AndAlso mode <> ItemSelections.Inverse Then SelectedItems.Clear()
 
             BeginUpdate()
 
@@ -1569,8 +1572,8 @@ Namespace Controls.Internal
 
             ' Marshals to the UI thread with a blocking Invoke and returns that call's result.
             If listviewGroup.ListView.InvokeRequired Then
-                Dim d As New SetGroupStateCallBack(AddressOf SetGroupState)
-                Return listviewGroup.ListView.Invoke(d, New Object() {listviewGroup, state})
+                Dim d As New Func(Of ListViewGroup, ListViewGroupState, Boolean)(AddressOf SetGroupState)
+                Return DirectCast(listviewGroup.ListView.Invoke(d, New Object() {listviewGroup, state}), Boolean)
             Else
                 'get group id
                 Dim groupID As Integer? = GetGroupID(listviewGroup)
@@ -1584,6 +1587,7 @@ Namespace Controls.Internal
                 End Try
 
                 info.state = state
+                info.stateMask = CInt(state Or ListViewGroupState.Collapsed)
                 info.mask = ListViewGroupMask.State
                 If groupID.HasValue Then
                     info.iGroupId = groupID.Value
@@ -1675,7 +1679,7 @@ Namespace Controls.Internal
         End Sub
 
         Public Sub SetIconSpacing(width As Integer, height As Integer)
-            SendMessage(Handle, LVM_SETICONSPACING, width, height)
+            SendMessage(Handle, CUInt(LVM_SETICONSPACING), IntPtr.Zero, New IntPtr((height << 16) Or (width And &HFFFF)))
         End Sub
 
         ''' <summary>
@@ -1751,7 +1755,7 @@ Namespace Controls.Internal
                 Dim info As New LVGROUP
 
                 info.cbSize = Marshal.SizeOf(info)
-                info.mask = mask
+                info.mask = mask Or ListViewGroupMask.Align
                 info.uAlign = align
 
                 Select Case mask
