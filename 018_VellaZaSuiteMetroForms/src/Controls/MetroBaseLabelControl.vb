@@ -63,6 +63,7 @@ Namespace Controls
                 ' handler, so later BackColor or ForeColor changes take effect only when
                 ' ThemeColor is set again.
                 _themeForeColor = MetroBackend.GetThemedColor(_themeColor, BackColor, ForeColor)
+                If _themeForeColorBrush IsNot Nothing Then _themeForeColorBrush.Dispose()
                 _themeForeColorBrush = New SolidBrush(_themeForeColor)
                 Invalidate()
             End Set
@@ -72,6 +73,11 @@ Namespace Controls
             InitializeComponent()
         End Sub
 
+        Private Sub MetroBaseLabelControl_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+            If _themeForeColorBrush IsNot Nothing Then _themeForeColorBrush.Dispose()
+            _themeForeColorBrush = Nothing
+        End Sub
+
         Private Sub MetroBaseLabelControl_HandleCreated(sender As Object, e As EventArgs) Handles Me.HandleCreated
             ' Repeats the parent check once the handle exists, catching a MetroForm that FindForm
             ' could not reach when the parent last changed.
@@ -79,6 +85,7 @@ Namespace Controls
         End Sub
 
         Private Sub MetroBaseLabelControl_ParentChanged(sender As Object, e As EventArgs) Handles Me.ParentChanged
+            MetroBaseLabelControl_HandleDestroyed(Me, EventArgs.Empty)
             If TypeOf FindForm() Is MetroForm Then
                 _metroForm = FindForm()
                 AddHandler _metroForm.WindowActivityChanged, AddressOf MetroBaseLabelControl_WindowActivityChanged
@@ -98,6 +105,7 @@ Namespace Controls
             If _metroForm IsNot Nothing Then
                 RemoveHandler _metroForm.WindowActivityChanged, AddressOf MetroBaseLabelControl_WindowActivityChanged
                 If _addedAsFormDragger Then _metroForm.RemoveFormDragger(Me)
+                _addedAsFormDragger = False
             End If
         End Sub
 
