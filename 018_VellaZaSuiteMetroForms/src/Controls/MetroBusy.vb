@@ -17,6 +17,8 @@ Public Class MetroBusy
     Private segmentRects As New List(Of Rectangle)
     Private backBuffer As Bitmap, backBufferWidth As Integer, backBufferHeight As Integer
     Private foreBrushLight As Brush = MetroBackend.ActiveTheme.Brushes.AccentLightLight
+    Private ownsForeBrushLight As Boolean
+    Private ownsInactiveSegmentBrush As Boolean
     Private rnd As Random
     Private _backColor As Color = Color.Transparent
     Private _backBrush As Brush = Brushes.Transparent
@@ -65,7 +67,9 @@ Public Class MetroBusy
         End Get
         Set(value As Color)
             _inactiveSegmentColor = value
+            If ownsInactiveSegmentBrush Then _inactiveSegmentBrush.Dispose()
             _inactiveSegmentBrush = New SolidBrush(_inactiveSegmentColor)
+            ownsInactiveSegmentBrush = True
             RedrawBackbuffer()
         End Set
     End Property
@@ -143,6 +147,7 @@ Public Class MetroBusy
         End Get
         Set(value As Integer)
             _segmentPadding = value
+            PopulateSegmentRects()
             RedrawBackbuffer()
         End Set
     End Property
@@ -268,12 +273,16 @@ Public Class MetroBusy
     End Sub
 
     Private Sub MetroBusy_ForeColorChanged(sender As Object, e As EventArgs) Handles Me.ForeColorChanged
+        If ownsForeBrushLight Then foreBrushLight.Dispose()
         foreBrushLight = New SolidBrush(ControlPaint.Light(_foreThemeColor, 0.75!))
+        ownsForeBrushLight = True
         RedrawBackbuffer()
     End Sub
 
     Private Sub MetroBusy_ThemeColorChanged(sender As Object, e As ThemeColorChangedEventArgs) Handles Me.ForeThemeChanged
+        If ownsForeBrushLight Then foreBrushLight.Dispose()
         foreBrushLight = New SolidBrush(ControlPaint.Light(_foreThemeColor, 0.75!))
+        ownsForeBrushLight = True
         RedrawBackbuffer()
     End Sub
 
@@ -352,10 +361,12 @@ Public Class MetroBusy
     Private Sub RedrawBackbuffer()
         ' The bitmap and the segment rectangles are rebuilt only when the size has changed.
         ' Otherwise the existing buffer is reused.
+        If Me.Width = 0 OrElse Me.Height = 0 Then Return
         If backBuffer Is Nothing OrElse backBufferWidth <> Me.Width OrElse backBufferHeight <> Me.Height Then
             backBufferWidth = Me.Width
             backBufferHeight = Me.Height
             ' Premultiplied ARGB is the pixel format GDI+ draws fastest.
+            If backBuffer IsNot Nothing Then backBuffer.Dispose()
             backBuffer = New Bitmap(backBufferWidth, backBufferHeight, PixelFormat.Format32bppPArgb)
             PopulateSegmentRects()
         End If
