@@ -81,6 +81,8 @@ Partial Public Class MetroButton
     Private activeControlBrush As Brush
     Private activeBorderPen As Pen
     Private activeSplitButtonControlBrush As Brush = Brushes.Transparent
+    Private ReadOnly hoverBrush As Brush = New SolidBrush(Color.FromArgb(16, Color.Black))
+    Private ReadOnly pressedBrush As Brush = New SolidBrush(Color.FromArgb(32, Color.Black))
     Private activeTextColor As Color
 
 #End Region
@@ -119,11 +121,11 @@ Partial Public Class MetroButton
             Case MetroBaseControl.Sides.Left
                 ' The split section is a 24 px strip on the chosen side, with its divider drawn at
                 ' x 23 or Width - 24.
-                buttonRect = New Rectangle(24, CONTAINER_PADDING_Y, Width - CONTAINER_PADDING_X - 21, Height - CONTAINER_PADDING_Y - 1)
+                buttonRect = New Rectangle(24, CONTAINER_PADDING_Y, Width - CONTAINER_PADDING_X - 24, Height - CONTAINER_PADDING_Y - 1)
                 splitRect = New Rectangle(0, 0, 24, Height)
             Case MetroBaseControl.Sides.Right
                 buttonRect = New Rectangle(CONTAINER_PADDING_X, CONTAINER_PADDING_Y, Width - CONTAINER_PADDING_X - 24, Height - CONTAINER_PADDING_Y - 1)
-                splitRect = New Rectangle(Width - 24, 0, Width - 24, Height)
+                splitRect = New Rectangle(Width - 24, 0, 24, Height)
             Case MetroBaseControl.Sides.None
                 ' With no split, the face is inset 1 px on the left. For Width 100 this gives x 1
                 ' and width 98.
@@ -211,6 +213,7 @@ Partial Public Class MetroButton
             Return _image
         End Get
         Set(value As Image)
+            If _imageDisabled IsNot Nothing Then _imageDisabled.Dispose()
             _image = value
             ' The greyed copy is built once per assignment, so painting never regenerates it.
             If _image IsNot Nothing Then
@@ -327,7 +330,7 @@ Partial Public Class MetroButton
 
     Private Sub MetroButton_MouseMove(sender As Object, e As MouseEventArgs) Handles Me.MouseMove
 
-        ' The early exits stop a new brush and a repaint on every move within the same section.
+        ' The early exits stop a brush swap and a repaint on every move within the same section.
         ' With no split side, splitRect is empty, so the whole control counts as the button
         ' section.
         If splitRect.Contains(e.Location) Then
@@ -335,11 +338,11 @@ Partial Public Class MetroButton
             activeControlBrush = Brushes.Transparent
             ' The shading is black at alpha 16 for hover and 32 while pressed. On release it goes
             ' back to 16 because the pointer is still over the section.
-            activeSplitButtonControlBrush = New SolidBrush(Color.FromArgb(16, Color.Black))
+            activeSplitButtonControlBrush = hoverBrush
             mouseIsInsideOf = Locations.Split
         Else
             If mouseIsInsideOf = Locations.Button Then Exit Sub
-            activeControlBrush = New SolidBrush(Color.FromArgb(16, Color.Black))
+            activeControlBrush = hoverBrush
             activeSplitButtonControlBrush = Brushes.Transparent
             mouseIsInsideOf = Locations.Button
         End If
@@ -358,9 +361,9 @@ Partial Public Class MetroButton
         If e.Button = MouseButtons.Left Then
             Select Case mouseIsInsideOf
                 Case Locations.Split
-                    activeSplitButtonControlBrush = New SolidBrush(Color.FromArgb(32, Color.Black))
+                    activeSplitButtonControlBrush = pressedBrush
                 Case Locations.Button
-                    activeControlBrush = New SolidBrush(Color.FromArgb(32, Color.Black))
+                    activeControlBrush = pressedBrush
             End Select
             Invalidate()
         End If
@@ -370,9 +373,9 @@ Partial Public Class MetroButton
         If e.Button = MouseButtons.Left Then
             Select Case mouseIsInsideOf
                 Case Locations.Split
-                    activeSplitButtonControlBrush = New SolidBrush(Color.FromArgb(16, Color.Black))
+                    activeSplitButtonControlBrush = hoverBrush
                 Case Locations.Button
-                    activeControlBrush = New SolidBrush(Color.FromArgb(16, Color.Black))
+                    activeControlBrush = hoverBrush
             End Select
             Invalidate()
             ' A click needs the release inside the section recorded by the last MouseMove. Any
