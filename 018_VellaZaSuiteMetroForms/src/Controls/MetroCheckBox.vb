@@ -91,6 +91,7 @@ Partial Public Class MetroCheckBox
     Private mouseHoveringOut As Boolean
     Private mouseHoveringClicked As Boolean
     Private hoverBrush As Brush
+    Private uncheckedBrush As SolidBrush
 
 
 #Region "Properties"
@@ -197,6 +198,7 @@ Partial Public Class MetroCheckBox
             RemoveHandler _metroForm.WindowActivityChanged, AddressOf MetroCheckBox_WindowActivityChanged
             _metroForm.RemoveFormDragger(Me)
             handlersInstalled = False
+            _metroForm = Nothing
         End If
     End Sub
 
@@ -215,7 +217,9 @@ Partial Public Class MetroCheckBox
             'if the backColor of the checkbox changed
             'we have to make sure that the empty brush is set to the original back color again
             'so we set it here
-            hoverBrush = New SolidBrush(BackColor)
+            If uncheckedBrush IsNot Nothing Then uncheckedBrush.Dispose()
+            uncheckedBrush = New SolidBrush(BackColor)
+            hoverBrush = uncheckedBrush
 
             Invalidate()
         End If
@@ -281,7 +285,8 @@ Partial Public Class MetroCheckBox
 
     Private Sub InitialiseForParent()
         ' FindForm returns Nothing until the control sits on a form, so this runs from both
-        ' HandleCreated and OnLayout; once a MetroForm is found it is not looked up again.
+        ' HandleCreated and OnLayout; once a MetroForm is found it is not looked up again until
+        ' the handle is destroyed.
         If _metroForm Is Nothing Then
             Dim candidateForm = FindForm()
 
