@@ -82,8 +82,8 @@ Public Class MetroFooter
 
     Protected Overrides Sub OnPaint(e As PaintEventArgs)
         MyBase.OnPaint(e)
-        ' Fills the whole surface with the colour fixed by the last ThemeColor assignment.
-        e.Graphics.Clear(_themeForeColor)
+        ' Fills the whole surface with the current BackColor.
+        e.Graphics.Clear(BackColor)
     End Sub
     ''' <summary>
     ''' Only a MetroForm owner is tracked. With any other form, _metroForm stays Nothing and the
@@ -122,10 +122,16 @@ Public Class MetroFooter
             ' The theme colour is resolved against the current BackColor and ForeColor, so the
             ' result can depend on when this is set.
             _themeForeColor = GetThemedColor(_themeColor, BackColor, ForeColor)
+            _themeForeColorBrush?.Dispose()
             _themeForeColorBrush = New SolidBrush(_themeForeColor)
             BackColor = _themeForeColor
         End Set
     End Property
+
+    Private Sub MetroFooter_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        _themeForeColorBrush?.Dispose()
+        _themeForeColorBrush = Nothing
+    End Sub
 
     Private Sub Form_Activated(sender As Object, e As EventArgs)
         SetAccents(True)
@@ -139,6 +145,7 @@ Public Class MetroFooter
     ''' Detaches from the form so its events no longer call into this footer.
     ''' </summary>
     Private Sub Form_Closing(sender As Object, e As FormClosingEventArgs)
+        If e.Cancel Then Return
         RemoveHandler _metroForm.Activated, AddressOf Form_Activated
         RemoveHandler _metroForm.Deactivate, AddressOf Form_Deactivated
         RemoveHandler _metroForm.FormClosing, AddressOf Form_Closing
