@@ -98,6 +98,11 @@ Public Class MetroGroupBox
     Private _metroForm As MetroForm
     Private Sub MetroGroupBox_ParentChanged(sender As Object, e As EventArgs) Handles Me.ParentChanged
         ' Only a MetroForm owner is tracked and given activity notifications.
+        If _metroForm IsNot Nothing Then
+            RemoveHandler _metroForm.WindowActivityChanged, AddressOf MetroGroupBox_WindowActivityChanged
+            _metroForm.RemoveFormDragger(Me)
+            _metroForm = Nothing
+        End If
         If TypeOf FindForm() Is MetroForm Then
             _metroForm = FindForm()
             MetroForm.AddFormDragger(Me)
@@ -122,7 +127,7 @@ Public Class MetroGroupBox
     End Sub
 
     Private Sub Subscription_PropertyChanged(e As MetroBackend.PropertyChangedEventArgs) Handles Subscription.PropertyChanged
-        Recalculate()
+        ThemeColor = _themeColor
         Invalidate()
     End Sub
 #End Region
@@ -138,6 +143,11 @@ Public Class MetroGroupBox
         End Using
 
         If forceInvalidate Then Invalidate()
+    End Sub
+
+    Private Sub MetroGroupBox_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        If _themeForeColorBrush IsNot Nothing Then _themeForeColorBrush.Dispose()
+        If _themeForeColorPen IsNot Nothing Then _themeForeColorPen.Dispose()
     End Sub
 #End Region
 End Class
