@@ -162,7 +162,10 @@ Partial Public Class MetroLabel
 
 	Private Sub MetroLabel_HandleDestroyed(ByVal sender As Object, ByVal e As EventArgs) Handles Me.HandleDestroyed
 		' _metroForm is set whenever handlersInstalled is True, so it is never Nothing here.
-		If handlersInstalled Then _metroForm.RemoveFormDragger(New Object() {Me})
+		If handlersInstalled Then
+			_metroForm.RemoveFormDragger(New Object() {Me})
+			handlersInstalled = False
+		End If
 	End Sub
 
 	Private Sub MetroLabel_WindowActivityChanged(ByVal sender As Object, ByVal e As MetroForm.WindowActivityChangedEventArgs) Handles MyBase.WindowActivityChanged
@@ -187,9 +190,9 @@ Partial Public Class MetroLabel
 
 	Private Sub InitialiseForParent()
 
-		' Once a MetroForm is found this does nothing. A parent that is not a MetroForm is checked
-		' again on every layout.
-		If _metroForm Is Nothing Then
+		' Once a MetroForm is found and the dragger added this does nothing. A parent that is not a
+		' MetroForm is checked again on every layout.
+		If _metroForm Is Nothing OrElse Not handlersInstalled Then
 			Dim parentForm = FindForm()
 			If TypeOf parentForm Is MetroForm Then
 				_metroForm = DirectCast(parentForm, MetroForm)
