@@ -30,7 +30,9 @@ Partial Public Class MetroListView
 			Set(ByVal value As Color)
 				_backColor = value
 				' OnPaint fills with this brush, so it is rebuilt to match every new colour.
+				Dim oldBrush As SolidBrush = _backColorBrush
 				_backColorBrush = New SolidBrush(_backColor)
+				If oldBrush IsNot Nothing AndAlso oldBrush IsNot Brushes.Transparent Then oldBrush.Dispose()
 			End Set
 		End Property
 
@@ -52,7 +54,7 @@ Partial Public Class MetroListView
 		<Category("")>
 		<Description("")>
 		<Browsable(True)>
-		<DefaultValue(24)>
+		<DefaultValue(14)>
 		Public Property Height As Integer
 			Get
 				Return _height
