@@ -44,6 +44,7 @@ Public Class MetroPanel
     Private _backgroundImageOpacity As Single = 1.0!
     Private _backgroundImageSaturation As Single = 1.0!
     Private _backgroundImageBrightness As Single = 1.0!
+    Private _ownsProcessedImage As Boolean
 
     Public Sub New()
         InitializeComponent()
@@ -115,6 +116,7 @@ Public Class MetroPanel
 
             _backTheme = value
             _backThemeColor = MetroBackend.GetThemedColor(_backTheme, BackColor, ForeColor)
+            _backThemeBrush?.Dispose()
             _backThemeBrush = New SolidBrush(_backThemeColor)
             Me.Invalidate()
 
@@ -248,7 +250,7 @@ Public Class MetroPanel
     Protected Overrides Sub OnPaint(e As PaintEventArgs)
         Dim g = e.Graphics
 
-        g.Clear(Me.BackColor)
+        g.FillRectangle(_backThemeBrush, Me.ClientRectangle)
 
         If _backgroundImageProcessed IsNot Nothing Then
             ' Drawn at the processed image's own pixel size with no scaling, so an image larger
@@ -276,6 +278,10 @@ Public Class MetroPanel
         If _addedAsFormDragger AndAlso _metroForm IsNot Nothing Then
             _metroForm.RemoveFormDragger(Me)
         End If
+    End Sub
+
+    Private Sub MetroPanel_ReleaseThemeBrush(sender As Object, e As EventArgs) Handles Me.Disposed
+        _backThemeBrush?.Dispose()
     End Sub
 
     Private Sub MetroPanel_BackColorChanged(sender As Object, e As EventArgs) Handles Me.BackColorChanged
@@ -306,12 +312,16 @@ Public Class MetroPanel
     ''' leave the image as is, and the processed field then holds the same object as the source.
     ''' </summary>
     Private Sub ProcessImage()
+        Dim previous As Image = If(_ownsProcessedImage, _backgroundImageProcessed, Nothing)
         If (_backgroundImage IsNot Nothing AndAlso (_backgroundImageOpacity < 1.0! OrElse _backgroundImageSaturation < 1.0! OrElse _backgroundImageBrightness < 1.0!)) _
         Then
             _backgroundImageProcessed = VellaZa.Suite.Metro.Utility.Image.SetOpacitySaturationBrightness(_backgroundImage, _backgroundImageOpacity, _backgroundImageSaturation, _backgroundImageBrightness)
+            _ownsProcessedImage = _backgroundImageProcessed IsNot _backgroundImage
         Else
             _backgroundImageProcessed = _backgroundImage
+            _ownsProcessedImage = False
         End If
+        If previous IsNot Nothing AndAlso previous IsNot _backgroundImageProcessed Then previous.Dispose()
     End Sub
 
 End Class
