@@ -159,7 +159,6 @@ Public Class MetroRadioButton
             activeTextBrush = MetroBackend.ActiveTheme.Brushes.ControlGreyText
             activeFillBrush = MetroBackend.ActiveTheme.Brushes.AccentDisabled
             activeBorderPen = MetroBackend.ActiveTheme.Pens.Control
-            activeBorderPen = System.Drawing.Pens.Fuchsia
         End If
 
         ' The parent's Enabled state is read only when RecreateColors runs.
