@@ -19,6 +19,15 @@ Public Class MetroShape
         SetStyle(ControlStyles.AllPaintingInWmPaint Or ControlStyles.OptimizedDoubleBuffer Or
                 ControlStyles.ResizeRedraw Or ControlStyles.UserPaint Or ControlStyles.SupportsTransparentBackColor,
                True)
+
+        AddHandler Me.Disposed, AddressOf MetroShape_Disposed
+    End Sub
+
+    Private Sub MetroShape_Disposed(sender As Object, e As EventArgs)
+        If backBuffer IsNot Nothing Then
+            backBuffer.Dispose()
+            backBuffer = Nothing
+        End If
     End Sub
 
     <Category("Appearance")>
@@ -52,13 +61,18 @@ Public Class MetroShape
             backBufferHeight = Me.Height
             ' A zero width or height makes the Bitmap constructor throw ArgumentException.
             ' Premultiplied ARGB is the format GDI+ draws fastest.
+            If backBuffer IsNot Nothing Then backBuffer.Dispose()
             backBuffer = New Bitmap(backBufferWidth, backBufferHeight, Imaging.PixelFormat.Format32bppPArgb)
         End If
 
-        ' Shapes.None draws nothing, so the buffer keeps whatever it held before.
+        ' Shapes.None draws nothing, so the buffer is only cleared.
         Select Case _shape
             Case Shapes.Line
                 Recreate_Line()
+            Case Else
+                Using g = Graphics.FromImage(backBuffer)
+                    g.Clear(Me.BackColor)
+                End Using
         End Select
 
         If invalidate Then
