@@ -327,10 +327,10 @@ Public Class LogMetroForm
         lvwCategories.Items.Add(New System.Windows.Forms.ListViewItem("Debug") With {.Group = groupLevels})
         lvwCategories.Items.Add(New System.Windows.Forms.ListViewItem("Information") With {.Group = groupLevels})
         lvwCategories.Items.Add(New System.Windows.Forms.ListViewItem("Warning") With {.Group = groupLevels})
-        lvwCategories.Items.Add(New System.Windows.Forms.ListViewItem("Error") With {.Group = groupLevels})
+        lvwCategories.Items.Add(New System.Windows.Forms.ListViewItem("Fatal") With {.Group = groupLevels})
         Dim categoriesList As New List(Of String)
-        categoriesList.Add("<All>")
-        lvwCategories.Items.Add(New System.Windows.Forms.ListViewItem(categoriesList(categoriesList.Count - 1)) With {.Group = groupCategories})
+        categoriesList.Add("<All>".ToLower)
+        lvwCategories.Items.Add(New System.Windows.Forms.ListViewItem("<All>") With {.Group = groupCategories})
         ' The category list is built only here, at load, so categories first logged after the
         ' window opens appear only when it is reopened. The entries shown under each filter
         ' are read afresh on every selection.
