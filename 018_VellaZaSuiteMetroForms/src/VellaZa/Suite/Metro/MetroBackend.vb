@@ -103,8 +103,7 @@ Public Class MetroBackend
             Case AccentedColors.ControlGreyText
                 Return ActiveTheme.Colors.ControlGreyText
             Case AccentedColors.ControlText
-                ' Ignores the active theme and follows the Windows system color.
-                Return SystemColors.ControlText
+                Return ActiveTheme.Colors.ControlText
             Case AccentedColors.BackColor
                 Return backColor
             Case AccentedColors.ForeColor
