@@ -305,7 +305,7 @@ Namespace Forms
             lvwSources.DragEnter
 
             ' Any drag is accepted here; DragDrop filters the dropped entries to directories.
-            e.Effect = DragDropEffects.Move
+            e.Effect = DragDropEffects.Copy
 
         End Sub
 
