@@ -69,6 +69,7 @@ Friend Class Profile
 
 	'- Save gui -> settings.
 	Private Sub GuiToSettings()
+		If Me._Profile Is Nothing Then Return
 		Me._Profile.DoNotAutoProcessViaLauncher = Me.chkDoNotStartAutoProcessing.Checked
 	End Sub
 
