@@ -32,7 +32,7 @@ Friend Class CommandLine
 
                 Case "PROFILE" : If SetProfile(param.Value) = False Then GoTo Aborted
                 Case "DESTINATION" : If SetDestination(param.Value) = False Then GoTo Aborted
-                Case "COPYMODE" : SetCopyMode(param.Value)
+                Case "COPYMODE" : If SetCopyMode(param.Value) = False Then GoTo Aborted
                 Case "START" : Start()
                 Case "WINDOWSTATE" : SetWindowState(param.Value)
                 Case "CLOSE", "EXIT" : Common.Forms.Main.Close()
