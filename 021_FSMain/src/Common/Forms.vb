@@ -41,10 +41,13 @@ Friend NotInheritable Class Forms
 
     Friend Shared Sub ShowDestinations()
         Destinations = New FS.Main.Forms.Destinations
-        ' Profiles are saved only when the dialog returns OK.
-        If Destinations.ShowDialog(Main) = DialogResult.OK Then
-            FS.Main.Core.Profiles.Save()
-        End If
+        ' The form's FormClosing sets Destinations to Nothing, so it is disposed through its own reference.
+        Using form As FS.Main.Forms.Destinations = Destinations
+            ' Profiles are saved only when the dialog returns OK.
+            If form.ShowDialog(Main) = DialogResult.OK Then
+                FS.Main.Core.Profiles.Save()
+            End If
+        End Using
     End Sub
 
     Friend Shared Sub ShowPluginDetails(ByVal plugin As FW.AppFramework.Plugins.Plugin, Optional ByVal parentForm As Form = Nothing)
@@ -135,11 +138,13 @@ Friend NotInheritable Class Forms
     Friend Shared Sub ShowSettings()
         Settings = New FS.Main.Forms.Settings
         ' Any result other than Cancel applies the taskbar progress setting and redraws the source
-        ' items list.
-        If Settings.ShowDialog(Main) <> DialogResult.Cancel Then
-            FS.Main.Core.Results.ResultsControls.Taskbar.EnableTaskProgress = Startup.AppSettings.Advanced.EnableTaskbarProgress
-            FS.Main.Core.Profiles.DisplaySourceItems(Main.lvwSourceItems_List)
-        End If
+        ' items list. The form's FormClosing sets Settings to Nothing, so it is disposed through its own reference.
+        Using form As FS.Main.Forms.Settings = Settings
+            If form.ShowDialog(Main) <> DialogResult.Cancel Then
+                FS.Main.Core.Results.ResultsControls.Taskbar.EnableTaskProgress = Startup.AppSettings.Advanced.EnableTaskbarProgress
+                FS.Main.Core.Profiles.DisplaySourceItems(Main.lvwSourceItems_List)
+            End If
+        End Using
     End Sub
 
     Friend Shared Sub ShowLog(Optional ByVal showInactive As Boolean = False)
