@@ -194,7 +194,7 @@ Public NotInheritable Class Gui
             If (title.Contains("%destinationencoded%") = True) Then title = title.Replace("%destinationencoded%", If(Not Core.Profiles.Active Is Nothing, Core.Profiles.Active.DestinationEncoded, "-"))
             If (title.Contains("%group%") = True) Then title = title.Replace("%group%", If(Not Core.Profiles.Active Is Nothing, Core.Profiles.Active.Group, "-"))
             If (title.Contains("%guid%") = True) Then title = title.Replace("%guid%", If(Not Core.Profiles.Active Is Nothing, Core.Profiles.Active.Guid, "-"))
-            If (title.Contains("%group%") = True) Then title = title.Replace("%group%", If(Not Core.Profiles.Active Is Nothing AndAlso Not Core.Profiles.Active.ActiveMethod Is Nothing, Core.Profiles.Active.ActiveMethod.Method.Name, "-"))
+            If (title.Contains("%method%") = True) Then title = title.Replace("%method%", If(Not Core.Profiles.Active Is Nothing AndAlso Not Core.Profiles.Active.ActiveMethod Is Nothing AndAlso Not Core.Profiles.Active.ActiveMethod.Method Is Nothing, Core.Profiles.Active.ActiveMethod.Method.Name, "-"))
             If (title.Contains("%sourceitems%") = True) Then title = title.Replace("%sourceitems%", If(Not Core.Profiles.Active Is Nothing AndAlso Not Core.Profiles.Active.SourceItems Is Nothing, Core.Profiles.Active.SourceItems.Count.ToString(), "-"))
             If (title.Contains("%overwriterules%") = True) Then title = title.Replace("%overwriterules%", If(Not Core.Profiles.Active Is Nothing AndAlso Not Core.Profiles.Active.OverwriteRules Is Nothing, Core.Profiles.Active.OverwriteRules.Count.ToString(), "-"))
             If (title.Contains("%isenabled%") = True) Then title = title.Replace("%isenabled%", If(Not Core.Profiles.Active Is Nothing, Core.Profiles.Active.IsEnabled.ToString(), "-"))
@@ -300,8 +300,8 @@ Public NotInheritable Class Gui
 
             .ctxDestination_Codes_Date_CurrentDate.Text = currentDate.ToString()
             .ctxDestination_Codes_Profile_Name.ShortcutKeyDisplayString = If(Not Core.Profiles.Active Is Nothing, Core.Profiles.Active.Name.SubstituteIllegalCharacters(False), "- none -")
-            .ctxDestination_Codes_Profile_Method.ShortcutKeyDisplayString = If(Not Core.Profiles.Active.ActiveMethod Is Nothing AndAlso Not Core.Profiles.Active.ActiveMethod.Method Is Nothing, Core.Profiles.Active.ActiveMethod.Method.Name, "")
-            .ctxDestination_Codes_Profile_CopyMode.ShortcutKeyDisplayString = Core.Profiles.Active.CopyMode.ToString()
+            .ctxDestination_Codes_Profile_Method.ShortcutKeyDisplayString = If(Not Core.Profiles.Active Is Nothing AndAlso Not Core.Profiles.Active.ActiveMethod Is Nothing AndAlso Not Core.Profiles.Active.ActiveMethod.Method Is Nothing, Core.Profiles.Active.ActiveMethod.Method.Name, "")
+            .ctxDestination_Codes_Profile_CopyMode.ShortcutKeyDisplayString = If(Not Core.Profiles.Active Is Nothing, Core.Profiles.Active.CopyMode.ToString(), "")
             .ctxDestination_Codes_Profile_Destination.ShortcutKeyDisplayString = If(Not Core.Profiles.Active Is Nothing, Core.Profiles.Active.DestinationEncoded, "- none -")
             ' Only items whose text contains "%" are codes; the others are labels or headers and
             ' get no click handler.
