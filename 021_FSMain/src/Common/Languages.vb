@@ -22,7 +22,7 @@ Namespace Common
         Friend Shared Sub Save(ByVal language As FW.AppFramework.Languages.Language)
             ' Builds the built-in language in code, adds one message and one dialog entry, then
             ' writes it to the Languages folder.
-            Dim inbuiltLanguage As New FW.AppFramework.Languages.Language With {.Name = "English (British)", .NameCode = "en-us", .NameNative = "en-gb", .Author = "Sam Taylor", .AuthorWebsite = "https://product.example/"}
+            Dim inbuiltLanguage As New FW.AppFramework.Languages.Language With {.Name = "English (British)", .NameCode = "en-gb", .NameNative = "English (British)", .Author = "Sam Taylor", .AuthorWebsite = "https://product.example/"}
 
             'Add strings to the language.
             inbuiltLanguage.AddMessage("Demo", "SourceItemLimitReached", "The demo version of FileSieve only allows {$1} Source Items.||Would you like information on purchasing this software?")
