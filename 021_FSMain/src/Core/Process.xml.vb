@@ -252,6 +252,8 @@ Partial Friend Class Process
                             "\t\",
                             "|")
 
+                    IsSieving = False
+                    UpdateInterfaceState()
                     Return
 
                 Else
@@ -285,6 +287,8 @@ Partial Friend Class Process
                         "\t\",
                         "|")
 
+                IsSieving = False
+                UpdateInterfaceState()
                 Return
 
             End If
@@ -585,8 +589,9 @@ Partial Friend Class Process
 
     ''' <summary>
     ''' Prescan: builds each enabled source item's Items list from disk. Every source item visited
-    ''' gets an empty, non-null list first, which the processing loops check for. A stop, a failure
-    ''' or a free-edition limit ends the whole prescan, not just the current source item.
+    ''' gets an empty, non-null list first, which the processing loops check for. A stop, running
+    ''' out of memory or a free-edition limit ends the whole prescan, not just the current source
+    ''' item; a file whose Item can't be built is logged, counted as an error and skipped.
     ''' </summary>
     Private Shared Sub Process_GetSourceItems()
 
@@ -677,8 +682,8 @@ Partial Friend Class Process
 
                     ' The file's size was already added to ProcessedInBytesTotal, so a file whose
                     ' Item fails to build is still counted there. OutOfMemoryException shows a
-                    ' message, while any other failure just returns. Both end the prescan, keeping
-                    ' the items gathered so far.
+                    ' message and ends the prescan, keeping the items gathered so far, while any
+                    ' other failure is logged and that file is skipped.
                     Try
                         ' Store the file for processing
                         sourceItem.Items.Add(New Item(Profiles.Active, sourceItem, rawItem))
@@ -688,7 +693,9 @@ Partial Friend Class Process
                         Messages.Application_OutOfMemory()
                         Return
                     Catch ex As Exception
-                        Return
+                        App.Logging.Add($"Couldn't prepare '{rawItem.PathAndFilename}' for processing. Error: {ex.Message}", 4, "Core.Process.Process_GetSourceItems")
+                        Statistics.ErroredItems += 1
+                        Continue For
                     End Try
 
                     ' Stop the enumeration if we're in trial mode to save the poor little CPU - no point; they've hit their 'limit'
@@ -1320,12 +1327,21 @@ skip:
             ' Get the source item
             Dim sourceItem As SourceItem = Profiles.Active.SourceItems(index1)
 
+            ' Allow the user to stop the sieving while it's running
+            If Not stopEvent.WaitOne(0) Then Exit For
+
             ' Phase two walks SourceItems again rather than the staged list, and relies on
             ' IsProcessed to tell which items to handle.
             For index2 As Integer = 0 To sourceItem.Items.Count - 1
 
                 ' Get the item
                 Dim item As Item = sourceItem.Items(index2)
+
+                ' Allow the user to pause the sieving while it's running
+                pauseEvent.WaitOne(Threading.Timeout.Infinite)
+
+                ' Check if we've been told to stop
+                If Not stopEvent.WaitOne(0) Then Exit For
 
                 ' Check if there was an error during the Process stage or an IsEnabled was returned as False
                 If Not item.IsProcessed Then
@@ -1474,7 +1490,7 @@ skip:
                                     AppSettings.Advanced.CopyBufferSize,
                                     overwrite)
                 ' Attributes are aligned only after a successful copy. The date stamps further
-                ' down are applied whether or not the copy worked.
+                ' down are applied only when the copy worked.
                 If copySuccessful.Successful Then
 
                     ' Check the Attributes are the same
@@ -1492,6 +1508,7 @@ skip:
                             $"Source: '{item.OldFile.PathAndFilename}' to " &
                             $"'{item.NewFile.DestinationPathAndFileName}'"
                     App.Logging.Add(item.StatusMessage, 4, "Process.ProcessItem")
+                    Return Process.resultsError
 
                 End If
 
@@ -1518,6 +1535,7 @@ skip:
                             $"Source: '{item.OldFile.PathAndFilename}' to " &
                             $"'{item.NewFile.DestinationPathAndFileName}'"
                     App.Logging.Add(item.StatusMessage, 4, "Process.ProcessItem")
+                    Return Process.resultsError
 
                 End If
 
@@ -1770,7 +1788,7 @@ skip:
             Else
 
                 ' Nope, at least one item is in it, leave it alone!
-                App.Logging.Add($"  nope, it contains {directories.Count} dir(s) and {files.Items.Count} file(s) - might as well leave it alone.", 0, "Process.DoStart")
+                App.Logging.Add($"  nope, it contains {If(directories Is Nothing, 0, directories.Count)} dir(s) and {files.Items.Count} file(s) - might as well leave it alone.", 0, "Process.DoStart")
 
             End If
 
