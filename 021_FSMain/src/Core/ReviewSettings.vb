@@ -160,14 +160,15 @@ Namespace Core
                 End If
 
                 .Add("      Modifiers: ", FontStyle.Bold)
-                ' prependComma only records that at least one modifier was written. It picks
-                ' between ending the line and writing "- none -".
+                ' prependComma records that at least one modifier was written, so later names get
+                ' a leading ", ". It also picks between ending the line and writing "- none -".
                 Dim prependComma As Boolean
                 Dim fm As Color
                 If Profiles.Active.ActiveModifiers.IsNotEmpty() Then
                     For i As Integer = 0 To Profiles.Active.ActiveModifiers.Count - 1
                         Dim data As ProfileModifierData = Profiles.Active.ActiveModifiers(i)
 
+                        If prependComma Then .Add(", ")
                         If data.Modifier IsNot Nothing Then
                             .Add(data.Modifier.IPluginFS().Information.Name)
                         Else
@@ -514,7 +515,10 @@ Namespace Core
                         ' In quiet mode AndAlso short-circuits the prompt, so a missing modifier
                         ' always fails the check and nothing is removed.
                         If Not quiet AndAlso Msg("The Profile indicates it has a Modifier active that isn't actually installed.||You can either say No to below, exit FileSieve, install the missing pluggin, and then running FileSieve again; or you can have FileSieve remove the missing Modifier plugin from the active list by selecting Yes.||Do you want FileSieve to deactivate the missing plugin?", "Profile Problem", MessageBoxButtons.YesNo, MessageBoxIcon.Warning, "\t\") = DialogResult.Yes Then
-                            If profile.RemoveModifier(data.ModifierGuid) Then
+                            If data Is Nothing Then
+                                profile.ActiveModifiers.RemoveAt(i)
+                                profileSaveRequired = True
+                            ElseIf profile.RemoveModifier(data.ModifierGuid) Then
                                 profileSaveRequired = True
                             End If
                         Else
