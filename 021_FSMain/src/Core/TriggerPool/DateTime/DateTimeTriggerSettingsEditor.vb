@@ -103,7 +103,7 @@ Friend Class DateTimeTriggerSettingsEditor
     If System.DateTime.Now.Minute < 58 Then
       dt = New DateTimeTriggerSettings.TimeComponent(System.DateTime.Now.Hour, System.DateTime.Now.Minute + 1, 0)
     Else
-      dt = New DateTimeTriggerSettings.TimeComponent(System.DateTime.Now.Hour + 1, 0, 0)
+      dt = New DateTimeTriggerSettings.TimeComponent((System.DateTime.Now.Hour + 1) Mod 24, 0, 0)
     End If
 
     Dim lvi As New ListViewItem(dt.TimeSpan.ToString) With {.Checked = dt.IsEnabled, .Tag = dt}
