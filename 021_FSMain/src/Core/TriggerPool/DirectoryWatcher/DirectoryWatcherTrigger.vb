@@ -105,6 +105,8 @@ Friend Class DirectoryWatcherTrigger
 
         ' Set only when enabling. Other states keep the previous interval.
         If state = ProfileTriggerData.States.Enabled Then pulseWait.Interval = _settings.WaitInterval * 1000
+        If state = ProfileTriggerData.States.Enabled Then _pulseSuppressed = False
+        If state = ProfileTriggerData.States.Disabled Then _pulseSuppressed = True
         For Each watcher As DirectoryWatcherTriggerSettings.Watcher In _settings.Watchers
             ' Disabling stops every watcher, including ones with IsEnabled off, and detaches
             ' handlers only where they were attached.
@@ -141,6 +143,7 @@ Friend Class DirectoryWatcherTrigger
     End Function
 
     Private WithEvents pulseWait As New Pulse
+    Private _pulseSuppressed As Boolean
     Private fileSystemArgs As FileSystemEventArgs
 
     ''' <summary>
@@ -154,6 +157,7 @@ Friend Class DirectoryWatcherTrigger
 
     Private Sub pulseWait_TimedOut(sender As Object, e As Pulse.TimedOutEventArgs) Handles pulseWait.TimedOut
         ' The profile is fired without details of which file changed.
+        If _pulseSuppressed Then Return
         Triggers.TriggerFired(_profileTriggerData)
     End Sub
 
