@@ -320,7 +320,7 @@ Namespace Core.TriggerPool.DirectoryWatcher
                 item.Checked = watcher.IsEnabled
                 item.Tag = watcher
 
-                item.SubItems.Add(watcher.Filters.ToString)
+                item.SubItems.Add(If(CInt(watcher.Filters) = 0, "-", watcher.Filters.ToString))
                 Me.lvwWatchers.Items.Add(item)
             Next watcher
 
@@ -344,11 +344,9 @@ Namespace Core.TriggerPool.DirectoryWatcher
 
             For Each sourceItem As SourceItem In Me.ParentTriggerData.Profile.SourceItems
                 If sourceItem.IsEnabled Then
-                    If sourceItem.IsEnabled Then
-                        enabledSourceItems.Add(sourceItem)
-                    Else
-                        disabledSourceItems.Add(sourceItem)
-                    End If
+                    enabledSourceItems.Add(sourceItem)
+                Else
+                    disabledSourceItems.Add(sourceItem)
                 End If
             Next sourceItem
 
