@@ -83,26 +83,32 @@ Friend Class FileAttributes
     Private Function Start() As Task
 
         Dim lFileAttributes As IO.FileAttributes = GetAttributesFromGui()
+        Dim lFailedFiles As New List(Of String)
 
         For Each strFile In AppSettings.Extras.FileAttributes.Files
             If strFile.ExistsOnDisk().Item1 Then
                 Try
 
                     With New FileInfo(strFile)
+                        ' A read-only file refuses new times, so the flag (whether the file had it
+                        ' or it is ticked here) is set only after the times.
+                        .Attributes = lFileAttributes And Not IO.FileAttributes.ReadOnly
+                        If chkDateTime_Creation.Checked Then .CreationTime = dtpDateTime_Creation.Value
+                        If chkDateTime_LastWritten.Checked Then .LastWriteTime = dtpDateTime_LastWritten.Value
                         ' This replaces the whole attribute set rather than merging it, so any
                         ' flag left unticked is cleared on every file.
                         .Attributes = lFileAttributes
-                        ' Times are set only after the attributes, so if a time setter throws, the
-                        ' file keeps its new attributes but its old times.
-                        If chkDateTime_Creation.Checked Then .CreationTime = dtpDateTime_Creation.Value
-                        If chkDateTime_LastWritten.Checked Then .LastWriteTime = dtpDateTime_LastWritten.Value
                     End With
 
                 Catch ex As Exception
-
+                    lFailedFiles.Add(strFile & ": " & ex.Message)
                 End Try
             End If
         Next
+
+        If lFailedFiles.Count > 0 Then
+            MessageBox.Show(Me, "Some files could not be updated:" & Environment.NewLine & String.Join(Environment.NewLine, lFailedFiles), Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+        End If
 
         Return Task.CompletedTask
     End Function
