@@ -241,8 +241,8 @@ Partial Friend Class InterfaceEditor
       labWindowBanners_Middle.SwatchColor = .Banner_Middle
       labWindowBanners_End.SwatchColor = .Banner_End
       ' NumericUpDown.Value throws ArgumentOutOfRangeException outside Minimum..Maximum (0 to 360
-      ' here), so a loaded Banner_GradientAngle must lie in that range.
-      numWindowBanners_GradientAngle.Value = .Banner_GradientAngle
+      ' here), so a loaded Banner_GradientAngle is clamped to that range.
+      numWindowBanners_GradientAngle.Value = Math.Max(numWindowBanners_GradientAngle.Minimum, Math.Min(numWindowBanners_GradientAngle.Maximum, CDec(.Banner_GradientAngle)))
       cboWindowBanners_GradientDirection.SelectItemByData(.Banner_GradientDirection, -1)
     End With
     userFired = True
