@@ -179,7 +179,7 @@ Friend Class InvalidFilenameEditor
             .Items.Clear()
 
             For Each item In Core.Profiles.Active.InvalidPathFilenameSubstitutions
-                AddItem(item)
+                AddItem(New InvalidSubstitution(item.Find, item.Replace) With {.IsEnabled = item.IsEnabled})
             Next
 
             .EndUpdate()
