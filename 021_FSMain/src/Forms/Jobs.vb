@@ -183,6 +183,7 @@ Public Class Jobs
 
 	Private Async Sub tbrJobs_Run_ButtonClick(sender As Object, e As EventArgs) Handles tbrJobs_Run.ButtonClick
 		If Features.Jobs AndAlso Not Core.Process.IsSieving Then
+			Me.originalProfile = Core.Profiles.Active
 			' Resumes on the UI thread because the code after it touches controls.
 			If Not Await Me.ValidateProfiles().ConfigureAwait(True) Then
 				Common.Messages.Batch_NoValidProfiles()
@@ -196,7 +197,6 @@ Public Class Jobs
 			AddHandler Core.Process.ProcessingStarted, AddressOf Me.Profile_ProcessingStarted
 			' Both handlers stay attached until StartNextJob finds the queue empty.
 			AddHandler Core.Process.ProcessingFinished, AddressOf Me.Profile_ProcessingFinished
-			Me.originalProfile = Core.Profiles.Active
 			Me.BatchProcess()
 		End If
 	End Sub
@@ -296,6 +296,9 @@ Public Class Jobs
 				RemoveHandler Core.Process.ProcessingStarted, AddressOf Me.Profile_ProcessingStarted
 				RemoveHandler Core.Process.ProcessingFinished, AddressOf Me.Profile_ProcessingFinished
 				Me.lastRunJob = Nothing
+				' Posted to the UI thread as each job's start is, so the run that is finishing still
+				' reads its own profile for its after-processing work.
+				Me.BeginInvoke(New MethodInvoker(Sub() Core.Profiles.Active = Me.originalProfile))
 
 				' Finished!
 				Exit Sub
@@ -370,8 +373,8 @@ Public Class Jobs
 						If job.Profile.CopyMode = Profile.CopyModes.Simulate Then
 							job.Status = "Simulation mode!"
 						Else
-							' Each valid job overwrites the active profile, so the last valid
-							' non-Simulate job's profile stays active.
+							' Each valid job overwrites the active profile; StartNextJob puts
+							' originalProfile back once the batch ends.
 							Core.Profiles.Active = job.Profile
 							hasValidJob = True
 						End If
