@@ -194,7 +194,7 @@ Partial Public Class Main
                 ' With Ctrl+Shift+S both lines run: Start is clicked first, then the active
                 ' profile is saved.
                 If e.Control AndAlso e.Shift Then cmdReviewSettings_Start.PerformClick()
-                If e.Control Then CType(Core.Profiles.Active, FS.Plugins.Profile).Save()
+                If e.Control AndAlso Core.Profiles.Active IsNot Nothing Then CType(Core.Profiles.Active, FS.Plugins.Profile).Save()
 
             Case Keys.M
                 If e.Control Then Me.WindowState = FormWindowState.Minimized
