@@ -271,8 +271,8 @@ Partial Public Class Main
 
             ' The root-of-drive message is shown at most once per call. Later drive roots, such as
             ' "C:\", are still skipped, just without a message.
-            If Not userWasOfferedRootOfDriveInfo AndAlso AppSettings.Advanced.SourceItemRootDriveCheck AndAlso folder.EndsWith(":\", StringComparison.OrdinalIgnoreCase) Then
-                Common.Messages.Source_CannotAddRootOfDrive()
+            If AppSettings.Advanced.SourceItemRootDriveCheck AndAlso folder.EndsWith(":\", StringComparison.OrdinalIgnoreCase) Then
+                If Not userWasOfferedRootOfDriveInfo Then Common.Messages.Source_CannotAddRootOfDrive()
                 userWasOfferedRootOfDriveInfo = True
                 Continue For
             End If
