@@ -101,7 +101,7 @@ Class MissingPlugins
         ' Item1 of the Explore result is False when Windows could not open the folder; the message
         ' then gives a path for the user to type by hand.
         If Result.Item1 = False Then
-            App.Message(String.Format("There was an error trying to open the location using Windows. Please enter the following location into a Windows Explorer window:{0}{1}    %APPDATA%\FileSieve4", vbNewLine, vbNewLine), Nothing, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, "\t\", "|")
+            App.Message(String.Format("There was an error trying to open the location using Windows. Please enter the following location into a Windows Explorer window:{0}{1}    %APPDATA%\FileSieve4\Plugins", vbNewLine, vbNewLine), Nothing, MessageBoxButtons.OK, MessageBoxIcon.Exclamation, "\t\", "|")
         End If
     End Sub
 
