@@ -14,6 +14,11 @@ Friend Class OverwriteRulesEditor
     ''' </summary>
     Private userFired As Boolean                'Whether or not there was a user-caused event (ie: not the program coded values listed in the fields)
     Private _selectedRule As Rule
+    ''' <summary>
+    ''' Each profile rule paired with a copy of its editable values as they were when the list was
+    ''' filled, so those values can be put back when the editor closes without saving.
+    ''' </summary>
+    Private originalRules As New List(Of KeyValuePair(Of Rule, Rule))
 
     ''' <summary>
     ''' The rule whose values the property controls show. Setting it reloads the controls from the
@@ -99,7 +104,7 @@ Friend Class OverwriteRulesEditor
                 If e.Control = False Then Exit Select
                 tbrRules_Remove.PerformClick()
             Case Keys.C
-                If e.Control = False Then Exit Select
+                If e.Control = False OrElse txtRegEx.ContainsFocus OrElse txtRenameMask.ContainsFocus Then Exit Select
                 tbrRules_Clear.PerformClick()
             Case Keys.S
                 If e.Control = False Then Exit Select
@@ -120,6 +125,16 @@ Friend Class OverwriteRulesEditor
     Private Sub OverwriteRulesEditor_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         ' Stores the current column layout so Apply restores it the next time the form loads.
         Startup.App.Settings.System.Columns.Update(lvwRules)
+
+        If DialogResult <> DialogResult.OK Then
+            For Each pair In originalRules
+                pair.Key.Field = pair.Value.Field
+                pair.Key.Action = pair.Value.Action
+                pair.Key.RegEx = pair.Value.RegEx
+                pair.Key.RenameMask = pair.Value.RenameMask
+                pair.Key.IsEnabled = pair.Value.IsEnabled
+            Next
+        End If
     End Sub
 
 #End Region
@@ -474,6 +489,7 @@ Friend Class OverwriteRulesEditor
         ' Each item's Tag holds the Rule object that the handlers edit in place and that
         ' SaveFields adds back to the profile.
         For Each overwriteRule In Core.Profiles.Active.OverwriteRules
+            originalRules.Add(New KeyValuePair(Of Rule, Rule)(overwriteRule, New Rule(overwriteRule.Field, overwriteRule.RegEx) With {.Action = overwriteRule.Action, .RenameMask = overwriteRule.RenameMask, .IsEnabled = overwriteRule.IsEnabled}))
             Dim li As New ListViewItem(overwriteRule.Field.ToString) With {.Checked = overwriteRule.IsEnabled, .Tag = overwriteRule}
             li.SubItems.Add(overwriteRule.Action.ToString)
             li.SubItems.Add(overwriteRule.RegEx)
