@@ -71,7 +71,7 @@ Friend Class PluginDetails
 #Region "Controls Event Handling"
 
     Private Sub lnkDetails_Author_LinkClicked(ByVal sender As Object, ByVal e As LinkLabelLinkClickedEventArgs) Handles lnkDetails_Author.LinkClicked
-        If lnkDetails_Author.Tag Is Nothing Then Exit Sub
+        If lnkDetails_Author.Tag Is Nothing OrElse DirectCast(lnkDetails_Author.Tag, String) = "-" Then Exit Sub
         If Not plugin Is Nothing Then
             ' The subject carries the name and version so the author can tell which build the mail
             ' is about.
@@ -116,7 +116,7 @@ Friend Class PluginDetails
         ' Description lines are stored with "|" as the separator, so "Copies files|Keeps dates"
         ' shows as two lines. An empty description falls back to the summary.
         txtDescription.Text = If(plugin.Information.Description.IsNotEmpty(), plugin.Information.Description.Replace("|", vbNewLine), plugin.Information.Summary)
-        If DirectCast(lnkDetails_Author.Tag, String).IsNotEmpty() Then ToolTip.SetToolTip(lnkDetails_Author, "Click to send the author an email...")
+        If DirectCast(lnkDetails_Author.Tag, String).IsNotEmpty() AndAlso DirectCast(lnkDetails_Author.Tag, String) <> "-" Then ToolTip.SetToolTip(lnkDetails_Author, "Click to send the author an email...")
     End Sub
     Private Sub DisplayDetails_Trigger()
         If trigger Is Nothing Then Exit Sub
@@ -128,7 +128,7 @@ Friend Class PluginDetails
         lnkDetails_Website.Text = If(trigger.Trigger.Information.Website.IsNotEmpty(), trigger.Trigger.Information.Website, "-")
         lnkDetails_Documentation.Text = If(trigger.Trigger.Information.Documentation.IsNotEmpty(), trigger.Trigger.Information.Documentation, "-")
         txtDescription.Text = If(trigger.Trigger.Information.Description.IsNotEmpty(), trigger.Trigger.Information.Description, trigger.Trigger.Information.Summary)
-        If DirectCast(lnkDetails_Author.Tag, String).IsNotEmpty() Then ToolTip.SetToolTip(lnkDetails_Author, "Click to send the author an email...")
+        If DirectCast(lnkDetails_Author.Tag, String).IsNotEmpty() AndAlso DirectCast(lnkDetails_Author.Tag, String) <> "-" Then ToolTip.SetToolTip(lnkDetails_Author, "Click to send the author an email...")
     End Sub
 
 End Class
