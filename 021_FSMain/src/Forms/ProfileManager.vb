@@ -109,7 +109,7 @@ Partial Friend Class ProfileManager
     Handles Me.KeyUp
 
         ' KeyPreview is set on the form, so these shortcuts also fire while a text box or the list
-        ' has focus. For example, Delete in a run-app text box reaches the Remove case here.
+        ' has focus. Delete only removes profiles while no text is being edited (IsEditingText).
         ' PerformClick on a disabled ToolStripButton does nothing, so the profile shortcuts have
         ' no effect when nothing is selected.
         Select Case e.KeyCode
@@ -162,7 +162,7 @@ Partial Friend Class ProfileManager
                 End If
 
             Case Keys.Delete
-                Call Me.tbrProfiles_Remove.PerformClick()
+                If Not Me.IsEditingText() Then Call Me.tbrProfiles_Remove.PerformClick()
 
             ' F12 behaves like the Close button, including its refresh of the main form's profile
             ' combo.
@@ -172,6 +172,14 @@ Partial Friend Class ProfileManager
         End Select
 
     End Sub
+
+    ''' <summary>
+    ''' True while a text box has focus (a run-app path, or the box of a profile name being edited
+    ''' in the list), where Delete and Ctrl+C act on the text.
+    ''' </summary>
+    Private Function IsEditingText() As Boolean
+        Return TypeOf Me.ActiveControl Is TextBoxBase
+    End Function
 
     Private Sub ProfileManager_FormClosing(sender As Object, e As FormClosingEventArgs) _
     Handles Me.FormClosing
@@ -419,6 +427,22 @@ Partial Friend Class ProfileManager
             App.Message("The selected profile has been upgraded to the new format as supported by this version of FileSieve. It may not be backwards compatible with prior versions of the software.||Please note that the original file that this profile was just imported from has not been modified; only the newly-imported copy has.",
                         Nothing, MessageBoxButtons.OK, MessageBoxIcon.Information, "\t\", "|")
         End If
+
+        ' Name uniqueness check. A profile of the same name keeps its file: the import takes the
+        ' next free name, as a duplicate does (for example "Daily 1").
+        For Each otherLi As ListViewItem In Me.lvwProfiles.Items
+            If otherLi.Text.ToUpper() = preProfile.Name.ToUpper() Then
+                Dim uniqueName As String = FW.IO.File.GetNextUniqueName(App.Locations.Path.Custom("AppData-Profiles"), $"{preProfile.Name}?.fsp", " %index%", True).UniqueName.ChangeExtension(Nothing)
+                App.Message(String.Format("There is already a profile that has the '{0}' name.|The imported profile is named '{1}'.", preProfile.Name, uniqueName),
+                            Nothing,
+                            MessageBoxButtons.OK,
+                            MessageBoxIcon.Information,
+                            "\t\",
+                            "|")
+                preProfile.ChangeNameOnly(uniqueName)
+                Exit For
+            End If
+        Next
 
         ' Import the Profile.
         Call preProfile.RegenerateFileName(App.Locations.Path.Custom("AppData-Profiles"))
@@ -871,7 +895,7 @@ Partial Friend Class ProfileManager
 
         Me.dlgOpen.Title = "Select the program to run before processing starts..."
         ' Each button sets its own Title and Filter because the two run-app buttons share dlgOpen.
-        Me.dlgOpen.Filter = "Applications (*.exe;bat;cmd)|*.exe;bat;cmd|All Files (*.*)|*.*"
+        Me.dlgOpen.Filter = "Applications (*.exe;*.bat;*.cmd)|*.exe;*.bat;*.cmd|All Files (*.*)|*.*"
 
         If Me.dlgOpen.ShowDialog(Me) = DialogResult.OK Then
             ' Setting Text raises TextChanged, which stores the path in every selected profile.
@@ -884,7 +908,7 @@ Partial Friend Class ProfileManager
     Handles cmdRunApp_AfterProcessing.Click
 
         Me.dlgOpen.Title = "Select the program to run after processing finishes..."
-        Me.dlgOpen.Filter = "Applications (*.exe;bat;cmd)|*.exe;bat;cmd|All Files (*.*)|*.*"
+        Me.dlgOpen.Filter = "Applications (*.exe;*.bat;*.cmd)|*.exe;*.bat;*.cmd|All Files (*.*)|*.*"
 
         If Me.dlgOpen.ShowDialog(Me) = DialogResult.OK Then
             Me.txtRunApp_AfterProcessing.Text = Me.dlgOpen.FileName
