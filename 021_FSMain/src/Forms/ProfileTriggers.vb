@@ -200,7 +200,7 @@ Friend Class ProfileTriggers
         ' The menu holds one template per installed trigger; each addition works on its own copy,
         ' so the template keeps its settings.
         Dim triggerData As New ProfileTriggerData(sourceTriggerData) With {._profile = Me.Profile}   '  Copy of trigger
-        Core.Profiles.Active.Triggers.Add(triggerData)
+        Me.Profile.Triggers.Add(triggerData)
         triggerData.Trigger.Initialize(Startup.App, Nothing, triggerData, Nothing)
         If triggerData.Trigger.SettingsEditor IsNot Nothing Then
             triggerData.Trigger.SettingsEditor.SettingsLoaded()
@@ -224,7 +224,7 @@ Friend Class ProfileTriggers
         For index As Integer = Me.lvwTriggers.Items.Count - 1 To 0 Step -1
             If Me.lvwTriggers.Items(index).Selected Then
                 Dim data As ProfileTriggerData = CType(Me.lvwTriggers.Items(index).Tag, ProfileTriggerData)
-                Core.Profiles.Active.Triggers.Remove(data)
+                Me.Profile.Triggers.Remove(data)
 
                 Me.lvwTriggers.Items(index).Remove()
             End If
@@ -248,6 +248,7 @@ Friend Class ProfileTriggers
 
     Private Sub PopulateAvailableTriggers()
         With Me.lvwTriggers
+            .BeginUpdate()
             For Each trigger As ProfileTriggerData In Core.Triggers.List
                 ' Each menu item carries its template in Tag for the click handler.
                 Me.tbrTriggers_List.DropDownItems.Add(New ToolStripMenuItem(trigger.Trigger.Information.Name, trigger.Trigger.Information.Logo16, AddressOf tbrTriggers_Trigger_Click) With {
@@ -296,7 +297,9 @@ Friend Class ProfileTriggers
         If Me._selectedTriggerData Is Nothing Then Return New ValidateResult(ValidateResult.ValidateStatuses.OK)
 
         ' The editor's values are saved first so validation checks what the user entered.
-        Me._selectedTriggerData.Trigger.SettingsEditor.SaveSettings()
+        If Me._selectedTriggerData.Trigger.SettingsEditor IsNot Nothing Then
+            Me._selectedTriggerData.Trigger.SettingsEditor.SaveSettings()
+        End If
         Dim result As ValidateResult = Me._selectedTriggerData.Trigger.Validate(Core.Profiles.Active)
         Select Case result.Status
             Case ValidateResult.ValidateStatuses.OK
