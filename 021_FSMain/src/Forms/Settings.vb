@@ -200,6 +200,7 @@ Friend Class Settings
     ''' the checkbox against it to decide whether to add or remove the entry.
     ''' </summary>
     Private isIntegratedWithExplorerShell As Boolean
+    Private isExplorerShellShiftRequired As Boolean
     ''' <summary>
     ''' This copies AppSettings and the current Explorer shell state into the controls. It runs
     ''' once, from Load.
@@ -222,6 +223,7 @@ Friend Class Settings
                 Me.isIntegratedWithExplorerShell = True
                 Me.chkInterface_IntegrateWithWindowsExplorer.Checked = True
                 Me.chkInterface_IntegrateWithWindowsExplorer_ShiftKeyRequired.Checked = True
+                Me.isExplorerShellShiftRequired = True
 
             Case Else
                 ' Ignore
@@ -276,7 +278,7 @@ Friend Class Settings
             ' Not the free version.
 
             ' Windows integration:
-            If Me.chkInterface_IntegrateWithWindowsExplorer.Checked <> Me.isIntegratedWithExplorerShell Then
+            If Me.chkInterface_IntegrateWithWindowsExplorer.Checked <> Me.isIntegratedWithExplorerShell OrElse (Me.chkInterface_IntegrateWithWindowsExplorer.Checked AndAlso Me.chkInterface_IntegrateWithWindowsExplorer_ShiftKeyRequired.Checked <> Me.isExplorerShellShiftRequired) Then
                 ' Any existing entry is removed before the new one is added. Toggling off then
                 ' only removes, and toggling on only adds.
                 If Me.isIntegratedWithExplorerShell Then
