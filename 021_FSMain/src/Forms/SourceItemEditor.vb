@@ -695,6 +695,7 @@ Public Class SourceItemEditor
         ' Collects every file with ".*" and filters it afterwards with the rule function that
         ' matches RulesType. SearchOption and RegExOptions come from _sourceItem, which
         ' GuiToSettings updates. Sizes and depth below are read straight from the controls.
+        GuiToSettings()
         Dim options As New FW.IO.Directory.SearchOptions(".*", _sourceItem.SearchOption)
         options.SearchPatternRegExOptions = SourceItem.RegExOptions
         ' The preview is capped by the application setting, not by this item's Max File Count.
@@ -720,9 +721,11 @@ Public Class SourceItemEditor
         If previewFiles.Any Then
             Dim tn As TreeNode = tvwPreview_Files.Nodes.Add(txtPath.Text, txtPath.Text)
             For Each file As FW.IO.Directory.FileItems.FileItem In previewFiles
-                If tvwPreview_Files.Nodes.ContainsKey(file.Path) = False Then tn = tn.Nodes.Add(file.Path)
+                ' Files of the folder itself sit under its node, those of a subfolder under one
+                ' node per subfolder.
+                Dim folderNode As TreeNode = If(tvwPreview_Files.Nodes.ContainsKey(file.Path), tn, If(tn.Nodes.ContainsKey(file.Path), tn.Nodes(file.Path), tn.Nodes.Add(file.Path, file.Path)))
                 ' Each file appears as "[depth] name", for example "[2] a.txt".
-                tn?.Nodes.Add($"[{file.FolderDepth}] {file.FileName}")
+                folderNode?.Nodes.Add($"[{file.FolderDepth}] {file.FileName}")
             Next
         End If
 
