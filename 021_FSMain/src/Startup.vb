@@ -219,19 +219,19 @@ Public NotInheritable Class Startup
   End Sub
 
   ''' <summary>
-  ''' Loads only bare assembly names beginning with "method.", "modifier." or "plugin." from the
+  ''' Loads only assemblies whose simple names begin with "method.", "modifier." or "plugin." from the
   ''' plugins folder. For example, "plugin.Foo" maps to "&lt;Plugins&gt;\plugin.Foo.dll". Any other
   ''' name returns Nothing, and the runtime's normal failure applies.
   ''' </summary>
   Private Shared Function CurrentDomain_AssemblyResolve(ByVal sender As Object, ByVal args As ResolveEventArgs) As Assembly
-    ' Full display names such as "plugin.Foo, Version=..." are declined, as are empty names.
-    If args.Name.IsEmpty(True) OrElse args.Name.Contains(", ") Then Return Nothing
+    ' Full display names such as "plugin.Foo, Version=..." are reduced to the simple name. Empty names are declined.
+    If args.Name.IsEmpty(True) Then Return Nothing
 
     If args.Name.ToLower.StartsWith("method.", StringComparison.OrdinalIgnoreCase) OrElse
        args.Name.ToLower.StartsWith("modifier.", StringComparison.OrdinalIgnoreCase) OrElse
        args.Name.ToLower.StartsWith("plugin.", StringComparison.OrdinalIgnoreCase) Then
 
-      Dim location As String = Path.Combine(_app.Locations.Path.Plugins, $"{args.Name}.dll")
+      Dim location As String = Path.Combine(_app.Locations.Path.Plugins, $"{args.Name.Split(","c)(0).Trim()}.dll")
       ' A missing file or a failed load returns Nothing instead of throwing out of the resolve
       ' event.
       If location.ExistsOnDisk.Item1 Then
