@@ -622,6 +622,7 @@ Namespace Forms
                 ' Blank and "#" lines are never matched, but they still advance the offsets so
                 ' that highlights on later lines stay aligned.
                 If line.IsEmpty(True) Then
+                    currentLine += line.Length
                     currentColIdx += 1
                 ElseIf line.StartsWith("#") Then
                     ' Line is commented; do not process
@@ -694,10 +695,10 @@ Namespace Forms
                                     rtbResult.Add(j.ToString(), SystemColors.ActiveCaption)
                                     rtbResult.AddLine("]", SystemColors.ControlDark)
 
-                                    rtbResult.Add("          Name : ", SystemColors.ControlText)
+                                    rtbResult.Add("          Index : ", SystemColors.ControlText)
                                     rtbResult.AddLine(c.Index.ToString(), SystemColors.MenuHighlight)
 
-                                    rtbResult.Add("          Index: ", SystemColors.ControlText)
+                                    rtbResult.Add("          Length: ", SystemColors.ControlText)
                                     rtbResult.AddLine(c.Length.ToString(), SystemColors.MenuHighlight)
 
                                     rtbResult.Add("          Value: ", SystemColors.ControlText)
@@ -788,9 +789,9 @@ Namespace Forms
                 Return
             End If
 
-            ' lastItemIdx is an index, so up to SourceItemTestDataCount + 1 paths are inserted.
-            ' For example, with a setting of 50 and 200 files, indices 0 to 50 give 51 lines.
-            Dim lastItemIdx As Integer = Math.Min(files.Items.Count - 1, fileSieveSettings.Advanced.SourceItemTestDataCount)
+            ' lastItemIdx is an index, so up to SourceItemTestDataCount paths are inserted.
+            ' For example, with a setting of 50 and 200 files, indices 0 to 49 give 50 lines.
+            Dim lastItemIdx As Integer = Math.Min(files.Items.Count - 1, fileSieveSettings.Advanced.SourceItemTestDataCount - 1)
 
             ' The header line starts with "#", so TestRegex skips it.
             rtbMatch_TestData.Add("# Source Item: ", SystemColors.GrayText)
