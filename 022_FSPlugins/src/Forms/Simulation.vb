@@ -101,6 +101,7 @@ Public Class Simulation
 	Private oldNode As TreeNode
 	Private newNode As TreeNode
 	Private showingItemDetailsForEntry As Item
+	Private previewRequestId As Integer
 
 	''' <summary>
 	''' The entries are lower-case with a leading dot, the form that Path.GetExtension followed by
@@ -744,6 +745,8 @@ Public Class Simulation
 		Dim extension As String = If(entry Is Nothing, Nothing, Path.GetExtension(entry.Item.NewFile.FileName).ToLower)
 		Dim showingAnImage As Boolean = extension.IsNotEmpty AndAlso (supportedImageFormats.Contains(extension))
 		Dim showingText As Boolean = extension.IsNotEmpty AndAlso (supportedTextFormats.Contains(extension))
+		previewRequestId += 1
+		Dim requestId As Integer = previewRequestId
 
 		SetPreviewLoadErrorStatus()
 
@@ -774,6 +777,7 @@ Public Class Simulation
 
 		If showingAnImage Then
 			Dim imageResult = Await entry.Item.OldFile.PathAndFilename.LoadAsImageAsync(Imaging.PixelFormat.Undefined)
+			If requestId <> previewRequestId Then Exit Function
 
 			If imageResult.Item1 IsNot Nothing Then
 				Try
@@ -794,6 +798,7 @@ Public Class Simulation
 
 		If showingText Then
 			Dim textResult = Await entry.Item.OldFile.PathAndFilename.LoadAsStringAsync(Nothing)
+			If requestId <> previewRequestId Then Exit Function
 			If textResult.Item1 IsNot Nothing Then
 				Try
 					txtFilePreview.Text = textResult.Item1
