@@ -51,8 +51,8 @@ Public Class Information
 	''' The name of the plugin, along with any additional information (such as set options). This is used for displaying at-a-glance method name and options. Returns Name, if not specified.
 	''' </summary>
 	<Category("Behavior")>
-	<DefaultValue("The name of the plugin, along with any additional information (such as set options). This is used for displaying at-a-glance method name and options. Returns Name, if not specified.")>
-	<Description("")>
+	<DefaultValue("")>
+	<Description("The name of the plugin, along with any additional information (such as set options). This is used for displaying at-a-glance method name and options. Returns Name, if not specified.")>
 	<Browsable(True)>
 	Public Property NameExtended As String
 		Get
@@ -184,6 +184,10 @@ Public Class Information
 
 	Public Function ShouldSerializeString() As Boolean
 		Return (Me._Logo16 IsNot Nothing)
+	End Function
+
+	Public Function ShouldSerializeLogo16() As Boolean
+		Return ShouldSerializeString()
 	End Function
 
 #End Region
