@@ -87,7 +87,7 @@ Public Class LogItem
     <Category("Appearance")> _
     <Description("The category sub-system of the logged event. Provides an easy means to determine what system the logged event was a part of.")> _
     <Browsable(True)> _
-    <DefaultValue("")> _
+    <DefaultValue("General")> _
     Public Property Subsystem As String
         Get
             Return _Subsystem
