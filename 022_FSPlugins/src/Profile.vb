@@ -38,6 +38,7 @@ Public Class Profile
         _name = name
         _path = path
         RegenerateFileName()
+        Me.ProfileVersion = PROFILE_VERSION
 
 
         ' Field initializers run before the constructor body, so _Guid is "" here and a new GUID
@@ -137,8 +138,8 @@ Public Class Profile
     ''' Determines which ListViewGroup the Profile is shown within.
     ''' </summary>
     <ComponentModel.Category("Behavior")>
-    <ComponentModel.DefaultValue("Determines which ListViewGroup the Profile is shown within.")>
-    <ComponentModel.Description("")>
+    <ComponentModel.DefaultValue("")>
+    <ComponentModel.Description("Determines which ListViewGroup the Profile is shown within.")>
     <ComponentModel.Browsable(True)>
     <System.Xml.Serialization.XmlAttribute>
     Public Property Group As String = ""
@@ -1240,8 +1241,8 @@ Public Class Profile
     ''' <remarks>The Profile will need to be saved if this function returns True.</remarks>
     Private Function MigrateOlderProfile() As Boolean
 
-        ' A missing ProfileVersion deserializes as 0, and profiles built by either constructor
-        ' also start at 0. So the first Load of a newly created profile runs this migration too. A
+        ' A missing ProfileVersion deserializes as 0, and profiles built by the parameterless
+        ' constructor also start at 0; the named constructor stamps the current version. A
         ' rename mask such as "img_#" becomes "img_%file_number%". Any "#" meant literally is
         ' rewritten as well.
         If Me.ProfileVersion < 2 Then

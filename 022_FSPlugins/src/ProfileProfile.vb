@@ -746,11 +746,11 @@ Public Class Rule
 	Public Property Action As Actions = Actions.RenameUsingMask
 	''' <summary> RenameMask is used with the Caption field and defines the mask to use when renaming the source file. The renamed filename is the replacement for the current Caption of a given source (at the start of a Rules collection instance, Caption and Filename will have the same value unless a Category Rule has been applied). </summary>
 	<System.ComponentModel.Category("Behavior")>
-	<System.ComponentModel.Description("The renaming mask to use when Action is set to RenameUsingMask upon successful rule matching. Default: %file% (#).%ext%")>
-	<System.ComponentModel.DefaultValue("%file% (#).%ext%")>
+	<System.ComponentModel.Description("The renaming mask to use when Action is set to RenameUsingMask upon successful rule matching. Default: %file_name% (%file_number%).%file_ext%")>
+	<System.ComponentModel.DefaultValue("%file_name% (%file_number%).%file_ext%")>
 	<System.ComponentModel.Browsable(True)>
 	<System.Xml.Serialization.XmlAttribute>
-	Public Property RenameMask As String = "%file% (#).%ext%"
+	Public Property RenameMask As String = "%file_name% (%file_number%).%file_ext%"
 #End Region
 
 End Class
