@@ -59,6 +59,11 @@ Namespace SettingsClasses.ExtrasClasses
             Return (Me.Files IsNot Nothing AndAlso Me.Files.Count > 0)
         End Function
 
+        <EditorBrowsable(EditorBrowsableState.Advanced), Browsable(False)>
+        Public Function ShouldSerializeFiles() As Boolean
+            Return ShouldSerializeString()
+        End Function
+
     End Class
 
     ''' <summary>
