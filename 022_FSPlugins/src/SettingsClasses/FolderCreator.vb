@@ -84,7 +84,7 @@ Namespace SettingsClasses
         <Category("Behavior")>
         <Description("The full path and file name of the file for the From Text mode.")>
         <Browsable(True), DefaultValue("")>
-        Public Property FromText_File As String
+        Public Property FromText_File As String = ""
 
         ''' <summary>
         ''' The text for the From Text mode.
@@ -92,7 +92,7 @@ Namespace SettingsClasses
         <Category("Behavior")>
         <Description("The text for the From Text mode.")>
         <Browsable(True), DefaultValue("")>
-        Public Property FromText_Text As String
+        Public Property FromText_Text As String = ""
 
 
 #Region "   Enums  "
