@@ -163,4 +163,8 @@ Public Class TriggerInformation
     Return Logo16 IsNot Nothing
   End Function
 
+  Public Function ShouldSerializeLogo16() As Boolean
+    Return Logo16 IsNot Nothing
+  End Function
+
 End Class
