@@ -95,11 +95,13 @@ Partial Public Class SettingsEditor : Inherits FS.Plugins.Forms.Editors.Settings
         ' The check state is flipped here, not by the menu item itself.
         ctxCreateDatabase_Options_IncludeFileAttributes.Checked = Not ctxCreateDatabase_Options_IncludeFileAttributes.Checked
         pluginSettings.CreateDatabaseIncludeAttributes = ctxCreateDatabase_Options_IncludeFileAttributes.Checked
+        IsModified = True
     End Sub
 
     Private Sub ctxCreateDatabase_Options_IncludeFileTimestamps_Click(sender As System.Object, e As System.EventArgs) Handles ctxCreateDatabase_Options_IncludeFileTimestamps.Click
         ctxCreateDatabase_Options_IncludeFileTimestamps.Checked = Not ctxCreateDatabase_Options_IncludeFileTimestamps.Checked
         pluginSettings.CreateDatabaseIncludeTimeStamps = ctxCreateDatabase_Options_IncludeFileTimestamps.Checked
+        IsModified = True
     End Sub
 
     Public Overrides Sub SettingsLoaded()
