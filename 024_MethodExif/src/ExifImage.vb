@@ -112,8 +112,10 @@ Friend Class ExifImage
                 Try
                     Using heifCtx As New LibHeifSharp.HeifContext(fileName)
 
-                        Dim hHandle As LibHeifSharp.HeifImageHandle = heifCtx.GetPrimaryImageHandle()
-                        Dim bufferExif As Byte() = hHandle.GetExifMetadata()
+                        Dim bufferExif As Byte() = Nothing
+                        Using hHandle As LibHeifSharp.HeifImageHandle = heifCtx.GetPrimaryImageHandle()
+                            bufferExif = hHandle.GetExifMetadata()
+                        End Using
 
                         ' Some HEIC files do not include any EXIF data at all.
                         If bufferExif Is Nothing OrElse bufferExif?.Length = 0 Then
@@ -238,8 +240,10 @@ Friend Class ExifImage
             Try
                 Using heifCtx As New LibHeifSharp.HeifContext(fileName)
 
-                    Dim hHandle As LibHeifSharp.HeifImageHandle = heifCtx.GetPrimaryImageHandle()
-                    Dim bufferExif As Byte() = hHandle.GetExifMetadata()
+                    Dim bufferExif As Byte() = Nothing
+                    Using hHandle As LibHeifSharp.HeifImageHandle = heifCtx.GetPrimaryImageHandle()
+                        bufferExif = hHandle.GetExifMetadata()
+                    End Using
 
                     ' Some HEIC files do not include any EXIF data at all.
                     If bufferExif Is Nothing OrElse bufferExif?.Length = 0 Then
@@ -274,6 +278,7 @@ Friend Class ExifImage
             Dim atLeastOneTagFailed As Boolean
 
             For Each exifValue As IExifValue In exifProfile.Values
+                atLeastOneTagFailed = False
                 Dim result As String = doGetValue_ExifTag(exifValue, settings, atLeastOneTagFailed)
                 ' Keys are ExifTag names. When a tag occurs twice, the first readable value is
                 ' kept; empty results are left out.
@@ -366,8 +371,8 @@ Friend Class ExifImage
 
             Case ExifTag.ResolutionUnit, ExifTag.FocalPlaneResolutionUnit
                 Select Case Val(results)
-                    Case 1 : tokenResult = "Inch"
-                    Case 2 : tokenResult = "Centimetre"
+                    Case 2 : tokenResult = "Inch"
+                    Case 3 : tokenResult = "Centimetre"
                     Case Else : tokenResult = "None"
                 End Select
 
@@ -487,8 +492,8 @@ Friend Class ExifImage
                     Case 3 : tokenResult = "Two-Chip"
                     Case 4 : tokenResult = "Three-Chip"
                     Case 5 : tokenResult = "Color Sequential"
-                    Case 6 : tokenResult = "Trilinear"
-                    Case 7 : tokenResult = "Color Sequential Linear"
+                    Case 7 : tokenResult = "Trilinear"
+                    Case 8 : tokenResult = "Color Sequential Linear"
                     Case Else : tokenResult = "Unknown"
                 End Select
 
@@ -506,8 +511,8 @@ Friend Class ExifImage
                 tokenResult = If(Val(results) = 0, "None", Val(results).ToString)
 
             Case ExifTag.Flash
-                ' Flags.ToString lists every set flag, e.g. 25 (16+8+1) gives "FlashFired,
-                ' CompulsoryFlashMode, AutoMode" and 0 gives "FlashDidNotFire". Bits outside the
+                ' Flags.ToString lists every set flag, e.g. 25 (24+1) gives "FlashFired,
+                ' AutoMode" and 0 gives "FlashDidNotFire". Bits outside the
                 ' enum, such as 128, come back as the plain number. A value that is not a whole
                 ' number makes the conversion throw, and the catch returns Nothing without setting
                 ' atLeastOneTagFailed.
@@ -532,7 +537,7 @@ Friend Class ExifImage
                 tokenResult = If(Val(results) = 1, "Chunky", "Planar")
 
             Case ExifTag.GPSAltitudeRef
-                tokenResult = If(Val(results) = 1, "Above Sea", "Below Sea")
+                tokenResult = If(Val(results) = 1, "Below Sea", "Above Sea")
 
             Case ExifTag.GPSDifferential
                 ' Only 0 means no correction; any other value counts as corrected.
@@ -558,7 +563,7 @@ Friend Class ExifImage
             Case ExifTag.GPSImgDirectionRef, ExifTag.GPSDestBearingRef, ExifTag.GPSTrackRef
                 Select Case results
                     Case "T" : tokenResult = "True"
-                    Case "V" : tokenResult = "Magnetic"
+                    Case "M" : tokenResult = "Magnetic"
                     Case Else : tokenResult = "Unknown"
                 End Select
 
@@ -647,7 +652,11 @@ Friend Class ExifImage
             Case ExifTag.MakerNote, ExifTag.GPSProcessingMethod
 
             Case Else
-                tokenResult = exifValue.GetValue.ToString
+                If TypeOf exifValue.GetValue Is Array Then
+                    tokenResult = String.Join("-", DirectCast(exifValue.GetValue, Array).Cast(Of Object)())
+                Else
+                    tokenResult = exifValue.GetValue.ToString
+                End If
 
         End Select
 
@@ -842,10 +851,11 @@ Friend Class ExifImage
         ''' </summary>
         FlashDidNotFire = 0
         FlashFired = 1
-        StrobeReturnLightDetected = 2
+        StrobeReturnLightDetected = 6
         StrobeReturnLightNotDetected = 4
         CompulsoryFlashMode = 8
-        AutoMode = 16
+        CompulsoryFlashSuppression = 16
+        AutoMode = 24
         NoFlashFunction = 32
         RedEyeReductionMode = 64
     End Enum
