@@ -554,7 +554,7 @@ Partial Class SettingsEditor
         '
         Me.GPSDatestampToolStripMenuItem1.Name = "GPSDatestampToolStripMenuItem1"
         Me.GPSDatestampToolStripMenuItem1.Size = New System.Drawing.Size(200, 22)
-        Me.GPSDatestampToolStripMenuItem1.Tag = "%GPSTIMESTAMP%"
+        Me.GPSDatestampToolStripMenuItem1.Tag = "%GPSDATESTAMP%"
         Me.GPSDatestampToolStripMenuItem1.Text = "GPS Datestamp"
         '
         'GPSTimestampToolStripMenuItem
