@@ -73,7 +73,7 @@ Public Class Metric
         SetDefaults(form.Left, form.Top, form.Width, form.Height)
 
         ' Let's verify if we actually need to store TopMost (don't use defaults unless they differ).
-        If TopMost = form.TopMost = False Then TopMost = form.TopMost
+        If TopMost Is Nothing OrElse TopMost <> form.TopMost Then TopMost = form.TopMost
 
         X = form.Left
         Y = form.Top
