@@ -208,8 +208,8 @@ Public Class Metric
 
 
     ''' <summary>
-    ''' Reads the form, usually on close. With purgeDefaultMetrics left True the behaviour is the
-    ''' same, because the parameter is never read.
+    ''' Reads the form, usually on close. With purgeDefaultMetrics False, values equal to the
+    ''' starting ones are kept rather than cleared.
     ''' </summary>
     Public Sub Update(form As Form, Optional purgeDefaultMetrics As Boolean = True)
         If form Is Nothing Then Return
@@ -226,11 +226,11 @@ Public Class Metric
 
         If form.WindowState = FormWindowState.Normal Then
 
-            ' A coordinate equal to its starting value is cleared, not stored. Example: started at
+            ' By default a coordinate equal to its starting value is cleared, not stored. Example: started at
             ' Left 100, closed at 100 gives X Nothing; closed at 250 gives X 250.
             If StoreOptions.HasFlag(StoreFlags.Location) Then
-                If startingX <> form.Left Then X = form.Location.X Else X = Nothing
-                If startingY <> form.Top Then Y = form.Location.Y Else Y = Nothing
+                If Not purgeDefaultMetrics OrElse startingX <> form.Left Then X = form.Location.X Else X = Nothing
+                If Not purgeDefaultMetrics OrElse startingY <> form.Top Then Y = form.Location.Y Else Y = Nothing
             Else
                 X = Nothing
                 Y = Nothing
@@ -238,8 +238,8 @@ Public Class Metric
 
             ' Width and height follow the same rule as the location, checked one at a time.
             If StoreOptions.HasFlag(StoreFlags.Size) Then
-                If startingWidth <> form.Width Then Width = form.Width Else Width = Nothing
-                If startingHeight <> form.Height Then Height = form.Height Else Height = Nothing
+                If Not purgeDefaultMetrics OrElse startingWidth <> form.Width Then Width = form.Width Else Width = Nothing
+                If Not purgeDefaultMetrics OrElse startingHeight <> form.Height Then Height = form.Height Else Height = Nothing
             Else
                 Width = Nothing
                 Height = Nothing
