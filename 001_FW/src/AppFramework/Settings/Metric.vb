@@ -275,10 +275,14 @@ Public Class Metric
         ' they were.
         If form.WindowState = FormWindowState.Normal Then
             If options.HasFlag(StoreFlags.Location) Then
-                ' Location needs both X and Y. If either is missing, the form's current location
-                ' is copied into both.
+                ' A partial location applies only the coordinate that is present. If both are
+                ' missing, the form's current location is copied into both.
                 If X IsNot Nothing AndAlso Y IsNot Nothing Then
                     form.Location = ToPoint()
+                ElseIf X IsNot Nothing Then
+                    form.Left = X.Value
+                ElseIf Y IsNot Nothing Then
+                    form.Top = Y.Value
                 Else
                     X = form.Location.X
                     Y = form.Location.Y
