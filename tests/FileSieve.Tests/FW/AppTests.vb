@@ -37,6 +37,20 @@ Public Class AppTests
     End Using
   End Sub
 
+  <Fact>
+  Public Sub AFormMovedOnlySidewaysGetsItsPlaceBack()
+    Dim metrics As New Settings.MetricsSettings()
+    Using first As New Form With {.Name = "Moved", .StartPosition = FormStartPosition.Manual, .Location = New Drawing.Point(100, 100)}
+      metrics.Apply(first)
+      first.Left = 300
+      metrics.Update(first)
+    End Using
+    Using second As New Form With {.Name = "Moved", .StartPosition = FormStartPosition.Manual, .Location = New Drawing.Point(100, 100)}
+      metrics.Apply(second)
+      Assert.Equal(New Drawing.Point(300, 100), second.Location)
+    End Using
+  End Sub
+
   Private Const PluginInitializationResultOK As Plugins.PluginInitializationResult = Plugins.PluginInitializationResult.OK
 
 End Class
