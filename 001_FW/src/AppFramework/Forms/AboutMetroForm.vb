@@ -143,9 +143,10 @@ Public Class AboutMetroForm
         End If
 
         ' Both text and URL must be non-empty. A link with a URL but no text stays hidden.
-        linkLabel.Visible = link IsNot Nothing AndAlso link.Text.IsNotEmpty AndAlso link.Url.IsNotEmpty
+        Dim isShown As Boolean = link IsNot Nothing AndAlso link.Text.IsNotEmpty AndAlso link.Url.IsNotEmpty
+        linkLabel.Visible = isShown
 
-        Return linkLabel.Visible
+        Return isShown
     End Function
 #End Region
 
