@@ -155,6 +155,10 @@ Public Class BackupRestore
             If archiverAvailable = False Then
                 Return
             End If
+            radRestore.Enabled = True
+            radBackup.Enabled = True
+            txtFile.Enabled = True
+            cmdFile.Enabled = True
         End If
 
         ' This disables OK and Close until a worker, a failed file check or a failed backup setup
