@@ -1024,7 +1024,7 @@ Namespace Forms.Controls
             key = key.ToUpper(System.Globalization.CultureInfo.CurrentUICulture)
 
             For Each lvg As ListViewGroup In Groups
-                If lvg.Name.ToUpper(System.Globalization.CultureInfo.CurrentUICulture) = key Then Return lvg
+                If lvg.Name IsNot Nothing AndAlso lvg.Name.ToUpper(System.Globalization.CultureInfo.CurrentUICulture) = key Then Return lvg
             Next
 
             Return Nothing
@@ -1054,7 +1054,7 @@ Namespace Forms.Controls
             For Each lvg As ListViewGroup In Groups
                 ' An existing group is returned as it is. The alignment and tag arguments apply
                 ' only to a newly created group.
-                If lvg.Name.ToUpper(System.Globalization.CultureInfo.CurrentUICulture) = groupKey.ToUpper(System.Globalization.CultureInfo.CurrentUICulture) Then Return lvg
+                If lvg.Name IsNot Nothing AndAlso lvg.Name.ToUpper(System.Globalization.CultureInfo.CurrentUICulture) = groupKey.ToUpper(System.Globalization.CultureInfo.CurrentUICulture) Then Return lvg
             Next
 
             Dim newGroup As New ListViewGroup(groupKey, groupLabel) With {.HeaderAlignment = labelAlignment, .Tag = tag}
