@@ -2870,6 +2870,8 @@ Namespace Forms.Controls
                 Return False
             End Try
             LG.state = state
+            ' Collapsed is always in the mask, so a state without it expands the group.
+            LG.stateMask = CInt(state Or Win32.Constants.ListViewGroupState.Collapsed)
             LG.mask = Win32.Constants.ListViewGroupMask.State
 
             If groupID.HasValue Then
