@@ -2979,7 +2979,8 @@ Namespace Forms.Controls
                          )
 
             ' Reading Handle creates the native window if it does not exist yet.
-            User32.UnsafeNativeMethods.Message.SendMessage(Me.Handle, 4149, width, height) ' LVM_SETICONSPACING
+            ' wParam is unused; lParam holds the width in its low word and the height in its high word.
+            User32.UnsafeNativeMethods.Message.SendMessage(Me.Handle, 4149, 0, (height << 16) Or (width And &HFFFF)) ' LVM_SETICONSPACING
 
         End Sub
 
