@@ -3080,7 +3080,7 @@ Namespace Forms.Controls
                 Dim lvg As New Structures.LVGROUP()
 
                 lvg.cbSize = Marshal.SizeOf(lvg)
-                lvg.mask = mask
+                lvg.mask = mask Or Win32.Constants.ListViewGroupMask.Align
                 ' The alignment is sent in the same message as the text. HeaderFooterAlign values
                 ' are written straight into uAlign, so they must not be renumbered.
                 lvg.uAlign = align
