@@ -183,6 +183,11 @@ Partial Public Class MetroBaseLabelControl
 		End If
 	End Sub
 
+	Private Sub MetroBaseLabelControl_Disposed(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Disposed
+		If _themeForeColorBrush IsNot Nothing Then _themeForeColorBrush.Dispose()
+		_themeForeColorBrush = Nothing
+	End Sub
+
 	''' <summary>
 	''' State and colors are updated before the event is raised, so subscribers already see the new
 	''' IsFormActive.
