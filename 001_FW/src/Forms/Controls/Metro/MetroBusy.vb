@@ -106,6 +106,7 @@ Partial Public Class MetroBusy
 		End Get
 		Set(ByVal value As Integer)
 			_segmentPadding = value
+			PopulateSegmentRects()
 			RedrawBackbuffer()
 		End Set
 	End Property
