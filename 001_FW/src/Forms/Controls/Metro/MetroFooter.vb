@@ -229,10 +229,10 @@ Public Partial Class MetroFooter : Inherits Panel
             Me.ButtonCancel.RecreateColors()
             Me.ButtonAuxillary.RecreateColors()
 
-            ' These three handlers are detached again in Form_Closing.
+            ' These three handlers are detached again in Form_Closed.
             AddHandler Me._metroForm.Activated, AddressOf Me.Form_Activated
             AddHandler Me._metroForm.Deactivate, AddressOf Me.Form_Deactivated
-            AddHandler Me._metroForm.FormClosing, AddressOf Me.Form_Closing
+            AddHandler Me._metroForm.FormClosed, AddressOf Me.Form_Closed
         End If
     End Sub
 
@@ -246,12 +246,12 @@ Public Partial Class MetroFooter : Inherits Panel
 
     ''' <summary>
     ''' Detaching here means the form no longer references this footer through these events once it
-    ''' closes.
+    ''' closes. FormClosed is not raised when closing is cancelled, so a form that stays open keeps them.
     ''' </summary>
-    Private Sub Form_Closing(ByVal sender As Object, ByVal e As FormClosingEventArgs)
+    Private Sub Form_Closed(ByVal sender As Object, ByVal e As FormClosedEventArgs)
         RemoveHandler Me._metroForm.Activated, AddressOf Me.Form_Activated
         RemoveHandler Me._metroForm.Deactivate, AddressOf Me.Form_Deactivated
-        RemoveHandler Me._metroForm.FormClosing, AddressOf Me.Form_Closing
+        RemoveHandler Me._metroForm.FormClosed, AddressOf Me.Form_Closed
     End Sub
     
 
