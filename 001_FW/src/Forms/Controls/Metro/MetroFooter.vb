@@ -253,6 +253,11 @@ Public Partial Class MetroFooter : Inherits Panel
         RemoveHandler Me._metroForm.Deactivate, AddressOf Me.Form_Deactivated
         RemoveHandler Me._metroForm.FormClosed, AddressOf Me.Form_Closed
     End Sub
+
+    Private Sub MetroFooter_Disposed(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Disposed
+        If Me._themeForeColorBrush IsNot Nothing Then Me._themeForeColorBrush.Dispose()
+        Me._themeForeColorBrush = Nothing
+    End Sub
     
 
     ''' <summary>
