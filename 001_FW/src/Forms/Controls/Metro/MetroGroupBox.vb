@@ -172,6 +172,11 @@ Public Partial Class MetroGroupBox : Inherits GroupBox
         Me.Invalidate
     End Sub
 
+    Private Sub MetroGroupBox_Disposed(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Disposed
+        If Me._themeForeColorBrush IsNot Nothing Then Me._themeForeColorBrush.Dispose
+        If Me._themeForeColorPen IsNot Nothing Then Me._themeForeColorPen.Dispose
+    End Sub
+
 #End Region
 
 #Region " Methods "
