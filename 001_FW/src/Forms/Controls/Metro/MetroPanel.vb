@@ -347,8 +347,9 @@ Namespace Forms.Controls.Metro
         ''' </summary>
         Protected Overrides Sub OnPaintBackground(ByVal e As PaintEventArgs)
             ' The parent's background is painted into the clip area so the panel shows what lies
-            ' behind it. The theme brush is not used here.
+            ' behind it. A BackTheme other than BackColor is filled over it with the theme brush.
             ButtonRenderer.DrawParentBackground(e.Graphics, e.ClipRectangle, Me)
+            If _backTheme <> AccentedColor.BackColor Then e.Graphics.FillRectangle(_backThemeBrush, e.ClipRectangle)
         End Sub
 
         ''' <summary>
