@@ -19,6 +19,7 @@ Namespace Forms.Controls.Metro
             Try
                 If disposing AndAlso components IsNot Nothing Then
                     If _backgroundImageProcessed IsNot Nothing Then _backgroundImageProcessed.Dispose()
+                    _backThemeBrush?.Dispose()
                     components.Dispose()
                 End If
             Finally
