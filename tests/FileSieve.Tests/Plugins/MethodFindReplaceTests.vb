@@ -37,6 +37,14 @@ Namespace MethodPlugins
     End Sub
 
     <Fact>
+    Public Sub ATwoDigitCaptureIsNotTakenForCaptureOne()
+      Dim source = TempFolder(), dest = TempFolder()
+      Rule(PluginRun.Fresh(Name).Settings, "(a)(b)(c)(d)(e)(f)(g)(h)(i)(j)\.txt$", "", "|10|1.txt")
+
+      Assert.Equal("ja.txt", PluginRun.Process(PluginRun.Loaded(Name), dest, source, MakeFile(source, "abcdefghij.txt")).Single().NewFile.FileName)
+    End Sub
+
+    <Fact>
     Public Sub AnEmptyTemplateKeepsThatPartAndADisabledRuleIsSkipped()
       Dim source = TempFolder(), dest = TempFolder()
       Dim settings = PluginRun.Fresh(Name).Settings
@@ -83,6 +91,13 @@ Namespace MethodPlugins
                                         Assert.Equal("bob", settings.TestData)
                                         Assert.True(editor.IsModified)
                                       End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub TheEditorListsADisabledRuleUnticked()
+      Dim settings = PluginRun.Fresh(Name).Settings
+      Rule(settings, "a", "x", "y", enabled:=False)
+      UseHostedEditor(Name, settings, Sub(editor) Assert.False(EditorControl(Of ListView)(editor, "lvwEntries").Items.Cast(Of ListViewItem).Single().Checked))
     End Sub
 
     <Fact>
