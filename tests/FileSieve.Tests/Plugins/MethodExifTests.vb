@@ -1,5 +1,6 @@
 Imports System.Windows.Forms
 Imports FS.Plugins
+Imports SixLabors.ImageSharp.Metadata.Profiles.Exif
 Imports Xunit
 
 Namespace MethodPlugins
@@ -23,6 +24,29 @@ Namespace MethodPlugins
       Assert.True(item.IsProcessed)
       Assert.Equal("Cam X\2021-07-04", item.NewFile.Path)
       Assert.Equal("IMG_1.jpg", item.NewFile.FileName)
+    End Sub
+
+    <Fact>
+    Public Sub CodedTagsGetTheLabelsTheExifSpecGivesThem()
+      PluginRun.Fresh(Name).Settings.NameMask = "%RESOLUTIONUNIT% %SENSINGMETHOD% %GPSALTITUDEREF% %GPSIMAGEDIRECTIONREF% %FLASH% %BITSPERSAMPLE%"
+
+      Dim item = ProcessAlone(Name, Function(source)
+                                      Dim photo = MakePhoto(source, "IMG_5.jpg")
+                                      Using image = SixLabors.ImageSharp.Image.Load(photo)
+                                        With image.Metadata.ExifProfile
+                                          .SetValue(ExifTag.ResolutionUnit, CUShort(2))
+                                          .SetValue(ExifTag.SensingMethod, CUShort(7))
+                                          .SetValue(ExifTag.GPSAltitudeRef, CByte(0))
+                                          .SetValue(ExifTag.GPSImgDirectionRef, "M")
+                                          .SetValue(ExifTag.Flash, CUShort(25))
+                                          .SetValue(ExifTag.BitsPerSample, New UShort() {8, 8, 8})
+                                        End With
+                                        SixLabors.ImageSharp.ImageExtensions.SaveAsJpeg(image, photo)
+                                      End Using
+                                      Return photo
+                                    End Function)
+
+      Assert.Equal("Inch Trilinear Above Sea Magnetic FlashFired, AutoMode 8-8-8", item.NewFile.Path)
     End Sub
 
     <Fact>
