@@ -417,8 +417,9 @@ Public Class Plugin
                   End If
                 End If
 
-                ' go through all the group names in the match and replace the folder name with the values in the folder name filled in
-                For groupIndex As Integer = 0 To otherm.Groups.Count - 1
+                ' go through all the group names in the match and replace the folder name with the values in the folder name filled in;
+                ' the last group goes first, so "$1" doesn't eat the front of "$10"
+                For groupIndex As Integer = otherm.Groups.Count - 1 To 0 Step -1
                   Dim group = otherm.Groups(groupIndex)
                   ' Group 0 is the whole match, so "$0" becomes the full matched text. For
                   ' example, pattern "Ver (\d+)" on the line "Ver 12" turns folder name "v$1" into
