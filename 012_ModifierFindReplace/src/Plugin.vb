@@ -66,7 +66,7 @@ Public Class Plugin
     Public ReadOnly Property Information As FS.Plugins.Information Implements FS.Plugins.Interfaces.IPlugin.Information
         Get
 
-            ' With no settings or no entries, NameExtended keeps whatever value it already had.
+            ' With no entries, NameExtended is cleared; with no settings it keeps its value.
             If _settings?.FindReplaceEntries.Count > 0 Then
 
                 Dim count = _settings.FindReplaceEntries.Count
@@ -77,6 +77,8 @@ Public Class Plugin
                     _information.NameExtended = $"Find Replace: {_settings.FindReplaceEntries.Count.ToString()} entries"
                 End If
 
+            ElseIf _settings IsNot Nothing Then
+                _information.NameExtended = ""
             End If
 
             Return _information
