@@ -116,11 +116,17 @@ Public Class SettingsEditor
     End Sub
 
     Private Sub SettingsToGui()
+        Dim wasUserFired As Boolean = userFired
+        userFired = False
+
         txtDelimiter.Text = pluginSettings.Delimiter
 
         cboMatchType.SelectItemByData(pluginSettings.MatchType, -1)
 
         chkIncludeDelimiter.Checked = pluginSettings.StartAfterMatch
+
+        userFired = wasUserFired
+        UpdateExamples()
     End Sub
 End Class
 End Namespace
