@@ -353,8 +353,10 @@ Public Class SettingsEditor
 
         ' FileLimitCount must lie within the control's 0 to 1000000 range, or setting Value
         ' throws.
+        userFired = False
         numLimitFileCount_Number.Value = pluginSettings.FileLimitCount
         txtLimitFileCount_NamingMask.Text = pluginSettings.FileLimitNamingMask
+        userFired = True
     End Sub
 End Class
 End Namespace
