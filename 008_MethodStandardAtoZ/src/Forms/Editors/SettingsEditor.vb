@@ -287,6 +287,9 @@ Public Class SettingsEditor
   ''' The checkboxes are set before the text boxes; each folder box is enabled with its checkbox.
   ''' </summary>
   Private Sub SettingsToGui()
+    Dim wasUserFired As Boolean = userFired
+    userFired = False
+
     chkCustom_Number.Checked = pluginSettings.CustomNumber
     txtCustom_Number.Text = pluginSettings.CustomNumberName
     chkCustom_Punctuation.Checked = pluginSettings.CustomPunctuation
@@ -317,6 +320,8 @@ Public Class SettingsEditor
     txtCustom_Whitespace.Enabled = pluginSettings.CustomWhitespace
     txtCustom_Uppercase.Enabled = pluginSettings.CustomUppercase
     txtCustom_Lowercase.Enabled = pluginSettings.CustomLowercase
+
+    userFired = wasUserFired
   End Sub
 
 #End Region
