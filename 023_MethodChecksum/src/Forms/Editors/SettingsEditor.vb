@@ -128,8 +128,10 @@ Partial Public Class SettingsEditor : Inherits FS.Plugins.Forms.Editors.Settings
     End Sub
 
     Private Sub SettingsToGui()
-        ' Setting these texts raises the TextChanged handlers; userFired decides whether that
-        ' marks the editor as modified.
+        ' Setting these texts raises the TextChanged handlers; userFired is False meanwhile, so
+        ' filling them neither writes back nor marks the editor as modified.
+        Dim wasUserFired As Boolean = userFired
+        userFired = False
         txtDatabase.Text = pluginSettings.DatabaseFile
         txtCreateDatabase_Database.Text = pluginSettings.CreateDatabaseFile
         txtCreateDatabase_SourceFolder.Text = pluginSettings.CreateDatabaseSourceFolder
@@ -137,6 +139,7 @@ Partial Public Class SettingsEditor : Inherits FS.Plugins.Forms.Editors.Settings
         cboCreateDatabase_HashType.SelectItemByData(pluginSettings.CreateDatabaseHashType, -1)
         ctxCreateDatabase_Options_IncludeFileAttributes.Checked = pluginSettings.CreateDatabaseIncludeAttributes
         ctxCreateDatabase_Options_IncludeFileTimestamps.Checked = pluginSettings.CreateDatabaseIncludeTimeStamps
+        userFired = wasUserFired
     End Sub
 
     Private Async Sub cmdCreateDatabase_Create_Click(sender As System.Object, e As System.EventArgs) Handles cmdCreateDatabase_Create.Click
