@@ -338,9 +338,8 @@ Friend Class InterfaceEditor
             labWindowBanners_End.SwatchColor = .Banner_End
 
             ' The value must lie between 0 and 360 (designer Maximum, default Minimum).
-            ' NumericUpDown throws on anything outside that range, so a theme with an out-of-range
-            ' angle fails here.
-            numWindowBanners_GradientAngle.Value = .Banner_GradientAngle
+            ' NumericUpDown throws on anything outside that range, so a loaded angle is clamped.
+            numWindowBanners_GradientAngle.Value = Math.Max(numWindowBanners_GradientAngle.Minimum, Math.Min(numWindowBanners_GradientAngle.Maximum, CDec(.Banner_GradientAngle)))
             cboWindowBanners_GradientDirection.SelectItemByData(.Banner_GradientDirection, -1)
 
         End With
