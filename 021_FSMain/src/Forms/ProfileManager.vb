@@ -147,7 +147,7 @@ Partial Friend Class ProfileManager
                 End If
 
             Case Keys.C
-                If e.Control Then
+                If e.Control AndAlso Not Me.IsEditingText() Then
                     Me.chkAllowedModes_Copy.Checked = Not Me.chkAllowedModes_Copy.Checked
                 End If
 
