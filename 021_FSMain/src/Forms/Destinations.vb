@@ -17,6 +17,12 @@ Friend Class Destinations
     Private userFired As Boolean
     Private _selectedDestination As FS.Plugins.Destination
     ''' <summary>
+    ''' Each profile destination paired with a copy of its values as they were when the window
+    ''' opened. The handlers edit the destinations in place, so these are put back when the window
+    ''' closes without Close.
+    ''' </summary>
+    Private originalDestinations As New List(Of KeyValuePair(Of FS.Plugins.Destination, FS.Plugins.Destination))
+    ''' <summary>
     ''' Setting this also refills the Name and Path boxes. userFired is cleared while they are
     ''' filled, so their TextChanged handlers do not write the same text back into the selected
     ''' items. Setting it to Nothing blanks both boxes, and UpdateStates then disables the
@@ -49,6 +55,9 @@ Friend Class Destinations
         Startup.App.Settings.System.Columns.Apply(Me.lvwDestinations)
         Me.destinationsColumnSorter = New FW.Forms.Controls.ListView.ListViewItemComparer(Me.lvwDestinations, True)
 
+        For Each destination As FS.Plugins.Destination In Core.Profiles.Active.Destinations
+            Me.originalDestinations.Add(New KeyValuePair(Of FS.Plugins.Destination, FS.Plugins.Destination)(destination, New FS.Plugins.Destination(destination.Name, destination.Path) With {.IsEnabled = destination.IsEnabled}))
+        Next
         Me.PopulateDestinations()
         Common.Gui.PopulateDestinationCodes(False)
 
@@ -121,6 +130,16 @@ Friend Class Destinations
     Private Sub Destinations_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         Startup.App.Settings.System.Columns.Update(Me.lvwDestinations)
 
+        If Me.DialogResult <> DialogResult.OK Then
+            Core.Profiles.Active.Destinations.Clear()
+            For Each pair In Me.originalDestinations
+                pair.Key.Name = pair.Value.Name
+                pair.Key.Path = pair.Value.Path
+                pair.Key.IsEnabled = pair.Value.IsEnabled
+                Core.Profiles.Active.Destinations.Add(pair.Key)
+            Next
+        End If
+
         ' This clears the shared reference to this form once it closes.
         Common.Forms.Destinations = Nothing
     End Sub
@@ -163,7 +182,7 @@ Friend Class Destinations
             If destination.IsEnabled AndAlso Not destination.Path.Contains("%") Then
                 If destination.Path.IsEmpty(True) OrElse Not destination.Path.DirectoryExistsOnDisk().Item1 Then
                     ' Purge removes the item from the profile immediately, not only from the list
-                    ' view.
+                    ' view; closing without Close puts it back.
                     Core.Profiles.Active.Destinations.Remove(destination)
 
                     Me.lvwDestinations.Items(x).Remove()
