@@ -300,7 +300,7 @@ Friend Class ProfileTriggers
         If Me._selectedTriggerData.Trigger.SettingsEditor IsNot Nothing Then
             Me._selectedTriggerData.Trigger.SettingsEditor.SaveSettings()
         End If
-        Dim result As ValidateResult = Me._selectedTriggerData.Trigger.Validate(Core.Profiles.Active)
+        Dim result As ValidateResult = Me._selectedTriggerData.Trigger.Validate(Me.Profile)
         Select Case result.Status
             Case ValidateResult.ValidateStatuses.OK
                 If Not onlyShowErrors Then
