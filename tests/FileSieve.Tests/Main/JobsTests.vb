@@ -27,10 +27,13 @@ Public Class JobsTests
         Assert.Equal({first.Profile, second.Profile}, added.Select(Function(j) j.Profile).ToArray())
         Assert.Contains(second.Profile.Guid, File.ReadAllText(Startup.App.Locations.File.Custom("Jobs")))
 
+        ' The profile the user had active before the batch is active again after it, not the last job's.
+        ScratchProfile.Switch(first.Profile)
         ScratchProfile.WaitForRuns(Sub() TestApp.OnUi(Sub() window.tbrJobs_Run.PerformButtonClick()), 2)
 
         Assert.Equal("first", File.ReadAllText(ScratchProfile.Copies(first.Destination).Single()))
         Assert.Equal("first", File.ReadAllText(ScratchProfile.Copies(second.Destination).Single()))
+        Assert.Same(first.Profile, Core.Profiles.Active)
       Finally
         TestApp.OnUi(Sub()
                        For Each j As Job In added
