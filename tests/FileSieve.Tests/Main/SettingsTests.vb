@@ -92,4 +92,25 @@ Public Class SettingsTests
     End Try
   End Sub
 
+  <Fact>
+  Public Sub ChangingOnlyTheShiftKeyOptionRewritesTheShellEntry()
+    TestApp.Instance()
+    Common.Features._multipleProfiles = True
+    Try
+      For Each shift As Boolean In {False, True, False}
+        Dim settings As FS.Main.Forms.Settings = Screens.Opened(Of FS.Main.Forms.Settings)(Sub() Common.Forms.ShowSettings())
+        TestApp.OnUi(Sub()
+                       settings.chkInterface_IntegrateWithWindowsExplorer.Checked = True
+                       settings.chkInterface_IntegrateWithWindowsExplorer_ShiftKeyRequired.Checked = shift
+                       settings.graFooter.Button2.PerformClick()
+                     End Sub)
+        Screens.Settle()
+        Assert.Equal(If(shift, FW.Shell.IntegrationType.IntegratedWithExtended, FW.Shell.IntegrationType.Integrated), FW.Shell.IsIntegratedWithExplorerShell("FileSieve", FW.Shell.ExplorerClass.AllFiles, FW.Shell.ExplorerShellOptions.None))
+      Next
+    Finally
+      FW.Shell.RemoveFromExplorerShell("FileSieve", FW.Shell.ExplorerClass.AllFiles, Startup.AppSettings.Advanced.WindowShellFolderOptions)
+      Common.Features._multipleProfiles = False
+    End Try
+  End Sub
+
 End Class
