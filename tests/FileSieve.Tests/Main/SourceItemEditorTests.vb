@@ -111,6 +111,32 @@ Public Class SourceItemEditorTests
   End Sub
 
   <Fact>
+  Public Sub ThePreviewShowsEachSubfolderOnceAndFollowsTheIncludeSubFoldersBox()
+    Dim subFolder As String = Directory.CreateDirectory(Path.Combine(_folder, "sub")).FullName
+    File.WriteAllText(Path.Combine(subFolder, "b.txt"), "b")
+    File.WriteAllText(Path.Combine(subFolder, "c.txt"), "c")
+    Dim editor As FS.Main.Forms.SourceItemEditor = EditSourceItem()
+    Dim inSubFolder As String() = Nothing
+    Dim topOnly As List(Of String) = Nothing
+    TestApp.OnUi(Sub()
+                   editor.tbrSearch_List_Add.PerformClick()
+                   editor.radSearchRules_Type_Search.Checked = True
+                   editor.txtSearchRules_Regex.Text = "\.txt$"
+                   Screens.ClickLink(editor.lnkPreview_Refresh)
+                   inSubFolder = editor.tvwPreview_Files.Nodes(0).Nodes.Cast(Of TreeNode)().Where(Function(n) n.Text = subFolder).SelectMany(Function(n) n.Nodes.Cast(Of TreeNode)()).Select(Function(n) n.Text).ToArray()
+                   editor.chkAdvancedSettings_General_IncludeSubFolders.Checked = False
+                   Screens.ClickLink(editor.lnkPreview_Refresh)
+                   topOnly = PreviewTexts(editor)
+                   editor.graFooter.Button1.PerformClick()
+                 End Sub)
+    Screens.Settle()
+
+    Assert.Equal({"b.txt", "c.txt"}, inSubFolder.Select(Function(t) t.Substring(t.IndexOf(" ") + 1)).OrderBy(Function(t) t).ToArray())
+    Assert.Contains(topOnly, Function(t) t.EndsWith("keep.txt"))
+    Assert.DoesNotContain(topOnly, Function(t) t.EndsWith("b.txt"))
+  End Sub
+
+  <Fact>
   Public Sub TheRegexButtonOpensTheRegexTesterOnTheRuleAndOkWritesItBack()
     Dim editor As FS.Main.Forms.SourceItemEditor = EditSourceItem()
     TestApp.OnUi(Sub()
