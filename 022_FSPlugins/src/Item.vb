@@ -215,8 +215,8 @@ Public Class Item
 		''' The new Filename to use for the file - should NOT include the leading destination path; ONLY the actual file name and extension. If the value is found to contain a path, then the path data is also extracted and used for the path.
 		''' </summary>
 		<Category("Behavior")>
-		<DefaultValue("The file name of the processed file.")>
-		<Description("")>
+		<DefaultValue("")>
+		<Description("The file name of the processed file.")>
 		<Browsable(True)>
 		Public Property FileName As String
 
@@ -257,8 +257,8 @@ Public Class Item
 		''' The path and filename of the item; does not include the leading destination directory - use DestinationPathAndFileName, instead.
 		''' </summary>
 		<Category("Behavior")>
-		<DefaultValue("The path and filename of the item; does not include the leading destination directory - use DestinationPathAndFileName, instead.")>
-		<Description("")>
+		<DefaultValue("")>
+		<Description("The path and filename of the item; does not include the leading destination directory - use DestinationPathAndFileName, instead.")>
 		<Browsable(True)>
 		Public ReadOnly Property PathAndFileName As String
 
