@@ -98,9 +98,25 @@ Public Class ProfileTests
         Assert.NotNull(loaded.GetMethodData(method.Guid).MethodSettings)
         Assert.Equal({modifier.Guid}, loaded.ActiveModifierGuids)
         Assert.Equal(modifier.Guid, loaded.GetModifierData(modifier.Guid).ModifierGuid)
-        ' A version 1 profile's overwrite rule codes are migrated on load.
+        ' A new profile is stamped with the current version, and its rule uses the current codes.
         Assert.Equal(Profile.PROFILE_VERSION, loaded.ProfileVersion)
         Assert.Equal("%file_name% (%file_number%).%file_ext%", loaded.OverwriteRules.Single().RenameMask)
+    End Sub
+
+    <Fact>
+    Public Sub Load_KeepsALiteralHashInANewProfile_AndMigratesAProfileSavedWithoutAVersion()
+        Dim profile As Profile = Profile.CreateDefault(_folder, "Hash")
+        profile.OverwriteRules.Single().RenameMask = "%file_name% #%file_number%.%file_ext%"
+        Assert.True(profile.Save().Item1)
+
+        Assert.Equal("%file_name% #%file_number%.%file_ext%", Profile.Load(profile.FileName).OverwriteRules.Single().RenameMask)
+
+        ' An older version wrote no ProfileVersion; its "#" is the file number code.
+        Dim json As String = System.Text.RegularExpressions.Regex.Replace(File.ReadAllText(profile.FileName), """ProfileVersion"":\s*\d+,", "")
+        File.WriteAllText(profile.FileName, json.Replace("%file_name% #%file_number%.%file_ext%", "%file% (#).%ext%"))
+
+        Dim loaded As Profile = Profile.Load(profile.FileName)
+        Assert.Equal((Profile.PROFILE_VERSION, "%file_name% (%file_number%).%file_ext%"), (loaded.ProfileVersion, loaded.OverwriteRules.Single().RenameMask))
     End Sub
 
     <Fact>
