@@ -102,6 +102,29 @@ Public Class ExtrasTests
   End Sub
 
   <Fact>
+  Public Sub TheRegexEditorHighlightsPastABlankLineAndLabelsTheCaptureDetails()
+    TestApp.Instance()
+    Dim editor As Form = Screens.OpenedNamed("RegExEditor", Sub() Common.Forms.Main.ctxMenu_Extras_RegexEditor.PerformClick())
+    Dim result As String = Nothing
+    Dim start As Integer
+    TestApp.OnUi(Sub()
+                   EditorControl(Of Control)(editor, "rtbMatch_Regex").Text = "b\.mp3$"
+                   EditorControl(Of Control)(editor, "rtbMatch_TestData").Text = "a.mp3" & vbLf & "  " & vbLf & "xb.mp3"
+                   EditorControl(Of CheckBox)(editor, "chkResult_ExtendedResults").Checked = True
+                   EditorControl(Of Button)(editor, "cmdResult_Test").PerformClick()
+                   result = EditorControl(Of Control)(editor, "rtbResult").Text
+                   start = EditorControl(Of RichTextBox)(editor, "rtbMatch_TestData").SelectionStart
+                   EditorControl(Of CheckBox)(editor, "chkResult_ExtendedResults").Checked = False
+                   Screens.PressFooter(editor, "Button1")
+                 End Sub)
+    Screens.Settle()
+
+    ' "a.mp3" (5), the blank line (2) and two line breaks come before the match at index 1.
+    Assert.Equal(5 + 2 + 2 + 1, start)
+    Assert.Matches("Capture\[0\]\s+Index : 1\s+Length: 5\s", result)
+  End Sub
+
+  <Fact>
   Public Sub TheDateTimeEditorOpensFromTheMenuAndShowsAnExampleOfTheFormat()
     TestApp.Instance()
     Dim editor As Form = Screens.OpenedNamed("DateTimeEditor", Sub() Common.Forms.Main.ctxMenu_Extras_DateTimeEditor.PerformClick())
