@@ -56,8 +56,11 @@ Friend NotInheritable Class Forms
         Startup.App.Exceptions.AdditionalData.Add("ParentForm", If(parentForm Is Nothing OrElse parentForm.IsDisposed, "(null)", parentForm.Name))
 
         If PluginDetails Is Nothing Then PluginDetails = New FS.Main.Forms.PluginDetails(plugin)
-        ' With no parent form given, the dialog is owned by Main.
-        PluginDetails.ShowDialog(If(parentForm, Main))
+        ' With no parent form given, the dialog is owned by Main. Its FormClosing sets
+        ' PluginDetails to Nothing, so it is disposed through its own reference.
+        Using form As FS.Main.Forms.PluginDetails = PluginDetails
+            form.ShowDialog(If(parentForm, Main))
+        End Using
     End Sub
 
     Friend Shared Sub ShowPluginDetails(ByVal trigger As FS.Plugins.ProfileTriggerData, Optional ByVal parentForm As Form = Nothing)
@@ -65,7 +68,9 @@ Friend NotInheritable Class Forms
         Startup.App.Exceptions.AdditionalData.Add("ParentForm", If(parentForm Is Nothing OrElse parentForm.IsDisposed, "(null)", parentForm.Name))
 
         If PluginDetails Is Nothing Then PluginDetails = New FS.Main.Forms.PluginDetails(trigger)
-        PluginDetails.ShowDialog(If(parentForm, Main))
+        Using form As FS.Main.Forms.PluginDetails = PluginDetails
+            form.ShowDialog(If(parentForm, Main))
+        End Using
     End Sub
 
     Friend Shared Sub ShowInvalidFilenamesEditor()
