@@ -295,6 +295,18 @@ Namespace MainProgram
       Assert.Equal(50, Tree(_destination).Length)
     End Sub
 
+    <Fact>
+    Public Sub ACopyOrMoveThatFailsIsCountedAsAnError()
+      MakeFiles("report.txt")
+      ' A folder stands where the file should go, so the copy and the move both fail.
+      Directory.CreateDirectory(Path.Combine(_destination, "txt", "report.txt"))
+      For Each mode As Profile.CopyModes In {Profile.CopyModes.Copy, Profile.CopyModes.Move}
+        Run(NewProfile(mode))
+        Assert.Equal(1L, Core.Process.Statistics.ErroredItems)
+      Next
+      Assert.Equal({"report.txt"}, Tree(_source))
+    End Sub
+
     ''' <summary>Simulates a Method.DateStamp profile (year\month-day) over a.txt, c.txt (2021-03-05), d.bin and the photo p.jpg (2020-12-24) and returns the Simulation window it opened.</summary>
     Private Function SimulateIntoDateFolders() As Form
       Dim settings As Object = NewSettings("Method.DateStamp")
