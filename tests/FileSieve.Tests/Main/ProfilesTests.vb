@@ -144,6 +144,23 @@ Public Class ProfilesTests
   End Sub
 
   <Fact>
+  Public Sub TheWindowTitleNamesTheMethodOfTheProfileSwitchedTo()
+    TestApp.Instance()
+    Dim attributes As String = Startup.AppSettings.Gui.MainWindowTitleAttributes
+    Startup.AppSettings.Gui.MainWindowTitleAttributes = " [%profile%: %method%]"
+    Dim title As String = Nothing
+    Try
+      Using scratch As New ScratchProfile("Titled")
+        TestApp.OnUi(Sub() title = Common.Forms.Main.Text)
+      End Using
+    Finally
+      Startup.AppSettings.Gui.MainWindowTitleAttributes = attributes
+      TestApp.OnUi(Sub() Common.Gui.UpdateWindowTitle())
+    End Try
+    Assert.EndsWith($" [Titled: {TestApp.Plugin("Method.Extension").Name}]", title)
+  End Sub
+
+  <Fact>
   Public Sub AProfileMadeInTheProfileManagerIsSavedAndSwitchedToFromTheProfileBox()
     TestApp.Instance()
     Dim original As Profile = Core.Profiles.Active
