@@ -182,12 +182,8 @@ Public Class Information
 	<Browsable(True)>
 	Public Property Logo16 As Image
 
-	Public Function ShouldSerializeString() As Boolean
-		Return (Me._Logo16 IsNot Nothing)
-	End Function
-
 	Public Function ShouldSerializeLogo16() As Boolean
-		Return ShouldSerializeString()
+		Return (Me._Logo16 IsNot Nothing)
 	End Function
 
 #End Region

@@ -159,10 +159,6 @@ Public Class TriggerInformation
   <Browsable(True)>
   Public Property Logo16 As Image
 
-  Public Function ShouldSerializeString() As Boolean
-    Return Logo16 IsNot Nothing
-  End Function
-
   Public Function ShouldSerializeLogo16() As Boolean
     Return Logo16 IsNot Nothing
   End Function

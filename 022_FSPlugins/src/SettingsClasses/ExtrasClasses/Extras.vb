@@ -55,13 +55,8 @@ Namespace SettingsClasses.ExtrasClasses
         Public Property Files As New List(Of String)
 
         <EditorBrowsable(EditorBrowsableState.Advanced), Browsable(False)>
-        Public Function ShouldSerializeString() As Boolean
-            Return (Me.Files IsNot Nothing AndAlso Me.Files.Count > 0)
-        End Function
-
-        <EditorBrowsable(EditorBrowsableState.Advanced), Browsable(False)>
         Public Function ShouldSerializeFiles() As Boolean
-            Return ShouldSerializeString()
+            Return (Me.Files IsNot Nothing AndAlso Me.Files.Count > 0)
         End Function
 
     End Class
