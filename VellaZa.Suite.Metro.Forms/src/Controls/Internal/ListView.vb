@@ -157,10 +157,10 @@ Namespace Controls.Internal
         Private HasSelectedIndexChanged As Boolean
         Private isMouseEntered As Boolean
         Private Const WM_MOUSEMOVE As Integer = &H200
-        Private Const WM_LBUTTONCLK As Integer = &H202
+        Private Const WM_LBUTTONUP As Integer = &H202
         Private Const WM_LBUTTONDBLCLK As Integer = &H203
         Private Const WM_RBUTTONUP As Integer = &H205
-        Private Const WM_RBUTTONCLK As Integer = &H204
+        Private Const WM_RBUTTONDOWN As Integer = &H204
         Private Const LVM_FIRST As Integer = &H1000
         Private Const LVM_SETGROUPINFO As Integer = LVM_FIRST + 147
         Private Const LVM_GETGROUPINFO As Integer = LVM_FIRST + 149
@@ -197,13 +197,13 @@ Namespace Controls.Internal
         End Sub
 
         ''' <summary>
-        ''' For the message in WM_LBUTTONCLK the default window procedure runs first, and then
+        ''' For the message in WM_LBUTTONUP the default window procedure runs first, and then
         ''' normal processing runs too, because the second test also passes. The message in
         ''' WM_LBUTTONDBLCLK never reaches MyBase.WndProc. HandleDoubleClickAction takes its place,
         ''' so the inherited double-click handling does not run for it.
         ''' </summary>
         Protected Overrides Sub WndProc(ByRef m As Message)
-            If m.Msg = WM_LBUTTONCLK Then
+            If m.Msg = WM_LBUTTONUP Then
                 MyBase.DefWndProc(m) ' Stops or at least greatly reduces flicker.
             End If
 
