@@ -61,13 +61,13 @@ Public Class User
     ''' Returns Error when the shell call fails or reports a state outside the mapped values.
     ''' </summary>
     Public Shared Function UserNotificationState() As UserNotificationStates
-        Dim stateInt As UnsafeNativeMethods.QUERY_USER_NOTIFICATION_STATE
-        ' SHQueryUserNotificationState returns an HRESULT, and stateInt is only meaningful
+        Dim notificationState As UnsafeNativeMethods.QUERY_USER_NOTIFICATION_STATE
+        ' SHQueryUserNotificationState returns an HRESULT, and notificationState is only meaningful
         ' when it is 0 (S_OK).
-        If UnsafeNativeMethods.SHQueryUserNotificationState(stateInt) = 0 Then
+        If UnsafeNativeMethods.SHQueryUserNotificationState(notificationState) = 0 Then
             ' Mapping member by member, rather than casting, sends any native value outside 1
             ' to 7 to Error instead of producing an undefined enum value.
-            Select Case stateInt
+            Select Case notificationState
                 Case UnsafeNativeMethods.QUERY_USER_NOTIFICATION_STATE.QUNS_ACCEPTS_NOTIFICATIONS
                     Return UserNotificationStates.AcceptsNotifications
                 Case UnsafeNativeMethods.QUERY_USER_NOTIFICATION_STATE.QUNS_APP
