@@ -170,8 +170,8 @@ Public Class AboutMetroForm
     ''' browser. If that fails, the URL is shown so it can be typed in by hand.
     ''' </summary>
     Private Sub lnkLink_Click(sender As Object, e As EventArgs) Handles lnkLinks1.Click, lnkLinks2.Click, lnkLinks3.Click, lnkLinks4.Click, lnkLinks5.Click, lnkLinks6.Click
-        Dim linkLink As LinkLabel = CType(sender, LinkLabel)
-        Dim url As String = CStr(linkLink.Tag)
+        Dim clickedLink As LinkLabel = CType(sender, LinkLabel)
+        Dim url As String = CStr(clickedLink.Tag)
         If Not url.IsEmpty Then
             Try
                 Process.Start(url)
@@ -183,17 +183,17 @@ Public Class AboutMetroForm
     End Sub
 
     Private Sub PopulateLinks()
-        Dim ReactedCheck As Boolean
+        Dim anyLinkShown As Boolean
         ' Links go to labels by position, so the first six list entries are the only ones shown. A
         ' missing index passes Nothing, which blanks and hides that label.
-        If SetLink(lnkLinks1, If(appProxy.Links.Count >= 1, appProxy.Links(0), Nothing)) Then ReactedCheck = True
-        If SetLink(lnkLinks2, If(appProxy.Links.Count >= 2, appProxy.Links(1), Nothing)) Then ReactedCheck = True
-        If SetLink(lnkLinks3, If(appProxy.Links.Count >= 3, appProxy.Links(2), Nothing)) Then ReactedCheck = True
-        If SetLink(lnkLinks4, If(appProxy.Links.Count >= 4, appProxy.Links(3), Nothing)) Then ReactedCheck = True
-        If SetLink(lnkLinks5, If(appProxy.Links.Count >= 5, appProxy.Links(4), Nothing)) Then ReactedCheck = True
-        If SetLink(lnkLinks6, If(appProxy.Links.Count >= 6, appProxy.Links(5), Nothing)) Then ReactedCheck = True
+        If SetLink(lnkLinks1, If(appProxy.Links.Count >= 1, appProxy.Links(0), Nothing)) Then anyLinkShown = True
+        If SetLink(lnkLinks2, If(appProxy.Links.Count >= 2, appProxy.Links(1), Nothing)) Then anyLinkShown = True
+        If SetLink(lnkLinks3, If(appProxy.Links.Count >= 3, appProxy.Links(2), Nothing)) Then anyLinkShown = True
+        If SetLink(lnkLinks4, If(appProxy.Links.Count >= 4, appProxy.Links(3), Nothing)) Then anyLinkShown = True
+        If SetLink(lnkLinks5, If(appProxy.Links.Count >= 5, appProxy.Links(4), Nothing)) Then anyLinkShown = True
+        If SetLink(lnkLinks6, If(appProxy.Links.Count >= 6, appProxy.Links(5), Nothing)) Then anyLinkShown = True
         ' The "Links" caption shows only if at least one link label ended up visible.
-        labLinks.Visible = ReactedCheck
+        labLinks.Visible = anyLinkShown
     End Sub
 
     ''' <summary>
