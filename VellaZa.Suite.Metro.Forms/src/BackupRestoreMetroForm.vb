@@ -303,11 +303,11 @@ Public Class BackupRestoreMetroForm
     End Sub
 
     Private Sub DoPerformBackup()
-        Dim r = archiver.Compress()
-        If r.Successful Then
+        Dim archiveResult = archiver.Compress()
+        If archiveResult.Successful Then
             MessageBox.Show("The backup has successfully been created.", "Backup Successful", MessageBoxButtons.OK, MessageBoxIcon.Information)
         Else
-            MessageBox.Show(String.Format("The backup has failed: {0}", r.Message), "Backup Failed", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            MessageBox.Show(String.Format("The backup has failed: {0}", archiveResult.Message), "Backup Failed", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End If
 
         SetProcessingState(False)
