@@ -49,14 +49,14 @@ Namespace AppFramework
             ''' </summary>
             Protected Friend Sub Setup()
 
-                Dim dirs As IO.Directory.FileItems = IO.Directory.GetFiles(_parent.Locations.Path.Languages, IO.Directory.SearchOptions.JsonOptions)
-                If Not dirs.Items.Count = 0 Then
-                    For Each i As IO.Directory.FileItems.FileItem In dirs.Items
-                        Dim k As Language = Language.Load(i)
+                Dim languageFiles As IO.Directory.FileItems = IO.Directory.GetFiles(_parent.Locations.Path.Languages, IO.Directory.SearchOptions.JsonOptions)
+                If Not languageFiles.Items.Count = 0 Then
+                    For Each i As IO.Directory.FileItems.FileItem In languageFiles.Items
+                        Dim loadedLanguage As Language = Language.Load(i)
                         ' Files for which Load returns Nothing are skipped, so List never holds
                         ' Nothing.
-                        If k IsNot Nothing Then
-                            _list.Add(k)
+                        If loadedLanguage IsNot Nothing Then
+                            _list.Add(loadedLanguage)
                         End If
                     Next i
                 End If
