@@ -88,7 +88,7 @@ Namespace AppFramework
         Public Shared Function Load(ByVal fileName As String) As Collections.ObjectModel.Collection(Of Entry)
             If Not Utility.File.Exists(fileName) Then Return Nothing
 
-            Dim r As New Collections.ObjectModel.Collection(Of Entry)
+            Dim collection As New Collections.ObjectModel.Collection(Of Entry)
 
             Try
                 Using tr As TextReader = IO.File.OpenText(fileName)
@@ -111,7 +111,7 @@ Namespace AppFramework
                                 If [Enum].TryParse(Of Levels)(fragments(2), level) Then
                                     ' The field order is time, category, level, text, which
                                     ' matches what Save writes.
-                                    r.Add(New Entry(fragments(3), level, fragments(1)) With {
+                                    collection.Add(New Entry(fragments(3), level, fragments(1)) With {
                                         .Time = time
                                     })
                                 End If
@@ -125,7 +125,7 @@ Namespace AppFramework
                 Return Nothing
             End Try
 
-            Return r
+            Return collection
         End Function
 
         Public Function Save(ByVal fileName As String) As Boolean
