@@ -65,8 +65,8 @@ Namespace ExtensionMethods
                                     ' Separators and other non-menu entries of a nested submenu
                                     ' are skipped by the type test.
                                     If TypeOf subMenuItem Is ToolStripMenuItem Then
-                                        Dim item2 = DirectCast(subMenuItem, ToolStripMenuItem)
-                                        item2.Image = Utility.Image.SetBrightness(item2.Image, contrast, brightness)
+                                        Dim nestedMenuItem = DirectCast(subMenuItem, ToolStripMenuItem)
+                                        nestedMenuItem.Image = Utility.Image.SetBrightness(nestedMenuItem.Image, contrast, brightness)
                                     End If
                                 Next
 
