@@ -42,13 +42,13 @@ Public Class Logging
     Private Sub lvwLog_DoubleClick(sender As Object, e As System.Windows.Forms.MouseEventArgs) Handles lvwLog.DoubleClick
         If Not Me.lvwLog.SelectedItems.Count = 0 Then
             ' Every list item's Tag must hold an Entry, or this cast throws.
-            Dim obj As Entry = DirectCast(Me.lvwLog.SelectedItems(0).Tag, Entry)
+            Dim logEntry As Entry = DirectCast(Me.lvwLog.SelectedItems(0).Tag, Entry)
 
-            If Not obj.Text.IsEmpty Then
+            If Not logEntry.Text.IsEmpty Then
                 Dim icon As System.Windows.Forms.MessageBoxIcon = System.Windows.Forms.MessageBoxIcon.Information
 
                 ' Any level other than Warning or Fatal shows the Information icon.
-                Select Case obj.Level
+                Select Case logEntry.Level
                     Case Levels.Warning
                         icon = System.Windows.Forms.MessageBoxIcon.Warning
 
@@ -56,7 +56,7 @@ Public Class Logging
                         icon = System.Windows.Forms.MessageBoxIcon.Error
                 End Select
 
-                Me.app.Message(obj.Text, Nothing, Windows.Forms.MessageBoxButtons.OK, icon, "\t\")
+                Me.app.Message(logEntry.Text, Nothing, Windows.Forms.MessageBoxButtons.OK, icon, "\t\")
             End If
         End If
     End Sub
