@@ -175,9 +175,8 @@ Namespace AppFramework.Settings
     Public Function OpenAutoForms() As List(Of String)
 
       Dim ret As New List(Of String)
-      Dim l = _parent.Settings.System.Properties.GetList
 
-      For Each kv In l
+      For Each kv In _parent.Settings.System.Properties.GetList
         If kv.Key.ContainsField(".", "IsOpen", 1, StringSplitOptions.RemoveEmptyEntries) Then
           Dim parts = kv.Key.Split("."c)
           ret.Add(parts(0))

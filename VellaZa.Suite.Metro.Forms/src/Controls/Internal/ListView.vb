@@ -1789,9 +1789,7 @@ Namespace Controls.Internal
             ' bounds.
             If Items.Count = 0 Then Throw New InvalidOperationException("ListView needs to have at least one item within its Items collection.")
 
-            Dim height As Integer = GetItemRect(0, ItemBoundsPortion.Entire).Height
-
-            Return height
+            Return GetItemRect(0, ItemBoundsPortion.Entire).Height
         End Function
 
 #Region " OS Detection "
