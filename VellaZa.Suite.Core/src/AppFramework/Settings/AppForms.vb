@@ -387,9 +387,9 @@ Namespace AppFramework.Settings
       Dim form As Windows.Forms.Form = DirectCast(sender, Windows.Forms.Form)
       If _registered.ContainsKey(form) Then
         If _registered(form).HasFlag(RegisterFormOptions.OpenState) Then
-          ' CloseReason zero is None. Application exit, Windows shutdown and owner closing keep
+          ' Application exit, Windows shutdown and owner closing keep
           ' the marker so the form reopens.
-          If e.CloseReason = 0 OrElse e.CloseReason = System.Windows.Forms.CloseReason.UserClosing Then
+          If e.CloseReason = System.Windows.Forms.CloseReason.None OrElse e.CloseReason = System.Windows.Forms.CloseReason.UserClosing Then
             Parent.Settings.System.Properties.Remove($"{form.Name}.IsOpen")
           End If
         End If

@@ -24,7 +24,7 @@ Namespace AppFramework.Settings
     ''' <summary>
     ''' Starts at zero. Only the JSON load and save paths pass it on.
     ''' </summary>
-    Private _SerializerOptions As File.Serializer.SerializerOptions = CType(0, File.Serializer.SerializerOptions)
+    Private _SerializerOptions As File.Serializer.SerializerOptions = File.Serializer.SerializerOptions.None
 
 #End Region
 

@@ -1543,9 +1543,8 @@ Namespace Controls.Internal
             ' When the ID cannot be read, the group's position in Groups is sent as the ID.
             info.iGroupId = If(groupID.HasValue, groupID.Value, index)
             info.mask = ListViewGroupMask.State
-            ' A stateMask of 1 is the Collapsed bit of ListViewGroupState, so only that bit is
-            ' requested.
-            info.stateMask = 1
+            ' Only the Collapsed bit of ListViewGroupState is requested.
+            info.stateMask = ListViewGroupState.Collapsed
 
             ' A result of -1 is treated as failure, and Normal is returned instead.
             If SendMessage(group.ListView.Handle,
