@@ -32,13 +32,13 @@ Public Class MetroTabControl
     End Sub
 
     Private Sub DrawTab(index As Integer, g As Graphics)
-        Dim p = TabPages(index)
-        Dim r = GetTabRect(index)
+        Dim tab = TabPages(index)
+        Dim tabSpace = GetTabRect(index)
 
         If SelectedIndex = index Then
-            TextRenderer.DrawText(g, p.Text, MetroBackend.ActiveTheme.Fonts.Caption, r, MetroBackend.ActiveTheme.Colors.ControlText, BackColor)
+            TextRenderer.DrawText(g, tab.Text, MetroBackend.ActiveTheme.Fonts.Caption, tabSpace, MetroBackend.ActiveTheme.Colors.ControlText, BackColor)
         Else
-            TextRenderer.DrawText(g, p.Text, MetroBackend.ActiveTheme.Fonts.Caption, r, MetroBackend.ActiveTheme.Colors.Accent, BackColor)
+            TextRenderer.DrawText(g, tab.Text, MetroBackend.ActiveTheme.Fonts.Caption, tabSpace, MetroBackend.ActiveTheme.Colors.Accent, BackColor)
         End If
 
     End Sub
