@@ -132,13 +132,13 @@ Partial Public Class Button
 
             ' Four pixels of left and top margin. With a 16 pixel image, the title starts at x = 4
             ' + 16 + 4 - 1 = 23.
-            Dim radicWidth As Integer = 4
-            Dim radicHeight As Integer = 4
+            Dim contentLeft As Integer = 4
+            Dim contentTop As Integer = 4
 
 
             If _imageToDraw IsNot Nothing Then
-                e.Graphics.DrawImage(_imageToDraw, radicWidth, Me.Height \ 2 - _imageToDraw.Height \ 2, _imageToDraw.Width, _imageToDraw.Height)
-                radicWidth += _imageToDraw.Width + 4
+                e.Graphics.DrawImage(_imageToDraw, contentLeft, Me.Height \ 2 - _imageToDraw.Height \ 2, _imageToDraw.Width, _imageToDraw.Height)
+                contentLeft += _imageToDraw.Width + 4
             End If
 
 
@@ -150,12 +150,12 @@ Partial Public Class Button
                 TextRenderer.DrawText(e.Graphics,
                                 _text,
                                 _fontBold,
-                                New Point(radicWidth - 1, radicHeight),
+                                New Point(contentLeft - 1, contentTop),
                                 If(Me.Enabled,
                                    _fontColor,
                                    SystemColors.ControlDark))
 
-                radicHeight += h.Height + 2
+                contentTop += h.Height + 2
 
             End If
 
@@ -167,10 +167,10 @@ Partial Public Class Button
                 TextRenderer.DrawText(e.Graphics,
                                      _textBody.Replace("|", vbCrLf),
                                      _font,
-                                     New Rectangle(radicWidth,
-                                                   radicHeight - 2,
-                                                   Width - radicWidth,
-                                                   Height - radicHeight),
+                                     New Rectangle(contentLeft,
+                                                   contentTop - 2,
+                                                   Width - contentLeft,
+                                                   Height - contentTop),
                                      If(Me.Enabled,
                                         _fontBodyColor,
                                         SystemColors.ControlDark),

@@ -407,8 +407,8 @@ Public Class ComboBoxEx
         ' Calls from another thread are re-run on the UI thread with Invoke, which blocks until it
         ' returns.
         If MyBase.InvokeRequired Then
-            Dim ssd As SelectItemByKeyDelegate = New SelectItemByKeyDelegate(AddressOf Me.SelectItemByKey)
-            Return CBool(MyBase.Invoke(ssd, New Object() {key, selectIndexIfNotFound}))
+            Dim d As New SelectItemByKeyDelegate(AddressOf Me.SelectItemByKey)
+            Return CBool(MyBase.Invoke(d, New Object() {key, selectIndexIfNotFound}))
         End If
         key = key.ToUpperInvariant()
         Dim item As ComboBoxExBaseItem

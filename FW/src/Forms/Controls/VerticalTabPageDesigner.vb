@@ -34,12 +34,12 @@ Public Class VerticalTabPageDesigner
 
         Dim tabPage As VerticalTabPage = TryCast(Control, VerticalTabPage)
 
-        Dim [of] As IDesignerHost = DirectCast(GetService(GetType(IDesignerHost)), IDesignerHost)
+        Dim iDesignerHost As IDesignerHost = DirectCast(GetService(GetType(IDesignerHost)), IDesignerHost)
 
         Dim cs = DirectCast(GetService(GetType(IComponentChangeService)), IComponentChangeService)
 
         ' One transaction wraps every step below, so a single undo restores the page.
-        Dim tx As DesignerTransaction = [of].CreateTransaction("Remove Tab Page")
+        Dim tx As DesignerTransaction = iDesignerHost.CreateTransaction("Remove Tab Page")
 
         If TypeOf tabPage.Parent Is VerticalTabControl Then
 
@@ -58,7 +58,7 @@ Public Class VerticalTabPageDesigner
 
                 ' Destroying the page only after the parent's change is reported removes it from
                 ' the designer host as well as from the form.
-                [of].DestroyComponent(tabPage)
+                iDesignerHost.DestroyComponent(tabPage)
             End If
         Else
             cs.OnComponentChanging((tabPage), Nothing)

@@ -191,8 +191,8 @@ Namespace Forms.Controls.Metro
             Set(ByVal value As AccentedColor)
                 ' The old theme and colour are captured before they are overwritten so the event
                 ' can report both.
-                Dim old As AccentedColor = _backTheme
-                Dim oldtc As Color = _backThemeColor
+                Dim oldTheme As AccentedColor = _backTheme
+                Dim oldColor As Color = _backThemeColor
                 _backTheme = value
                 ' The colour is resolved from the current BackColor and ForeColor, so it has to be
                 ' resolved again whenever those change.
@@ -202,7 +202,7 @@ Namespace Forms.Controls.Metro
                 Invalidate()
                 ' The event is raised on every assignment, even when the value is unchanged.
                 ' BackColorChanged relies on this to refresh the colour.
-                RaiseEvent BackThemeChanged(Me, New MetroBaseControl.ThemeColorChangedEventArgs(old, _backTheme, oldtc, _backThemeColor))
+                RaiseEvent BackThemeChanged(Me, New MetroBaseControl.ThemeColorChangedEventArgs(oldTheme, _backTheme, oldColor, _backThemeColor))
             End Set
         End Property
 

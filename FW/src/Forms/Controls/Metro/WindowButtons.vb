@@ -122,9 +122,9 @@ Partial Public Class WindowButtons
             Exit Sub
         End If
         Dim needsRedraw As Boolean
-        Dim _tt As String = Nothing
+        Dim toolTipText As String = Nothing
         ' The tooltip text is only captured when a button newly enters hover. If a redraw is
-        ' caused only by leaving buttons, _tt stays Nothing and the tooltip text is cleared.
+        ' caused only by leaving buttons, toolTipText stays Nothing and the tooltip text is cleared.
         For Each b As Button In _buttons
             ' A button handler can dispose this control partway through the loop; CloseButton
             ' closing the form is one case. Iteration stops as soon as that happens.
@@ -136,7 +136,7 @@ Partial Public Class WindowButtons
                     If b.Enabled Then
                         If b._state <> ButtonStates.Hover Then
                             b._state = ButtonStates.Hover
-                            _tt = b.ToolTip
+                            toolTipText = b.ToolTip
                             needsRedraw = True
                         End If
                         ' Forwarded on every move inside an enabled button, not only when the
@@ -153,7 +153,7 @@ Partial Public Class WindowButtons
             End If
         Next
         If needsRedraw Then
-            Me.ToolTip.SetToolTip(Me, _tt)
+            Me.ToolTip.SetToolTip(Me, toolTipText)
             RecalculateButtons(True)
         End If
     End Sub
