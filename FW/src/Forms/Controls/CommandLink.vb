@@ -72,7 +72,7 @@ Namespace Forms.Controls
 				If Not OperatingSystem.IsWindowsVistaOrAbove Then Return MyBase.CreateParams
 
 				Dim createParamsReference As CreateParams = MyBase.CreateParams
-				createParamsReference.Style = CInt(createParamsReference.Style Or CommandLinkButtonStyle.BS_COMMANDLINK)
+				createParamsReference.Style = createParamsReference.Style Or CommandLinkButtonStyle.BS_COMMANDLINK
 				Return createParamsReference
 			End Get
 		End Property

@@ -458,7 +458,7 @@ Public Class ItemMap
     <ComponentModel.DefaultValue(GetType(System.Drawing.Size), "16,16")>
     Public Property GridItemSize() As System.Drawing.Size
         Get
-            Return CType(_gridItemSize, System.Drawing.Size)
+            Return _gridItemSize
         End Get
         Set(value As System.Drawing.Size)
             ' Cached cell bitmaps keep their old size here; drawing stretches them into the new

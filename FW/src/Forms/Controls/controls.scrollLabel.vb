@@ -294,7 +294,7 @@ Public Class ScrollLabel
 
             ElseIf _scrollDirection = DirectionFlag.Horizontal Then
 
-                TextRenderer.DrawText(e.Graphics, textHorizontal, Me.Font, New Point(CInt(textPositionX), CInt(0)), Me.ForeColor)
+                TextRenderer.DrawText(e.Graphics, textHorizontal, Me.Font, New Point(textPositionX, 0), Me.ForeColor)
 
                 ' Left Fade Out Area:
                 e.Graphics.FillRectangle(brushFadeStart, 0, 0, textWidthFade, Me.Height)

@@ -79,7 +79,7 @@ Public Partial Class HotKeyTextBoxDropDownContainer
 
     ' A tick sets the Alt bit with Or. Clearing a box that showed the bit set flips it off with
     ' Xor, so Alt Or Control becomes Control.
-    parentHotKeyTextBox.HotKeyModifiers = CType(If(chkModifier_Alt.Checked, parentHotKeyTextBox.HotKeyModifiers Or HotKey.KeyModifiers.Alt, parentHotKeyTextBox.HotKeyModifiers Xor HotKey.KeyModifiers.Alt), HotKey.KeyModifiers)
+    parentHotKeyTextBox.HotKeyModifiers = If(chkModifier_Alt.Checked, parentHotKeyTextBox.HotKeyModifiers Or HotKey.KeyModifiers.Alt, parentHotKeyTextBox.HotKeyModifiers Xor HotKey.KeyModifiers.Alt)
   End Sub
 
   Private Sub chkModifier_Shift_CheckedChanged(sender As Object, e As EventArgs) Handles chkModifier_Shift.CheckedChanged
@@ -88,7 +88,7 @@ Public Partial Class HotKeyTextBoxDropDownContainer
 
     If parentHotKeyTextBox Is Nothing Then Return
 
-    parentHotKeyTextBox.HotKeyModifiers = CType(If(chkModifier_Shift.Checked, parentHotKeyTextBox.HotKeyModifiers Or HotKey.KeyModifiers.Shift, parentHotKeyTextBox.HotKeyModifiers Xor HotKey.KeyModifiers.Shift), HotKey.KeyModifiers)
+    parentHotKeyTextBox.HotKeyModifiers = If(chkModifier_Shift.Checked, parentHotKeyTextBox.HotKeyModifiers Or HotKey.KeyModifiers.Shift, parentHotKeyTextBox.HotKeyModifiers Xor HotKey.KeyModifiers.Shift)
   End Sub
 
   Private Sub chkModifier_Control_CheckedChanged(sender As Object, e As EventArgs) Handles chkModifier_Control.CheckedChanged
@@ -97,7 +97,7 @@ Public Partial Class HotKeyTextBoxDropDownContainer
 
     If parentHotKeyTextBox Is Nothing Then Return
 
-    parentHotKeyTextBox.HotKeyModifiers = CType(If(chkModifier_Control.Checked, parentHotKeyTextBox.HotKeyModifiers Or HotKey.KeyModifiers.Control, parentHotKeyTextBox.HotKeyModifiers Xor HotKey.KeyModifiers.Control), HotKey.KeyModifiers)
+    parentHotKeyTextBox.HotKeyModifiers = If(chkModifier_Control.Checked, parentHotKeyTextBox.HotKeyModifiers Or HotKey.KeyModifiers.Control, parentHotKeyTextBox.HotKeyModifiers Xor HotKey.KeyModifiers.Control)
   End Sub
 
   Private Sub chkModifier_Windows_CheckedChanged(sender As Object, e As EventArgs) Handles chkModifier_Windows.CheckedChanged
@@ -106,7 +106,7 @@ Public Partial Class HotKeyTextBoxDropDownContainer
 
     If parentHotKeyTextBox Is Nothing OrElse Not parentHotKeyTextBox.AllowWindowsKey Then Return
 
-    parentHotKeyTextBox.HotKeyModifiers = CType(If(chkModifier_Windows.Checked, parentHotKeyTextBox.HotKeyModifiers Or HotKey.KeyModifiers.Windows, parentHotKeyTextBox.HotKeyModifiers Xor HotKey.KeyModifiers.Windows), HotKey.KeyModifiers)
+    parentHotKeyTextBox.HotKeyModifiers = If(chkModifier_Windows.Checked, parentHotKeyTextBox.HotKeyModifiers Or HotKey.KeyModifiers.Windows, parentHotKeyTextBox.HotKeyModifiers Xor HotKey.KeyModifiers.Windows)
   End Sub
 
   Private Sub cboKeys_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cboKeys.SelectedIndexChanged
