@@ -270,8 +270,7 @@ Namespace Forms.Controls
                 Return DialogResult.None
 
             Else
-                Dim dr As DialogResult = popupForm.ShowDialog(parentForm)
-                Return dr
+                Return popupForm.ShowDialog(parentForm)
             End If
 
         End Function
