@@ -205,20 +205,20 @@ Partial Public Class MetroForm
 
       ' Keeping WS_MINIMIZEBOX and WS_MAXIMIZEBOX lets the shell minimise and maximise the window
       ' even though it has no caption.
-      Dim addStyle As Integer = If(MinimizeBox, &H20000, 0) Or        'WS_MINIMIZEBOX
-                                If(MaximizeBox, &H10000, 0)           'WS_MAXIMIZEBOX
+      Dim addStyle As Integer = If(MinimizeBox, FW.Win32.Constants.WindowStyles.WS_MINIMIZEBOX, 0) Or
+                                If(MaximizeBox, FW.Win32.Constants.WindowStyles.WS_MAXIMIZEBOX, 0)
 
       cp.Style = cp.Style Or addStyle
 
       ' WS_SIZEBOX and WS_CAPTION are removed so Windows draws no frame or title bar. Resizing
       ' comes from the WindowSizer controls instead.
-      cp.Style = cp.Style And Not &H40000          'WS_SIZEBOX
-      cp.Style = cp.Style And Not &HC00000         'WS_CAPTION
+      cp.Style = cp.Style And Not FW.Win32.Constants.WindowStyles.WS_THICKFRAME          'WS_SIZEBOX
+      cp.Style = cp.Style And Not FW.Win32.Constants.WindowStyles.WS_CAPTION
 
       ' The base CreateParams may already carry these bits, so they are cleared whenever the
       ' property is off. The final style always matches MinimizeBox and MaximizeBox.
-      If Not MaximizeBox Then cp.Style = cp.Style And Not &H10000
-      If Not MinimizeBox Then cp.Style = cp.Style And Not &H20000
+      If Not MaximizeBox Then cp.Style = cp.Style And Not FW.Win32.Constants.WindowStyles.WS_MAXIMIZEBOX
+      If Not MinimizeBox Then cp.Style = cp.Style And Not FW.Win32.Constants.WindowStyles.WS_MINIMIZEBOX
 
       ' Without CS_DBLCLKS the window gets no double-click messages, and the double-click maximise
       ' toggle would never fire.
@@ -287,7 +287,7 @@ Partial Public Class MetroForm
           MyBase.WndProc(m)
           createParamsHack = False
           Return
-        Case &H112    'WM_SYSCOMMAND
+        Case FW.Win32.Constants.WinMessages.WM_SYSCOMMAND
           ' WParam is pointer-sized, so on 64-bit it is read as Int64 before narrowing. The low
           ' four bits of an SC_* command are used by Windows itself, so each test masks with
           ' &HFFF0 before comparing.

@@ -43,7 +43,7 @@ Public Class ClipboardMonitor
         Protected Overrides Sub WndProc(ByRef m As Message)
             ' 0x31D is WM_CLIPBOARDUPDATE, which Windows sends after AddClipboardFormatListener
             ' registers the form. It is handled here and not passed to the base procedure.
-            If m.Msg = &H31D Then
+            If m.Msg = FW.Win32.Constants.WinMessages.WM_CLIPBOARDUPDATE Then
                 parentMonitor.RaiseEvent_ClipboardChanged(Me, New ClipboardChangedEventArgs)
             Else
                 MyBase.WndProc(m)

@@ -577,8 +577,7 @@ Public Class ComboBoxEx
     End Sub
 
     Private Sub ComboBoxEx_EnabledChanged(sender As Object, e As EventArgs) Handles Me.EnabledChanged
-        ' Uses the ComboBoxState values 1 (Normal) and 4 (Disabled).
-        Me._controlState = CType(If(Me.Enabled, 1, 4), ComboBoxState)
+        Me._controlState = If(Me.Enabled, ComboBoxState.Normal, ComboBoxState.Disabled)
         Me.Invalidate()
     End Sub
 

@@ -41,7 +41,7 @@ Partial Public Class TextBoxEx
             _cueBanner = value
             If Not DesignMode AndAlso cueBannerEnabled Then
                 FW.Win32.User32.UnsafeNativeMethods.Message.SendMessage(Handle,
-                                    &H1501UI,
+                                    FW.Win32.User32.WindowMessages.EM_SETCUEBANNER,
                                     IntPtr.Zero,
                                     _cueBanner)
             End If
@@ -64,7 +64,7 @@ Partial Public Class TextBoxEx
         If (Not DesignMode) AndAlso _cueBanner.IsNotEmpty Then
             If OperatingSystem.IsWindowsXpOrAbove Then
                 FW.Win32.User32.UnsafeNativeMethods.Message.SendMessage(Handle,
-                                    &H1501UI,
+                                    FW.Win32.User32.WindowMessages.EM_SETCUEBANNER,
                                     IntPtr.Zero,
                                     _cueBanner)
                 cueBannerEnabled = True
