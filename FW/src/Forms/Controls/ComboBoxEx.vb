@@ -486,7 +486,7 @@ Public Class ComboBoxEx
         If (Me.Items.Count = 0) Then
             Return 0
         End If
-        Dim num As Integer
+        Dim removedCount As Integer
         ' Walks backwards so that RemoveAt does not shift items not yet visited. With matches at 1
         ' and 3, index 3 goes first, then 1, and 2 is returned.
         For index As Integer = (Me.Items.Count - 1) To 0 Step -1
@@ -494,10 +494,10 @@ Public Class ComboBoxEx
             ' Separators carry Data too and can be removed here.
             If Me.Items(index).Data IsNot Nothing AndAlso Me.Items(index).Data.Equals(data) Then
                 Me.Items.RemoveAt(index)
-                num += 1
+                removedCount += 1
             End If
         Next
-        Return num
+        Return removedCount
     End Function
 
     ''' <summary>

@@ -199,29 +199,29 @@ Partial Public Class ProcessesContainer
     ''' </summary>
     Private Overloads Function FormatInteger(ByVal value As Long) As String
 
-        Dim result As String = " bytes"
+        Dim unit As String = " bytes"
 
         If value > 1024 Then
             value = value \ 1024
-            result = " KB"
+            unit = " KB"
         End If
 
         If value > 1024 Then
             value = value \ 1024
-            result = " MB"
+            unit = " MB"
         End If
 
         If value > 1024 Then
             value = value \ 1024
-            result = " GB"
+            unit = " GB"
         End If
 
         If value > 1024 Then
             value = value \ 1024
-            result = " TB"
+            unit = " TB"
         End If
 
-        Return String.Format("{0}{1}", value.ToString(), result)
+        Return String.Format("{0}{1}", value.ToString(), unit)
 
     End Function
 
