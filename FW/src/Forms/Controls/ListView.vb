@@ -1493,10 +1493,10 @@ Namespace Forms.Controls
 
             If InvokeRequired Then
 
-                Dim x As New SelectPreviousItemCallback(AddressOf SelectPreviousItem)
+                Dim d As New SelectPreviousItemCallback(AddressOf SelectPreviousItem)
                 ' From another thread, BeginInvoke only queues the call, so the selection has not
                 ' changed yet when this method returns.
-                BeginInvoke(x)
+                BeginInvoke(d)
 
             Else
 
@@ -1523,8 +1523,8 @@ Namespace Forms.Controls
 
             If InvokeRequired Then
 
-                Dim x As New SelectNextItemCallback(AddressOf SelectNextItem)
-                BeginInvoke(x)
+                Dim d As New SelectNextItemCallback(AddressOf SelectNextItem)
+                BeginInvoke(d)
 
             Else
 
