@@ -609,25 +609,25 @@ Namespace Forms
             rtbResult.AddLine("  Items that are were matched... ", SystemColors.GrayText)
             rtbResult.AddLine()
 
-            ' currentLine is a running character count, not a line number. currentColIdx counts
+            ' passedChars counts the characters of the lines passed. passedLineBreaks counts
             ' the line breaks passed. Every branch below must add the line's length to the first
             ' and one to the second, or highlights on later lines land in the wrong place.
-            Dim currentLine As Integer = 0
-            Dim currentColIdx As Integer = 0
+            Dim passedChars As Integer = 0
+            Dim passedLineBreaks As Integer = 0
             Dim matchCount As Integer = 0
-            Dim matchLine As Boolean
+            Dim scrolledToMatch As Boolean
 
             For Each line As String In testTextBox.Lines
 
                 ' Blank and "#" lines are never matched, but they still advance the offsets so
                 ' that highlights on later lines stay aligned.
                 If line.IsEmpty(True) Then
-                    currentLine += line.Length
-                    currentColIdx += 1
+                    passedChars += line.Length
+                    passedLineBreaks += 1
                 ElseIf line.StartsWith("#") Then
                     ' Line is commented; do not process
-                    currentLine += line.Length
-                    currentColIdx += 1
+                    passedChars += line.Length
+                    passedLineBreaks += 1
                 Else
                     ' Otherwise, process it.
 
@@ -649,8 +649,8 @@ Namespace Forms
 
                     If m.Success = False Then
 
-                        currentLine += line.Length
-                        currentColIdx += 1
+                        passedChars += line.Length
+                        passedLineBreaks += 1
 
                     Else
 
@@ -717,19 +717,19 @@ Namespace Forms
                         ' lines "a.mp3" and "b.mp3", a match at index 2 of the second line starts
                         ' at 5 + 1 + 2 = 8. This only holds while the RichTextBox stores each line
                         ' break as a single character.
-                        testTextBox.SelectionStart = currentLine + m.Index + currentColIdx
+                        testTextBox.SelectionStart = passedChars + m.Index + passedLineBreaks
                         testTextBox.SelectionLength = m.Length
                         testTextBox.SelectionBackColor = fileSieveSettings.Advanced.MatchBackColor
 
-                        currentLine += line.Length
-                        currentColIdx += 1
+                        passedChars += line.Length
+                        passedLineBreaks += 1
 
                         matchCount += 1
 
-                        ' matchLine starts False, so only the first match is scrolled into view.
-                        If False = matchLine Then
+                        ' scrolledToMatch starts False, so only the first match is scrolled into view.
+                        If False = scrolledToMatch Then
                             testTextBox.ScrollToCaret()
-                            matchLine = True
+                            scrolledToMatch = True
                         End If
 
                     End If
