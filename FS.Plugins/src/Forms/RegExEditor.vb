@@ -180,13 +180,13 @@ Namespace Forms
 
             ' Enumerate through all items in the menu, building new menu sections when necessary.
             ' ================================================================================================
-            For Each itemX As Object In ctxInsert_Regex.Items
+            For Each menuEntry As Object In ctxInsert_Regex.Items
 
-                If TypeOf (itemX) Is ToolStripSeparator Then
+                If TypeOf (menuEntry) Is ToolStripSeparator Then
                     ' Do nothing - skip items that are separators.
 
                 Else
-                    Dim item As ToolStripMenuItem = CType(itemX, ToolStripMenuItem)
+                    Dim item As ToolStripMenuItem = CType(menuEntry, ToolStripMenuItem)
 
                     If item.HasDropDownItems = False Then
 
@@ -267,14 +267,14 @@ Namespace Forms
 
             ' Unhook required events.
             ' ================================================================================================
-            For Each itemX As Object In ctxInsert_Regex.Items
+            For Each menuEntry As Object In ctxInsert_Regex.Items
 
-                If TypeOf (itemX) Is ToolStripSeparator Then
+                If TypeOf (menuEntry) Is ToolStripSeparator Then
                     ' Do nothing - skip items that are separators.
 
                 Else
 
-                    Dim item As ToolStripMenuItem = CType(itemX, ToolStripMenuItem)
+                    Dim item As ToolStripMenuItem = CType(menuEntry, ToolStripMenuItem)
 
                     If item.HasDropDownItems Then
                         UnhookContextMenuEvents(item)
@@ -412,11 +412,11 @@ Namespace Forms
 
         Private Sub ctxInsert_Regex_Presets_Item_Click(ByVal sender As Object, ByVal e As EventArgs)
 
-            Dim obj As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
+            Dim menuItem As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
 
-            If obj.Text IsNot Nothing Then
+            If menuItem.Text IsNot Nothing Then
 
-                Dim regexString As String = CType(obj.Tag, String)
+                Dim regexString As String = CType(menuItem.Tag, String)
 
                 If Not regexString.IsEmpty(True) Then rtbMatch_Regex.Text = regexString
 
@@ -427,12 +427,12 @@ Namespace Forms
 
         Private Sub ctxInsert_TestData_SourceItem_Click(ByVal sender As Object, ByVal e As EventArgs)
 
-            Dim obj As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
+            Dim menuItem As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
 
-            If obj IsNot Nothing Then
+            If menuItem IsNot Nothing Then
 
                 ' Tag holds the SourceItem assigned in PopulateTestSourceItems.
-                Dim sourceItem As SourceItem = CType(obj.Tag, SourceItem)
+                Dim sourceItem As SourceItem = CType(menuItem.Tag, SourceItem)
 
                 If sourceItem IsNot Nothing Then InsertSourceItemTestData(sourceItem)
 
