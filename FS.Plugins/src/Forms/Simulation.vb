@@ -267,15 +267,15 @@ Public Class Simulation
 		End If
 	End Sub
 	Private Sub ctxFiles_Opening(sender As Object, e As CancelEventArgs) Handles ctxFiles.Opening
-		Dim selectedACount = lvwFiles.SelectedIndices.Count > 0
+		Dim hasSelection = lvwFiles.SelectedIndices.Count > 0
 
-		ctxFiles_OpenFile.Enabled = selectedACount
-		ctxFiles_OpenFolder.Enabled = selectedACount
+		ctxFiles_OpenFile.Enabled = hasSelection
+		ctxFiles_OpenFolder.Enabled = hasSelection
 
-		ctxFiles_Copy_OldLocation.Enabled = selectedACount
-		ctxFiles_Copy_NewLocation.Enabled = selectedACount
+		ctxFiles_Copy_OldLocation.Enabled = hasSelection
+		ctxFiles_Copy_NewLocation.Enabled = hasSelection
 
-		ctxFiles_ExcludeFromProcessing.Enabled = selectedACount
+		ctxFiles_ExcludeFromProcessing.Enabled = hasSelection
 	End Sub
 	Private Async Sub ctxFiles_OpenFile_Click(sender As Object, e As EventArgs) Handles ctxFiles_OpenFile.Click
 		If lvwFiles.SelectedIndices.Count = 0 Then Exit Sub
@@ -672,11 +672,11 @@ Public Class Simulation
 	''' unsupported-type path in PreviewFile shows it explicitly.
 	''' </summary>
 	Private Sub SetPreviewLoadErrorStatus(Optional errorText As String = Nothing)
-		Dim errorVisible As Color = If(errorText Is Nothing, SystemColors.ActiveCaption, Color.Maroon)
+		Dim newForeColor As Color = If(errorText Is Nothing, SystemColors.ActiveCaption, Color.Maroon)
 		Dim newText As String = If(errorText, $"no preview{vbCrLf}available")
 
 		If labFilePreview_NotAvailable.Text <> newText Then labFilePreview_NotAvailable.Text = newText
-		If labFilePreview_NotAvailable.ForeColor.ToArgb <> errorVisible.ToArgb Then labFilePreview_NotAvailable.ForeColor = errorVisible
+		If labFilePreview_NotAvailable.ForeColor.ToArgb <> newForeColor.ToArgb Then labFilePreview_NotAvailable.ForeColor = newForeColor
 		labFilePreview_NotAvailable.Visible = errorText.IsNotEmpty
 	End Sub
 	''' <summary>
