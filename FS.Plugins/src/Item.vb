@@ -339,8 +339,8 @@ Public Class Item
 
 			If Me.Profile IsNot Nothing Then
 
-				Dim p As String = If(destinationPath.IsEmpty(True), _Profile.DestinationEncoded, destinationPath)
-				_DestinationPath = System.IO.Path.Combine(p, _path)
+				Dim destinationRoot As String = If(destinationPath.IsEmpty(True), _Profile.DestinationEncoded, destinationPath)
+				_DestinationPath = System.IO.Path.Combine(destinationRoot, _path)
 				_PathAndFileName = System.IO.Path.Combine(_path, _fileName)
 				_DestinationPathAndFileName = System.IO.Path.Combine(_DestinationPath, _fileName)
 				GetDestinationInfo()
@@ -358,12 +358,12 @@ Public Class Item
 
 			If _Exists Then
 				Try
-					Dim f As New System.IO.FileInfo(_DestinationPathAndFileName)
-					_FileSize = f.Length
-					_LastWriteTime = f.LastWriteTime
-					_LastAccessTime = f.LastAccessTime
+					Dim fileInfo As New System.IO.FileInfo(_DestinationPathAndFileName)
+					_FileSize = fileInfo.Length
+					_LastWriteTime = fileInfo.LastWriteTime
+					_LastAccessTime = fileInfo.LastAccessTime
 					' FileInfo has no separate modified time, so this mirrors LastWriteTime.
-					_LastModifiedTime = f.LastWriteTime
+					_LastModifiedTime = fileInfo.LastWriteTime
 				Catch ex As Exception
 				End Try
 

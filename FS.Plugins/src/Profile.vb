@@ -1362,8 +1362,8 @@ Public Class Profile
             For f As Integer = 1 To 1024
                 ' Colons are stripped from each component because a colon is not allowed inside a
                 ' Windows path segment.
-                Dim fx As String = If(path.IsNotEmpty, path.GetPathComponentFromStart(f, StringExtensions.PathComponentFallback.Empty, "").Replace(":", ""), "")
-                value = value.Replace(String.Format("%folder{0}%", f), fx)
+                Dim component As String = If(path.IsNotEmpty, path.GetPathComponentFromStart(f, StringExtensions.PathComponentFallback.Empty, "").Replace(":", ""), "")
+                value = value.Replace(String.Format("%folder{0}%", f), component)
 
                 ' We did a blind replace of folders. If none exist, we can exit early
                 If Not value.Contains("%folder") Then

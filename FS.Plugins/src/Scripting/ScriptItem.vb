@@ -63,9 +63,9 @@ Namespace Scripting
         Public Shared Function Load(ByVal fileName As String) As ScriptItem
             ' Returns Nothing when loading produces no Script, so callers must check the result.
             ' The path passed in becomes FileName.
-            Dim _result = FW.IO.File.Serializer.LoadJson(Of Script)(fileName, FW.IO.File.Serializer.SerializerOptions.None)
-            If _result Is Nothing Then Return Nothing
-            Return New ScriptItem(fileName, _result)
+            Dim loadedScript = FW.IO.File.Serializer.LoadJson(Of Script)(fileName, FW.IO.File.Serializer.SerializerOptions.None)
+            If loadedScript Is Nothing Then Return Nothing
+            Return New ScriptItem(fileName, loadedScript)
         End Function
 
 
