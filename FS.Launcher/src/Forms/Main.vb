@@ -287,9 +287,9 @@ Namespace Forms
 
             ' Edit and Remove need a selected source; Edit is also reached by double-clicking an
             ' item.
-            Dim about As Boolean = (Me.lvwSources.SelectedItems.Count > 0)
-            Me.cmdSources_Edit.Enabled = about
-            Me.cmdSources_Remove.Enabled = about
+            Dim hasSelection As Boolean = (Me.lvwSources.SelectedItems.Count > 0)
+            Me.cmdSources_Edit.Enabled = hasSelection
+            Me.cmdSources_Remove.Enabled = hasSelection
 
         End Sub
 
@@ -395,11 +395,11 @@ Namespace Forms
 
             Me.lvwSources.BeginUpdate()
             ' Walks backwards so removing an item does not shift the indexes still to be visited.
-            For lCt As Integer = (Me.lvwSources.Items.Count - 1) To 0 Step -1
+            For i As Integer = (Me.lvwSources.Items.Count - 1) To 0 Step -1
 
-                If Me.lvwSources.Items(lCt).Selected = True Then Me.lvwSources.Items(lCt).Remove()
+                If Me.lvwSources.Items(i).Selected = True Then Me.lvwSources.Items(i).Remove()
 
-            Next lCt
+            Next i
             Me.lvwSources.EndUpdate()
 
         End Sub
@@ -512,12 +512,12 @@ Namespace Forms
 
             ' Keys are compared case-insensitively; only SOURCES is acted on and other keys are
             ' ignored.
-            For Each p As KeyValuePair(Of String, String) In Startup.App.Parameters.List
-                Select Case p.Key.ToUpperInvariant
+            For Each parameter As KeyValuePair(Of String, String) In Startup.App.Parameters.List
+                Select Case parameter.Key.ToUpperInvariant
                     Case "SOURCES"
-                        If p.Value.IsEmpty(True) = False Then
+                        If parameter.Value.IsEmpty(True) = False Then
 
-                            Dim sources() As String = p.Value.Split(
+                            Dim sources() As String = parameter.Value.Split(
                                 FS.Plugins.Common.CommandLine.SourceDelimiters,
                                 StringSplitOptions.RemoveEmptyEntries)
                             If sources.IsEmpty = False Then
@@ -542,7 +542,7 @@ Namespace Forms
 
                         End If
                 End Select
-            Next p
+            Next parameter
 
         End Sub
 
