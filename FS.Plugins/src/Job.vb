@@ -122,11 +122,10 @@ Public Class Job
             ' changes are stored but not shown.
             If _ListViewItem IsNot Nothing Then
                 If _ListViewItem.ListView.IsAvailable Then
-                    Dim d As New SetListViewItemTextDelegate(AddressOf SetListViewItemText)
                     ' BeginInvoke marshals the update to the list's UI thread, so Status can
                     ' be set from a worker thread. It returns without waiting for the update
                     ' to run.
-                    _ListViewItem.ListView.BeginInvoke(d, New Object() {_ListViewItem, _status})
+                    _ListViewItem.ListView.BeginInvoke(New SetListViewItemTextDelegate(AddressOf SetListViewItemText), New Object() {_ListViewItem, _status})
                 End If
             End If
         End Set

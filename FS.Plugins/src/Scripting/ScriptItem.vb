@@ -78,9 +78,8 @@ Namespace Scripting
             ' A given file name replaces FileName for good, so later saves without an argument
             ' write to that new path.
             If fileName.IsNotEmpty Then Me.FileName = fileName
-            Dim _result = Me.Script.Save(Me.FileName)
             ' Only the success flag is returned, and the message in Item2 is dropped.
-            Return _result.Item1
+            Return Me.Script.Save(Me.FileName).Item1
         End Function
 
 
