@@ -645,11 +645,11 @@ Public Class Profile
 
         ' Zero is treated as the metadata comparison. For content comparison the algorithm name is
         ' upper-cased and a dash inserted, so a value named Sha256 reads "SHA-256".
-        If OverwriteOptions.ComparisonMethod = 0 Then
+        If OverwriteOptions.ComparisonMethod = ProfileClasses.OverwriteOptionsClass.ComparisonMethods.Metadata Then
             ' ============================================================ '
             ' Metadata
 
-            If OverwriteOptions.ComparisonMetadataFields = 0 Then
+            If OverwriteOptions.ComparisonMetadataFields = ProfileClasses.OverwriteOptionsClass.ComparisonFields.None Then
                 Return "- none -"
             End If
 
