@@ -109,7 +109,7 @@ Namespace Forms
                     Me.radProperties_CopyMode_Copy.Checked = False
                     Me.radProperties_CopyMode_Move.Checked = False
                     Me.radProperties_CopyMode_Delete.Checked = False
-                    FW.MetroBackend.ActiveTheme.AnimateToAccent(FW.MetroBackend.ActiveTheme.Colors.AccentSystem, 92)
+                    FW.MetroBackend.ActiveTheme.AnimateToAccent(FW.MetroBackend.ActiveTheme.Colors.AccentSystem, FW.Themes.BaseTheme.DEFAULT_ANIMATION_COLOR_STEPS)
                     Me.userFired = True
 
                 End If
@@ -263,7 +263,7 @@ Namespace Forms
                     accent = Color.Tomato
                 End If
 
-                FW.MetroBackend.ActiveTheme.AnimateToAccent(accent, 92)
+                FW.MetroBackend.ActiveTheme.AnimateToAccent(accent, FW.Themes.BaseTheme.DEFAULT_ANIMATION_COLOR_STEPS)
 
             End If
 
