@@ -183,8 +183,6 @@ Namespace Forms
 
         Private Sub ctxMenu_About_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ctxMenu_About.Click
 
-            Dim showConfig = Startup.App.Settings.About
-
             Startup.App.Forms.ShowAbout(Me)
 
         End Sub
