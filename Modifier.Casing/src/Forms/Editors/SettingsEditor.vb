@@ -161,25 +161,25 @@ Friend Class SettingsEditor
         userFired = False
 
         'cboPath
-        For Each old As FS.Plugins.Collections.NameIntegerPair In cboPath.Items
+        For Each pair As FS.Plugins.Collections.NameIntegerPair In cboPath.Items
             ' If no entry matches the stored value, the combo keeps whatever it had selected
             ' before.
-            If old.Value = CInt(pluginSettings.PathCase) Then
-                cboPath.SelectedItem = old
+            If pair.Value = CInt(pluginSettings.PathCase) Then
+                cboPath.SelectedItem = pair
                 Exit For
             End If
         Next
         'cboFilename
-        For Each old As FS.Plugins.Collections.NameIntegerPair In cboFilename.Items
-            If old.Value = CInt(pluginSettings.FilenameCase) Then
-                cboFilename.SelectedItem = old
+        For Each pair As FS.Plugins.Collections.NameIntegerPair In cboFilename.Items
+            If pair.Value = CInt(pluginSettings.FilenameCase) Then
+                cboFilename.SelectedItem = pair
                 Exit For
             End If
         Next
         'cboExtension
-        For Each old As FS.Plugins.Collections.NameIntegerPair In cboExtension.Items
-            If old.Value = CInt(pluginSettings.ExtensionCase) Then
-                cboExtension.SelectedItem = old
+        For Each pair As FS.Plugins.Collections.NameIntegerPair In cboExtension.Items
+            If pair.Value = CInt(pluginSettings.ExtensionCase) Then
+                cboExtension.SelectedItem = pair
                 Exit For
             End If
         Next
@@ -220,20 +220,20 @@ Friend Class SettingsEditor
 
         Dim ex1 As String = CStr(labExample1.Tag)
         Dim ex1Path = System.IO.Path.GetDirectoryName(ex1)
-        Dim test = Plugin.ProcessCasing(ex1Path, ex1, [set])
+        Dim ex1Cased = Plugin.ProcessCasing(ex1Path, ex1, [set])
         ' ProcessCasing returns the cased folder, name and extension. The dot is added back only
         ' for a non-empty extension, so "D:\Folder\Extensionless File" gets no trailing dot.
-        labExample1.Text = System.IO.Path.Combine(test.Item1, test.Item2 & If(Not test.Item3.IsEmpty(True), String.Format(".{0}", test.Item3), ""))
+        labExample1.Text = System.IO.Path.Combine(ex1Cased.Item1, ex1Cased.Item2 & If(Not ex1Cased.Item3.IsEmpty(True), String.Format(".{0}", ex1Cased.Item3), ""))
 
         Dim ex2 As String = CStr(labExample2.Tag)
         Dim ex2Path = System.IO.Path.GetDirectoryName(ex2)
-        Dim test2 = Plugin.ProcessCasing(ex2Path, ex2, [set])
-        labExample2.Text = System.IO.Path.Combine(test2.Item1, test2.Item2 & If(Not test2.Item3.IsEmpty(True), String.Format(".{0}", test2.Item3), ""))
+        Dim ex2Cased = Plugin.ProcessCasing(ex2Path, ex2, [set])
+        labExample2.Text = System.IO.Path.Combine(ex2Cased.Item1, ex2Cased.Item2 & If(Not ex2Cased.Item3.IsEmpty(True), String.Format(".{0}", ex2Cased.Item3), ""))
 
         Dim ex3 As String = CStr(labExample3.Tag)
         Dim ex3Path = System.IO.Path.GetDirectoryName(ex3)
-        Dim test3 = Plugin.ProcessCasing(ex3Path, ex3, [set])
-        labExample3.Text = System.IO.Path.Combine(test3.Item1, test3.Item2 & If(Not test3.Item3.IsEmpty(True), String.Format(".{0}", test3.Item3), ""))
+        Dim ex3Cased = Plugin.ProcessCasing(ex3Path, ex3, [set])
+        labExample3.Text = System.IO.Path.Combine(ex3Cased.Item1, ex3Cased.Item2 & If(Not ex3Cased.Item3.IsEmpty(True), String.Format(".{0}", ex3Cased.Item3), ""))
     End Sub
 
 #End Region
