@@ -181,9 +181,9 @@ Public Class Plugin
 
     Friend Shared Function ApplyForceCasing(path As String, settings As Settings) As String
 
-        ' Zero is LowerUpper; any other value runs the upper list first. The second list sees the
-        ' text as the first left it, so order matters for words in both lists.
-        If settings.ForceOrder = 0 Then
+        ' LowerUpper runs the lower list first; any other value runs the upper list first. The
+        ' second list sees the text as the first left it, so order matters for words in both lists.
+        If settings.ForceOrder = Modifier.Casing.Settings.ForceOrders.LowerUpper Then
 
             path = ApplyForceLowercase(path, settings.ForceLowerCase)
             path = ApplyForceUppercase(path, settings.ForceUpperCase)

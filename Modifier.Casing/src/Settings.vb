@@ -23,8 +23,8 @@ Public Class Settings
     Public Property ExtensionCase As Casings = Casings.NoChange
 
     ''' <summary>
-    ''' ApplyForceCasing compares this against 0 for LowerUpper, so that member must keep the value
-    ''' 0.
+    ''' ApplyForceCasing runs the lower list first for LowerUpper and the upper list first for any
+    ''' other value.
     ''' </summary>
     <Category("")>
     <Description("")>
