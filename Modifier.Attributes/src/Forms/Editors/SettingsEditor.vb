@@ -12,7 +12,7 @@ Partial Public Class SettingsEditor : Inherits FS.Plugins.Forms.Editors.Settings
         ' This call is required by the designer.
         InitializeComponent()
         
-        Me.pluginSettings = CType(parentPlugin._settings, Settings)
+        Me.pluginSettings = parentPlugin._settings
     End Sub
 
     Private Sub SettingsEditor_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
