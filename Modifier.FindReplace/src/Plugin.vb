@@ -171,17 +171,17 @@ Public Class Plugin
 
         ' An entry with no FindRegEx is skipped there, so rules only apply after Starting has
         ' initialized them.
-        Dim path = ProcessRegEx(_settings, item.NewFile.Path, item.NewFile.FileName)
+        Dim result = ProcessRegEx(_settings, item.NewFile.Path, item.NewFile.FileName)
 
         ' Only items the Method processed are changed; IsProcessed is left as the Method set it.
         If item.IsProcessed Then
             ' An empty result never overwrites. A rule that replaces a whole file name with ""
             ' leaves the original name in place.
-            If path.Item1.IsNotEmpty() Then
-                item.NewFile.Path = path.Item1
+            If result.Item1.IsNotEmpty() Then
+                item.NewFile.Path = result.Item1
             End If
-            If path.Item2.IsNotEmpty() Then
-                item.NewFile.FileName = path.Item2
+            If result.Item2.IsNotEmpty() Then
+                item.NewFile.FileName = result.Item2
             End If
         End If
 

@@ -97,9 +97,9 @@ Namespace Forms.Editors
 			' drag completes.
 			If e.When = FW.Forms.Controls.TreeView.ItemMoving.After Then
 				'Move the underlying item
-				Dim sourceFolder = CType(e.SourceItem.Tag, Types.FindReplace)
-				pluginSettings.FindReplaceEntries.Remove(sourceFolder)
-				pluginSettings.FindReplaceEntries.Insert(e.NewIndex, sourceFolder)
+				Dim sourceEntry = CType(e.SourceItem.Tag, Types.FindReplace)
+				pluginSettings.FindReplaceEntries.Remove(sourceEntry)
+				pluginSettings.FindReplaceEntries.Insert(e.NewIndex, sourceEntry)
 			End If
 		End Sub
 		Private Sub tbrEntries_Add_Click(sender As Object, e As EventArgs) Handles tbrEntries_Add.Click
@@ -153,13 +153,13 @@ Namespace Forms.Editors
 			dlgOpen.Filter = "Find Replace List (*.ffr)|*.ffr|All Files (*.*)|*.*"
 			If (dlgOpen.ShowDialog(Me) = DialogResult.OK) Then
 				' Nothing means the file could not be read as a rule list.
-				Dim netEntries = Types.FindReplace.Load(dlgOpen.FileName)
-				If netEntries Is Nothing Then
+				Dim loadedEntries = Types.FindReplace.Load(dlgOpen.FileName)
+				If loadedEntries Is Nothing Then
 					Plugin.Host.App.Message("The selected file does not appear to be a valid Find Replace list.", vbNullString, MessageBoxButtons.OK, MessageBoxIcon.Information, "\t\", "|")
 				Else
 					' Loaded rules are appended to the current list, not swapped in for it. The
 					' view is then rebuilt from settings.
-					pluginSettings.FindReplaceEntries.AddRange(netEntries)
+					pluginSettings.FindReplaceEntries.AddRange(loadedEntries)
 					PopulateEntries()
 				End If
 			End If
@@ -279,8 +279,8 @@ Namespace Forms.Editors
 			lvwEntries.Items.Clear()
 
 			'Enter the filters
-			For Each filter As Types.FindReplace In pluginSettings.FindReplaceEntries
-				PopulateEntry(filter)
+			For Each entry As Types.FindReplace In pluginSettings.FindReplaceEntries
+				PopulateEntry(entry)
 			Next
 			lvwEntries.EndUpdate()
 
