@@ -388,18 +388,18 @@ Public Class Plugin
           Dim isBinary = (classificationItem.ContentReadType = Classification.Item.ContentReadTypes.Binary)
           Using sr As New StreamReader(item.OldFile.PathAndFilename, If(isBinary, System.Text.Encoding.GetEncoding(28591), System.Text.Encoding.UTF8), Not isBinary)
 
-            Dim otherText As String = Nothing
+            Dim contentText As String = Nothing
             Dim newFilename As String = Nothing
             ' With MatchMultipleLines the whole file is read at once, so this loop runs a single
             ' time. Otherwise each line is tested on its own and the first matching line wins.
             While sr.Peek > -1
 
               ' read software file
-              otherText = If(classificationItem.MatchMultipleLines OrElse isBinary, sr.ReadToEnd, sr.ReadLine)
+              contentText = If(classificationItem.MatchMultipleLines OrElse isBinary, sr.ReadToEnd, sr.ReadLine)
 
               ' perform match
-              Dim otherm As Match = classificationItem.ContentMatchRegex.Match(otherText)
-              If otherm.Success Then
+              Dim contentMatch As Match = classificationItem.ContentMatchRegex.Match(contentText)
+              If contentMatch.Success Then
 
                 ' this rule matches, change the new file path based upon the software file
                 Dim folderName = classificationItem.Parent.Name
@@ -409,7 +409,7 @@ Public Class Plugin
                 'support for $last
                 If folderName.Contains("$last") OrElse (newFilename.IsNotEmpty AndAlso newFilename.Contains("$last")) Then
                   '  gets the last populated Group of the regex result (or Nothing)
-                  Dim groupLast = otherm.GetLastPopulatedRegexGroup
+                  Dim groupLast = contentMatch.GetLastPopulatedRegexGroup
                   ' If no group captured anything, "$last" is left in the names as literal text.
                   If groupLast IsNot Nothing Then
                     folderName = folderName.Replace("$last", groupLast.Value)
@@ -419,8 +419,8 @@ Public Class Plugin
 
                 ' go through all the group names in the match and replace the folder name with the values in the folder name filled in;
                 ' the last group goes first, so "$1" doesn't eat the front of "$10"
-                For groupIndex As Integer = otherm.Groups.Count - 1 To 0 Step -1
-                  Dim group = otherm.Groups(groupIndex)
+                For groupIndex As Integer = contentMatch.Groups.Count - 1 To 0 Step -1
+                  Dim group = contentMatch.Groups(groupIndex)
                   ' Group 0 is the whole match, so "$0" becomes the full matched text. For
                   ' example, pattern "Ver (\d+)" on the line "Ver 12" turns folder name "v$1" into
                   ' "v12".
