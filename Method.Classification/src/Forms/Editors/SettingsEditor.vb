@@ -39,7 +39,7 @@ Public Class SettingsEditor
     SettingsToGui()
 
     ' see if have updated the presets
-    labPresetsUpdated.Visible = Me.pluginSettings.LastUpdatedFromPresetsDefaultVersion < 1
+    labPresetsUpdated.Visible = Me.pluginSettings.LastUpdatedFromPresetsDefaultVersion < Presets.PRESETS_DEFAULT_VERSION
 
     ' no settings changes yet, GUI representing initial state
     MyBase.SettingsLoaded()
