@@ -148,10 +148,10 @@ Public Class Plugin
 		If settings.DelimiterRegex Is Nothing Then
 			Return (False, "RegEx object doesn't appear to be instantiated.")
 		Else
-			Dim _match As Match = settings.DelimiterRegex.Match(text)
-			If _match.Success Then
+			Dim delimiterMatch As Match = settings.DelimiterRegex.Match(text)
+			If delimiterMatch.Success Then
 				' The whole first match is used. Groups and MatchType are not applied.
-				Return (True, _match.Value)
+				Return (True, delimiterMatch.Value)
 			Else
 				Return (False, "")
 			End If

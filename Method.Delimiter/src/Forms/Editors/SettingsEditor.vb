@@ -83,12 +83,12 @@ Public Class SettingsEditor
     End Sub
 
     Private Sub UpdateExamples()
-        Dim regEx = pluginSettings.CreateRegex()
+        Dim regexResult = pluginSettings.CreateRegex()
 
         ' A failed pattern only matters when the delimiter is a pattern. The error replaces the
         ' preview, and the result labels keep their previous text until the pattern is valid.
-        If pluginSettings.DelimiterIsRegex AndAlso Not regEx.Item1 Then
-            labRegexError.Text = regEx.Item2
+        If pluginSettings.DelimiterIsRegex AndAlso Not regexResult.Item1 Then
+            labRegexError.Text = regexResult.Item2
             labRegexError.Visible = True
             Exit Sub
         Else
