@@ -84,32 +84,32 @@ Public Class SettingsEditor
                                                                                           chkCustom_Lowercase.CheckedChanged
     If Not userFired Then Return
 
-    Dim c As CheckBox = CType(sender, CheckBox)
-    If c Is chkCustom_Number Then
-      txtCustom_Number.Enabled = c.Checked
-      pluginSettings.CustomNumber = c.Checked
-    ElseIf c Is chkCustom_Punctuation Then
-      txtCustom_Punctuation.Enabled = c.Checked
-      pluginSettings.CustomPunctuation = c.Checked
-    ElseIf c Is chkCustom_Separator Then
-      txtCustom_Separator.Enabled = c.Checked
-      pluginSettings.CustomSeparator = c.Checked
-    ElseIf c Is chkCustom_Symbol Then
-      txtCustom_Symbol.Enabled = c.Checked
-      pluginSettings.CustomSymbol = c.Checked
-    ElseIf c Is chkCustom_Whitespace Then
-      txtCustom_Whitespace.Enabled = c.Checked
-      pluginSettings.CustomWhitespace = c.Checked
-    ElseIf c Is chkCustom_Uppercase Then
-      txtCustom_Uppercase.Enabled = c.Checked
-      pluginSettings.CustomUppercase = c.Checked
-    ElseIf c Is chkCustom_Lowercase Then
-      txtCustom_Lowercase.Enabled = c.Checked
-      pluginSettings.CustomLowercase = c.Checked
+    Dim chk As CheckBox = CType(sender, CheckBox)
+    If chk Is chkCustom_Number Then
+      txtCustom_Number.Enabled = chk.Checked
+      pluginSettings.CustomNumber = chk.Checked
+    ElseIf chk Is chkCustom_Punctuation Then
+      txtCustom_Punctuation.Enabled = chk.Checked
+      pluginSettings.CustomPunctuation = chk.Checked
+    ElseIf chk Is chkCustom_Separator Then
+      txtCustom_Separator.Enabled = chk.Checked
+      pluginSettings.CustomSeparator = chk.Checked
+    ElseIf chk Is chkCustom_Symbol Then
+      txtCustom_Symbol.Enabled = chk.Checked
+      pluginSettings.CustomSymbol = chk.Checked
+    ElseIf chk Is chkCustom_Whitespace Then
+      txtCustom_Whitespace.Enabled = chk.Checked
+      pluginSettings.CustomWhitespace = chk.Checked
+    ElseIf chk Is chkCustom_Uppercase Then
+      txtCustom_Uppercase.Enabled = chk.Checked
+      pluginSettings.CustomUppercase = chk.Checked
+    ElseIf chk Is chkCustom_Lowercase Then
+      txtCustom_Lowercase.Enabled = chk.Checked
+      pluginSettings.CustomLowercase = chk.Checked
     Else
       ' This branch returns without setting IsModified, so an unexpected sender changes nothing in
       ' the settings.
-      MessageBox.Show(Me, String.Format("An unknown CheckBox was selected: {0}", c.Name), "chkCustomDirectory_CheckedChanged()", MessageBoxButtons.OK, MessageBoxIcon.Error)
+      MessageBox.Show(Me, String.Format("An unknown CheckBox was selected: {0}", chk.Name), "chkCustomDirectory_CheckedChanged()", MessageBoxButtons.OK, MessageBoxIcon.Error)
       Return
     End If
 
@@ -130,30 +130,30 @@ Public Class SettingsEditor
 
     If Not userFired Then Return
 
-    Dim c As CheckBox = CType(sender, CheckBox)
-    If c Is chkCustom_Number_Ignore Then
-      pluginSettings.CustomNumberIgnore = c.Checked
+    Dim chk As CheckBox = CType(sender, CheckBox)
+    If chk Is chkCustom_Number_Ignore Then
+      pluginSettings.CustomNumberIgnore = chk.Checked
 
-    ElseIf c Is chkCustom_Punctuation_Ignore Then
-      pluginSettings.CustomPunctuationIgnore = c.Checked
+    ElseIf chk Is chkCustom_Punctuation_Ignore Then
+      pluginSettings.CustomPunctuationIgnore = chk.Checked
 
-    ElseIf c Is chkCustom_Separator_Ignore Then
-      pluginSettings.CustomSeparatorIgnore = c.Checked
+    ElseIf chk Is chkCustom_Separator_Ignore Then
+      pluginSettings.CustomSeparatorIgnore = chk.Checked
 
-    ElseIf c Is chkCustom_Symbol_Ignore Then
-      pluginSettings.CustomSymbolIgnore = c.Checked
+    ElseIf chk Is chkCustom_Symbol_Ignore Then
+      pluginSettings.CustomSymbolIgnore = chk.Checked
 
-    ElseIf c Is chkCustom_Whitespace_Ignore Then
-      pluginSettings.CustomWhitespaceIgnore = c.Checked
+    ElseIf chk Is chkCustom_Whitespace_Ignore Then
+      pluginSettings.CustomWhitespaceIgnore = chk.Checked
 
-    ElseIf c Is chkCustom_Uppercase_Ignore Then
-      pluginSettings.CustomUppercaseIgnore = c.Checked
+    ElseIf chk Is chkCustom_Uppercase_Ignore Then
+      pluginSettings.CustomUppercaseIgnore = chk.Checked
 
-    ElseIf c Is chkCustom_Lowercase_Ignore Then
-      pluginSettings.CustomLowercaseIgnore = c.Checked
+    ElseIf chk Is chkCustom_Lowercase_Ignore Then
+      pluginSettings.CustomLowercaseIgnore = chk.Checked
 
     Else
-      MessageBox.Show(Me, String.Format("An unknown CheckBox was selected: {0}", c.Name), "chkCustom_Ignore_CheckedChanged()", MessageBoxButtons.OK, MessageBoxIcon.Error)
+      MessageBox.Show(Me, String.Format("An unknown CheckBox was selected: {0}", chk.Name), "chkCustom_Ignore_CheckedChanged()", MessageBoxButtons.OK, MessageBoxIcon.Error)
       Return
     End If
 
@@ -249,14 +249,14 @@ Public Class SettingsEditor
     Dim ctx As ToolStripMenuItem = CType(sender, ToolStripMenuItem)
     ' The menu item's shortcut display string is the code inserted into the box, so editing that
     ' string in the designer or in Load changes what gets inserted.
-    Dim txt As String = ctx.ShortcutKeyDisplayString
-    If txt.IsEmpty(True) Then
+    Dim code As String = ctx.ShortcutKeyDisplayString
+    If code.IsEmpty(True) Then
       MessageBox.Show(Me, "The selected menu item doesn't appear to have a code associated with it! This is the author's fault - please let him (well, me) know.", "Insert Code", MessageBoxButtons.OK, MessageBoxIcon.Warning)
       Return
     End If
 
     ' -- Insert the selected code into the last active textbox.
-    LastSelectedTextBox.SelectedText = txt
+    LastSelectedTextBox.SelectedText = code
   End Sub
 
   Private Sub cmdInsertCode_Click(sender As Object, e As EventArgs) Handles cmdInsertCode.Click
