@@ -47,18 +47,18 @@ Public Class Plugin
     ''' </summary>
     Public ReadOnly Property Information As FS.Plugins.Information Implements FS.Plugins.Interfaces.IPlugin.Information
         Get
-            Dim nameExtentions As String = ""
-            If (_settings.IncludeFullStop = True) Then nameExtentions += "Include full-stop, "
-            If (_settings.RemoveExtensionFromProcessedItems = True) Then nameExtentions += "Remove extension, "
-            If (_settings.IgnoreExtensionlessItems = True) Then nameExtentions += "Ignore extensionless"
+            Dim nameExtended As String = ""
+            If (_settings.IncludeFullStop = True) Then nameExtended += "Include full-stop, "
+            If (_settings.RemoveExtensionFromProcessedItems = True) Then nameExtended += "Remove extension, "
+            If (_settings.IgnoreExtensionlessItems = True) Then nameExtended += "Ignore extensionless"
 
-            If nameExtentions.IsEmpty Then
-                nameExtentions = "Extension: - no options set -"
+            If nameExtended.IsEmpty Then
+                nameExtended = "Extension: - no options set -"
             Else
-                nameExtentions = String.Format("Extension: {0}", nameExtentions.TrimEnd(","c, " "c))
+                nameExtended = String.Format("Extension: {0}", nameExtended.TrimEnd(","c, " "c))
             End If
 
-            _information.NameExtended = nameExtentions
+            _information.NameExtended = nameExtended
 
             Return _information
         End Get
