@@ -4,7 +4,7 @@ Public Class Settings
 
 #Region "Const"
 
-    Friend Const DEFAULT_NAME_NASK As String = "%DATETIMEDIGITIZED%"
+    Friend Const DEFAULT_NAME_MASK As String = "%DATETIMEDIGITIZED%"
 
 #End Region
 
@@ -15,8 +15,8 @@ Public Class Settings
     ''' defaults.
     ''' </summary>
     <Category(""), Description(""), Browsable(True)>
-    <DefaultValue(DEFAULT_NAME_NASK)>
-    Public Property NameMask As String = DEFAULT_NAME_NASK
+    <DefaultValue(DEFAULT_NAME_MASK)>
+    Public Property NameMask As String = DEFAULT_NAME_MASK
 
 
     ''' <summary>
