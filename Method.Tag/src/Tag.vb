@@ -403,14 +403,14 @@ Public Class Settings
     ''' Here "\" is a folder separator, so the genres form the outer folder and album,
     ''' performers and year name the inner one.
     ''' </summary>
-    Friend Const DEFAULT_NAME_NASK As String = "%GENRES%\%ALBUM_TITLE% - %PERFORMERS% (%YEAR%)"
+    Friend Const DEFAULT_NAME_MASK As String = "%GENRES%\%ALBUM_TITLE% - %PERFORMERS% (%YEAR%)"
 
 #End Region
 
 #Region "Constructor"
 
     Public Sub New()
-        Me.NameMask = DEFAULT_NAME_NASK
+        Me.NameMask = DEFAULT_NAME_MASK
         Me.ReplaceTagFieldDelimiter = True
         Me.TagFieldDelimiter = ", "
         ' By default only .mp3 files are processed, and every other extension is left
@@ -426,7 +426,7 @@ Public Class Settings
     <CategoryAttribute("")>
     <Description("")>
     <Browsable(True)>
-    <DefaultValue(DEFAULT_NAME_NASK)>
+    <DefaultValue(DEFAULT_NAME_MASK)>
     Public Property NameMask As String
 
     <CategoryAttribute("")>
