@@ -73,10 +73,10 @@ Friend Class ExifImage
             ' or (limit and a listed JPEG extension). With no limit, "png" makes both checks True:
             ' ImageSharp is tried first and LibHeif only if it yields no profile. A listed "heic"
             ' skips ImageSharp.
-            Dim jpgCheck As Boolean = CBool(Not settings.LimitExifToFormats AndAlso Not HeicExtensions.Contains(ext) OrElse (settings.LimitExifToFormats AndAlso JpegExtensions.Contains(ext)))
+            Dim jpgCheck As Boolean = Not settings.LimitExifToFormats AndAlso Not HeicExtensions.Contains(ext) OrElse (settings.LimitExifToFormats AndAlso JpegExtensions.Contains(ext))
             ' Mirror of jpgCheck. With no limit, any extension not listed as JPEG may go on to
             ' LibHeif; with a limit, only listed HEIC extensions do.
-            Dim hicCheck As Boolean = CBool(Not settings.LimitExifToFormats AndAlso Not JpegExtensions.Contains(ext) OrElse (settings.LimitExifToFormats AndAlso HeicExtensions.Contains(ext)))
+            Dim hicCheck As Boolean = Not settings.LimitExifToFormats AndAlso Not JpegExtensions.Contains(ext) OrElse (settings.LimitExifToFormats AndAlso HeicExtensions.Contains(ext))
             Dim exifProfile As ExifProfile = Nothing
             Dim width As String = String.Empty
             Dim height As String = String.Empty
@@ -212,8 +212,8 @@ Friend Class ExifImage
         Dim ext As String = IO.Path.GetExtension(fileName).Replace(".", "").ToLower         ' filterconditionfactory normally steps in and does this if you are using internal names dialog
         ' Unlike GetValue, with no format limit both checks are True for every extension. A HEIC
         ' file is therefore first offered to ImageSharp and only then to LibHeif.
-        Dim jpgCheck As Boolean = CBool(Not settings.LimitExifToFormats OrElse (settings.LimitExifToFormats AndAlso JpegExtensions.Contains(ext)))
-        Dim hicCheck As Boolean = CBool(Not settings.LimitExifToFormats OrElse (settings.LimitExifToFormats AndAlso HeicExtensions.Contains(ext)))
+        Dim jpgCheck As Boolean = Not settings.LimitExifToFormats OrElse (settings.LimitExifToFormats AndAlso JpegExtensions.Contains(ext))
+        Dim hicCheck As Boolean = Not settings.LimitExifToFormats OrElse (settings.LimitExifToFormats AndAlso HeicExtensions.Contains(ext))
 
         If jpgCheck Then
 
