@@ -76,7 +76,7 @@ Friend Class ExifImage
             Dim jpgCheck As Boolean = Not settings.LimitExifToFormats AndAlso Not HeicExtensions.Contains(ext) OrElse (settings.LimitExifToFormats AndAlso JpegExtensions.Contains(ext))
             ' Mirror of jpgCheck. With no limit, any extension not listed as JPEG may go on to
             ' LibHeif; with a limit, only listed HEIC extensions do.
-            Dim hicCheck As Boolean = Not settings.LimitExifToFormats AndAlso Not JpegExtensions.Contains(ext) OrElse (settings.LimitExifToFormats AndAlso HeicExtensions.Contains(ext))
+            Dim heicCheck As Boolean = Not settings.LimitExifToFormats AndAlso Not JpegExtensions.Contains(ext) OrElse (settings.LimitExifToFormats AndAlso HeicExtensions.Contains(ext))
             Dim exifProfile As ExifProfile = Nothing
             Dim width As String = String.Empty
             Dim height As String = String.Empty
@@ -102,9 +102,9 @@ Friend Class ExifImage
             End If
 
             ' Also reached for a JPEG-checked file when ImageSharp found no profile, as long as
-            ' hicCheck holds. On this path width and height stay empty unless the profile holds
+            ' heicCheck holds. On this path width and height stay empty unless the profile holds
             ' PixelXDimension/PixelYDimension.
-            If exifProfile Is Nothing AndAlso hicCheck Then
+            If exifProfile Is Nothing AndAlso heicCheck Then
 
                 ' Not a JPEG image type; open up the EXIF profile with LibHeif in this case. Note if we have both filter types enabled, we will call up LibHeif 
                 ' for EXIF data only if the initial JPEG return is null, as such is not perfect and will create skipped tasks (too bad). When only factoring one
@@ -213,7 +213,7 @@ Friend Class ExifImage
         ' Unlike GetValue, with no format limit both checks are True for every extension. A HEIC
         ' file is therefore first offered to ImageSharp and only then to LibHeif.
         Dim jpgCheck As Boolean = Not settings.LimitExifToFormats OrElse (settings.LimitExifToFormats AndAlso JpegExtensions.Contains(ext))
-        Dim hicCheck As Boolean = Not settings.LimitExifToFormats OrElse (settings.LimitExifToFormats AndAlso HeicExtensions.Contains(ext))
+        Dim heicCheck As Boolean = Not settings.LimitExifToFormats OrElse (settings.LimitExifToFormats AndAlso HeicExtensions.Contains(ext))
 
         If jpgCheck Then
 
@@ -232,7 +232,7 @@ Friend Class ExifImage
 
         End If
 
-        If exifProfile Is Nothing AndAlso hicCheck Then
+        If exifProfile Is Nothing AndAlso heicCheck Then
 
             ' Not a JPEG image type; open up the EXIF profile with LibHeif in this case. Note if we have both filter types enabled, we will call up LibHeif 
             ' for EXIF data only if the initial JPEG return is null, as such is not perfect and will create skipped tasks (too bad). When only factoring one
