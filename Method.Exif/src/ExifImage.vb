@@ -302,10 +302,10 @@ Friend Class ExifImage
 
         Dim buffer As Object = Nothing
         Dim tokenResult As String = ""
-        Dim results As String = exifValue.GetValue.ToString
+        Dim rawValue As String = exifValue.GetValue.ToString
 
         ' Check incoming values
-        If results Is Nothing OrElse atLeastOneTagFailed Then Return Nothing
+        If rawValue Is Nothing OrElse atLeastOneTagFailed Then Return Nothing
 
         ' Translate specific EXIF tag values that are stored as codes into readable text for use as rename token values.
         ' Any tag not listed here is returned as is.
@@ -320,11 +320,11 @@ Friend Class ExifImage
                 ' date-part colons changed, e.g. "2021:07:04 13:05:22" becomes "2021-07-04
                 ' 13:05:22". Text already using '-' or '/' is passed on as is. A value with no
                 ' space leaves dateString empty, so CDate throws and the tag counts as failed.
-                If (Not results.Contains("-") AndAlso Not results.Contains("/")) Then
-                    Dim split As String() = results.Split(" ")
+                If (Not rawValue.Contains("-") AndAlso Not rawValue.Contains("/")) Then
+                    Dim split As String() = rawValue.Split(" ")
                     If split.Length > 1 Then dateString = $"{split(0).Replace(":", "-")} {split(1)}"
                 Else
-                    dateString = results
+                    dateString = rawValue
                 End If
                 Dim d As DateTime
                 Try
@@ -336,7 +336,7 @@ Friend Class ExifImage
                     If d = Nothing Then atLeastOneTagFailed = True
                     tokenResult = d.ToString(settings.DateFormat)    ' NOTE: You could always parse out the "d" version to use in a rename token of your own, but not the sequence list, since it relies on these three values for the number function.
                 Catch ex As Exception
-                    Plugin.Host.App.Logging.Add($"Error converting the date-time value from the image. RawValue: {results}", FW.AppFramework.Logging.LogLevel.Warning, Nothing)
+                    Plugin.Host.App.Logging.Add($"Error converting the date-time value from the image. RawValue: {rawValue}", FW.AppFramework.Logging.LogLevel.Warning, Nothing)
                     atLeastOneTagFailed = True
                 End Try
 
@@ -344,14 +344,14 @@ Friend Class ExifImage
                 ' Val reads the leading number of the text and gives 0 when there is none.
                 ' Non-numeric text therefore lands in the 0 case or Case Else, here and in the
                 ' cases below.
-                Select Case Val(results) ' 1 is "sRGB" mode
+                Select Case Val(rawValue) ' 1 is "sRGB" mode
                     Case 1 : tokenResult = "sRGB"
                     Case 65535 : tokenResult = "Uncalibrated"
-                    Case Else : tokenResult = results.ToString
+                    Case Else : tokenResult = rawValue.ToString
                 End Select
 
             Case ExifTag.PhotometricInterpretation      ' Kind of pixel format
-                Select Case Val(results)
+                Select Case Val(rawValue)
                     Case 0 : tokenResult = "WhiteIsZero"
                     Case 1 : tokenResult = "BlackIsZero"
                     Case 2 : tokenResult = "RGB"
@@ -370,14 +370,14 @@ Friend Class ExifImage
                 End Select
 
             Case ExifTag.ResolutionUnit, ExifTag.FocalPlaneResolutionUnit
-                Select Case Val(results)
+                Select Case Val(rawValue)
                     Case 2 : tokenResult = "Inch"
                     Case 3 : tokenResult = "Centimetre"
                     Case Else : tokenResult = "None"
                 End Select
 
             Case ExifTag.Orientation
-                Select Case Val(results)
+                Select Case Val(rawValue)
                     Case 1 : tokenResult = "TopLeft"
                     Case 2 : tokenResult = "TopRight"
                     Case 3 : tokenResult = "BottomRight"
@@ -391,7 +391,7 @@ Friend Class ExifImage
 
             ' Metering mode
             Case ExifTag.MeteringMode
-                Select Case Val(results)
+                Select Case Val(rawValue)
                     Case 1 : tokenResult = "Average"
                     Case 2 : tokenResult = "CenterWeightedAverage"
                     Case 3 : tokenResult = "Spot"
@@ -403,7 +403,7 @@ Friend Class ExifImage
                 End Select
 
             Case ExifTag.LightSource
-                Select Case Val(results)
+                Select Case Val(rawValue)
                     Case 1 : tokenResult = "Daylight"
                     Case 2 : tokenResult = "Fluorescent"
                     Case 3 : tokenResult = "Tungsten"
@@ -428,27 +428,27 @@ Friend Class ExifImage
                 End Select
 
             Case ExifTag.YCbCrPositioning
-                Select Case Val(results)
+                Select Case Val(rawValue)
                     Case 1 : tokenResult = "Centered"
                     Case 2 : tokenResult = "Cosited"
                     Case Else : tokenResult = "Unknown"
                 End Select
 
             Case ExifTag.SceneType
-                tokenResult = If(Val(results) = 1, "Direct", "Unknown")
+                tokenResult = If(Val(rawValue) = 1, "Direct", "Unknown")
 
             Case ExifTag.FileSource
-                tokenResult = If(Val(results) = 3, "DSC", "Unknown")
+                tokenResult = If(Val(rawValue) = 3, "DSC", "Unknown")
 
             Case ExifTag.CustomRendered
-                Select Case Val(results)
+                Select Case Val(rawValue)
                     Case 0 : tokenResult = "Normal"
                     Case 1 : tokenResult = "Custom"
                     Case Else : tokenResult = "Unknown"
                 End Select
 
             Case ExifTag.ExposureMode
-                Select Case Val(results)
+                Select Case Val(rawValue)
                     Case 0 : tokenResult = "Auto"
                     Case 1 : tokenResult = "Manual"
                     Case 2 : tokenResult = "AutoBracket"
@@ -456,7 +456,7 @@ Friend Class ExifImage
                 End Select
 
             Case ExifTag.ExposureProgram
-                Select Case Val(results)
+                Select Case Val(rawValue)
                     Case 0 : tokenResult = "None"
                     Case 1 : tokenResult = "Manual"
                     Case 2 : tokenResult = "Normal"
@@ -470,14 +470,14 @@ Friend Class ExifImage
                 End Select
 
             Case ExifTag.WhiteBalance
-                Select Case Val(results)
+                Select Case Val(rawValue)
                     Case 0 : tokenResult = "Auto"
                     Case 1 : tokenResult = "Manual"
                     Case Else : tokenResult = "Unknown"
                 End Select
 
             Case ExifTag.SceneCaptureType
-                Select Case Val(results)
+                Select Case Val(rawValue)
                     Case 0 : tokenResult = "Standard"
                     Case 1 : tokenResult = "Landscape"
                     Case 2 : tokenResult = "Portrait"
@@ -486,7 +486,7 @@ Friend Class ExifImage
                 End Select
 
             Case ExifTag.SensingMethod
-                Select Case Val(results)
+                Select Case Val(rawValue)
                     Case 1 : tokenResult = "Undefined"
                     Case 2 : tokenResult = "One-Chip"
                     Case 3 : tokenResult = "Two-Chip"
@@ -498,7 +498,7 @@ Friend Class ExifImage
                 End Select
 
             Case ExifTag.SubjectDistanceRange
-                Select Case Val(results)
+                Select Case Val(rawValue)
                     Case 1 : tokenResult = "Macro"
                     Case 2 : tokenResult = "Close"
                     Case 3 : tokenResult = "Distant"
@@ -508,7 +508,7 @@ Friend Class ExifImage
             Case ExifTag.DigitalZoomRatio
                 ' 0 means no digital zoom was used and is shown as "None"; any other value is
                 ' shown as the number Val reads.
-                tokenResult = If(Val(results) = 0, "None", Val(results).ToString)
+                tokenResult = If(Val(rawValue) = 0, "None", Val(rawValue).ToString)
 
             Case ExifTag.Flash
                 ' Flags.ToString lists every set flag, e.g. 25 (24+1) gives "FlashFired,
@@ -518,7 +518,7 @@ Friend Class ExifImage
                 ' atLeastOneTagFailed.
                 Try
                     ' Convert the integer value to the labels of our own FlashFlags enum.
-                    tokenResult = CType(CType(results, Int32), FlashFlags).ToString     ' 2 conversions; inside converts to int
+                    tokenResult = CType(CType(rawValue, Int32), FlashFlags).ToString     ' 2 conversions; inside converts to int
                 Catch ex As Exception
                     Return Nothing
                 End Try
@@ -534,21 +534,21 @@ Friend Class ExifImage
             Case ExifTag.PlanarConfiguration
                 ' Only 1 gives "Chunky"; every other value, including non-numeric text, is
                 ' reported as "Planar".
-                tokenResult = If(Val(results) = 1, "Chunky", "Planar")
+                tokenResult = If(Val(rawValue) = 1, "Chunky", "Planar")
 
             Case ExifTag.GPSAltitudeRef
-                tokenResult = If(Val(results) = 1, "Below Sea", "Above Sea")
+                tokenResult = If(Val(rawValue) = 1, "Below Sea", "Above Sea")
 
             Case ExifTag.GPSDifferential
                 ' Only 0 means no correction; any other value counts as corrected.
-                tokenResult = If(Val(results) = 0, "No Differential Correction", "Differential Correction")
+                tokenResult = If(Val(rawValue) = 0, "No Differential Correction", "Differential Correction")
 
             Case ExifTag.GPSMeasureMode
                 ' E.g. "2" gives "2D"; text without a leading number gives "0D".
-                tokenResult = $"{Val(results).ToString}D"
+                tokenResult = $"{Val(rawValue).ToString}D"
 
             Case ExifTag.GPSStatus
-                Select Case results
+                Select Case rawValue
                     Case "A" : tokenResult = "In-Progress"
                     Case "V" : tokenResult = "Interoperability"
                     Case Else : tokenResult = "Unknown"
@@ -561,7 +561,7 @@ Friend Class ExifImage
             ' Three GPS reference values are true/magnetic/unknown: direction of image when it was taken in compass degrees (where true is actual north, not location of North Pole), 
             ' direction to reach the destination in compass degrees; and direction of movement when the image was taken in compass degrees.
             Case ExifTag.GPSImgDirectionRef, ExifTag.GPSDestBearingRef, ExifTag.GPSTrackRef
-                Select Case results
+                Select Case rawValue
                     Case "T" : tokenResult = "True"
                     Case "M" : tokenResult = "Magnetic"
                     Case Else : tokenResult = "Unknown"
@@ -569,7 +569,7 @@ Friend Class ExifImage
 
             ' GPS coordinate reference values that return compass cardinal info.
             Case ExifTag.GPSLatitudeRef, ExifTag.GPSLongitudeRef, ExifTag.GPSDestLongitudeRef, ExifTag.GPSDestLatitudeRef
-                Select Case results
+                Select Case rawValue
                     Case "N" : tokenResult = "North"
                     Case "S" : tokenResult = "South"
                     Case "E" : tokenResult = "East"
@@ -578,7 +578,7 @@ Friend Class ExifImage
                 End Select
 
             Case ExifTag.GPSSpeedRef
-                Select Case results
+                Select Case rawValue
                     Case "K" : tokenResult = "KPH"
                     Case "M" : tokenResult = "MPH"
                     Case "N" : tokenResult = "Knots"
