@@ -161,9 +161,9 @@ Partial Public Class SettingsEditor
         ' Refresh paints "Loading..." now, because GetValue runs on the UI thread and blocks until
         ' the image has been read.
         labTestImageStatus.Refresh()
-        Dim extendedResults As Boolean
+        Dim atLeastOneTagFailed As Boolean
 
-        Dim Result As String = ExifImage.GetValue(txtTestImage.Text, pluginSettings, txtNameMask.Text, extendedResults, True)
+        Dim Result As String = ExifImage.GetValue(txtTestImage.Text, pluginSettings, txtNameMask.Text, atLeastOneTagFailed, True)
         ' A result that is empty or only whitespace counts as no EXIF data.
         labExample.Text = If(Result.IsEmpty(True), "Error getting EXIF data from image.", Result)
         labTestImageStatus.Text = If(Result.IsEmpty(True), "No EXIF data found in image.", "")
