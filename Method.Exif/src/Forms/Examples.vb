@@ -132,13 +132,13 @@ Friend Class Examples
 
     Private Sub ShowExifData(fileName As String)
 
-        Dim Flags As Dictionary(Of String, String) = ExifImage.GetValues(fileName, Me._settings)
+        Dim tagValues As Dictionary(Of String, String) = ExifImage.GetValues(fileName, Me._settings)
         With Me.lvwTags
             .BeginUpdate()
             .Items.Clear()
             ' GetValues can return Nothing; the list is then left empty.
-            If Flags IsNot Nothing Then
-                For Each pair As KeyValuePair(Of String, String) In Flags
+            If tagValues IsNot Nothing Then
+                For Each pair As KeyValuePair(Of String, String) In tagValues
                     ' The pair is kept in Tag so the double-click handler can read its key.
                     Dim Item As New ListViewItem(pair.Key) With {.Tag = pair}
                     Item.SubItems.Add(pair.Value.ToString())
