@@ -259,11 +259,11 @@ Partial Public Class SettingsEditor
         ' rebuilt only when the mask text changes, not when the date format changes.
         If buildExample.Contains("%FILE_") Then
             ' these will contain different values depending on the Date Formatting setting
-            Dim earlier As Date = DateTime.Now.Subtract(New TimeSpan(13, 4, 39, 11))
+            Dim creationTime As Date = DateTime.Now.Subtract(New TimeSpan(13, 4, 39, 11))
             ' The offsets are 13 days 4:39:11, 6 days 14:09:27 and 4 seconds before now, so
             ' creation is the oldest time and last write the newest.
-            Dim later As Date = DateTime.Now.Subtract(New TimeSpan(6, 14, 9, 27))
-            Dim longAgo As Date = DateTime.Now.Subtract(New TimeSpan(0, 0, 4))
+            Dim lastAccessTime As Date = DateTime.Now.Subtract(New TimeSpan(6, 14, 9, 27))
+            Dim lastWriteTime As Date = DateTime.Now.Subtract(New TimeSpan(0, 0, 4))
 
             buildExample = buildExample.Replace("%FILE_NAME%", "MyFile")
             buildExample = buildExample.Replace("%FILE_EXT%", FW.Utility.Randomisation.Pick(New String() {"mp3", "mp4", "mkv", "jpg", "png", "avi", "txt", "doc", "htm", "html"}))
@@ -271,9 +271,9 @@ Partial Public Class SettingsEditor
             buildExample = buildExample.Replace("%FILE_ATTRIBUTES%", "a----i-----")
 
             Try
-                buildExample = buildExample.Replace("%FILE_CREATIONTIME%", earlier.ToString(pluginSettings.DateFormatting))
-                buildExample = buildExample.Replace("%FILE_LASTACCESSTIME%", later.ToString(pluginSettings.DateFormatting))
-                buildExample = buildExample.Replace("%FILE_LASTWRITETIME%", longAgo.ToString(pluginSettings.DateFormatting))
+                buildExample = buildExample.Replace("%FILE_CREATIONTIME%", creationTime.ToString(pluginSettings.DateFormatting))
+                buildExample = buildExample.Replace("%FILE_LASTACCESSTIME%", lastAccessTime.ToString(pluginSettings.DateFormatting))
+                buildExample = buildExample.Replace("%FILE_LASTWRITETIME%", lastWriteTime.ToString(pluginSettings.DateFormatting))
             Catch ex As FormatException
                 ' muted
             End Try
