@@ -20,7 +20,7 @@ Public Class SettingsEditor
         InitializeComponent()
 
         ' Add any initialization after the InitializeComponent() call.
-        Me.pluginSettings = DirectCast(parentPlugin._settings, Settings)
+        Me.pluginSettings = parentPlugin._settings
 
     End Sub
 
