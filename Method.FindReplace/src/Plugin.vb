@@ -72,8 +72,7 @@ Public Class Plugin
         Get
             ' With no entries, NameExtended is cleared.
             If _settings IsNot Nothing AndAlso _settings.FindReplaceEntries.Count > 0 Then
-                Dim count As Integer = _settings.FindReplaceEntries.Count
-                Select Case count
+                Select Case _settings.FindReplaceEntries.Count
                     Case 1
                         _information.NameExtended = "Find Replace: One entry"
                     Case Else
