@@ -25,12 +25,12 @@ Public Class SettingsEditor
         With cboCaptureMode
             ' Each pair's integer is cast to Settings.CaptureModes on selection, so these values
             ' must match that enum.
-            .Items.Add(New NameIntegerPair("Path, FileName, Extension", 0))
-            .Items.Add(New NameIntegerPair("Path, FileName", 1))
-            .Items.Add(New NameIntegerPair("Path", 2))
-            .Items.Add(New NameIntegerPair("FileName, Extension", 3))
-            .Items.Add(New NameIntegerPair("FileName", 4))
-            .Items.Add(New NameIntegerPair("Extension", 5))
+            .Items.Add(New NameIntegerPair("Path, FileName, Extension", Settings.CaptureModes.PathAndFileNameExtension))
+            .Items.Add(New NameIntegerPair("Path, FileName", Settings.CaptureModes.PathAndFileName))
+            .Items.Add(New NameIntegerPair("Path", Settings.CaptureModes.Path))
+            .Items.Add(New NameIntegerPair("FileName, Extension", Settings.CaptureModes.FileNameAndExtension))
+            .Items.Add(New NameIntegerPair("FileName", Settings.CaptureModes.FileName))
+            .Items.Add(New NameIntegerPair("Extension", Settings.CaptureModes.Extension))
 
             .SelectedIndex = pluginSettings.CaptureMode
         End With
