@@ -44,24 +44,24 @@ Friend Class Examples
             Exit Sub
         End If
 
-        Dim array As String()
+        Dim droppedFiles As String()
 
         Try
             ' A failed read or cast of the drop data rejects the drop instead of throwing.
-            array = DirectCast(e.Data.GetData(DataFormats.FileDrop), String())
+            droppedFiles = DirectCast(e.Data.GetData(DataFormats.FileDrop), String())
 
         Catch ex As Exception
             e.Effect = DragDropEffects.None
             Exit Sub
         End Try
 
-        If array Is Nothing OrElse array.Count = 0 Then
+        If droppedFiles Is Nothing OrElse droppedFiles.Count = 0 Then
             e.Effect = DragDropEffects.None
             Exit Sub
         End If
 
         ' Only the first dropped path is checked; any further paths are ignored.
-        e.Effect = If(array(0).IsFile(False), DragDropEffects.Link, DragDropEffects.None)
+        e.Effect = If(droppedFiles(0).IsFile(False), DragDropEffects.Link, DragDropEffects.None)
     End Sub
 
     Private Sub lvwTags_DragDrop(sender As Object, e As DragEventArgs) _
@@ -72,23 +72,23 @@ Friend Class Examples
             Exit Sub
         End If
 
-        Dim array As String()
+        Dim droppedFiles As String()
 
         Try
-            array = DirectCast(e.Data.GetData(DataFormats.FileDrop), String())
+            droppedFiles = DirectCast(e.Data.GetData(DataFormats.FileDrop), String())
 
         Catch ex As Exception
             e.Effect = DragDropEffects.None
             Exit Sub
         End Try
 
-        If array Is Nothing OrElse array.Count = 0 Then
+        If droppedFiles Is Nothing OrElse droppedFiles.Count = 0 Then
             e.Effect = DragDropEffects.None
             Exit Sub
         End If
 
-        If array(0).IsFile(False) Then
-            txtAudio.Text = array(0)
+        If droppedFiles(0).IsFile(False) Then
+            txtAudio.Text = droppedFiles(0)
             ShowTagData(txtAudio.Text)
         End If
     End Sub
