@@ -51,7 +51,7 @@ Public Class RichTextBox
      System.ComponentModel.Description(""),
      System.ComponentModel.Browsable(False),
         System.ComponentModel.DesignerSerializationVisibility(System.ComponentModel.DesignerSerializationVisibility.Hidden)>
-    Public ReadOnly Property adq() As System.Windows.Forms.RichTextBox
+    Public ReadOnly Property InnerRichTextBox() As System.Windows.Forms.RichTextBox
         Get
             Return Me.rtbRichTextBox
         End Get
@@ -190,7 +190,7 @@ Public Class RichTextBox
                 Me.rtbRichTextBox.SelectionFont = _fontUnderline
         End Select
 
-        Me.adq.AppendText(text)
+        Me.InnerRichTextBox.AppendText(text)
         Me.GotoBottom()
     End Sub
 
