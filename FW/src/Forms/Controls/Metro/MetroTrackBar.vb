@@ -4,7 +4,6 @@ Imports FW.Utility.Image
 Imports FW.ExtensionMethods
 Imports System.Runtime.InteropServices
 Imports System.Security.Permissions
-Imports CArray = System.Array
 Imports System.Drawing.Drawing2D
 Imports System.Windows.Forms.VisualStyles.VisualStyleElement
 Imports System.Windows.Forms.VisualStyles
