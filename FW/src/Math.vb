@@ -24,7 +24,7 @@ Public NotInheritable Class Math
         Next
 
         ' Integer division truncates toward zero, so {1, 2} gives 1 and {-1, -2} gives -1.
-        meanAvg = CLng(accumulation \ values.Count)
+        meanAvg = accumulation \ values.Count
 
         Return meanAvg
 
@@ -54,7 +54,7 @@ Public NotInheritable Class Math
 
         Next
 
-        meanAvg = CLng(accumulation \ values.Length)
+        meanAvg = accumulation \ values.Length
 
         Return meanAvg
     End Function

@@ -50,41 +50,41 @@ Namespace ExtensionMethods
                 Case FW.Forms.Common.Structures.ContentAlignment.TopCenter
                     ' Integer division truncates. A working area 1920 wide and a form 801 wide
                     ' give 960 - 400 = 560.
-                    x = CInt((Screen.FromHandle(form.Handle).WorkingArea.Width \ 2) - (form.Width \ 2))
+                    x = (Screen.FromHandle(form.Handle).WorkingArea.Width \ 2) - (form.Width \ 2)
 
                     ' Set form to top-right of screen.
                 Case FW.Forms.Common.Structures.ContentAlignment.TopRight
                     ' The form's right edge meets the working area's width. For example, 1920 -
                     ' 800 = 1120.
-                    x = CInt((Screen.FromHandle(form.Handle).WorkingArea.Width - form.Width))
+                    x = (Screen.FromHandle(form.Handle).WorkingArea.Width - form.Width)
 
                     ' Set form to center-left of screen.
                 Case FW.Forms.Common.Structures.ContentAlignment.MiddleLeft
-                    y = CInt((Screen.FromHandle(form.Handle).WorkingArea.Height \ 2) - (form.Height \ 2))
+                    y = (Screen.FromHandle(form.Handle).WorkingArea.Height \ 2) - (form.Height \ 2)
 
                     ' Set form to mid-center of screen.
                 Case FW.Forms.Common.Structures.ContentAlignment.MiddleCenter
-                    x = CInt((Screen.FromHandle(form.Handle).WorkingArea.Width \ 2) - (form.Width \ 2))
-                    y = CInt((Screen.FromHandle(form.Handle).WorkingArea.Height \ 2) - (form.Height \ 2))
+                    x = (Screen.FromHandle(form.Handle).WorkingArea.Width \ 2) - (form.Width \ 2)
+                    y = (Screen.FromHandle(form.Handle).WorkingArea.Height \ 2) - (form.Height \ 2)
 
                     ' Set form to center-right of screen.
                 Case FW.Forms.Common.Structures.ContentAlignment.MiddleRight
-                    x = CInt((Screen.FromHandle(form.Handle).WorkingArea.Width - form.Width))
-                    y = CInt((Screen.FromHandle(form.Handle).WorkingArea.Height \ 2) - (form.Height \ 2))
+                    x = (Screen.FromHandle(form.Handle).WorkingArea.Width - form.Width)
+                    y = (Screen.FromHandle(form.Handle).WorkingArea.Height \ 2) - (form.Height \ 2)
 
                     ' Set form to the bottom-left of screen.
                 Case FW.Forms.Common.Structures.ContentAlignment.BottomLeft
-                    y = CInt((Screen.FromHandle(form.Handle).WorkingArea.Height - form.Height))
+                    y = (Screen.FromHandle(form.Handle).WorkingArea.Height - form.Height)
 
                     ' Set form to bottom-center of screen.
                 Case FW.Forms.Common.Structures.ContentAlignment.BottomCenter
-                    x = CInt((Screen.FromHandle(form.Handle).WorkingArea.Width \ 2) - (form.Width \ 2))
-                    y = CInt((Screen.FromHandle(form.Handle).WorkingArea.Height - form.Height))
+                    x = (Screen.FromHandle(form.Handle).WorkingArea.Width \ 2) - (form.Width \ 2)
+                    y = (Screen.FromHandle(form.Handle).WorkingArea.Height - form.Height)
 
                     ' Set form to bottom-right of screen.
                 Case FW.Forms.Common.Structures.ContentAlignment.BottomRight
-                    x = CInt((Screen.FromHandle(form.Handle).WorkingArea.Width - form.Width))
-                    y = CInt((Screen.FromHandle(form.Handle).WorkingArea.Height - form.Height))
+                    x = (Screen.FromHandle(form.Handle).WorkingArea.Width - form.Width)
+                    y = (Screen.FromHandle(form.Handle).WorkingArea.Height - form.Height)
 
                     ' Throw exception if position value is out of range of ContentAlignment's values.
                 Case Else

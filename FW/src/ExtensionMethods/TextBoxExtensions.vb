@@ -95,7 +95,7 @@ Namespace ExtensionMethods
         Public Sub SetCueBanner(ByVal value As TextBox, ByVal text As String)
             If ControlExtensions.IsNotAvailable(value) Then Throw New InvalidOperationException("The TextBox is either null (Nothing in Visual Basic) or disposed.")
             If OperatingSystem.IsWindowsXpOrAbove Then
-                User32.UnsafeNativeMethods.Message.SendMessage(value.Handle, User32.WindowMessages.EM_SETCUEBANNER, IntPtr.Zero, CStr(text))
+                User32.UnsafeNativeMethods.Message.SendMessage(value.Handle, User32.WindowMessages.EM_SETCUEBANNER, IntPtr.Zero, text)
             End If
         End Sub
 

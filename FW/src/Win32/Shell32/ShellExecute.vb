@@ -174,7 +174,7 @@ Namespace Win32.Shell32
 
 			Dim sei As New SHELLEXECUTEINFO()
 			' cbSize must equal the marshaled size of the structure or the shell rejects the call.
-			sei.cbSize = CType(Marshal.SizeOf(sei), Int32)
+			sei.cbSize = Marshal.SizeOf(sei)
 			' INVOKEIDLIST is what makes the shell-provided properties verb work. FLAG_NO_UI keeps
 			' the shell from showing its own error dialogs.
 			sei.fMask = SEE_MASK_NOCLOSEPROCESS Or SEE_MASK_INVOKEIDLIST Or SEE_MASK_FLAG_NO_UI

@@ -166,10 +166,10 @@ Namespace AppFramework.ExceptionHandlers.Handlers
 
       ' Uptime
       BuildReport_AddItem(listView, "Application", "Up Time", String.Format("{0}{1}{2}{3}",
-          If(Core.AppRunningTime.Days <= 0, "", CInt(Core.AppRunningTime.Days).ToString("0") & " day(s), "),
-          If(Core.AppRunningTime.Hours <= 0, "", CInt(Core.AppRunningTime.Hours).ToString("0") & " hour(s), "),
-          If(Core.AppRunningTime.Minutes <= 0, "", CInt(Core.AppRunningTime.Minutes).ToString("0") & " minutes(s), "),
-          If(Core.AppRunningTime.TotalSeconds < 1, "- immediate crash -", CInt(Core.AppRunningTime.Seconds).ToString("0") & " seconds")
+          If(Core.AppRunningTime.Days <= 0, "", Core.AppRunningTime.Days.ToString("0") & " day(s), "),
+          If(Core.AppRunningTime.Hours <= 0, "", Core.AppRunningTime.Hours.ToString("0") & " hour(s), "),
+          If(Core.AppRunningTime.Minutes <= 0, "", Core.AppRunningTime.Minutes.ToString("0") & " minutes(s), "),
+          If(Core.AppRunningTime.TotalSeconds < 1, "- immediate crash -", Core.AppRunningTime.Seconds.ToString("0") & " seconds")
         ), ReportItems.Application_Uptime, "")
 
       ' Command line
@@ -732,10 +732,10 @@ Namespace AppFramework.ExceptionHandlers.Handlers
       ' Only the components of the TimeSpan are shown, and zero components are left out, e.g. 1
       ' day 2 h 3 min 4 s gives "1 day(s), 2 hour(s), 3 minutes(s), 4 seconds".
       m_Sb.AppendLine(String.Format("{0}{1}{2}{3}",
-                                    If(Core.AppRunningTime.Days <= 0, "", String.Format("{0} day(s), ", CInt(Core.AppRunningTime.Days).ToString("0"))),
-                                    If(Core.AppRunningTime.Hours <= 0, "", String.Format("{0} hour(s), ", CInt(Core.AppRunningTime.Hours).ToString("0"))),
-                                    If(Core.AppRunningTime.Minutes <= 0, "", String.Format("{0} minutes(s), ", CInt(Core.AppRunningTime.Minutes).ToString("0"))),
-                                    If(Core.AppRunningTime.TotalSeconds < 1, "- immediate crash -", String.Format("{0} seconds", CInt(Core.AppRunningTime.Seconds).ToString("0")))
+                                    If(Core.AppRunningTime.Days <= 0, "", String.Format("{0} day(s), ", Core.AppRunningTime.Days.ToString("0"))),
+                                    If(Core.AppRunningTime.Hours <= 0, "", String.Format("{0} hour(s), ", Core.AppRunningTime.Hours.ToString("0"))),
+                                    If(Core.AppRunningTime.Minutes <= 0, "", String.Format("{0} minutes(s), ", Core.AppRunningTime.Minutes.ToString("0"))),
+                                    If(Core.AppRunningTime.TotalSeconds < 1, "- immediate crash -", String.Format("{0} seconds", Core.AppRunningTime.Seconds.ToString("0")))
                                    ))
 
       ' Command line
