@@ -506,7 +506,7 @@ Namespace ExtensionMethods
             ' Mouse capture is released so that the move started by the message below can take
             ' over the mouse. htDragCaption supplies HT_CAPTION as the hit-test value.
             ReleaseCapture()
-            Message.SendMessage(form.Handle, &HA1I, htDragCaption, IntPtr.Zero)
+            Message.SendMessage(form.Handle, WinMessages.WM_NCLBUTTONDOWN, htDragCaption, IntPtr.Zero)
         End Sub
         ''' <summary>
         ''' A module-level field shared by every call and never changed.

@@ -282,7 +282,7 @@ Namespace IO
                     ' Desired access 0 is enough here because the storage-property query uses
                     ' FILE_ANY_ACCESS.
                     VolumeHandle = Kernel32.UnsafeNativeMethods.CreateFileW(drive, 0, FileShare.ReadWrite, IntPtr.Zero,
-                    FileMode.Open, 128, IntPtr.Zero)
+                    FileMode.Open, Structures.File.FILE_ATTRIBUTE_NORMAL, IntPtr.Zero)
                 Catch ex As Exception
                 End Try
 
@@ -321,7 +321,7 @@ Namespace IO
 
                 ' sDrive is passed unchanged, so it must already be a full device path; no prefix
                 ' is added here.
-                Dim hDrive As SafeFileHandle = Kernel32.UnsafeNativeMethods.CreateFileW(sDrive, Kernel32.GENERIC_READ Or Kernel32.GENERIC_WRITE, Kernel32.FILE_SHARE_READ Or Kernel32.FILE_SHARE_WRITE, IntPtr.Zero, Kernel32.OPEN_EXISTING, 128, IntPtr.Zero)
+                Dim hDrive As SafeFileHandle = Kernel32.UnsafeNativeMethods.CreateFileW(sDrive, Kernel32.GENERIC_READ Or Kernel32.GENERIC_WRITE, Kernel32.FILE_SHARE_READ Or Kernel32.FILE_SHARE_WRITE, IntPtr.Zero, Kernel32.OPEN_EXISTING, Structures.File.FILE_ATTRIBUTE_NORMAL, IntPtr.Zero)
                 If hDrive Is Nothing OrElse hDrive.IsInvalid Then
                     Dim ErrorMessage As String = GetErrorMessage(Marshal.GetLastWin32Error())
                     Console.WriteLine("CreateFile failed. {0}{1}", ErrorMessage, vbCrLf)
@@ -336,7 +336,7 @@ Namespace IO
                 ' DataTransferLength.
                 igq.data = New UShort(&HFF) {}
                 igq.header.Length = CType(Marshal.SizeOf(igq.header), UShort)
-                igq.header.AtaFlags = &H2
+                igq.header.AtaFlags = Kernel32.ATA_FLAGS_DATA_IN
                 igq.header.DataTransferLength = CType(igq.data.Length * 2, UInteger) ' Size of "data" buffer, must be non-zero
                 igq.header.TimeOutValue = 3
                 igq.header.DataBufferOffset = Marshal.OffsetOf(GetType(Structures.ATAIdentifyDeviceQuery), "data")
