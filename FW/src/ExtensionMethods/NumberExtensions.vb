@@ -194,8 +194,7 @@ Public Module NumberExtensions
 
     <Extension()>
     Public Function LoWord(i As Integer) As Short
-        Dim intVar As Integer = i
-        Dim bytes() As Byte = BitConverter.GetBytes(intVar)
+        Dim bytes() As Byte = BitConverter.GetBytes(i)
         ' BitConverter follows the machine's byte order. On little-endian Windows, offset 0 holds
         ' the low 16 bits, so &H12345678 gives &H5678.
         Return BitConverter.ToInt16(bytes, 0)
@@ -203,8 +202,7 @@ Public Module NumberExtensions
 
     <Extension()>
     Public Function HiWord(i As Integer) As Short
-        Dim intVar As Integer = i
-        Dim bytes() As Byte = BitConverter.GetBytes(intVar)
+        Dim bytes() As Byte = BitConverter.GetBytes(i)
         ' On little-endian Windows, offset 2 holds the high 16 bits, so &H12345678 gives &H1234.
         Return BitConverter.ToInt16(bytes, 2)
     End Function

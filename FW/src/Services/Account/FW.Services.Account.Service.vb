@@ -199,8 +199,7 @@ Namespace Services.Account
         ' Gives, for example, "MyApp via VellaZa.Framework.Services.Account" when ApplicationName
         ' is "MyApp".
         Dim userAgent As String = String.Format("{0} via VellaZa.Framework.Services.Account", _DiagnosticInformation.ApplicationName)
-        Dim retVal As FW.Network.Http.SendRequestResponse = FW.Network.Http.SendRequest(url, values, Nothing, userAgent, FW.Network.Http.SendRequestType.POST, Nothing, Nothing, "")
-        Return retVal
+        Return FW.Network.Http.SendRequest(url, values, Nothing, userAgent, FW.Network.Http.SendRequestType.POST, Nothing, Nothing, "")
       Catch ex As Exception
         ' Any exception is swallowed here. The caller receives Nothing instead of a response
         ' object.
