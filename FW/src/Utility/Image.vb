@@ -881,11 +881,11 @@ Namespace Utility
             graphics.SmoothingMode = SmoothingMode.AntiAlias
 
             Dim path As New GraphicsPath()
-            Dim b2 As PathGradientBrush
+            Dim bodyBrush As PathGradientBrush
             Dim c As Drawing.Color
             Dim highlightBounds As RectangleF
-            Dim b As LinearGradientBrush
-            Dim b2b As Blend
+            Dim highlightBrush As LinearGradientBrush
+            Dim highlightBlend As Blend
             Dim p As Pen
             Dim shadowBrush As SolidBrush
 
@@ -907,17 +907,17 @@ Namespace Utility
 
             ' The gradient centre lies 33% of the height below the bottom edge, so the lightened
             ' centre colour glows up from the bottom.
-            b2 = New PathGradientBrush(path) With {.CenterPoint = New PointF(bounds.Left + bounds.Width / 2, bounds.Bottom + 33 * factor.Height), .CenterColor = LightenColor(colorIn, 60)}
-            b2.SetSigmaBellShape(0.96F)
+            bodyBrush = New PathGradientBrush(path) With {.CenterPoint = New PointF(bounds.Left + bounds.Width / 2, bounds.Bottom + 33 * factor.Height), .CenterColor = LightenColor(colorIn, 60)}
+            bodyBrush.SetSigmaBellShape(0.96F)
             c = colorIn
 
             ' Very bright colours are darkened 16% so the lightened centre and highlight still
             ' stand out against them.
             If c.GetBrightness() >= 0.8 Then c = DarkenColor(c, 16)
 
-            b2.SurroundColors = {c}
-            graphics.FillEllipse(b2, bounds)
-            b2.Dispose()
+            bodyBrush.SurroundColors = {c}
+            graphics.FillEllipse(bodyBrush, bounds)
+            bodyBrush.Dispose()
             path.Dispose()
 
             highlightBounds = bounds
@@ -925,16 +925,16 @@ Namespace Utility
             ' bottom.
             highlightBounds.Height = highlightBounds.Height - bounds.Height / 2
             highlightBounds.Inflate(-16 * factor.Width, -3 * factor.Height)
-            b = New LinearGradientBrush(highlightBounds, LightenColor(c, 80), Drawing.Color.Empty, LinearGradientMode.Vertical)
+            highlightBrush = New LinearGradientBrush(highlightBounds, LightenColor(c, 80), Drawing.Color.Empty, LinearGradientMode.Vertical)
             ' The brush is made before this cut, so it spans 1% more height than the filled
             ' ellipse.
             highlightBounds.Height -= 1 * factor.Height
             ' The highlight runs from LightenColor(c, 80) to Color.Empty, which is transparent. It
             ' starts at the light colour and reaches the end colour at 90% of the brush height.
-            b2b = New Blend(2) With {.Positions = New Single() {0F, 0.9F, 1F}, .Factors = New Single() {0F, 1F, 1F}}
-            b.Blend = b2b
-            graphics.FillEllipse(b, highlightBounds)
-            b.Dispose()
+            highlightBlend = New Blend(2) With {.Positions = New Single() {0F, 0.9F, 1F}, .Factors = New Single() {0F, 1F, 1F}}
+            highlightBrush.Blend = highlightBlend
+            graphics.FillEllipse(highlightBrush, highlightBounds)
+            highlightBrush.Dispose()
 
             p = New Pen(DarkenColor(colorIn, 8))
             graphics.DrawEllipse(p, bounds)
@@ -1047,14 +1047,14 @@ Namespace Utility
             If image Is Nothing Then
                 Return Nothing
             End If
-            Dim orig As New Bitmap(image.Width, image.Height)
-            Dim g1 As Graphics = Graphics.FromImage(image)
-            Dim g2 As Graphics = Graphics.FromImage(orig)
-            g2.[Clear](Drawing.Color.FromArgb(alpha, overlayColour))
-            g1.DrawImage(orig, 0, 0)
-            g1.Dispose()
-            g2.Dispose()
-            orig.Dispose()
+            Dim overlay As New Bitmap(image.Width, image.Height)
+            Dim imageGraphics As Graphics = Graphics.FromImage(image)
+            Dim overlayGraphics As Graphics = Graphics.FromImage(overlay)
+            overlayGraphics.[Clear](Drawing.Color.FromArgb(alpha, overlayColour))
+            imageGraphics.DrawImage(overlay, 0, 0)
+            imageGraphics.Dispose()
+            overlayGraphics.Dispose()
+            overlay.Dispose()
             Return image
         End Function
 
