@@ -14,16 +14,16 @@ Public NotInheritable Class User
     ''' </summary>
     Public Shared Function IsAdministrator() As (Administrator As Boolean, ErrorMessage As String)
 
-        Dim Value1 As Boolean
+        Dim administrator As Boolean
         Try
             Dim Ident As WindowsIdentity = WindowsIdentity.GetCurrent()
-            Dim Prince As WindowsPrincipal = New WindowsPrincipal(Ident)
-            Value1 = (Prince.IsInRole(WindowsBuiltInRole.Administrator))
+            Dim principal As WindowsPrincipal = New WindowsPrincipal(Ident)
+            administrator = (principal.IsInRole(WindowsBuiltInRole.Administrator))
         Catch ex As Exception
             Return (False, ex.Message)
         End Try
 
-        Return (Value1, Nothing)
+        Return (administrator, Nothing)
 
     End Function
 

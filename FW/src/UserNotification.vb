@@ -32,16 +32,16 @@ Public NotInheritable Class UserNotification
     ''' </summary>
     Public Shared Function UserNotificationState() As UserNotificationStateFlag
 
-        Dim shhell32 As Integer
+        Dim result As Integer
         Dim notificationState As QUERY_USER_NOTIFICATION_STATE
 
         ' The call fills notificationState by reference, and the value is read only when the
         ' call returns zero.
-        shhell32 = Win32.Shell32.Shell32.UnsafeNativeMethods.SHQueryUserNotificationState(notificationState)
+        result = Win32.Shell32.Shell32.UnsafeNativeMethods.SHQueryUserNotificationState(notificationState)
 
         ' Only zero counts as success; any other return value, success codes included, gives
         ' Error.
-        If shhell32 <> 0 Then
+        If result <> 0 Then
             Return UserNotificationStateFlag.Error
         End If
 

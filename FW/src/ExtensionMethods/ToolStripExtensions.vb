@@ -48,8 +48,8 @@ Namespace ExtensionMethods
                         If tsmi IsNot Nothing Then
                             tsmi.Image = Utility.Image.SetBrightness(tsmi.Image, contrast, brightness)
                             If tsmi.HasDropDownItems Then
-                                For Each ttt In tsmi.DropDownItems
-                                    Dim subItem As ToolStripMenuItem = TryCast(ttt, ToolStripMenuItem)
+                                For Each child In tsmi.DropDownItems
+                                    Dim subItem As ToolStripMenuItem = TryCast(child, ToolStripMenuItem)
                                     If subItem IsNot Nothing Then subItem.Image = Utility.Image.SetBrightness(subItem.Image, contrast, brightness)
                                 Next
                             End If

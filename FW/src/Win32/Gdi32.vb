@@ -155,8 +155,8 @@ Done:
         Public Shared Sub SetPixel(ByVal hdc As IntPtr, x As Integer, y As Integer, color As Color)
             ' Same COLORREF packing as RGB, with alpha dropped, e.g. R=10, G=20, B=30 gives
             ' &H1E140A.
-            Dim ii As Integer = CInt(color.B) << 16 Or CInt(color.G) << 8 Or color.R
-            UnsafeNativeMethods.SetPixel(hdc, x, y, ii)
+            Dim colorRef As Integer = CInt(color.B) << 16 Or CInt(color.G) << 8 Or color.R
+            UnsafeNativeMethods.SetPixel(hdc, x, y, colorRef)
         End Sub
 
         Public Shared Function GetPixel(ByVal hdc As IntPtr, x As Integer, y As Integer) As Color
