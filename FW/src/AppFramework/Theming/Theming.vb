@@ -210,7 +210,7 @@ Namespace AppFramework.Theming
             If TypeName(iControl) = "Form" Then
               iControl.Apply(form)
             Else
-              Dim SendOutput As Boolean
+              Dim isMatch As Boolean
               For Each itm In controlCache
                 ' Matching uses simple type names, so an entry class named Button pairs with any
                 ' cached control whose class is also named Button, whatever its namespace. A
@@ -222,16 +222,16 @@ Namespace AppFramework.Theming
                       ' The fragment "btnOk" matches "Form1.panel1.btnOk", and "panel1" matches
                       ' every key under that panel.
                       If iOther = itm.Key OrElse itm.Key.Contains(iOther) Then
-                        SendOutput = True
+                        isMatch = True
                         Exit For
                       End If
                     Next
                   Else
                     ' An entry with an empty Name applies to every cached control of its type.
-                    SendOutput = True
+                    isMatch = True
                   End If
                   ' The flag is reset so that each cached control is tested on its own.
-                  If SendOutput Then iControl.Apply(itm.Value) : SendOutput = False
+                  If isMatch Then iControl.Apply(itm.Value) : isMatch = False
                 End If
               Next
             End If

@@ -808,27 +808,27 @@ Namespace AppFramework.ExceptionHandlers.Handlers
           m_Sb.Append(m_Parts(0).Trim)
           m_Sb.Append("`, ")
 
-          Dim m_Junk As String = ""
+          Dim m_KeptParts As String = ""
 
           For m_Ps As Integer = 1 To m_Parts.Length - 1
             ' Only the default-valued parts are dropped. A real culture or public key token is
             ' kept in the line.
             If m_Parts(m_Ps).Trim <> "Culture=neutral" AndAlso m_Parts(m_Ps).Trim <> "PublicKeyToken=null" Then
-              m_Junk &= m_Parts(m_Ps)
+              m_KeptParts &= m_Parts(m_Ps)
 
               If m_Ps <> m_Parts.Length - 1 Then
-                m_Junk &= ", "
+                m_KeptParts &= ", "
               End If
             End If
           Next
 
           ' When the last parts were dropped, the separator added after an earlier part is left
           ' dangling, so it is trimmed here.
-          If m_Junk.EndsWith(", ", StringComparison.OrdinalIgnoreCase) Then
-            m_Junk = m_Junk.Substring(0, m_Junk.Length - 2)
+          If m_KeptParts.EndsWith(", ", StringComparison.OrdinalIgnoreCase) Then
+            m_KeptParts = m_KeptParts.Substring(0, m_KeptParts.Length - 2)
           End If
 
-          m_Sb.AppendLine(m_Junk)
+          m_Sb.AppendLine(m_KeptParts)
         End If
       Next
 
