@@ -359,37 +359,37 @@ Namespace AppFramework.ExceptionHandlers.Handlers
       End Try
 
       ' Get versions.
-      Dim m_Tempnames() As String
+      Dim m_VersionKeyNames() As String
       Try
-        m_Tempnames = m_KeyNdp.GetSubKeyNames()
+        m_VersionKeyNames = m_KeyNdp.GetSubKeyNames()
       Catch ex As Exception
         If m_KeyNdp IsNot Nothing Then m_KeyNdp.Close()
         Return ""
       End Try
 
       Dim m_Versionstring As String = ""
-      If (m_Tempnames IsNot Nothing) Then
-        For k As Integer = 0 To m_Tempnames.Count() - 1
-          Dim m_Versionname As String = m_Tempnames(k)
+      If (m_VersionKeyNames IsNot Nothing) Then
+        For k As Integer = 0 To m_VersionKeyNames.Count() - 1
+          Dim m_Versionname As String = m_VersionKeyNames(k)
 
           ' Ignore versions without version numbers.
           If (m_Versionname = "v4.0" OrElse m_Versionname = "CDF") Then Continue For
 
           ' Read service pack versions.
           If (m_Versionname = "v4") Then
-            Dim m_Tempnames2() As String
+            Dim m_V4SubKeyNames() As String
             Try
               Using m_KeyV4 As RegistryKey = m_KeyNdp.OpenSubKey(m_Versionname)
-                m_Tempnames2 = m_KeyV4.GetSubKeyNames()
+                m_V4SubKeyNames = m_KeyV4.GetSubKeyNames()
               End Using
             Catch ex As Exception
               ' If the v4 subkey cannot be opened, OpenSubKey returns Nothing and the call throws,
               ' so v4 is left out of the list entirely.
               Continue For
             End Try
-            If (m_Tempnames2 IsNot Nothing) AndAlso (m_Tempnames2.Length > 0) Then
+            If (m_V4SubKeyNames IsNot Nothing) AndAlso (m_V4SubKeyNames.Length > 0) Then
               m_Versionname = ""
-              For Each m_Spname As String In m_Tempnames2
+              For Each m_Spname As String In m_V4SubKeyNames
                 m_Versionname = m_Versionname & String.Format("4 {0}, ", m_Spname)
               Next
 
