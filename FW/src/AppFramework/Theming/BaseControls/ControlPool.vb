@@ -34,18 +34,18 @@ Namespace AppFramework.Theming.BaseControls
             ' for the life of the process.
             _list = New List(Of BaseControl) From {
                     New BaseControl,
-                    CType(New WinForms.Form(), BaseControl),
-                    CType(New WinForms.Button(), BaseControl),
-                    CType(New WinForms.CheckBox(), BaseControl),
-                    CType(New WinForms.Label(), BaseControl),
-                    CType(New WinForms.LinkLabel(), BaseControl),
-                    CType(New WinForms.RadioButton(), BaseControl),
-                    CType(New WinForms.RichTextBox(), BaseControl),
-                    CType(New Custom.GradientPanel, BaseControl),
-                    CType(New Custom.ListView(), BaseControl),
-                    CType(New Custom.PictureBoxEx(), BaseControl),
-                    CType(New Custom.Separator(), BaseControl),
-                    CType(New Custom.SimpleGradientPanel(), BaseControl)
+                    New WinForms.Form(),
+                    New WinForms.Button(),
+                    New WinForms.CheckBox(),
+                    New WinForms.Label(),
+                    New WinForms.LinkLabel(),
+                    New WinForms.RadioButton(),
+                    New WinForms.RichTextBox(),
+                    New Custom.GradientPanel,
+                    New Custom.ListView(),
+                    New Custom.PictureBoxEx(),
+                    New Custom.Separator(),
+                    New Custom.SimpleGradientPanel()
             }
         End Sub
 
