@@ -646,7 +646,7 @@ Public NotInheritable Class Shell
     With sei
       .cbSize = Marshal.SizeOf(sei)
       .lpFile = path
-      .nShow = 5
+      .nShow = ShowWindowStyles.SW_SHOW
       .fMask = 12
       .lpVerb = verb
       If (form IsNot Nothing) Then
