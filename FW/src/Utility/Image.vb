@@ -1261,13 +1261,13 @@ Namespace Utility
                 Throw New ArgumentOutOfRangeException("percent", String.Format("{0} range is 0 - 100", "percent"))
             End If
 
-            Dim i As Byte = colorIn.A
+            Dim alpha As Byte = colorIn.A
             ' Each channel moves toward 255 by percent of its remaining distance, and alpha is
             ' kept. R 100 at 50% gives 100 + CInt(77.5) = 178, because CInt rounds halves to even.
             Dim new_r = colorIn.R + CInt((255 - colorIn.R) / 100 * percent)
             Dim new_g = colorIn.G + CInt((255 - colorIn.G) / 100 * percent)
             Dim new_b = colorIn.B + CInt((255 - colorIn.B) / 100 * percent)
-            Return Drawing.Color.FromArgb(i, new_r, new_g, new_b)
+            Return Drawing.Color.FromArgb(alpha, new_r, new_g, new_b)
 
         End Function
 
@@ -1284,13 +1284,13 @@ Namespace Utility
                 Throw New ArgumentOutOfRangeException("percent", String.Format("{0} range is 0 - 100", "percent"))
             End If
 
-            Dim i As Byte = colorIn.A
+            Dim alpha As Byte = colorIn.A
             ' Each channel is reduced by percent of itself: R 200 at 25% gives 150. The 0-100
             ' check keeps every result within 0-255.
             Dim new_r = colorIn.R - CInt(colorIn.R / 100 * percent)
             Dim new_g = colorIn.G - CInt(colorIn.G / 100 * percent)
             Dim new_b = colorIn.B - CInt(colorIn.B / 100 * percent)
-            Return Drawing.Color.FromArgb(i, new_r, new_g, new_b)
+            Return Drawing.Color.FromArgb(alpha, new_r, new_g, new_b)
 
         End Function
 
