@@ -311,8 +311,8 @@ Public Class BackupRestore
 
     Private Sub SetRestartText()
         If Me.InvokeRequired = True Then
-            Dim setStatusBarCB As New SetRestartTextDelegate(AddressOf SetRestartText)
-            Me.BeginInvoke(setStatusBarCB)
+            Dim setRestartTextCb As New SetRestartTextDelegate(AddressOf SetRestartText)
+            Me.BeginInvoke(setRestartTextCb)
             Return
         End If
         ' This text has no ampersand because cmdOkay_Click compares against the plain string
