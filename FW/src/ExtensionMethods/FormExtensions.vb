@@ -736,7 +736,7 @@ Namespace ExtensionMethods
             ' Negative durations were raised to 0 above. Task.Delay would treat -1 as an infinite
             ' wait and reject other negative values. The continuation receives the completed delay
             ' task.
-            Dim SomeAwaitableTask As Task = delayTask.ContinueWith(action, scheduler)
+            Dim continuationTask As Task = delayTask.ContinueWith(action, scheduler)
 
             ' (Optional) Add hooks to restart the timer from the additionalHookEvent argument if it takes place.
             Select Case additionalHookEvent
@@ -747,12 +747,12 @@ Namespace ExtensionMethods
                 ' start the delay again.
                 Case RunAfterEvent.OnClick
                     ' Restart when the control is clicked.
-                    AddHandler ctrl.Click, Sub() ctrl.Invoke(additionalEventAction, SomeAwaitableTask)
+                    AddHandler ctrl.Click, Sub() ctrl.Invoke(additionalEventAction, continuationTask)
 
                 ' Same rule as for Click: the handler is added once per call and never removed.
                 Case RunAfterEvent.OnLostFocus
                     ' Restart when the control lost focus.
-                    AddHandler ctrl.LostFocus, Sub() ctrl.Invoke(additionalEventAction, SomeAwaitableTask)
+                    AddHandler ctrl.LostFocus, Sub() ctrl.Invoke(additionalEventAction, continuationTask)
             End Select
         End Sub
 
@@ -801,7 +801,7 @@ Namespace ExtensionMethods
 
             ' Delay the specified amount of time then run the action immediately in the specified form thread.
             Dim delayTask As Task = Task.Delay(runAfterDuration)
-            Dim SomeAwaitableTask As Task = delayTask.ContinueWith(action, scheduler)
+            Dim continuationTask As Task = delayTask.ContinueWith(action, scheduler)
 
             ' (Optional) Add hooks to restart the timer from the additionalHookEvent argument if it takes place.
             Select Case additionalHookEvent
@@ -810,7 +810,7 @@ Namespace ExtensionMethods
                 ' moved to another strip.
                 Case RunAfterEvent.OnClick
                     ' Restart when the control is clicked.
-                    AddHandler item.Click, Sub() parent.Invoke(additionalEventAction, SomeAwaitableTask)
+                    AddHandler item.Click, Sub() parent.Invoke(additionalEventAction, continuationTask)
 
                 Case RunAfterEvent.OnLostFocus
                     ' Restart when the control lost focus is not available.
