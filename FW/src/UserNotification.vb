@@ -47,7 +47,7 @@ Public NotInheritable Class UserNotification
 
         ' Each shell state maps one-to-one to a flag. An unrecognised value falls to Case Else
         ' and also gives Error, so callers cannot tell it from a failed call.
-        Select Case CType(notificationState, QUERY_USER_NOTIFICATION_STATE)
+        Select Case notificationState
             Case QUERY_USER_NOTIFICATION_STATE.QUNS_ACCEPTS_NOTIFICATIONS
                 Return UserNotificationStateFlag.AcceptsNotifications
             Case QUERY_USER_NOTIFICATION_STATE.QUNS_APP

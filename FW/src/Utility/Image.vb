@@ -310,19 +310,19 @@ Namespace Utility
             ' 0.3086 + 0.5 = 0.6543.
             Dim S1 = 1 - saturation
 
-            matrix(0, 0) = S1 * RWGT + CSng(saturation)
+            matrix(0, 0) = S1 * RWGT + saturation
             matrix(0, 1) = S1 * RWGT
             matrix(0, 2) = S1 * RWGT
             matrix(1, 0) = S1 * GWGT
-            matrix(1, 1) = S1 * GWGT + CSng(saturation)
+            matrix(1, 1) = S1 * GWGT + saturation
             matrix(1, 2) = S1 * GWGT
             matrix(2, 0) = S1 * BWGT
             matrix(2, 1) = S1 * BWGT
-            matrix(2, 2) = S1 * BWGT + CSng(saturation)
+            matrix(2, 2) = S1 * BWGT + saturation
             matrix(3, 3) = opacity
             ' Row 4 is the translation row, so brightness 1 adds nothing and 1.5 adds 0.5 (about
             ' 128 of 255) to each channel.
-            Dim V1 = CSng(brightness - 1)
+            Dim V1 = brightness - 1
             matrix(4, 0) = V1
             matrix(4, 1) = V1
             matrix(4, 2) = V1
