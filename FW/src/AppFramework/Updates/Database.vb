@@ -128,10 +128,10 @@ Namespace AppFramework.Updates
       ' written JSON carries empty names. The names are restored after writing. Each file's
       ' GetHashCode must differ from the others and must not change when FileName is cleared. A
       ' duplicate hash makes Add throw, and a changed hash makes the restore lookup throw.
-      Dim crcStore As New Dictionary(Of Int32, String)
+      Dim namesByHashCode As New Dictionary(Of Int32, String)
       If redistributable Then
         For Each dbFile In Files
-          crcStore.Add(dbFile.GetHashCode, dbFile.FileName)
+          namesByHashCode.Add(dbFile.GetHashCode, dbFile.FileName)
           dbFile.FileName = ""
         Next
       End If
@@ -141,7 +141,7 @@ Namespace AppFramework.Updates
       ' blanked names.
       If redistributable Then
         For Each dbFile In Files
-          dbFile.FileName = crcStore.Item(dbFile.GetHashCode)
+          dbFile.FileName = namesByHashCode.Item(dbFile.GetHashCode)
         Next
       End If
       ' Passes the serializer's result through unchanged, including any error text, unlike
