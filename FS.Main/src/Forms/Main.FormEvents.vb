@@ -194,7 +194,7 @@ Partial Public Class Main
                 ' With Ctrl+Shift+S both lines run: Start is clicked first, then the active
                 ' profile is saved.
                 If e.Control AndAlso e.Shift Then cmdReviewSettings_Start.PerformClick()
-                If e.Control AndAlso Core.Profiles.Active IsNot Nothing Then CType(Core.Profiles.Active, FS.Plugins.Profile).Save()
+                If e.Control AndAlso Core.Profiles.Active IsNot Nothing Then Core.Profiles.Active.Save()
 
             Case Keys.M
                 If e.Control Then Me.WindowState = FormWindowState.Minimized
@@ -485,8 +485,8 @@ Partial Public Class Main
                 ' Remove comes before Insert so the item is never in the list twice; NewIndex is
                 ' therefore applied to the list with the item already taken out. The profile is
                 ' saved straight away so the new order persists.
-                CType(Core.Profiles.Active, FS.Plugins.Profile).SourceItems.Remove(si) 'Remove old row
-                CType(Core.Profiles.Active, FS.Plugins.Profile).SourceItems.Insert(e.NewIndex, si) 'Insert row in new position.
+                Core.Profiles.Active.SourceItems.Remove(si) 'Remove old row
+                Core.Profiles.Active.SourceItems.Insert(e.NewIndex, si) 'Insert row in new position.
                 Core.Profiles.Save()
             End If
         End If

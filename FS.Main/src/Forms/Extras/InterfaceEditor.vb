@@ -248,12 +248,12 @@ Friend Class InterfaceEditor
 
                 SetupGui()
 
-                FS.Main.Theming.Theme.Apply(CType(Common.Forms.Main, System.Windows.Forms.Form))
-                FS.Main.Theming.Theme.Apply(CType(Common.Forms.Main.graMenu, System.Windows.Forms.Panel))
+                FS.Main.Theming.Theme.Apply(Common.Forms.Main)
+                FS.Main.Theming.Theme.Apply(Common.Forms.Main.graMenu)
 
                 ' The Jobs window may not be open. When Common.Forms.Jobs is Nothing it is
                 ' skipped, and Main is always themed.
-                If Not Common.Forms.Jobs Is Nothing Then FS.Main.Theming.Theme.Apply(CType(Common.Forms.Jobs, System.Windows.Forms.Form))
+                If Not Common.Forms.Jobs Is Nothing Then FS.Main.Theming.Theme.Apply(Common.Forms.Jobs)
 
             Else
 
@@ -299,10 +299,10 @@ Friend Class InterfaceEditor
 
         SetupGui()
 
-        FS.Main.Theming.Theme.Apply(CType(Common.Forms.Main, System.Windows.Forms.Form))
-        FS.Main.Theming.Theme.Apply(CType(Common.Forms.Main.graMenu, System.Windows.Forms.Panel))
+        FS.Main.Theming.Theme.Apply(Common.Forms.Main)
+        FS.Main.Theming.Theme.Apply(Common.Forms.Main.graMenu)
 
-        If Not Common.Forms.Jobs Is Nothing Then FS.Main.Theming.Theme.Apply(CType(Common.Forms.Jobs, System.Windows.Forms.Form))
+        If Not Common.Forms.Jobs Is Nothing Then FS.Main.Theming.Theme.Apply(Common.Forms.Jobs)
 
     End Sub
 
