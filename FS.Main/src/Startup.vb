@@ -137,7 +137,7 @@ Public NotInheritable Class Startup
     Setup_Locations_Web()
 
     ' Every early exit disposes the App before returning, so none of the setup below runs.
-    If CInt(_app.State) = 256 Then
+    If _app.State = AppState.AlreadyRunning Then
       _app.Dispose()
       Return
     End If

@@ -64,7 +64,7 @@ Friend Class FolderCreator
 
 #Region " Events "
     Private Sub FolderCreator_Load(sender As System.Object, e As System.EventArgs) Handles Me.Load
-        App.Forms.Register(Me, CType(65536, FW.AppFramework.AppForms.RegisterFormOptions))
+        App.Forms.Register(Me, FW.AppFramework.AppForms.RegisterFormOptions.Auto)
 
         'Update the visual states of the GUI
         tabMain.SelectedTabColor = FW.MetroBackend.ActiveTheme.Colors.Accent
