@@ -412,8 +412,7 @@ Public NotInheritable Class Gui
                         ElseIf format = "M" Then
                             format = "%M" 'Escape "M" so it is read as the month number and not as a standard date format
                         End If
-                        Dim x As String = currentDate.ToString(format)
-                        i.ShortcutKeyDisplayString = x.Replace("/", "-").Replace("\", "-")
+                        i.ShortcutKeyDisplayString = currentDate.ToString(format).Replace("/", "-").Replace("\", "-")
                         If hookEvents = True Then
                             AddHandler i.Click, AddressOf ctxDestination_Codes_Click
                         End If
@@ -438,8 +437,7 @@ Public NotInheritable Class Gui
                         Else
                             format = format.Replace("H", "%H").Replace("s", "%s") 'Single char H/s means without leading zero, ie. H = 0...23, HH = 00...23
                         End If
-                        Dim x As String = currentDate.ToString(format)
-                        i.ShortcutKeyDisplayString = x.Replace("/", "-").Replace("\", "-")
+                        i.ShortcutKeyDisplayString = currentDate.ToString(format).Replace("/", "-").Replace("\", "-")
                         If hookEvents = True Then
                             AddHandler i.Click, AddressOf ctxDestination_Codes_Click
                         End If

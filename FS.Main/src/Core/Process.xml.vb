@@ -1869,8 +1869,7 @@ skip:
                 If dic.ContainsKey(v) Then
                     dic(v).Add(si)
                 Else
-                    Dim x As New List(Of SourceItem) From {si}
-                    dic.Add(v, x)
+                    dic.Add(v, New List(Of SourceItem) From {si})
                 End If
 
             End If
