@@ -147,8 +147,8 @@ Namespace Automation
 
       Dim addCount As Integer = 0
 
-      For loop1 As Integer = 0 To sources.Count - 1
-        Dim source As String = sources(loop1).Trim
+      For i As Integer = 0 To sources.Count - 1
+        Dim source As String = sources(i).Trim
         If source.IsEmpty(True) Then Continue For
 
         ' A failed source does not stop the loop. ExitCode keeps the value from the last
@@ -190,8 +190,8 @@ Namespace Automation
       ' Redraw is suspended while many items may be added. EndUpdate follows the loop.
       Common.Forms.Main.lvwSourceItems_List.BeginUpdate()
 
-      For loop1 As Integer = 0 To files.Count - 1
-        Dim file As String = files(loop1).Trim
+      For i As Integer = 0 To files.Count - 1
+        Dim file As String = files(i).Trim
         If file.IsEmpty(True) Then Continue For
 
         Dim items As List(Of SourceItem) = LoadJson(Of List(Of SourceItem))(file, SerializerOptions.None)
@@ -201,8 +201,8 @@ Namespace Automation
           Continue For
         End If
 
-        For loop2 As Integer = 0 To items.Count - 1
-          Dim item As SourceItem = items(loop2)
+        For j As Integer = 0 To items.Count - 1
+          Dim item As SourceItem = items(j)
 
           ' Items whose path is already in the profile are skipped, so loading the same file twice
           ' adds nothing new.

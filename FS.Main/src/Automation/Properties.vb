@@ -46,22 +46,22 @@ Namespace Automation
         End Function
 
         Private Shared Function SetProperty_AutoFileDepthLimit(ByVal value As String) As AutomationResults
-            Dim Temp As Integer
+            Dim NewValue As Integer
             ' TryParse already rejects text outside Int32, such as "3000000000" or "abc". Those go
             ' to the parse-error branch. The range check then rejects negatives and exactly
             ' Int32.MaxValue: "-1" parses but lands in the out-of-range branch. A Nothing value
             ' fails TryParse and returns InvalidValue.
-            If Integer.TryParse(value, Temp) AndAlso Temp >= 0 AndAlso Temp <= Int32.MaxValue - 1 Then
+            If Integer.TryParse(value, NewValue) AndAlso NewValue >= 0 AndAlso NewValue <= Int32.MaxValue - 1 Then
                 ' This value is kept on this class, not in Startup.AppSettings. The log line
                 ' carries only the new value.
-                AutoFileDepthLimit = Temp
-                FS.Main.Automation.Handler.AddLog(String.Format("[SET] Changed AutoFileDepthLimit to {0}.", Temp))
+                AutoFileDepthLimit = NewValue
+                FS.Main.Automation.Handler.AddLog(String.Format("[SET] Changed AutoFileDepthLimit to {0}.", NewValue))
                 Return AutomationResults.Success
-            ElseIf Not Integer.TryParse(value, Temp) Then
+            ElseIf Not Integer.TryParse(value, NewValue) Then
                 FS.Main.Automation.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] Error trying to determine AutoFileDepthLimit value: {0}", value))
                 Return AutomationResults.SoftFail
             Else
-                FS.Main.Automation.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] AutoFileDepthLimit value is out of range: {0}. Minimum is 0, maximum is {1}.", Temp, (Int32.MaxValue - 1)))
+                FS.Main.Automation.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] AutoFileDepthLimit value is out of range: {0}. Minimum is 0, maximum is {1}.", NewValue, (Int32.MaxValue - 1)))
                 Return AutomationResults.SoftFail
             End If
         End Function
@@ -75,19 +75,19 @@ Namespace Automation
         ''' Same parse and range rules as AutoFileDepthLimit, so 0 is accepted as a buffer size.
         ''' </summary>
         Private Shared Function SetProperty_Advanced_CopyBufferSize(ByVal value As String) As AutomationResults
-            Dim Temp As Integer
-            If Integer.TryParse(value, Temp) AndAlso Temp >= 0 AndAlso Temp <= Int32.MaxValue - 1 Then
+            Dim NewValue As Integer
+            If Integer.TryParse(value, NewValue) AndAlso NewValue >= 0 AndAlso NewValue <= Int32.MaxValue - 1 Then
                 ' The old value is read before assigning so the log can show the change from the
                 ' old value to the new one.
                 Dim OldValue As Integer = Startup.AppSettings.Advanced.CopyBufferSize
-                Startup.AppSettings.Advanced.CopyBufferSize = Temp
-                FS.Main.Automation.Handler.AddLog(String.Format("[SET] Changed CopyBufferSize from {0} to {1}.", OldValue, Temp))
+                Startup.AppSettings.Advanced.CopyBufferSize = NewValue
+                FS.Main.Automation.Handler.AddLog(String.Format("[SET] Changed CopyBufferSize from {0} to {1}.", OldValue, NewValue))
                 Return AutomationResults.Success
-            ElseIf Not Integer.TryParse(value, Temp) Then
+            ElseIf Not Integer.TryParse(value, NewValue) Then
                 FS.Main.Automation.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] Error trying to determine CopyBufferSize value: {0}", value))
                 Return AutomationResults.SoftFail
             Else
-                FS.Main.Automation.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] CopyBufferSize value is out of range: {0}. Minimum is 0, maximum is {1}.", Temp, (Int32.MaxValue - 1)))
+                FS.Main.Automation.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] CopyBufferSize value is out of range: {0}. Minimum is 0, maximum is {1}.", NewValue, (Int32.MaxValue - 1)))
                 Return AutomationResults.SoftFail
             End If
         End Function
@@ -96,17 +96,17 @@ Namespace Automation
         ''' Same parse and range rules as CopyBufferSize, including 0.
         ''' </summary>
         Private Shared Function SetProperty_Advanced_DirectoryWatcherBufferSize(ByVal value As String) As AutomationResults
-            Dim Temp As Integer
-            If Integer.TryParse(value, Temp) AndAlso Temp >= 0 AndAlso Temp <= Int32.MaxValue - 1 Then
+            Dim NewValue As Integer
+            If Integer.TryParse(value, NewValue) AndAlso NewValue >= 0 AndAlso NewValue <= Int32.MaxValue - 1 Then
                 Dim OldValue As Integer = Startup.AppSettings.Advanced.DirectoryWatcherBufferSize
-                Startup.AppSettings.Advanced.DirectoryWatcherBufferSize = Temp
-                FS.Main.Automation.Handler.AddLog(String.Format("[SET] Changed DirectoryWatcherBufferSize from {0} to {1}.", OldValue, Temp))
+                Startup.AppSettings.Advanced.DirectoryWatcherBufferSize = NewValue
+                FS.Main.Automation.Handler.AddLog(String.Format("[SET] Changed DirectoryWatcherBufferSize from {0} to {1}.", OldValue, NewValue))
                 Return AutomationResults.Success
-            ElseIf Not Integer.TryParse(value, Temp) Then
+            ElseIf Not Integer.TryParse(value, NewValue) Then
                 FS.Main.Automation.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] Error trying to determine DirectoryWatcherBufferSize value: {0}", value))
                 Return AutomationResults.SoftFail
             Else
-                FS.Main.Automation.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] DirectoryWatcherBufferSize value is out of range: {0}. Minimum is 0, maximum is {1}.", Temp, (Int32.MaxValue - 1)))
+                FS.Main.Automation.Handler.AddLog(FW.AppFramework.Logging.LogLevel.Warning, String.Format("[SET] DirectoryWatcherBufferSize value is out of range: {0}. Minimum is 0, maximum is {1}.", NewValue, (Int32.MaxValue - 1)))
                 Return AutomationResults.SoftFail
             End If
         End Function

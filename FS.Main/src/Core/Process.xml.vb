@@ -1088,12 +1088,12 @@ Skip:
 
                                     ' Overwrite the path for this extra destination
                                     ' IMPORTANT NOTE: call "active profile" variants to keep this thread safe
-                                    Dim x As String = If(extraDestination.Path.Contains("%"),
+                                    Dim extraDestinationPath As String = If(extraDestination.Path.Contains("%"),
                                                          Profile.Encode(extraDestination.Path, Profiles.Active, item),
                                                          extraDestination.Path)
 
                                     ' Set both the path and filename in one fell-swoop
-                                    item.NewFile.UpdatePaths(x)
+                                    item.NewFile.UpdatePaths(extraDestinationPath)
 
                                 End If
 
@@ -1372,10 +1372,10 @@ skip:
 
                                     ' Overwrite the path for this extra destination
                                     ' IMPORTANT NOTE: call "active profile" variants to keep this thread safe
-                                    Dim x As String = Profile.Encode(extraDestination.Path, Profiles.Active, item)
+                                    Dim extraDestinationPath As String = Profile.Encode(extraDestination.Path, Profiles.Active, item)
 
                                     ' Set both the path and filename in one fell-swoop
-                                    item.NewFile.UpdatePaths(x)
+                                    item.NewFile.UpdatePaths(extraDestinationPath)
 
                                 End If
 

@@ -163,7 +163,7 @@ Namespace Core
                 ' prependComma records that at least one modifier was written, so later names get
                 ' a leading ", ". It also picks between ending the line and writing "- none -".
                 Dim prependComma As Boolean
-                Dim fm As Color
+                Dim copyModeColor As Color
                 If Profiles.Active.ActiveModifiers.IsNotEmpty() Then
                     For i As Integer = 0 To Profiles.Active.ActiveModifiers.Count - 1
                         Dim data As ProfileModifierData = Profiles.Active.ActiveModifiers(i)
@@ -188,19 +188,19 @@ Namespace Core
 
                 ' Copy is dark green, Move dark red and Delete red. Any other mode keeps
                 ' ForestGreen.
-                fm = Color.ForestGreen
+                copyModeColor = Color.ForestGreen
                 If Profiles.Active IsNot Nothing Then
                     Select Case Profiles.Active.CopyMode
-                        Case Plugins.Profile.CopyModes.Copy : fm = Color.FromArgb(0, 80, 0)
-                        Case Plugins.Profile.CopyModes.Move : fm = Color.FromArgb(160, 0, 0)
-                        Case Plugins.Profile.CopyModes.Delete : fm = Color.Red
+                        Case Plugins.Profile.CopyModes.Copy : copyModeColor = Color.FromArgb(0, 80, 0)
+                        Case Plugins.Profile.CopyModes.Move : copyModeColor = Color.FromArgb(160, 0, 0)
+                        Case Plugins.Profile.CopyModes.Delete : copyModeColor = Color.Red
                     End Select
                 Else
-                    fm = errorColor
+                    copyModeColor = errorColor
                 End If
 
                 .Add("      Mode: ", FontStyle.Bold)
-                .AddLine(If(Profiles.Active IsNot Nothing, Profiles.Active.CopyMode.ToString, "- none -"), FontStyle.Regular, fm)
+                .AddLine(If(Profiles.Active IsNot Nothing, Profiles.Active.CopyMode.ToString, "- none -"), FontStyle.Regular, copyModeColor)
 
             End With
         End Sub

@@ -332,9 +332,9 @@ Partial Public Class Main
     Private Sub tbrSourceItems_Redesign_Click(sender As Object, e As EventArgs) Handles tbrSourceItems_Redesign.Click
 
         ' When no item is selected, the editor is opened with Nothing.
-        Dim sourceItem2 As SourceItem = If(lvwSourceItems_List.SelectedItems.Count > 0, DirectCast(lvwSourceItems_List.SelectedItems(0).Tag, SourceItem), Nothing)
+        Dim selectedSourceItem As SourceItem = If(lvwSourceItems_List.SelectedItems.Count > 0, DirectCast(lvwSourceItems_List.SelectedItems(0).Tag, SourceItem), Nothing)
 
-        Using sourceItemEditor2Form As New SourceItemEditor2(sourceItem2)
+        Using sourceItemEditor2Form As New SourceItemEditor2(selectedSourceItem)
             sourceItemEditor2Form.ShowDialog(Me)
         End Using
 

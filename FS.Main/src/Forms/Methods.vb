@@ -167,9 +167,9 @@ Friend Class Methods
 
         ' Each hosted editor is told it is closing before being detached. Clear removes them
         ' without disposing them.
-        For Each e2 As Control In panelEditors.Controls
-            If TypeOf e2 Is Plugins.Forms.Editors.SettingsEditor Then
-                DirectCast(e2, Plugins.Forms.Editors.SettingsEditor).Closing(Me, New Plugins.Forms.Editors.SettingsEditor.EditorClosingEventArgs(Me, True))
+        For Each editor As Control In panelEditors.Controls
+            If TypeOf editor Is Plugins.Forms.Editors.SettingsEditor Then
+                DirectCast(editor, Plugins.Forms.Editors.SettingsEditor).Closing(Me, New Plugins.Forms.Editors.SettingsEditor.EditorClosingEventArgs(Me, True))
             End If
         Next
 
@@ -323,30 +323,30 @@ Friend Class Methods
         ' Add in the items
         For Each plugin As FW.AppFramework.Plugins.Plugin In Startup.App.Plugins.List
 
-            Dim oAction As Interfaces.IPlugin = plugin.IPlugin
+            Dim pluginInterface As Interfaces.IPlugin = plugin.IPlugin
 
             ' Only Method-type plugins are listed.
-            If oAction.Information.Type = PluginType.Method Then
+            If pluginInterface.Information.Type = PluginType.Method Then
 
                 ' Add the image to our image list...
-                If Not imlImages.Images.ContainsKey(oAction.Information.Name) AndAlso
-                   oAction.Information.Logo16 IsNot Nothing Then
+                If Not imlImages.Images.ContainsKey(pluginInterface.Information.Name) AndAlso
+                   pluginInterface.Information.Logo16 IsNot Nothing Then
                     ' Images are keyed by plugin name, so same-named plugins share the first logo.
                     ' A plugin without Logo16 gets a key with no image.
-                    imlImages.Images.Add(oAction.Information.Name, oAction.Information.Logo16)
+                    imlImages.Images.Add(pluginInterface.Information.Name, pluginInterface.Information.Logo16)
                 End If
 
                 ' Add the item
-                Dim oItem As New ListViewItem(oAction.Information.Name) With {
-                    .Group = lvwMethods.GetOrCreateGroup(oAction.Information.Category),
-                    .ImageKey = oAction.Information.Name,
+                Dim oItem As New ListViewItem(pluginInterface.Information.Name) With {
+                    .Group = lvwMethods.GetOrCreateGroup(pluginInterface.Information.Category),
+                    .ImageKey = pluginInterface.Information.Name,
                     .ToolTipText = plugin.Information.Description.Replace("|", vbCrLf),
                     .Tag = plugin
                 }
                 lvwMethods.Items.Add(oItem)
 
                 ' Matched by Guid, not name. If several items match, the last one wins.
-                If _method IsNot Nothing AndAlso _method.MethodGuid = oAction.Information.Guid Then
+                If _method IsNot Nothing AndAlso _method.MethodGuid = pluginInterface.Information.Guid Then
                     lvi = oItem
                 End If
             End If

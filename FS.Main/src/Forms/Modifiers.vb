@@ -191,26 +191,26 @@ Friend Class Modifiers
         lvwModifiers.Items.Clear()
         'Set the selectitem as empty, so as to retain the current listviewitem.
         Dim selectItem As ListViewItem = Nothing
-        For Each mdlModifiers As Plugin In App.Plugins.List
+        For Each plugin As Plugin In App.Plugins.List
             'Only show add modifiers if converted to user defined or modifier.
-            If mdlModifiers.IPluginFS.Information.Type = FS.Plugins.PluginType.Modifier Then
+            If plugin.IPluginFS.Information.Type = FS.Plugins.PluginType.Modifier Then
                 'Add a 16x16 image to the image list for the method.
-                If Not imlImages.Images.ContainsKey(mdlModifiers.IPluginFS.Information.Name) AndAlso mdlModifiers.IPluginFS.Information.Logo16 IsNot Nothing Then
-                    imlImages.Images.Add(mdlModifiers.IPluginFS.Information.Name, mdlModifiers.IPluginFS.Information.Logo16)
+                If Not imlImages.Images.ContainsKey(plugin.IPluginFS.Information.Name) AndAlso plugin.IPluginFS.Information.Logo16 IsNot Nothing Then
+                    imlImages.Images.Add(plugin.IPluginFS.Information.Name, plugin.IPluginFS.Information.Logo16)
                 End If
                 'Add a listviewitem for the method and the tooltip (with modified description text).
                 'Use LoadByRef to match regardless of whether is of type then the underlying Method, if the modifier is already added, cast it to the ProfileModifier.
-                Dim lvwModifier As New ListViewItem(mdlModifiers.IPluginFS.Information.Name) With
+                Dim lvwModifier As New ListViewItem(plugin.IPluginFS.Information.Name) With
                 {
-                    .Group = lvwModifiers.GetOrCreateGroup(mdlModifiers.IPluginFS.Information.Category),
-                    .ImageKey = mdlModifiers.IPluginFS.Information.Name,
-                    .ToolTipText = mdlModifiers.Information.Description.Replace("|", vbCrLf),
-                    .Tag = mdlModifiers
+                    .Group = lvwModifiers.GetOrCreateGroup(plugin.IPluginFS.Information.Category),
+                    .ImageKey = plugin.IPluginFS.Information.Name,
+                    .ToolTipText = plugin.Information.Description.Replace("|", vbCrLf),
+                    .Tag = plugin
                 }
 
                 'Check to see if the modifier has already been added, if so, mark it for selection.
                 For Each modifierData In Core.Profiles.Active.ActiveModifiers
-                    If modifierData.Modifier.Guid = mdlModifiers.IPluginFS.Information.Guid Then
+                    If modifierData.Modifier.Guid = plugin.IPluginFS.Information.Guid Then
                         lvwModifier.Checked = True
                         'Only change the selectItem if not already set to the first occurrence.
                         If selectItem Is Nothing Then
