@@ -378,92 +378,92 @@ Partial Friend Class Process
         App.Exceptions.AdditionalData.Clear("Profiles.Count", Profiles.List.Count)
         ' A local reference used only to record diagnostics, cleared once they are written. The
         ' run itself reads Profiles.Active.
-        Dim xProfile As Profile = Profile.ActiveProfile
-        App.Exceptions.AdditionalData.Add("Profile.Name", xProfile.Name)
-        App.Exceptions.AdditionalData.Add("Profile.ActiveMethod.Name", xProfile.ActiveMethod.Method.Name)
-        If xProfile.ActiveMethod.Method.IPluginFS IsNot Nothing Then _
-            If xProfile.ActiveMethod.Method.IPluginFS.Information.NameExtended <> xProfile.ActiveMethod.Method.Name Then _
+        Dim activeProfile As Profile = Profile.ActiveProfile
+        App.Exceptions.AdditionalData.Add("Profile.Name", activeProfile.Name)
+        App.Exceptions.AdditionalData.Add("Profile.ActiveMethod.Name", activeProfile.ActiveMethod.Method.Name)
+        If activeProfile.ActiveMethod.Method.IPluginFS IsNot Nothing Then _
+            If activeProfile.ActiveMethod.Method.IPluginFS.Information.NameExtended <> activeProfile.ActiveMethod.Method.Name Then _
                 App.Exceptions.AdditionalData.Add("Profile.ActiveMethod.NameExtended",
-                                                  xProfile.ActiveMethod.Method.IPluginFS.Information.NameExtended)
-        If xProfile.ActiveModifiers.Count > 0 Then
-            For i As Integer = 0 To xProfile.ActiveModifiers.Count - 1
-                Dim plugin As ProfileModifierData = xProfile.ActiveModifiers(i)
-                App.Exceptions.AdditionalData.Add($"Profile.ActiveModifiers[{i}].Name", plugin.Modifier.Name)
-                If plugin.Modifier.IPluginFS IsNot Nothing Then _
+                                                  activeProfile.ActiveMethod.Method.IPluginFS.Information.NameExtended)
+        If activeProfile.ActiveModifiers.Count > 0 Then
+            For i As Integer = 0 To activeProfile.ActiveModifiers.Count - 1
+                Dim modifierData As ProfileModifierData = activeProfile.ActiveModifiers(i)
+                App.Exceptions.AdditionalData.Add($"Profile.ActiveModifiers[{i}].Name", modifierData.Modifier.Name)
+                If modifierData.Modifier.IPluginFS IsNot Nothing Then _
                     App.Exceptions.AdditionalData.Add($"Profile.ActiveModifiers[{i}].NameExtended",
-                                                      plugin.Modifier.IPluginFS.Information.NameExtended)
+                                                      modifierData.Modifier.IPluginFS.Information.NameExtended)
             Next
         Else
             App.Exceptions.AdditionalData.Add("Profile.ActiveModifiers.Count", 0)
         End If
-        App.Exceptions.AdditionalData.Add("Profile.AllowedModes", xProfile.AllowedModes.ToString())
-        App.Exceptions.AdditionalData.Add("Profile.CompleteAction", xProfile.CompleteAction.ToString())
-        App.Exceptions.AdditionalData.Add("Profile.CopyMode", xProfile.CopyMode.ToString())
-        App.Exceptions.AdditionalData.Add("Profile.EnsureSourceItemsExist", xProfile.EnsureSourceItemsExist)
-        App.Exceptions.AdditionalData.Add("Profile.OverwriteNoMatchAction", xProfile.OverwriteNoMatchAction.ToString())
-        App.Exceptions.AdditionalData.Add("Profile.OverwriteOptions.HashAlgorithm", xProfile.OverwriteOptions.ComparisonContentHashAlgorithm.ToString())
-        App.Exceptions.AdditionalData.Add("Profile.OverwriteOptions.MetadataFields", xProfile.OverwriteOptions.ComparisonMetadataFields.ToString())
-        App.Exceptions.AdditionalData.Add("Profile.OverwriteOptions.ComparisonMethod", xProfile.OverwriteOptions.ComparisonMethod.ToString())
-        App.Exceptions.AdditionalData.Add("Profile.OverwriteRules.Count", xProfile.OverwriteRules.Count)
-        If xProfile.OverwriteRules.Count > 0 Then
-            For i As Integer = 0 To xProfile.OverwriteRules.Count - 1
-                Dim plugin As Rule = xProfile.OverwriteRules(i)
-                If plugin Is Nothing Then
+        App.Exceptions.AdditionalData.Add("Profile.AllowedModes", activeProfile.AllowedModes.ToString())
+        App.Exceptions.AdditionalData.Add("Profile.CompleteAction", activeProfile.CompleteAction.ToString())
+        App.Exceptions.AdditionalData.Add("Profile.CopyMode", activeProfile.CopyMode.ToString())
+        App.Exceptions.AdditionalData.Add("Profile.EnsureSourceItemsExist", activeProfile.EnsureSourceItemsExist)
+        App.Exceptions.AdditionalData.Add("Profile.OverwriteNoMatchAction", activeProfile.OverwriteNoMatchAction.ToString())
+        App.Exceptions.AdditionalData.Add("Profile.OverwriteOptions.HashAlgorithm", activeProfile.OverwriteOptions.ComparisonContentHashAlgorithm.ToString())
+        App.Exceptions.AdditionalData.Add("Profile.OverwriteOptions.MetadataFields", activeProfile.OverwriteOptions.ComparisonMetadataFields.ToString())
+        App.Exceptions.AdditionalData.Add("Profile.OverwriteOptions.ComparisonMethod", activeProfile.OverwriteOptions.ComparisonMethod.ToString())
+        App.Exceptions.AdditionalData.Add("Profile.OverwriteRules.Count", activeProfile.OverwriteRules.Count)
+        If activeProfile.OverwriteRules.Count > 0 Then
+            For i As Integer = 0 To activeProfile.OverwriteRules.Count - 1
+                Dim overwriteRule As Rule = activeProfile.OverwriteRules(i)
+                If overwriteRule Is Nothing Then
                     App.Exceptions.AdditionalData.Add($"Profile.OverwriteRules[{i}]", "(null)")
                 Else
-                    App.Exceptions.AdditionalData.Add($"Profile.OverwriteRules[{i}].Action", plugin.Action.ToString())
-                    App.Exceptions.AdditionalData.Add($"Profile.OverwriteRules[{i}].Field", plugin.Field.ToString())
-                    App.Exceptions.AdditionalData.Add($"Profile.OverwriteRules[{i}].IsEnabled", plugin.IsEnabled)
-                    App.Exceptions.AdditionalData.Add($"Profile.OverwriteRules[{i}].RegEx", plugin.RegEx)
-                    App.Exceptions.AdditionalData.Add($"Profile.OverwriteRules[{i}].RenameMask", plugin.RenameMask)
+                    App.Exceptions.AdditionalData.Add($"Profile.OverwriteRules[{i}].Action", overwriteRule.Action.ToString())
+                    App.Exceptions.AdditionalData.Add($"Profile.OverwriteRules[{i}].Field", overwriteRule.Field.ToString())
+                    App.Exceptions.AdditionalData.Add($"Profile.OverwriteRules[{i}].IsEnabled", overwriteRule.IsEnabled)
+                    App.Exceptions.AdditionalData.Add($"Profile.OverwriteRules[{i}].RegEx", overwriteRule.RegEx)
+                    App.Exceptions.AdditionalData.Add($"Profile.OverwriteRules[{i}].RenameMask", overwriteRule.RenameMask)
                 End If
             Next
         Else
             App.Exceptions.AdditionalData.Add("Profile.OverwriteRules.Count", 0)
         End If
-        If xProfile.SourceItems.Count > 0 Then
-            For i As Integer = 0 To xProfile.SourceItems.Count - 1
-                Dim plugin As SourceItem = xProfile.SourceItems(i)
-                If plugin Is Nothing Then
+        If activeProfile.SourceItems.Count > 0 Then
+            For i As Integer = 0 To activeProfile.SourceItems.Count - 1
+                Dim sourceItem As SourceItem = activeProfile.SourceItems(i)
+                If sourceItem Is Nothing Then
                     App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}]", "(null)")
                 Else
-                    App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}].Name", plugin.Name)
-                    App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}].DeleteEmptySubFolders", plugin.DeleteEmptySubFolders)
-                    App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}].EnsureExists", plugin.EnsureExists.ToString())
-                    App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}].GetFilesMode", plugin.GetFilesMode.ToString())
-                    App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}].IgnoreFilter", plugin.IgnoreFilter.ToString())
+                    App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}].Name", sourceItem.Name)
+                    App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}].DeleteEmptySubFolders", sourceItem.DeleteEmptySubFolders)
+                    App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}].EnsureExists", sourceItem.EnsureExists.ToString())
+                    App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}].GetFilesMode", sourceItem.GetFilesMode.ToString())
+                    App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}].IgnoreFilter", sourceItem.IgnoreFilter.ToString())
                     ' Records "?" instead of a count when Items is empty or missing.
-                    App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}].Items.Count", If(Not plugin.Items.IsNotEmpty, "?", plugin.Items.Count.ToString()))
-                    App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}].MaximumFilesize", plugin.MaximumFilesize)
-                    App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}].MinimumFilesize", plugin.MinimumFilesize)
-                    App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}].RegExOptions", plugin.RegExOptions.ToString())
-                    App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}].RegexPatterns.Count", plugin.RegexPatterns.Count)
-                    App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}].RulesType", plugin.RulesType.ToString())
-                    App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}].SearchFilter", plugin.SearchFilter.ToString())
-                    App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}].SearchOption", plugin.SearchOption.ToString())
-                    App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}].SearchPatternFileItems", plugin.SearchPatternFileItems)
+                    App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}].Items.Count", If(Not sourceItem.Items.IsNotEmpty, "?", sourceItem.Items.Count.ToString()))
+                    App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}].MaximumFilesize", sourceItem.MaximumFilesize)
+                    App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}].MinimumFilesize", sourceItem.MinimumFilesize)
+                    App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}].RegExOptions", sourceItem.RegExOptions.ToString())
+                    App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}].RegexPatterns.Count", sourceItem.RegexPatterns.Count)
+                    App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}].RulesType", sourceItem.RulesType.ToString())
+                    App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}].SearchFilter", sourceItem.SearchFilter.ToString())
+                    App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}].SearchOption", sourceItem.SearchOption.ToString())
+                    App.Exceptions.AdditionalData.Add($"Profile.SourceItems[{i}].SearchPatternFileItems", sourceItem.SearchPatternFileItems)
                 End If
             Next
         Else
             App.Exceptions.AdditionalData.Add("Profile.SourceItems.Count", 0)
         End If
-        If xProfile.Triggers.Count > 0 Then
-            For i As Integer = 0 To xProfile.Triggers.Count - 1
-                Dim plugin As ProfileTriggerData = xProfile.Triggers(i)
-                If plugin Is Nothing Then
+        If activeProfile.Triggers.Count > 0 Then
+            For i As Integer = 0 To activeProfile.Triggers.Count - 1
+                Dim triggerData As ProfileTriggerData = activeProfile.Triggers(i)
+                If triggerData Is Nothing Then
                     App.Exceptions.AdditionalData.Add($"Profile.Triggers[{i}]", "(null)")
-                ElseIf plugin.Trigger Is Nothing Then
+                ElseIf triggerData.Trigger Is Nothing Then
                     App.Exceptions.AdditionalData.Add($"Profile.Triggers[{i}].Trigger", "(null)")
                 Else
-                    App.Exceptions.AdditionalData.Add($"Profile.Triggers[{i}].Name", plugin.Trigger.Information.Name)
+                    App.Exceptions.AdditionalData.Add($"Profile.Triggers[{i}].Name", triggerData.Trigger.Information.Name)
                 End If
             Next
         Else
             App.Exceptions.AdditionalData.Add("Profile.Triggers.Count", 0)
         End If
-        App.Exceptions.AdditionalData.Add("Profile.ShowInWindowsExplorer", xProfile.ShowInWindowsExplorer)
-        App.Exceptions.AdditionalData.Add("Profile.WasUpgraded", xProfile.ProfileWasUpgraded)
-        xProfile = Nothing
+        App.Exceptions.AdditionalData.Add("Profile.ShowInWindowsExplorer", activeProfile.ShowInWindowsExplorer)
+        App.Exceptions.AdditionalData.Add("Profile.WasUpgraded", activeProfile.ProfileWasUpgraded)
+        activeProfile = Nothing
 
         ' System.Timers.Timer raises Elapsed on a thread-pool thread, so the results view is
         ' refreshed off both the UI and processing threads.
