@@ -203,24 +203,24 @@ Friend Class Methods
 
                 ' Settings are reused per plugin Guid. Only when the profile has none is a new
                 ' instance of the plugin's settings type created and added to the profile.
-                Dim s As ProfileMethodData = Core.Profiles.Active.GetMethodData(method.Guid)
+                Dim methodData As ProfileMethodData = Core.Profiles.Active.GetMethodData(method.Guid)
 
-                If s Is Nothing Then
+                If methodData Is Nothing Then
 
                     ' Create new settings
                     method.Settings = Activator.CreateInstance(method.IPluginFS.Settings.GetType)
 
                     ' Create new project data
-                    s = New ProfileMethodData With {
+                    methodData = New ProfileMethodData With {
                         .Method = method,
                         .MethodSettings = method.Settings
                     }
 
-                    Core.Profiles.Active.Methods.Add(s)
+                    Core.Profiles.Active.Methods.Add(methodData)
 
                 End If
 
-                SelectedMethod = s
+                SelectedMethod = methodData
 
                 ' Indicate that this is the currently selected action so that all other operations are filtered down using it.
                 Core.Profiles.Active.ActiveMethod = SelectedMethod
