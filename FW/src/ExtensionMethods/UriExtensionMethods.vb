@@ -21,9 +21,9 @@ Namespace ExtensionMethods
         ''' <returns>If successful, returns a value of True, Nothing otherwise.</returns>
         <Extension()>
         Public Function LaunchInBrowser(value As Uri) As (Success As Boolean, Result As String)
-            ' The text the Uri was created from is escaped here and passed to the shell, rather
-            ' than the Uri's normalized form. The tuple from LaunchBrowser is returned unchanged.
-            Return Shell.LaunchBrowser(Uri.EscapeUriString(value.OriginalString))
+            ' The Uri's escaped absolute form is passed to the shell, so an address that is already
+            ' percent-encoded is not escaped again. The tuple from LaunchBrowser is returned unchanged.
+            Return Shell.LaunchBrowser(value.AbsoluteUri)
         End Function
 
         ''' <summary>
@@ -45,7 +45,7 @@ Namespace ExtensionMethods
             ' The launch runs on a thread-pool thread, so the UI thread is not held while the
             ' browser starts. ConfigureAwait(True) resumes on the captured context, so a UI caller
             ' continues on its own thread after the await.
-            Return Await Task.Run(Function() Shell.LaunchBrowser(Uri.EscapeUriString(value.OriginalString))).ConfigureAwait(True) ' Enable True to avoid cross-thread issues with UI.
+            Return Await Task.Run(Function() Shell.LaunchBrowser(value.AbsoluteUri)).ConfigureAwait(True) ' Enable True to avoid cross-thread issues with UI.
         End Function
 
     End Module

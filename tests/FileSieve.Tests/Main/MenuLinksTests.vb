@@ -29,4 +29,15 @@ Public Class MenuLinksTests
     End Try
   End Sub
 
+  <Fact>
+  Public Sub AnAddressAlreadyPercentEncodedGoesToTheBrowserAsItIs()
+    ' No browser opens under the tests, so LaunchBrowser's error box names the address it was given.
+    Dim message As Form = Screens.OpenedNamed("MessageBoxForm", Sub() FW.ExtensionMethods.UriExtensionMethods.LaunchInBrowser(New Uri("http://localhost/a%20b?q=c%26d")))
+    Dim text As String = CStr(message.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).GetValue(message))
+    message.Invoke(Sub() message.Close())
+    Screens.Settle()
+
+    Assert.Contains("Website: http://localhost/a%20b?q=c%26d" & vbNewLine, text)
+  End Sub
+
 End Class
