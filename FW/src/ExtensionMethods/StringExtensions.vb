@@ -1052,10 +1052,9 @@ Namespace ExtensionMethods
         Public Function CapitaliseInitial(text As String) As String
 
             If text Is Nothing Then Throw New ArgumentNullException("text", "Text is null (Nothing in Visual Basic) or empty.")
-            If text.Length = 1 Then Return text.ToUpper()
+            If text.Length <= 1 Then Return text.ToUpper()
 
-            ' The rest of the text is lowercased, so "hELLO" gives "Hello". An empty string
-            ' reaches Substring(0, 1) here and throws ArgumentOutOfRangeException.
+            ' The rest of the text is lowercased, so "hELLO" gives "Hello".
             Return $"{text.Substring(0, 1).ToUpper()}{text.Substring(1).ToLower()}"
         End Function
 
@@ -1134,9 +1133,7 @@ Namespace ExtensionMethods
         ''' Note: This does NOT test if the word is in the LAST position. Only use in non-English grammar such as Spanish which excludes Articles,
         ''' prepositions and conjunctions from having their initial letter capitalised.
         ''' 
-        ''' This function will not work if you have extraneous spaces at the end of the string.
-        ''' Remove all extraneous spaces before the string is passed to this function.
-        ''' This function also assumes you have one-space character between words.
+        ''' Extra spaces, between words or at the end of the string, are kept as they are.
         <Extension()>
         Public Function CapitaliseWords(text As String, wordExceptions As String()) As String
 
@@ -1163,8 +1160,8 @@ Namespace ExtensionMethods
 
                 End If
 
-                ' A letter on its own is passed through ToUpper as a whole
-                If word.Length = 1 Then
+                ' A letter on its own, or the empty word between two spaces, is passed through ToUpper as a whole
+                If word.Length <= 1 Then
                     If Not bypassCapitalisation Then
                         workingString.Append(word.ToUpper()) : workingString.Append(" ")
                     Else

@@ -124,4 +124,10 @@ Public Class IOTests
         Assert.Equal("Hello", Global.FW.Security.Cryptography.Coding.Rot13(Global.FW.Security.Cryptography.Coding.Rot13("Hello")))
     End Sub
 
+    <Fact>
+    Public Sub CapitaliseInitial_OfAnEmptyStringIsEmpty()
+        Assert.Equal("", Global.FW.ExtensionMethods.StringExtensions.CapitaliseInitial(""))
+        Assert.Equal("Hello", Global.FW.ExtensionMethods.StringExtensions.CapitaliseInitial("hELLO"))
+    End Sub
+
 End Class

@@ -43,6 +43,17 @@ Namespace ModifierPlugins
     End Sub
 
     <Fact>
+    Public Sub WordCaseKeepsADoubleSpaceInTheName()
+      Dim source = TempFolder(), dest = TempFolder()
+      Dim settings = PluginRun.Fresh(Name).Settings
+      settings.FilenameCase = EnumMember(settings.FilenameCase, "WordCase")
+
+      Dim item = MethodThenModifier(Name, dest, source, {MakeFile(source, "the  best.txt")}).Single()
+
+      Assert.Equal("The  Best.txt", item.NewFile.FileName)
+    End Sub
+
+    <Fact>
     Public Sub TheEditorShowsTheCasingsAndSavesTheChosenOnes()
       Dim settings = PluginRun.Fresh(Name).Settings
       settings.FilenameCase = EnumMember(settings.FilenameCase, "UpperCase")
