@@ -1283,9 +1283,9 @@ Namespace ExtensionMethods
                 shouldWrap = True
             End If
 
-            ' A comma alone also forces wrapping. Without a quote or a comma, the value is
-            ' returned as it is.
-            If value.Contains(","c) Then shouldWrap = True
+            ' A comma or a line break alone also forces wrapping. Without a quote, a comma or a
+            ' line break, the value is returned as it is.
+            If value.Contains(","c) OrElse value.Contains(vbCr) OrElse value.Contains(vbLf) Then shouldWrap = True
             If Not shouldWrap Then Return value
             Return value.Wrap("""")
 

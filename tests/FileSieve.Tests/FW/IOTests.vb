@@ -130,4 +130,10 @@ Public Class IOTests
         Assert.Equal("Hello", Global.FW.ExtensionMethods.StringExtensions.CapitaliseInitial("hELLO"))
     End Sub
 
+    <Fact>
+    Public Sub EscapeAsCsv_QuotesAFieldWithALineBreak()
+        Assert.Equal("""two" & vbCrLf & "lines""", Global.FW.ExtensionMethods.StringExtensions.EscapeAsCsv("two" & vbCrLf & "lines"))
+        Assert.Equal("plain", Global.FW.ExtensionMethods.StringExtensions.EscapeAsCsv("plain"))
+    End Sub
+
 End Class
