@@ -125,6 +125,14 @@ Public Class IOTests
     End Sub
 
     <Fact>
+    Public Sub Generate_DerivesTheSameKeyAgainFromThePasswordAndItsSalt()
+        Dim salt() As Byte = Nothing
+        Dim key() As Byte = Global.FW.Security.Cryptography.Coding.Generate("secret", 32, 1000, salt)
+
+        Assert.Equal(key, Global.FW.Security.Cryptography.Coding.Generate("secret", 32, 1000, salt))
+    End Sub
+
+    <Fact>
     Public Sub CapitaliseInitial_OfAnEmptyStringIsEmpty()
         Assert.Equal("", Global.FW.ExtensionMethods.StringExtensions.CapitaliseInitial(""))
         Assert.Equal("Hello", Global.FW.ExtensionMethods.StringExtensions.CapitaliseInitial("hELLO"))

@@ -149,16 +149,18 @@ Namespace Security.Cryptography
 
         End Function
 
-        Public Shared Function Generate(ByVal password As String, ByVal size As Integer, Optional ByVal iterations As Integer = 10000) As Byte()
+        Public Shared Function Generate(ByVal password As String, ByVal size As Integer, Optional ByVal iterations As Integer = 10000, Optional ByRef salt() As Byte = Nothing) As Byte()
             If password.IsEmpty Then Throw New ArgumentNullException("password", "Password needs to contain at least one character.")
             If size <= 0 Then Throw New ArgumentOutOfRangeException("size", "Size value needs to be a positive integer.")
             If iterations <= 0 Then Throw New ArgumentOutOfRangeException("iterations", "Iterations value needs to be a positive integer.")
 
-            Dim salt() As Byte = New Byte(Randomisation.Random.Next(4096, 8192)) {}
+            If salt Is Nothing Then
+                salt = New Byte(Randomisation.Random.Next(4096, 8192)) {}
 
-            Using rng As New RNGCryptoServiceProvider()
-                rng.GetBytes(salt)
-            End Using
+                Using rng As New RNGCryptoServiceProvider()
+                    rng.GetBytes(salt)
+                End Using
+            End If
 
             Using pbkdf2 As New Rfc2898DeriveBytes(password, salt, iterations)
                 Return pbkdf2.GetBytes(size)
