@@ -446,23 +446,24 @@ Namespace Network
         Throw New ArgumentNullException("url", String.Format("{0} is null (Nothing in Visual Basic).", NameOf(url)))
       End If
 
-      Dim request As FtpWebRequest = FtpWebRequest.Create(url.ToUri(True, UriKind.RelativeOrAbsolute))
       ' "a.txt;b.txt" gives two entries, and a trailing ";" gives an extra empty entry.
       Dim sl As String() = fileNames.Split(";"c)
 
-      request.Credentials = New NetworkCredential(userName, password)
-
-      request.Method = WebRequestMethods.Ftp.UploadFile
-      ' Timeout is in milliseconds, so 10000 allows 10 seconds for the synchronous stream and
-      ' response calls.
-      request.Timeout = 10000
-      ' Binary mode sends the bytes unchanged, with no line-ending conversion.
-      request.UseBinary = True
-      ' Keeping the control connection open lets later requests reuse it. The single-file upload
-      ' turns this off.
-      request.KeepAlive = True
-
       For Each fileName As String In sl
+        Dim request As FtpWebRequest = FtpWebRequest.Create(url.ToUri(True, UriKind.RelativeOrAbsolute))
+
+        request.Credentials = New NetworkCredential(userName, password)
+
+        request.Method = WebRequestMethods.Ftp.UploadFile
+        ' Timeout is in milliseconds, so 10000 allows 10 seconds for the synchronous stream and
+        ' response calls.
+        request.Timeout = 10000
+        ' Binary mode sends the bytes unchanged, with no line-ending conversion.
+        request.UseBinary = True
+        ' Keeping the control connection open lets later requests reuse it. The single-file upload
+        ' turns this off.
+        request.KeepAlive = True
+
         Dim fileContents() As Byte = Utility.FileToByteArray(fileName)
 
         Dim requestStream As System.IO.Stream = request.GetRequestStream
@@ -476,7 +477,7 @@ Namespace Network
         requestStream.Close()
         CType(request.GetResponse(), FtpWebResponse).Close()
       Next
-      Return False
+      Return True
     End Function
 
     ''' <summary>
