@@ -2,10 +2,12 @@ Imports System.Collections.Concurrent
 Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
+Imports FW.Network.MagicPacket
 Imports Xunit
 
 ''' <summary>
-''' FW's network helpers against servers on 127.0.0.1: the FTP upload of several files.
+''' FW's network helpers against servers on 127.0.0.1: the FTP upload of several files and the Wake
+''' on LAN packet.
 ''' </summary>
 Public Class NetworkTests
   Inherits TestWithTempFolder
@@ -21,6 +23,19 @@ Public Class NetworkTests
 
       Assert.True(uploaded)
       Assert.Equal({"first file", "second file"}, server.Stored.Select(Function(s) Text.Encoding.UTF8.GetString(s)).ToArray())
+    End Using
+  End Sub
+
+  <Fact>
+  Public Sub WakeUp_AppendsTheSecureOnPasswordAsSixBytes()
+    Using receiver As New UdpClient(New IPEndPoint(IPAddress.Loopback, 0))
+      Dim device As New Device("00-11-22-33-44-55", CType(receiver.Client.LocalEndPoint, IPEndPoint).Port) With {.Host = "127.0.0.1", .SecureOnPassword = "01-23-45-67-89-AB"}
+
+      Assert.Equal(Status.Successful, device.WakeUp().Status)
+      Dim sender As IPEndPoint = Nothing
+      Dim packet As Byte() = receiver.Receive(sender)
+      Assert.Equal(6 + 16 * 6 + 6, packet.Length)
+      Assert.Equal(New Byte() {&H1, &H23, &H45, &H67, &H89, &HAB}, packet.Skip(102).ToArray())
     End Using
   End Sub
 

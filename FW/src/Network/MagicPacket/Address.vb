@@ -268,10 +268,11 @@ Namespace Network.MagicPacket
 
             ' Check if there is a SecureOn Router Password and add it
             If _secureOnPasswordCleaned.IsNotEmpty Then
-                ' This conversion is outside any Try, so a character that is not a hex digit
-                ' raises an exception to the caller instead of returning a Status.
-                For Each character As Char In _secureOnPasswordCleaned
-                    macIdData.Add(Convert.ToByte(character, 16))
+                ' Two hex digits make one byte, as for the MacId. This conversion is outside any
+                ' Try, so a character that is not a hex digit, or an odd digit count, raises an
+                ' exception to the caller instead of returning a Status.
+                For index As Integer = 0 To _secureOnPasswordCleaned.Length - 1 Step 2
+                    macIdData.Add(Convert.ToByte(_secureOnPasswordCleaned.Substring(index, 2), 16))
                 Next
             End If
 
