@@ -39,6 +39,17 @@ Public Class NetworkTests
     End Using
   End Sub
 
+  <Fact>
+  Public Sub WakeUp_ReportsASendThatFailed()
+    ' A port nobody listens on: the second of the sends is refused.
+    Dim closed As New UdpClient(New IPEndPoint(IPAddress.Loopback, 0))
+    Dim port As Integer = CType(closed.Client.LocalEndPoint, IPEndPoint).Port
+    closed.Close()
+    Dim device As New Device("00-11-22-33-44-55", port) With {.Host = "127.0.0.1", .TotalSends = 3}
+
+    Assert.Equal(Status.Error_UdpConnect, device.WakeUp().Status)
+  End Sub
+
   ''' <summary>An FTP server on 127.0.0.1 (passive mode) that keeps the data of each STOR, in order.</summary>
   Private NotInheritable Class FtpServer
     Implements IDisposable

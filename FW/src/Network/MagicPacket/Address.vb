@@ -296,7 +296,7 @@ Namespace Network.MagicPacket
                         udpClient.Connect(System.Net.IPAddress.Broadcast, Me._Port)
                     Catch ex As System.Exception
                         ' A failed Connect only records the status. Execution continues to the
-                        ' send loop, whose own failures are swallowed.
+                        ' send loop, whose own failures record the same status.
                         result._status = Status.Error_UdpConnect
                     End Try
                 Else
@@ -330,7 +330,7 @@ Namespace Network.MagicPacket
                     udpClient.Send(macIdData.ToArray, macIdData.ToArray.Length)
                 Next
             Catch ex As System.Exception
-
+                result._status = Status.Error_UdpConnect
             End Try
 
             ' Close the connection
