@@ -326,7 +326,7 @@ Namespace AppFramework
 
         Friend Sub NotifyOfShutdown()
             For Each plugin As Plugin In _list
-                plugin.IPlugin.ShuttingDown(_parent, EventArgs.Empty)
+                If plugin.IPlugin IsNot Nothing Then plugin.IPlugin.ShuttingDown(_parent, EventArgs.Empty)
             Next
         End Sub
 

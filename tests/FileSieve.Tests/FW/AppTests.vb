@@ -18,6 +18,19 @@ Public Class AppTests
   End Sub
 
   <Fact>
+  Public Sub ScannedOnlyPluginsAreToldOfTheShutdownWithoutAnError()
+    Using scanning As New App("FileSieve.Tests.Scanning", Nothing, New String() {}, Nothing, App.PortableMode.Portable, Nothing, Nothing, Nothing)
+      scanning.Settings.Application.EnablePlugins = Settings.ApplicationSettings.PluginMode.Scan
+      scanning.SetupPaths(False)
+      scanning.Plugins.ScanPlugins()
+      Assert.NotEmpty(scanning.Plugins.List)
+      Assert.All(scanning.Plugins.List, Sub(p) Assert.Null(p.IPlugin))
+
+      Assert.Null(Record.Exception(AddressOf scanning.Plugins.NotifyOfShutdown))
+    End Using
+  End Sub
+
+  <Fact>
   Public Sub StateIsExpiredOnlyForAPassedDateThatHasGone()
     Using expired As New App("FileSieve.Tests.Expired", Nothing, New String() {}, Nothing, App.PortableMode.Portable, #1/1/2000#, Nothing, Nothing)
       Assert.True(expired.State.HasFlag(App.AppState.Expired))
