@@ -108,7 +108,7 @@ Namespace Win32.Shell32
 			End Function
 
 			<System.Runtime.InteropServices.DllImport("SHELL32.DLL")> _
-			Public Shared Function SHGetPathFromIDListA(ByVal pidl As Integer, ByVal pszPath As String) As Integer
+			Public Shared Function SHGetPathFromIDListA(ByVal pidl As IntPtr, ByVal pszPath As System.Text.StringBuilder) As Integer
 			End Function
 
 			<System.Runtime.InteropServices.DllImport("SHELL32.dll")> _
@@ -128,7 +128,7 @@ Namespace Win32.Shell32
 			End Function
 
 			<System.Runtime.InteropServices.DllImportAttribute("shell32.dll", CharSet:=CharSet.Ansi)> _
-			Public Shared Function SHGetPathFromIDList(ByVal pidl As Integer, _
+			Public Shared Function SHGetPathFromIDList(ByVal pidl As IntPtr, _
 			 ByVal pszPath As System.Text.StringBuilder) As Integer
 			End Function
 		End Class
