@@ -35,13 +35,14 @@ Friend Class Tag
         If settings.ReplaceTagFieldDelimiter Then
             genres = file.Tag.Genres.AsString(settings.TagFieldDelimiter)
         Else
-            ' When the option is off, the genres are joined with "\" and skip the character
-            ' filtering below, so each genre becomes its own nested folder level.
-            genres = file.Tag.Genres.AsString("\")
+            ' When the option is off, the genres are joined with "\", so each genre becomes its
+            ' own nested folder level. Each level is cleaned like the other fields and loses its
+            ' trailing dots and spaces, so none can be "." or "..".
+            genres = String.Join("\", file.Tag.Genres.AsString("\").Split("\"c, "/"c).Select(Function(level) RemoveInvalidChars(level).TrimEnd("."c, " "c)))
         End If
 
-        ' Genres never go through RemoveInvalidChars. This loop is their only filtering, and
-        ' it swaps each illegal filename character for the delimiter.
+        ' With the option on, genres do not go through RemoveInvalidChars. This loop is their
+        ' only filtering, and it swaps each illegal filename character for the delimiter.
         If settings.ReplaceTagFieldDelimiter Then
             For Each ifc In FW.IO.File.IllegalFilenameCharacters
                 genres = genres.Replace(ifc, settings.TagFieldDelimiter)
