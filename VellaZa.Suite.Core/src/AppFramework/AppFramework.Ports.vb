@@ -80,14 +80,15 @@ Namespace AppFramework
         Private Sub doStart()
             ' The third argument limits the pipe to one server instance. Messages keep their
             ' boundaries in message mode.
-            _pipeServer = New NamedPipeServerStream(_name,
-                                                    PipeDirection.InOut,
-                                                    1,
-                                                    PipeTransmissionMode.Message,
-                                                    PipeOptions.Asynchronous)
-            ' Only one connection is awaited, and the thread returns after it. Any exception while
-            ' waiting ends the thread without being reported.
             Try
+                _pipeServer = New NamedPipeServerStream(_name,
+                                                        PipeDirection.InOut,
+                                                        1,
+                                                        PipeTransmissionMode.Message,
+                                                        PipeOptions.Asynchronous)
+                ' Only one connection is awaited, and the thread returns after it. Any exception
+                ' while creating the pipe (one of this name already exists) or waiting ends the
+                ' thread without being reported.
                 _pipeServer.WaitForConnection()
             Catch ex As System.Exception
             End Try
