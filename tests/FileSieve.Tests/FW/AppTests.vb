@@ -64,6 +64,54 @@ Public Class AppTests
     End Using
   End Sub
 
+  <Fact>
+  Public Sub AMetroTrackBarsThumbStandsWhereItsValueLiesAlongTheBar()
+    Dim horizontalAt, verticalAt, valueAfterMinimumRaised, verticalPressed, rightToLeftPressed As Integer
+    TestApp.OnUi(Sub()
+                   Using bar As New FW.Forms.Controls.Metro.MetroTrackBar With {.Size = New Drawing.Size(273, 24)}
+                     bar.Value = 75
+                     horizontalAt = ThumbAt(bar, True)
+                     bar.MinimumValue = 80
+                     valueAfterMinimumRaised = bar.Value
+                   End Using
+                   Using bar As New FW.Forms.Controls.Metro.MetroTrackBar With {.Orientation = Orientation.Vertical, .Size = New Drawing.Size(24, 200), .MaximumValue = 1000}
+                     bar.Value = 250
+                     verticalAt = ThumbAt(bar, False)
+                     verticalPressed = PressAt(bar, 12, 50)
+                   End Using
+                   Using bar As New FW.Forms.Controls.Metro.MetroTrackBar With {.RightToLeft = RightToLeft.Yes, .Size = New Drawing.Size(273, 24)}
+                     rightToLeftPressed = PressAt(bar, 70, 12)
+                   End Using
+                 End Sub)
+
+    ' 75 of 100 lies three quarters along from the left; 250 of 1000 a quarter up from the bottom
+    ' (a vertical bar has its maximum at the top), so three quarters down.
+    Assert.InRange(horizontalAt, 273 * 3 \ 4 - 9, 273 * 3 \ 4 + 9)
+    Assert.InRange(verticalAt, 200 * 3 \ 4 - 8, 200 * 3 \ 4 + 8)
+    Assert.Equal(80, valueAfterMinimumRaised)
+    ' A press a quarter down a vertical bar, or a quarter in from the left of a right-to-left one, sets three quarters of the range.
+    Assert.InRange(verticalPressed, 700, 800)
+    Assert.InRange(rightToLeftPressed, 70, 80)
+  End Sub
+
+  ''' <summary>Presses the left mouse button on the bar at x, y, as the user does; returns the value it then holds.</summary>
+  Private Shared Function PressAt(bar As FW.Forms.Controls.Metro.MetroTrackBar, x As Integer, y As Integer) As Integer
+    GetType(Control).GetMethod("OnMouseDown", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(bar, {New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)})
+    Return bar.Value
+  End Function
+
+  ''' <summary>Where the painted thumb's first white pixel lies across the middle of the bar, inside its border; -1 if it is not drawn there.</summary>
+  Private Shared Function ThumbAt(bar As Control, horizontal As Boolean) As Integer
+    Using image As New Drawing.Bitmap(bar.Width, bar.Height)
+      bar.DrawToBitmap(image, New Drawing.Rectangle(0, 0, bar.Width, bar.Height))
+      For at As Integer = 2 To If(horizontal, bar.Width, bar.Height) - 3
+        Dim pixel As Drawing.Color = If(horizontal, image.GetPixel(at, bar.Height \ 2), image.GetPixel(bar.Width \ 2, at))
+        If pixel.ToArgb() = Drawing.Color.White.ToArgb() Then Return at
+      Next
+    End Using
+    Return -1
+  End Function
+
   Private Const PluginInitializationResultOK As Plugins.PluginInitializationResult = Plugins.PluginInitializationResult.OK
 
 End Class

@@ -180,6 +180,7 @@ Public Class MetroTrackBar
 			_orientation = Value
 			RecreateBuffers()
 			RecreateGrabHandle()
+			SetTrackBarPosition()
 			Invalidate()
 		End Set
 	End Property
@@ -234,13 +235,15 @@ Public Class MetroTrackBar
 			Return _minimumValue
 		End Get
 		Set(value As Integer)
-			' The range is kept valid by pushing MaximumValue up when the new minimum exceeds it.
+			' The range is kept valid by pushing MaximumValue up when the new minimum exceeds it,
+			' and the value is pulled into the new range.
 			If _minimumValue <> Value Then
 				If Value > _maximumValue Then
 					_maximumValue = Value
 				End If
 
 				_minimumValue = Value
+				_value = _value.EnsureBetween(_minimumValue, _maximumValue)
 
 				If _Frozen = False Then
 					SetTrackBarPosition()
@@ -259,13 +262,14 @@ Public Class MetroTrackBar
 		End Get
 		Set(value As Integer)
 			' The range is kept valid by pulling MinimumValue down when the new maximum is below
-			' it.
+			' it, and the value is pulled into the new range.
 			If _maximumValue <> Value Then
 				If Value < _minimumValue Then
 					_minimumValue = Value
 				End If
 
 				_maximumValue = Value
+				_value = _value.EnsureBetween(_minimumValue, _maximumValue)
 
 				If _Frozen = False Then
 					SetTrackBarPosition()
@@ -370,9 +374,9 @@ Public Class MetroTrackBar
 
 			valueRelativeToThumbPosition = If([Orientation] = Orientation.Horizontal, location.X, location.Y)
 
-			' For example, Height 24 gives (24 - 20) >> 1 = 2 pixels trimmed from each end of the
-			' track.
-			thumbSize = (Height - 20) >> 1
+			' For example, Height 24 (Width 24 on a vertical bar) gives (24 - 20) >> 1 = 2 pixels
+			' trimmed from each end of the track.
+			thumbSize = (If([Orientation] = Orientation.Horizontal, Height, Width) - 20) >> 1
 
 			valueRelativeToThumbPosition -= thumbSize
 
@@ -380,9 +384,9 @@ Public Class MetroTrackBar
 			' example, Width 273, Height 24 gives thumbSize 2 and multiplier 100 / 269 ≈ 0.372, so
 			' X = 137 becomes (137 - 2) * 0.372 ≈ 50.
 			Dim multiplier As Single = CType(_maximumValue - _minimumValue, Single) / CType(((If([Orientation] = Orientation.Horizontal, Me.ClientSize.Width, Me.ClientSize.Height)) - (2 * thumbSize)), Single)
-			' Vertical bars are inverted, so the top edge gives MaximumValue and the bottom edge
-			' gives MinimumValue.
-			Dim newValue As Integer = If([Orientation] = Orientation.Horizontal, CInt(valueRelativeToThumbPosition * multiplier + _minimumValue), CInt(_maximumValue - valueRelativeToThumbPosition * multiplier))
+			' Vertical and right-to-left bars are inverted, so the top (or left) edge gives
+			' MaximumValue and the bottom (or right) edge gives MinimumValue.
+			Dim newValue As Integer = If([Orientation] = Orientation.Horizontal AndAlso RightToLeft <> RightToLeft.Yes, CInt(valueRelativeToThumbPosition * multiplier + _minimumValue), CInt(_maximumValue - valueRelativeToThumbPosition * multiplier))
 
 			' SetValue is used instead of Value so that dragging past either end does not reach
 			' the range checks in the Value setter.
@@ -433,6 +437,7 @@ Public Class MetroTrackBar
 
 		' Brushes and bitmaps are sized to the control, so every resize must rebuild them.
 		RecreateBuffers()
+		SetTrackBarPosition()
 	End Sub
 	#End Region
 
@@ -550,13 +555,14 @@ Public Class MetroTrackBar
 	''' Aligns the x/y coordinate of the thumb to the track bar's value.
 	''' </summary>
 	Private Sub SetTrackBarPosition()
+		Dim range As Integer = MaximumValue - MinimumValue
 		If [Orientation] = Orientation.Vertical Then
-			thumbY = MinimumValue + MaximumValue - Value
+			thumbY = 2 + If(range > 0, CInt(CLng(MaximumValue - Value) * (Height - 4 - HANDLE_VERTICAL_HEIGHT) \ range), 0)
 		Else
 			If [Orientation] = Orientation.Horizontal AndAlso RightToLeft = RightToLeft.Yes Then
-				thumbX = MinimumValue + MaximumValue - Value
+				thumbX = 2 + If(range > 0, CInt(CLng(MaximumValue - Value) * (Width - 4 - HANDLE_HORIZONTAL_WIDTH) \ range), 0)
 			Else
-				thumbX = Width - (MinimumValue + MaximumValue)
+				thumbX = 2 + If(range > 0, CInt(CLng(Value - MinimumValue) * (Width - 4 - HANDLE_HORIZONTAL_WIDTH) \ range), 0)
 			End If
 		End If
 	End Sub
