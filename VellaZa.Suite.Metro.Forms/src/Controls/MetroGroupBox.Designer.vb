@@ -6,6 +6,7 @@ Partial Class MetroGroupBox
     'UserControl overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        MetroBackend.RemoveSubscription(Subscription)
         Try
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()

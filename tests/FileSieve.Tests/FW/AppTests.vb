@@ -112,6 +112,15 @@ Public Class AppTests
     Return -1
   End Function
 
+  <Fact>
+  Public Sub AThemeChangeAfterAMetroGroupBoxIsDisposedPassesItBy()
+    TestApp.OnUi(Sub()
+                   Dim box As New FW.Forms.Controls.Metro.MetroGroupBox With {.Text = "Options"}
+                   box.Dispose()
+                   FW.MetroBackend.NotifySubscriptions()
+                 End Sub)
+  End Sub
+
   Private Const PluginInitializationResultOK As Plugins.PluginInitializationResult = Plugins.PluginInitializationResult.OK
 
 End Class

@@ -6,6 +6,7 @@ Partial Class MetroGroupBox
     'GroupBox overrides dispose to clean up the component list.
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        MetroBackend.RemoveSubscription(Me.Subscription)
         Try
             If disposing AndAlso Me.components IsNot Nothing Then
                 Me.components.Dispose
