@@ -143,6 +143,25 @@ Public Class LauncherWindowTests
   End Sub
 
   <Fact>
+  Public Sub SpaceOnTheFocusedRemoveButton_RemovesTheSelectedSource()
+    Using launcher As New LauncherWindow()
+      launcher.Open("/sources=/photos/a|/photos/b")
+
+      Dim sources As String() = Nothing
+      TestApp.OnUi(Sub()
+                     launcher.Window.lvwSources.Items(0).Selected = True
+                     launcher.Window.cmdSources_Remove.Focus()
+                     For Each handler As String In {"OnKeyDown", "OnKeyUp"}
+                       GetType(Control).GetMethod(handler, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(launcher.Window.cmdSources_Remove, {New KeyEventArgs(Keys.Space)})
+                     Next
+                     sources = launcher.Window.lvwSources.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text).ToArray()
+                   End Sub)
+
+      Assert.Equal({"/photos/b"}, sources)
+    End Using
+  End Sub
+
+  <Fact>
   Public Sub CopyCommandLine_PutsTheSelectedProfilesCommandLineOnTheClipboard()
     Using launcher As New LauncherWindow()
       launcher.AddProfile("Launcher Copied", True)

@@ -378,18 +378,17 @@ Partial Public Class MetroButton
                     activeControlBrush = hoverBrush
             End Select
             Invalidate()
-            ' A click needs the release inside the section recorded by the last MouseMove. Any
-            ' other release, including the synthetic one from Space when the pointer never entered
-            ' the control, goes to OnClick. OnClick raises the inherited Control.Click, not the
-            ' shadowing Click event declared here.
+            ' A release inside the section recorded by the last MouseMove clicks that section. Any
+            ' other release inside the control, such as the synthetic one from Space at 0, 0,
+            ' clicks the button; a release outside the control is no click.
             If mouseIsInsideOf = Locations.Split AndAlso splitRect.Contains(e.Location) Then
                 RaiseEvent SplitButtonClick(Me, EventArgs.Empty)
                 ' The menu opens left-aligned, 1 px below the control's bottom edge.
                 If _splitContextMenu IsNot Nothing Then _splitContextMenu.Show(Me, 0, Height + 1)
             ElseIf mouseIsInsideOf = Locations.Button AndAlso buttonRect.Contains(e.Location) Then
                 RaiseEvent Click(Me, EventArgs.Empty)
-            Else
-                OnClick(e)
+            ElseIf ClientRectangle.Contains(e.Location) Then
+                RaiseEvent Click(Me, EventArgs.Empty)
             End If
         End If
     End Sub
