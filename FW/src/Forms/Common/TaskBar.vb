@@ -23,7 +23,7 @@ Namespace Forms.Common
         <EditorBrowsable(EditorBrowsableState.Advanced), XmlType("VellaZa.Framework.Forms.Common.TaskBar.Internals")>
         Partial Private Class Internals
 
-            <EditorBrowsable(EditorBrowsableState.Advanced), XmlType("VellaZa.Framework.Forms.Common.TaskBar.Internals.TaskBarList")>
+            <ComImport, Guid("56FDF344-FD6D-11d0-958A-006097C9A090"), ClassInterface(ClassInterfaceType.None), EditorBrowsable(EditorBrowsableState.Advanced), XmlType("VellaZa.Framework.Forms.Common.TaskBar.Internals.TaskBarList")>
             Friend Class TaskBarList
             End Class
 
@@ -52,6 +52,9 @@ Namespace Forms.Common
                 <PreserveSig> Sub UnregisterTab(hWndTab As IntPtr)
                 <PreserveSig> Sub SetTabOrder(hWndTab As IntPtr, hWndInsertBefore As IntPtr)
                 <PreserveSig> Sub SetTabActive(hWndTab As IntPtr, hWndInsertBefore As IntPtr, dwReserved As UInteger)
+                <PreserveSig> Sub ThumbBarAddButtons(hWnd As IntPtr, cButtons As UInteger, pButtons As IntPtr)
+                <PreserveSig> Sub ThumbBarUpdateButtons(hWnd As IntPtr, cButtons As UInteger, pButtons As IntPtr)
+                <PreserveSig> Sub ThumbBarSetImageList(hWnd As IntPtr, himl As IntPtr)
                 <PreserveSig> Sub SetOverlayIcon(hWnd As IntPtr, hIcon As IntPtr, <MarshalAs(UnmanagedType.LPWStr)> pszDescription As String)
 
             End Interface
