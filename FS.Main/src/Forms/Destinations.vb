@@ -197,7 +197,7 @@ Friend Class Destinations
         If deletes > 0 Then
             Startup.App.Logging.Add(String.Format("User purged {0} destination(s) from the {1} profile.", deletes, Core.Profiles.Active.Name), FW.AppFramework.Logging.LogLevel.Information, "Destinations.tbrDestinations_Purge_Click")
 
-            PopulateDestinations()
+            Me.UpdateStates()
         End If
     End Sub
     Private Sub tbrDestinations_Import_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tbrDestinations_Import.Click

@@ -66,4 +66,29 @@ Public Class DestinationsTests
     End Using
   End Sub
 
+  <Fact>
+  Public Sub PurgeDropsTheMissingPathAndKeepsTheDestinationsNotYetSaved()
+    Using scratch As New ScratchProfile("Mirror Purge Test")
+      Dim mirror As String = scratch.NewFolder("mirror")
+      Common.Features._multipleDestinations = True
+      Try
+        Dim window As FS.Main.Forms.Destinations = AddMirror(mirror)
+        Dim shown As String() = Nothing
+        TestApp.OnUi(Sub()
+                       window.tbrDestinations_Add.PerformClick()
+                       window.txtProperties_Path.Text = Path.Combine(scratch.Folder, "missing")
+                       window.tbrDestinations_Purge.PerformClick()
+                       shown = window.lvwDestinations.Items.Cast(Of ListViewItem)().Select(Function(i) i.SubItems(1).Text).ToArray()
+                       window.graFooter.Button1.PerformClick()
+                     End Sub)
+        Screens.Settle()
+
+        Assert.Equal({mirror}, shown)
+        Assert.Equal(mirror, scratch.Profile.Destinations.Single().Path)
+      Finally
+        Common.Features._multipleDestinations = False
+      End Try
+    End Using
+  End Sub
+
 End Class
