@@ -241,13 +241,15 @@ Friend Class Destinations
     End Sub
     Private Sub lvwDestinations_ItemDragged(ByVal sender As Object, ByVal e As FW.Forms.Controls.ListView.ListViewItemDraggedEventArgs) Handles lvwDestinations.ItemDragged
         ' The profile list is only reordered in the Before phase, so each drag moves the
-        ' destination once. It is removed and then reinserted at NewIndex.
+        ' destination once. It is removed and then reinserted at NewIndex, or at the end when
+        ' NewIndex lies past the profile list (a destination not yet saved, or a drop after the
+        ' last item).
         If e.When <> FW.Forms.Controls.TreeView.ItemMoving.Before Then Return
 
         Dim destination As FS.Plugins.Destination = CType(e.SourceItem.Tag, FS.Plugins.Destination)
 
         Core.Profiles.Active.Destinations.Remove(destination)
-        Core.Profiles.Active.Destinations.Insert(e.NewIndex, destination)
+        Core.Profiles.Active.Destinations.Insert(Math.Min(e.NewIndex, Core.Profiles.Active.Destinations.Count), destination)
     End Sub
     Private Sub lvwDestinations_AfterLabelEdit(ByVal sender As Object, ByVal e As LabelEditEventArgs) Handles lvwDestinations.AfterLabelEdit
         ' A blank label returns early and leaves the destination's Name as it was.

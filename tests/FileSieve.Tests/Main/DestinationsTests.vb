@@ -91,4 +91,30 @@ Public Class DestinationsTests
     End Using
   End Sub
 
+  <Fact>
+  Public Sub DraggingANewDestinationPastTheLastItemKeepsBothDestinations()
+    Using scratch As New ScratchProfile("Mirror Order Test")
+      Dim first As String = scratch.NewFolder("first")
+      Dim second As String = scratch.NewFolder("second")
+      Common.Features._multipleDestinations = True
+      Try
+        Dim window As FS.Main.Forms.Destinations = AddMirror(first)
+        TestApp.OnUi(Sub()
+                       window.tbrDestinations_Add.PerformClick()
+                       window.txtProperties_Path.Text = second
+                       ' Drops the first item after the second, as a drag with the mouse does.
+                       window.lvwDestinations.InsertionMark.Index = 1
+                       window.lvwDestinations.InsertionMark.AppearsAfterItem = True
+                       GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(window.lvwDestinations, {New DragEventArgs(New DataObject(window.lvwDestinations.Items(0)), 0, 0, 0, DragDropEffects.Move, DragDropEffects.Move)})
+                       window.graFooter.Button1.PerformClick()
+                     End Sub)
+        Screens.Settle()
+
+        Assert.Equal({first, second}, scratch.Profile.Destinations.Select(Function(d) d.Path).OrderBy(Function(p) p).ToArray())
+      Finally
+        Common.Features._multipleDestinations = False
+      End Try
+    End Using
+  End Sub
+
 End Class
