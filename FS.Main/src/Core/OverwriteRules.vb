@@ -530,12 +530,18 @@ Namespace Core
 
         ''' <summary>
         ''' Compares OldFile with NewFile before any rule runs. FileMetadata checks each selected
-        ''' field, comparing names without regard to case. ContentHash rejects differing sizes
-        ''' first, so files are hashed only when their sizes match.
+        ''' field, comparing names without regard to case, and with no field selected nothing
+        ''' counts as a duplicate. ContentHash rejects differing sizes first, so files are hashed
+        ''' only when their sizes match.
         ''' </summary>
         Friend Shared Function IsItemConsideredDuplicate(ByVal item As FS.Plugins.Item) As Boolean
             'Exit if comparing metadata and determine metadata is different
             If Profiles.Active.OverwriteOptions.ComparisonMethod = Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonMethods.Metadata Then
+                'If no tests set then return False
+                If Profiles.Active.OverwriteOptions.ComparisonMetadataFields = Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonFields.None Then
+                    Return False
+                End If
+
                 'Compare 'Name'
                 If Profiles.Active.OverwriteOptions.ComparisonMetadataFields.HasFlag(Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonFields.FileName) Then
                     If item.OldFile.FileName.ToUpper <> item.NewFile.FileName.ToUpper Then

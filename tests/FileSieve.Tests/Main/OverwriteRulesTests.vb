@@ -119,4 +119,38 @@ Public Class OverwriteRulesTests
     End Using
   End Sub
 
+  ''' <summary>Sets the duplicate check in the Options window and the Rename preset in the Rule editor.</summary>
+  Private Shared Sub RenameWith(setOptions As Action(Of FS.Main.Forms.OverwriteRulesOptions))
+    Dim options As FS.Main.Forms.OverwriteRulesOptions = Screens.Opened(Of FS.Main.Forms.OverwriteRulesOptions)(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_Options.PerformClick())
+    TestApp.OnUi(Sub()
+                   setOptions(options)
+                   options.graFooter.Button2.PerformClick()
+                 End Sub)
+    Screens.Settle()
+    Dim editor As FS.Main.Forms.OverwriteRulesEditor = Screens.Opened(Of FS.Main.Forms.OverwriteRulesEditor)(Sub() Common.Forms.Main.cmdDestination_OverwriteRules_RuleEditor.PerformClick())
+    TestApp.OnUi(Sub()
+                   editor.tbrRules_Clear.PerformClick()
+                   editor.tbrRules_Presets_Rename.PerformClick()
+                   editor.graFooter.Button2.PerformClick()
+                 End Sub)
+    Screens.Settle()
+  End Sub
+
+  <Fact>
+  Public Sub WithNoMetadataFieldInTheProfileNoFileCountsAsADuplicate()
+    Using scratch As New ScratchProfile("No Fields Test")
+      WithRulesOn(Sub()
+                    ScratchProfile.Run()
+                    File.WriteAllText(Path.Combine(scratch.Source, "a.txt"), "second, longer")
+                    RenameWith(Sub(options) options.radCompareMetadata.Checked = True)
+                    ' The Options window asks for at least one field, but a profile file can hold none.
+                    TestApp.OnUi(Sub() scratch.Profile.OverwriteOptions.ComparisonMetadataFields = ProfileClasses.OverwriteOptionsClass.ComparisonFields.None)
+
+                    ScratchProfile.Run()
+
+                    Assert.Equal({"first", "second, longer"}, ScratchProfile.Copies(scratch.Destination).Select(Function(f) File.ReadAllText(f)).OrderBy(Function(t) t).ToArray())
+                  End Sub)
+    End Using
+  End Sub
+
 End Class
