@@ -466,9 +466,9 @@ Namespace Core
 
         ''' <summary>
         ''' Compares the source with an existing file at destinationFile, as used for numbered
-        ''' candidates. It returns False when no comparison fields are set, and True for any method
-        ''' other than FileMetadata without reading the file. Every selected field must match, and
-        ''' the first difference returns False.
+        ''' candidates. It returns False when no comparison fields are set. ContentHash compares
+        ''' the hashes of both files, and an unrecognised algorithm counts as not a duplicate. For
+        ''' FileMetadata every selected field must match, and the first difference returns False.
         ''' </summary>
         Friend Shared Function IsItemConsideredDuplicate(ByVal item As FS.Plugins.Item, ByVal destinationFile As String) As Boolean
             'If no tests set then return False
@@ -476,7 +476,33 @@ Namespace Core
                 Return False
             End If
             If Profiles.Active.OverwriteOptions.ComparisonMethod <> Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonMethods.Metadata Then
-                Return True
+                Dim hashSource As String
+                Dim hashDestination As String
+                Select Case Profiles.Active.OverwriteOptions.ComparisonContentHashAlgorithm
+                    Case Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonHashes.SHA1
+                        hashSource = FW.Security.Cryptography.Hashing.Sha1Hash(item.OldFile.PathAndFilename, Nothing)
+                        hashDestination = FW.Security.Cryptography.Hashing.Sha1Hash(destinationFile, Nothing)
+                    Case Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonHashes.SHA256
+                        hashSource = FW.Security.Cryptography.Hashing.Sha256Hash(item.OldFile.PathAndFilename, Nothing)
+                        hashDestination = FW.Security.Cryptography.Hashing.Sha256Hash(destinationFile, Nothing)
+                    Case Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonHashes.SHA384
+                        hashSource = FW.Security.Cryptography.Hashing.Sha384Hash(item.OldFile.PathAndFilename, Nothing)
+                        hashDestination = FW.Security.Cryptography.Hashing.Sha384Hash(destinationFile, Nothing)
+                    Case Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonHashes.SHA512
+                        hashSource = FW.Security.Cryptography.Hashing.Sha512Hash(item.OldFile.PathAndFilename, Nothing)
+                        hashDestination = FW.Security.Cryptography.Hashing.Sha512Hash(destinationFile, Nothing)
+                    Case Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonHashes.CRC32
+                        hashSource = FW.Security.Cryptography.Hashing.Crc32.ComputeFileHash(item.OldFile.PathAndFilename, Nothing)
+                        hashDestination = FW.Security.Cryptography.Hashing.Crc32.ComputeFileHash(destinationFile, Nothing)
+                    Case Plugins.ProfileClasses.OverwriteOptionsClass.ComparisonHashes.MD5
+                        hashSource = FW.Security.Cryptography.Hashing.MD5Hash(item.OldFile.PathAndFilename)
+                        hashDestination = FW.Security.Cryptography.Hashing.MD5Hash(destinationFile)
+                    Case Else
+                        Return False
+                End Select
+                ' Hash strings are compared without regard to case. A file that cannot be read
+                ' gives Nothing, which matches only another Nothing.
+                Return String.Equals(hashSource, hashDestination, StringComparison.OrdinalIgnoreCase)
             End If
 
             'Compare file name

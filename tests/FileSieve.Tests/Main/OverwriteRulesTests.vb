@@ -153,4 +153,24 @@ Public Class OverwriteRulesTests
     End Using
   End Sub
 
+  <Fact>
+  Public Sub TheContentCheckComparesANumberedCopyBeforeCountingItADuplicate()
+    Using scratch As New ScratchProfile("Content Numbers Test")
+      WithRulesOn(Sub()
+                    ScratchProfile.Run()
+                    RenameWith(Sub(options)
+                                 options.radCompareContent.Checked = True
+                                 options.cboCompareHashes_Hash.SelectItemByData(ProfileClasses.OverwriteOptionsClass.ComparisonHashes.Sha256, -1)
+                               End Sub)
+                    ' New content gets the next free number; content already held by a numbered copy is skipped.
+                    For Each text As String In {"second, longer", "third, longest", "second, longer"}
+                      File.WriteAllText(Path.Combine(scratch.Source, "a.txt"), text)
+                      ScratchProfile.Run()
+                    Next
+
+                    Assert.Equal({"first", "second, longer", "third, longest"}, ScratchProfile.Copies(scratch.Destination).Select(Function(f) File.ReadAllText(f)).OrderBy(Function(t) t).ToArray())
+                  End Sub)
+    End Using
+  End Sub
+
 End Class
