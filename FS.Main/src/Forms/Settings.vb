@@ -78,6 +78,10 @@ Friend Class Settings
     End Sub
 
     Private Sub Settings_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
+        ' Closing without Save puts back the advanced values as they were before the grid edited
+        ' them.
+        If Me.DialogResult <> DialogResult.OK Then AppSettings.Advanced = Me.originalAdvanced
+
         ' This clears the shared reference so that Common.Forms.Settings no longer points at this
         ' form once it closes.
         Common.Forms.Settings = Nothing
@@ -202,6 +206,10 @@ Friend Class Settings
     Private isIntegratedWithExplorerShell As Boolean
     Private isExplorerShellShiftRequired As Boolean
     ''' <summary>
+    ''' A copy of AppSettings.Advanced as it was when the window opened.
+    ''' </summary>
+    Private originalAdvanced As FS.Plugins.SettingsClasses.Advanced
+    ''' <summary>
     ''' This copies AppSettings and the current Explorer shell state into the controls. It runs
     ''' once, from Load.
     ''' </summary>
@@ -249,7 +257,8 @@ Friend Class Settings
         Me.txtAccount_ApiKey.Text = AppSettings.Account.ApiKey
 
         ' The grid edits AppSettings.Advanced itself rather than a copy. Values changed there are
-        ' already in memory before Save is pressed.
+        ' already in memory before Save is pressed, and closing without Save puts back this copy.
+        Me.originalAdvanced = Newtonsoft.Json.JsonConvert.DeserializeObject(Of FS.Plugins.SettingsClasses.Advanced)(Newtonsoft.Json.JsonConvert.SerializeObject(AppSettings.Advanced))
         Me.prpAdvanced_Settings.SelectedObject = AppSettings.Advanced
 
     End Sub

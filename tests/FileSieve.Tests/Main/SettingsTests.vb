@@ -53,14 +53,18 @@ Public Class SettingsTests
   Public Sub CancelLeavesTheSettingsAsTheyWere()
     TestApp.Instance()
     Dim before As Boolean = Startup.AppSettings.Gui.ExitOnCtrlW
+    Dim limitBefore As Integer = Startup.AppSettings.Advanced.RenameMaskLoopLimit
     Dim settings As FS.Main.Forms.Settings = Screens.Opened(Of FS.Main.Forms.Settings)(Sub() Screens.ClickLink(Common.Forms.Main.lnkMenu_Settings))
     TestApp.OnUi(Sub()
                    settings.chkInterface_CtrlWtoClose.Checked = Not before
+                   ' An edit on the Advanced tab's property grid, which writes into the grid's object.
+                   System.ComponentModel.TypeDescriptor.GetProperties(settings.prpAdvanced_Settings.SelectedObject)("RenameMaskLoopLimit").SetValue(settings.prpAdvanced_Settings.SelectedObject, limitBefore + 1)
                    settings.graFooter.Button1.PerformClick()
                  End Sub)
     Screens.Settle()
 
     Assert.Equal(before, Startup.AppSettings.Gui.ExitOnCtrlW)
+    Assert.Equal(limitBefore, Startup.AppSettings.Advanced.RenameMaskLoopLimit)
   End Sub
 
   <Fact>
