@@ -817,9 +817,9 @@ skip:
     End Sub
 
     ''' <summary>
-    ''' Immediate rules: patterns are tried in list order, and each matching Include adds the file
-    ''' again until a matching Exclude ends that file's checks. With patterns [Include "txt",
-    ''' Include "a", Exclude "b"], a.txt is added twice. b.txt is added once, because its Include
+    ''' Immediate rules: patterns are tried in list order, and the first one that matches decides:
+    ''' an Include adds the file once and an Exclude leaves it out. With patterns [Include "txt",
+    ''' Include "a", Exclude "b"], a.txt and b.txt are each added once, because their Include
     ''' matched before the Exclude was reached. A file that matches no Include is never added. On
     ''' stop the list gathered so far is returned.
     ''' </summary>
@@ -860,6 +860,8 @@ skip:
                             ' We're looking for a match to add to the Items collection
                             If comparison.Success Then ' tough doobie - that's what he wants, matey!
                                 _result.Add(item)
+                                ' The first rule that matches decides, so the file is added once
+                                Exit For
                             End If
 
                         ElseIf rx.PatternType = RegexPattern.RegexPatternTypes.Ignore Then

@@ -17,13 +17,17 @@ Namespace MainProgram
     <Fact>
     Public Sub CopySortsTheSourceFilesIntoExtensionFoldersAndLeavesTheSources()
       MakeFiles("report.txt", "notes.txt", "photo.jpg", "sub/song.mp3")
-      Run(NewProfile(Profile.CopyModes.Copy))
+      Dim profile As Profile = NewProfile(Profile.CopyModes.Copy)
+      ' A file that a second Include rule also matches is still taken once.
+      profile.SourceItems(0).RegexPatterns.Add(New RegexPattern(RegexPattern.RegexPatternTypes.Allow, "\.txt$"))
+      Run(profile)
 
       Assert.Equal({"jpg/photo.jpg", "mp3/song.mp3", "txt/notes.txt", "txt/report.txt"}, Tree(_destination))
       Assert.Equal(4, Tree(_source).Length)
       Assert.Equal(4L, Core.Process.Statistics.FileProgressCurrent)
       Assert.Equal(4L, Core.Process.Statistics.AddedItems)
       Assert.Equal(3, Core.Process.Statistics.CreatedFolders)
+      Assert.Equal(0L, Core.Process.Statistics.SkippedItems)
       Assert.Equal(0L, Core.Process.Statistics.ErroredItems)
     End Sub
 
