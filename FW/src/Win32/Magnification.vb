@@ -100,13 +100,13 @@ Namespace Win32
 			End Function
 
 			''' <summary>
-			''' pHWND is passed by reference, so the native side gets the address of the handle.
+			''' pHWND is passed as an array, so the native side gets the address of its first handle.
 			''' count tells it how many handles to read from there.
 			''' </summary>
 			<System.Runtime.InteropServices.DllImport("Magnification.dll", EntryPoint:="MagSetWindowFilterList", CallingConvention:=CallingConvention.StdCall)> _
 			Public Shared Function MagSetWindowFilterList(ByVal hwnd As IntPtr, _
 			 ByVal dwFilterMode As MagFilterModes, ByVal count As Integer, _
-			ByRef pHWND As IntPtr) As Boolean
+			ByVal pHWND As IntPtr()) As Boolean
 			End Function
 
 		End Class

@@ -467,7 +467,7 @@ Namespace Forms.Controls
                 NativeMagnification.MagSetWindowFilterList(_magnificationHwnd, _
                     MagFilterModes.MW_FILTERMODE_EXCLUDE, _
                     _excludeForms.Count, _
-                    _excludeForms(0))
+                    _excludeForms.ToArray())
 
             End If
 
