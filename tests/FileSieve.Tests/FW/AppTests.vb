@@ -67,10 +67,18 @@ Public Class AppTests
   <Fact>
   Public Sub AMetroTrackBarsThumbStandsWhereItsValueLiesAlongTheBar()
     Dim horizontalAt, verticalAt, valueAfterMinimumRaised, verticalPressed, rightToLeftPressed As Integer
+    Dim filledBeforeThumb, backgroundAfterThumb As Drawing.Color
     TestApp.OnUi(Sub()
                    Using bar As New FW.Forms.Controls.Metro.MetroTrackBar With {.Size = New Drawing.Size(273, 24)}
                      bar.Value = 75
                      horizontalAt = ThumbAt(bar, True)
+                     bar.StartColor = Drawing.Color.Red
+                     bar.EndColor = Drawing.Color.Red
+                     Using image As New Drawing.Bitmap(bar.Width, bar.Height)
+                       bar.DrawToBitmap(image, New Drawing.Rectangle(0, 0, bar.Width, bar.Height))
+                       filledBeforeThumb = image.GetPixel(50, 12)
+                       backgroundAfterThumb = image.GetPixel(250, 12)
+                     End Using
                      bar.MinimumValue = 80
                      valueAfterMinimumRaised = bar.Value
                    End Using
@@ -89,6 +97,9 @@ Public Class AppTests
     Assert.InRange(horizontalAt, 273 * 3 \ 4 - 9, 273 * 3 \ 4 + 9)
     Assert.InRange(verticalAt, 200 * 3 \ 4 - 8, 200 * 3 \ 4 + 8)
     Assert.Equal(80, valueAfterMinimumRaised)
+    ' The fill runs up to the thumb; past it the background shows in StartColor to EndColor.
+    Assert.Equal(Drawing.Color.Red.ToArgb(), backgroundAfterThumb.ToArgb())
+    Assert.NotEqual(Drawing.Color.Red.ToArgb(), filledBeforeThumb.ToArgb())
     ' A press a quarter down a vertical bar, or a quarter in from the left of a right-to-left one, sets three quarters of the range.
     Assert.InRange(verticalPressed, 700, 800)
     Assert.InRange(rightToLeftPressed, 70, 80)

@@ -449,14 +449,22 @@ Public Class MetroTrackBar
 		Me.InvokePaintBackground(Me, e) 'Force Background Draw
 
 		If _showAlphaBackground Then
-			' The checkerboard is painted before the fill, so any alpha in the fill colours lets
-			' it show through. Both are inset 2 pixels to sit inside the border.
+			' The checkerboard is painted before the background, so any alpha in StartColor and
+			' EndColor lets it show through. Both are inset 2 pixels to sit inside the border.
 			e.Graphics.FillRectangle(alphaBackground, 2, 2, borderBitmap.Width - 4, borderBitmap.Height - 4)
 		End If
 
-		' borderBitmap, fillBrush and thumbBitmap are built by RecreateBuffers, which OnResize
-		' runs when InitializeComponent sets Size. Painting relies on that having happened.
-		e.Graphics.FillRectangle(fillBrush, 2, 2, borderBitmap.Width - 4, borderBitmap.Height - 4)
+		' borderBitmap, lgbBackground, fillBrush and thumbBitmap are built by RecreateBuffers, which
+		' OnResize runs when InitializeComponent sets Size. Painting relies on that having happened.
+		' The background spans the track; the fill covers it from the minimum end up to the thumb.
+		e.Graphics.FillRectangle(lgbBackground, 2, 2, borderBitmap.Width - 4, borderBitmap.Height - 4)
+		If Orientation = Orientation.Vertical Then
+			e.Graphics.FillRectangle(fillBrush, 2, thumbY, borderBitmap.Width - 4, borderBitmap.Height - 2 - thumbY)
+		ElseIf RightToLeft = RightToLeft.Yes Then
+			e.Graphics.FillRectangle(fillBrush, thumbX, 2, borderBitmap.Width - 2 - thumbX, borderBitmap.Height - 4)
+		Else
+			e.Graphics.FillRectangle(fillBrush, 2, 2, thumbX - 2, borderBitmap.Height - 4)
+		End If
 
 		If Orientation = Orientation.Horizontal Then
 			' The caption is drawn only for horizontal bars.
