@@ -250,6 +250,12 @@ Namespace AppFramework
                                 Catch ex As Exception
 
                                 End Try
+                                If plugin._settings Is Nothing Then
+                                    ' The file is there but can't be read: it is left as it is, and not saved over with the defaults.
+                                    _parent.Logging.Add($"The settings file of plugin {plugin.Name} ({plugin._settingsFilename}) couldn't be read. Defaults are used and the file is kept.", Logging.LogLevel.Warning, "Plugins")
+                                    _parent.Logging._hasStartupErrors = True
+                                    plugin._settingsFilename = ""
+                                End If
                             End If
                             If plugin._settings Is Nothing Then plugin._settings = Activator.CreateInstance(plugin._settingsType)
                         End If
