@@ -34,7 +34,7 @@ Partial Class Splash
         Me.graBackground.BorderHighlight = System.Drawing.SystemColors.ControlDark
         Me.graBackground.BorderLowlight = System.Drawing.SystemColors.ControlLightLight
         Me.graBackground.BordersStyle = System.Windows.Forms.Border3DStyle.Flat
-        Me.graBackground.BorderStyle = VellaZa.Suite.Controls.GradientPanel.BorderFlags.Rectangle
+        Me.graBackground.Borders = VellaZa.Suite.Controls.GradientPanel.BordersFlag.Rectangle
         Me.graBackground.Cursor = System.Windows.Forms.Cursors.AppStarting
         Me.graBackground.Dock = System.Windows.Forms.DockStyle.Fill
         Me.graBackground.EndColor = System.Drawing.Color.White
